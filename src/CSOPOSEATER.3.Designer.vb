@@ -1,0 +1,4 @@
+Partial Class csoposeater
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,147 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class balance
+    Inherits System.Windows.Forms.Form
+
+    'Form 覆寫 Dispose 以清除元件清單。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    '為 Windows Form 設計工具的必要項
+    Private components As System.ComponentModel.IContainer
+
+    '注意:  以下為 Windows Form 設計工具所需的程序
+    '可以使用 Windows Form 設計工具進行修改。
+    '請不要使用程式碼編輯器進行修改。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.mm = New System.Windows.Forms.TextBox()
+        Me.yy = New System.Windows.Forms.TextBox()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.ListBox1 = New System.Windows.Forms.ListBox()
+        Me.datalist = New System.Windows.Forms.Label()
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.Button1)
+        Me.GroupBox1.Controls.Add(Me.Label24)
+        Me.GroupBox1.Controls.Add(Me.mm)
+        Me.GroupBox1.Controls.Add(Me.yy)
+        Me.GroupBox1.Controls.Add(Me.Label20)
+        Me.GroupBox1.Location = New System.Drawing.Point(73, 12)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(349, 58)
+        Me.GroupBox1.TabIndex = 88
+        Me.GroupBox1.TabStop = False
+        '
+        'Button1
+        '
+        Me.Button1.Font = New System.Drawing.Font("新細明體", 12.0!)
+        Me.Button1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Button1.Location = New System.Drawing.Point(252, 9)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(75, 45)
+        Me.Button1.TabIndex = 85
+        Me.Button1.Text = "確認"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'Label24
+        '
+        Me.Label24.AutoSize = True
+        Me.Label24.Font = New System.Drawing.Font("新細明體", 18.0!, System.Drawing.FontStyle.Bold)
+        Me.Label24.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label24.Location = New System.Drawing.Point(170, 17)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(17, 24)
+        Me.Label24.TabIndex = 84
+        Me.Label24.Text = "/"
+        '
+        'mm
+        '
+        Me.mm.Font = New System.Drawing.Font("新細明體", 12.0!, System.Drawing.FontStyle.Bold)
+        Me.mm.Location = New System.Drawing.Point(193, 15)
+        Me.mm.MaxLength = 2
+        Me.mm.Name = "mm"
+        Me.mm.Size = New System.Drawing.Size(40, 27)
+        Me.mm.TabIndex = 83
+        '
+        'yy
+        '
+        Me.yy.Font = New System.Drawing.Font("新細明體", 12.0!, System.Drawing.FontStyle.Bold)
+        Me.yy.Location = New System.Drawing.Point(88, 15)
+        Me.yy.MaxLength = 4
+        Me.yy.Name = "yy"
+        Me.yy.Size = New System.Drawing.Size(76, 27)
+        Me.yy.TabIndex = 82
+        '
+        'Label20
+        '
+        Me.Label20.AutoSize = True
+        Me.Label20.Font = New System.Drawing.Font("新細明體", 15.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
+        Me.Label20.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.Label20.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label20.Location = New System.Drawing.Point(6, 23)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(76, 21)
+        Me.Label20.TabIndex = 79
+        Me.Label20.Text = "年月份"
+        '
+        'ListBox1
+        '
+        Me.ListBox1.FormattingEnabled = True
+        Me.ListBox1.ItemHeight = 12
+        Me.ListBox1.Location = New System.Drawing.Point(23, 117)
+        Me.ListBox1.Name = "ListBox1"
+        Me.ListBox1.Size = New System.Drawing.Size(421, 376)
+        Me.ListBox1.TabIndex = 86
+        '
+        'datalist
+        '
+        Me.datalist.AutoSize = True
+        Me.datalist.Font = New System.Drawing.Font("微軟正黑體", 18.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
+        Me.datalist.ForeColor = System.Drawing.Color.Blue
+        Me.datalist.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.datalist.Location = New System.Drawing.Point(218, 73)
+        Me.datalist.Name = "datalist"
+        Me.datalist.Size = New System.Drawing.Size(28, 31)
+        Me.datalist.TabIndex = 89
+        Me.datalist.Text = "0"
+        '
+        'balance
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(479, 517)
+        Me.Controls.Add(Me.datalist)
+        Me.Controls.Add(Me.ListBox1)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Name = "balance"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Text = "編輯匯總報表"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents mm As System.Windows.Forms.TextBox
+    Friend WithEvents yy As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
+    Friend WithEvents datalist As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,776 @@
+Partial Class csocombocard
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.Panel3 = New System.Windows.Forms.Panel()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.QrCode = New System.Windows.Forms.TextBox()
+        Me.InsrtMSG = New System.Windows.Forms.Label()
+        Me.etotal = New System.Windows.Forms.TextBox()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.epoint = New System.Windows.Forms.TextBox()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.ecredit = New System.Windows.Forms.TextBox()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.eticket = New System.Windows.Forms.TextBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.group1 = New System.Windows.Forms.GroupBox()
+        Me.card_no = New System.Windows.Forms.TextBox()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.member_no = New System.Windows.Forms.TextBox()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.sbranch = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.memberno = New System.Windows.Forms.TextBox()
+        Me.isudate = New System.Windows.Forms.TextBox()
+        Me.brano = New System.Windows.Forms.TextBox()
+        Me.kindclass = New System.Windows.Forms.TextBox()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.Flag = New System.Windows.Forms.TextBox()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.newtick = New System.Windows.Forms.TextBox()
+        Me.addtick = New System.Windows.Forms.TextBox()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.total = New System.Windows.Forms.TextBox()
+        Me.point = New System.Windows.Forms.TextBox()
+        Me.credit = New System.Windows.Forms.TextBox()
+        Me.kindno = New System.Windows.Forms.TextBox()
+        Me.level = New System.Windows.Forms.TextBox()
+        Me.storeno = New System.Windows.Forms.TextBox()
+        Me.cardno = New System.Windows.Forms.TextBox()
+        Me.ticket = New System.Windows.Forms.TextBox()
+        Me.redate = New System.Windows.Forms.TextBox()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.Pollreader = New System.Windows.Forms.Timer(Me.components)
+        Me.Reader = New System.IO.Ports.SerialPort(Me.components)
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox()
+        Me.Button5 = New System.Windows.Forms.Button()
+        Me.Button8 = New System.Windows.Forms.Button()
+        Me.Msg = New System.Windows.Forms.Label()
+        Me.Panel2.SuspendLayout()
+        Me.Panel3.SuspendLayout()
+        Me.group1.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Panel2
+        '
+        Me.Panel2.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Panel2.Controls.Add(Me.Panel3)
+        Me.Panel2.Controls.Add(Me.InsrtMSG)
+        Me.Panel2.Controls.Add(Me.etotal)
+        Me.Panel2.Controls.Add(Me.Label22)
+        Me.Panel2.Controls.Add(Me.epoint)
+        Me.Panel2.Controls.Add(Me.Label18)
+        Me.Panel2.Controls.Add(Me.ecredit)
+        Me.Panel2.Controls.Add(Me.Label17)
+        Me.Panel2.Controls.Add(Me.eticket)
+        Me.Panel2.Controls.Add(Me.Label1)
+        Me.Panel2.Controls.Add(Me.group1)
+        Me.Panel2.Controls.Add(Me.GroupBox1)
+        Me.Panel2.Location = New System.Drawing.Point(3, 3)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(881, 313)
+        Me.Panel2.TabIndex = 84
+        '
+        'Panel3
+        '
+        Me.Panel3.BackColor = System.Drawing.Color.Lime
+        Me.Panel3.Controls.Add(Me.Label23)
+        Me.Panel3.Controls.Add(Me.QrCode)
+        Me.Panel3.Location = New System.Drawing.Point(200, 92)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(480, 128)
+        Me.Panel3.TabIndex = 120
+        Me.Panel3.Visible = False
+        '
+        'Label23
+        '
+        Me.Label23.AutoSize = True
+        Me.Label23.Font = New System.Drawing.Font("新細明體", 48.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
+        Me.Label23.ForeColor = System.Drawing.Color.Red
+        Me.Label23.Location = New System.Drawing.Point(78, 25)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(353, 64)
+        Me.Label23.TabIndex = 34
+        Me.Label23.Text = "請掃二維碼"
+        Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'QrCode
+        '
+        Me.QrCode.Location = New System.Drawing.Point(184, 92)
+        Me.QrCode.Name = "QrCode"
+        Me.QrCode.Size = New System.Drawing.Size(100, 22)
+        Me.QrCode.TabIndex = 33
+        '
+        'InsrtMSG
+        '
+        Me.InsrtMSG.BackColor = System.Drawing.Color.Blue
+        Me.InsrtMSG.Font = New System.Drawing.Font("微軟正黑體", 27.75!, System.Drawing.FontStyle.Bold)
+        Me.InsrtMSG.ForeColor = System.Drawing.Color.White
+        Me.InsrtMSG.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.InsrtMSG.Location = New System.Drawing.Point(251, 135)
+        Me.InsrtMSG.Name = "InsrtMSG"
+        Me.InsrtMSG.Size = New System.Drawing.Size(467, 151)
+        Me.InsrtMSG.TabIndex = 102
+        Me.InsrtMSG.Text = "請放上會員卡"
+        Me.InsrtMSG.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.InsrtMSG.Visible = False
+        '
+        'etotal
+        '
+        Me.etotal.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.etotal.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.etotal.Location = New System.Drawing.Point(396, 238)
+        Me.etotal.Name = "etotal"
+        Me.etotal.ReadOnly = True
+        Me.etotal.Size = New System.Drawing.Size(119, 26)
+        Me.etotal.TabIndex = 110
+        Me.etotal.Text = "0"
+        Me.etotal.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'Label22
+        '
+        Me.Label22.AutoSize = True
+        Me.Label22.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label22.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label22.Location = New System.Drawing.Point(425, 217)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(72, 18)
+        Me.Label22.TabIndex = 109
+        Me.Label22.Text = "累計金額"
+        '
+        'epoint
+        '
+        Me.epoint.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.epoint.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.epoint.Location = New System.Drawing.Point(396, 162)
+        Me.epoint.Name = "epoint"
+        Me.epoint.ReadOnly = True
+        Me.epoint.Size = New System.Drawing.Size(119, 26)
+        Me.epoint.TabIndex = 108
+        Me.epoint.Text = "0"
+        Me.epoint.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'Label18
+        '
+        Me.Label18.AutoSize = True
+        Me.Label18.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label18.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label18.Location = New System.Drawing.Point(399, 141)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(104, 18)
+        Me.Label18.TabIndex = 107
+        Me.Label18.Text = "歸零回饋點數"
+        '
+        'ecredit
+        '
+        Me.ecredit.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.ecredit.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.ecredit.Location = New System.Drawing.Point(396, 97)
+        Me.ecredit.Name = "ecredit"
+        Me.ecredit.ReadOnly = True
+        Me.ecredit.Size = New System.Drawing.Size(119, 26)
+        Me.ecredit.TabIndex = 106
+        Me.ecredit.Text = "0"
+        Me.ecredit.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'Label17
+        '
+        Me.Label17.AutoSize = True
+        Me.Label17.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label17.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label17.Location = New System.Drawing.Point(399, 76)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(104, 18)
+        Me.Label17.TabIndex = 105
+        Me.Label17.Text = "歸零遊戲點數"
+        '
+        'eticket
+        '
+        Me.eticket.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.eticket.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.eticket.Location = New System.Drawing.Point(396, 33)
+        Me.eticket.Name = "eticket"
+        Me.eticket.ReadOnly = True
+        Me.eticket.Size = New System.Drawing.Size(119, 26)
+        Me.eticket.TabIndex = 104
+        Me.eticket.Text = "0"
+        Me.eticket.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label1.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label1.Location = New System.Drawing.Point(409, 12)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(88, 18)
+        Me.Label1.TabIndex = 103
+        Me.Label1.Text = "歸零彩票數"
+        '
+        'group1
+        '
+        Me.group1.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.group1.Controls.Add(Me.card_no)
+        Me.group1.Controls.Add(Me.Label15)
+        Me.group1.Controls.Add(Me.member_no)
+        Me.group1.Controls.Add(Me.Label20)
+        Me.group1.Controls.Add(Me.sbranch)
+        Me.group1.Controls.Add(Me.Label2)
+        Me.group1.Controls.Add(Me.memberno)
+        Me.group1.Controls.Add(Me.isudate)
+        Me.group1.Controls.Add(Me.brano)
+        Me.group1.Controls.Add(Me.kindclass)
+        Me.group1.Controls.Add(Me.Label14)
+        Me.group1.Controls.Add(Me.Label13)
+        Me.group1.Controls.Add(Me.Label12)
+        Me.group1.Controls.Add(Me.Label11)
+        Me.group1.Font = New System.Drawing.Font("新細明體", 12.0!)
+        Me.group1.Location = New System.Drawing.Point(521, 21)
+        Me.group1.Name = "group1"
+        Me.group1.Size = New System.Drawing.Size(342, 279)
+        Me.group1.TabIndex = 76
+        Me.group1.TabStop = False
+        Me.group1.Text = "會員資料"
+        '
+        'card_no
+        '
+        Me.card_no.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.card_no.Location = New System.Drawing.Point(93, 241)
+        Me.card_no.Name = "card_no"
+        Me.card_no.ReadOnly = True
+        Me.card_no.Size = New System.Drawing.Size(143, 26)
+        Me.card_no.TabIndex = 18
+        '
+        'Label15
+        '
+        Me.Label15.AutoSize = True
+        Me.Label15.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label15.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label15.Location = New System.Drawing.Point(12, 241)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(40, 18)
+        Me.Label15.TabIndex = 19
+        Me.Label15.Text = "序號"
+        '
+        'member_no
+        '
+        Me.member_no.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.member_no.Location = New System.Drawing.Point(93, 209)
+        Me.member_no.Name = "member_no"
+        Me.member_no.ReadOnly = True
+        Me.member_no.Size = New System.Drawing.Size(176, 26)
+        Me.member_no.TabIndex = 16
+        '
+        'Label20
+        '
+        Me.Label20.AutoSize = True
+        Me.Label20.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label20.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label20.Location = New System.Drawing.Point(6, 209)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(72, 18)
+        Me.Label20.TabIndex = 17
+        Me.Label20.Text = "會員帳號"
+        '
+        'sbranch
+        '
+        Me.sbranch.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.sbranch.Location = New System.Drawing.Point(93, 174)
+        Me.sbranch.Name = "sbranch"
+        Me.sbranch.ReadOnly = True
+        Me.sbranch.Size = New System.Drawing.Size(176, 26)
+        Me.sbranch.TabIndex = 10
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label2.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label2.Location = New System.Drawing.Point(6, 174)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(72, 18)
+        Me.Label2.TabIndex = 11
+        Me.Label2.Text = "發卡店名"
+        '
+        'memberno
+        '
+        Me.memberno.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.memberno.Location = New System.Drawing.Point(93, 133)
+        Me.memberno.Name = "memberno"
+        Me.memberno.ReadOnly = True
+        Me.memberno.Size = New System.Drawing.Size(121, 26)
+        Me.memberno.TabIndex = 9
+        '
+        'isudate
+        '
+        Me.isudate.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.isudate.Location = New System.Drawing.Point(93, 62)
+        Me.isudate.Name = "isudate"
+        Me.isudate.ReadOnly = True
+        Me.isudate.Size = New System.Drawing.Size(121, 26)
+        Me.isudate.TabIndex = 8
+        '
+        'brano
+        '
+        Me.brano.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.brano.Location = New System.Drawing.Point(93, 99)
+        Me.brano.Name = "brano"
+        Me.brano.ReadOnly = True
+        Me.brano.Size = New System.Drawing.Size(58, 26)
+        Me.brano.TabIndex = 7
+        '
+        'kindclass
+        '
+        Me.kindclass.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
+        Me.kindclass.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.kindclass.Location = New System.Drawing.Point(93, 26)
+        Me.kindclass.Name = "kindclass"
+        Me.kindclass.ReadOnly = True
+        Me.kindclass.Size = New System.Drawing.Size(58, 26)
+        Me.kindclass.TabIndex = 5
+        Me.kindclass.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label14
+        '
+        Me.Label14.AutoSize = True
+        Me.Label14.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label14.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label14.Location = New System.Drawing.Point(6, 102)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(72, 18)
+        Me.Label14.TabIndex = 4
+        Me.Label14.Text = "分店代碼"
+        '
+        'Label13
+        '
+        Me.Label13.AutoSize = True
+        Me.Label13.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label13.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label13.Location = New System.Drawing.Point(6, 141)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(72, 18)
+        Me.Label13.TabIndex = 3
+        Me.Label13.Text = "卡片編號"
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label12.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label12.Location = New System.Drawing.Point(6, 28)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(40, 18)
+        Me.Label12.TabIndex = 2
+        Me.Label12.Text = "卡別"
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label11.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label11.Location = New System.Drawing.Point(6, 65)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(72, 18)
+        Me.Label11.TabIndex = 1
+        Me.Label11.Text = "發卡日期"
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.GroupBox1.Controls.Add(Me.Flag)
+        Me.GroupBox1.Controls.Add(Me.Label21)
+        Me.GroupBox1.Controls.Add(Me.newtick)
+        Me.GroupBox1.Controls.Add(Me.addtick)
+        Me.GroupBox1.Controls.Add(Me.Label19)
+        Me.GroupBox1.Controls.Add(Me.total)
+        Me.GroupBox1.Controls.Add(Me.point)
+        Me.GroupBox1.Controls.Add(Me.credit)
+        Me.GroupBox1.Controls.Add(Me.kindno)
+        Me.GroupBox1.Controls.Add(Me.level)
+        Me.GroupBox1.Controls.Add(Me.storeno)
+        Me.GroupBox1.Controls.Add(Me.cardno)
+        Me.GroupBox1.Controls.Add(Me.ticket)
+        Me.GroupBox1.Controls.Add(Me.redate)
+        Me.GroupBox1.Controls.Add(Me.Label10)
+        Me.GroupBox1.Controls.Add(Me.Label9)
+        Me.GroupBox1.Controls.Add(Me.Label8)
+        Me.GroupBox1.Controls.Add(Me.Label7)
+        Me.GroupBox1.Controls.Add(Me.Label6)
+        Me.GroupBox1.Controls.Add(Me.Label5)
+        Me.GroupBox1.Controls.Add(Me.Label4)
+        Me.GroupBox1.Controls.Add(Me.Label3)
+        Me.GroupBox1.Controls.Add(Me.Label16)
+        Me.GroupBox1.Location = New System.Drawing.Point(32, 21)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(346, 279)
+        Me.GroupBox1.TabIndex = 75
+        Me.GroupBox1.TabStop = False
+        '
+        'Flag
+        '
+        Me.Flag.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.Flag.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Flag.Location = New System.Drawing.Point(299, 62)
+        Me.Flag.Name = "Flag"
+        Me.Flag.ReadOnly = True
+        Me.Flag.Size = New System.Drawing.Size(27, 26)
+        Me.Flag.TabIndex = 58
+        Me.Flag.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label21
+        '
+        Me.Label21.AutoSize = True
+        Me.Label21.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label21.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label21.Location = New System.Drawing.Point(6, 114)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(72, 18)
+        Me.Label21.TabIndex = 57
+        Me.Label21.Text = "原彩票數"
+        '
+        'newtick
+        '
+        Me.newtick.BackColor = System.Drawing.Color.Blue
+        Me.newtick.Font = New System.Drawing.Font("Arial", 18.0!)
+        Me.newtick.ForeColor = System.Drawing.Color.White
+        Me.newtick.Location = New System.Drawing.Point(207, 142)
+        Me.newtick.Name = "newtick"
+        Me.newtick.ReadOnly = True
+        Me.newtick.Size = New System.Drawing.Size(119, 35)
+        Me.newtick.TabIndex = 56
+        Me.newtick.Text = "0"
+        Me.newtick.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'addtick
+        '
+        Me.addtick.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.addtick.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.addtick.Location = New System.Drawing.Point(94, 146)
+        Me.addtick.Name = "addtick"
+        Me.addtick.ReadOnly = True
+        Me.addtick.Size = New System.Drawing.Size(95, 26)
+        Me.addtick.TabIndex = 55
+        Me.addtick.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'Label19
+        '
+        Me.Label19.AutoSize = True
+        Me.Label19.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label19.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label19.Location = New System.Drawing.Point(6, 145)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(72, 18)
+        Me.Label19.TabIndex = 54
+        Me.Label19.Text = "本次積票"
+        '
+        'total
+        '
+        Me.total.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.total.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.total.Location = New System.Drawing.Point(94, 246)
+        Me.total.Name = "total"
+        Me.total.ReadOnly = True
+        Me.total.Size = New System.Drawing.Size(119, 26)
+        Me.total.TabIndex = 53
+        Me.total.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'point
+        '
+        Me.point.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.point.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.point.Location = New System.Drawing.Point(94, 214)
+        Me.point.Name = "point"
+        Me.point.ReadOnly = True
+        Me.point.Size = New System.Drawing.Size(119, 26)
+        Me.point.TabIndex = 52
+        Me.point.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'credit
+        '
+        Me.credit.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.credit.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.credit.Location = New System.Drawing.Point(94, 182)
+        Me.credit.Name = "credit"
+        Me.credit.ReadOnly = True
+        Me.credit.Size = New System.Drawing.Size(119, 26)
+        Me.credit.TabIndex = 51
+        Me.credit.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'kindno
+        '
+        Me.kindno.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.kindno.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.kindno.Location = New System.Drawing.Point(268, 18)
+        Me.kindno.Name = "kindno"
+        Me.kindno.ReadOnly = True
+        Me.kindno.Size = New System.Drawing.Size(62, 26)
+        Me.kindno.TabIndex = 50
+        Me.kindno.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'level
+        '
+        Me.level.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.level.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.level.Location = New System.Drawing.Point(268, 63)
+        Me.level.Name = "level"
+        Me.level.ReadOnly = True
+        Me.level.Size = New System.Drawing.Size(27, 26)
+        Me.level.TabIndex = 49
+        Me.level.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'storeno
+        '
+        Me.storeno.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.storeno.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.storeno.Location = New System.Drawing.Point(94, 47)
+        Me.storeno.Name = "storeno"
+        Me.storeno.ReadOnly = True
+        Me.storeno.Size = New System.Drawing.Size(119, 26)
+        Me.storeno.TabIndex = 48
+        '
+        'cardno
+        '
+        Me.cardno.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.cardno.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.cardno.Location = New System.Drawing.Point(94, 79)
+        Me.cardno.Name = "cardno"
+        Me.cardno.ReadOnly = True
+        Me.cardno.Size = New System.Drawing.Size(119, 26)
+        Me.cardno.TabIndex = 47
+        '
+        'ticket
+        '
+        Me.ticket.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.ticket.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.ticket.Location = New System.Drawing.Point(94, 110)
+        Me.ticket.Name = "ticket"
+        Me.ticket.ReadOnly = True
+        Me.ticket.Size = New System.Drawing.Size(98, 26)
+        Me.ticket.TabIndex = 46
+        Me.ticket.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'redate
+        '
+        Me.redate.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.redate.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.redate.Location = New System.Drawing.Point(94, 18)
+        Me.redate.Name = "redate"
+        Me.redate.ReadOnly = True
+        Me.redate.Size = New System.Drawing.Size(119, 26)
+        Me.redate.TabIndex = 45
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label10.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label10.Location = New System.Drawing.Point(222, 66)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(40, 18)
+        Me.Label10.TabIndex = 43
+        Me.Label10.Text = "等級"
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label9.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label9.Location = New System.Drawing.Point(222, 21)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(40, 18)
+        Me.Label9.TabIndex = 42
+        Me.Label9.Text = "卡別"
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label8.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label8.Location = New System.Drawing.Point(6, 217)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(72, 18)
+        Me.Label8.TabIndex = 41
+        Me.Label8.Text = "累積點數"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label7.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label7.Location = New System.Drawing.Point(6, 182)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(72, 18)
+        Me.Label7.TabIndex = 40
+        Me.Label7.Text = "遊戲點數"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label6.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label6.Location = New System.Drawing.Point(6, 249)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(72, 18)
+        Me.Label6.TabIndex = 39
+        Me.Label6.Text = "累計金額"
+        '
+        'Label5
+        '
+        Me.Label5.Font = New System.Drawing.Font("Arial", 15.75!, System.Drawing.FontStyle.Bold)
+        Me.Label5.ForeColor = System.Drawing.Color.White
+        Me.Label5.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label5.Location = New System.Drawing.Point(207, 114)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(116, 24)
+        Me.Label5.TabIndex = 38
+        Me.Label5.Text = "剩餘彩票"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label4.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label4.Location = New System.Drawing.Point(6, 50)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(72, 18)
+        Me.Label4.TabIndex = 37
+        Me.Label4.Text = "分店序碼"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label3.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label3.Location = New System.Drawing.Point(6, 82)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(72, 18)
+        Me.Label3.TabIndex = 36
+        Me.Label3.Text = "卡片內碼"
+        '
+        'Label16
+        '
+        Me.Label16.AutoSize = True
+        Me.Label16.Font = New System.Drawing.Font("Arial", 12.0!)
+        Me.Label16.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Label16.Location = New System.Drawing.Point(6, 21)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(72, 18)
+        Me.Label16.TabIndex = 35
+        Me.Label16.Text = "前次日期"
+        '
+        'Pollreader
+        '
+        Me.Pollreader.Interval = 300
+        '
+        'Button2
+        '
+        Me.Button2.BackColor = System.Drawing.Color.Red
+        Me.Button2.Font = New System.Drawing.Font("微軟正黑體", 26.25!, System.Drawing.FontStyle.Bold)
+        Me.Button2.ForeColor = System.Drawing.Color.White
+        Me.Button2.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Button2.Location = New System.Drawing.Point(505, 16)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(128, 80)
+        Me.Button2.TabIndex = 24
+        Me.Button2.Text = "取消"
+        Me.Button2.UseVisualStyleBackColor = False
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.GroupBox3.Controls.Add(Me.Button2)
+        Me.GroupBox3.Controls.Add(Me.Button5)
+        Me.GroupBox3.Controls.Add(Me.Button8)
+        Me.GroupBox3.ForeColor = System.Drawing.Color.White
+        Me.GroupBox3.Location = New System.Drawing.Point(3, 322)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(881, 109)
+        Me.GroupBox3.TabIndex = 85
+        Me.GroupBox3.TabStop = False
+        '
+        'Button5
+        '
+        Me.Button5.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Button5.Font = New System.Drawing.Font("微軟正黑體", 15.75!, System.Drawing.FontStyle.Bold)
+        Me.Button5.ForeColor = System.Drawing.Color.Black
+        Me.Button5.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Button5.Location = New System.Drawing.Point(32, 16)
+        Me.Button5.Name = "Button5"
+        Me.Button5.Size = New System.Drawing.Size(128, 80)
+        Me.Button5.TabIndex = 30
+        Me.Button5.Text = "歸零作廢"
+        Me.Button5.UseVisualStyleBackColor = False
+        '
+        'Button8
+        '
+        Me.Button8.BackColor = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Button8.Enabled = False
+        Me.Button8.Font = New System.Drawing.Font("微軟正黑體", 15.75!, System.Drawing.FontStyle.Bold)
+        Me.Button8.ForeColor = System.Drawing.Color.Black
+        Me.Button8.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Button8.Location = New System.Drawing.Point(199, 16)
+        Me.Button8.Name = "Button8"
+        Me.Button8.Size = New System.Drawing.Size(128, 80)
+        Me.Button8.TabIndex = 29
+        Me.Button8.Text = "合併小程序"
+        Me.Button8.UseVisualStyleBackColor = False
+        '
+        'Msg
+        '
+        Me.Msg.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.Msg.Font = New System.Drawing.Font("微軟正黑體", 27.75!, System.Drawing.FontStyle.Bold)
+        Me.Msg.ForeColor = System.Drawing.Color.White
+        Me.Msg.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Msg.Location = New System.Drawing.Point(3, 434)
+        Me.Msg.Name = "Msg"
+        Me.Msg.Size = New System.Drawing.Size(881, 49)
+        Me.Msg.TabIndex = 86
+        Me.Msg.Text = "請掃描贈品條碼"
+        Me.Msg.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'csocombocard
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(894, 492)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.GroupBox3)
+        Me.Controls.Add(Me.Msg)
+        Me.Name = "csocombocard"
+        Me.Text = "合併小程序"
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.Panel3.ResumeLayout(False)
+        Me.Panel3.PerformLayout()
+        Me.group1.ResumeLayout(False)
+        Me.group1.PerformLayout()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.GroupBox3.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class

@@ -1,0 +1,162 @@
+Imports System.Data.Odbc
+
+Partial Public Class exchange
+    Inherits System.Windows.Forms.Form
+
+    '================兌換贈品=========================
+    Sub DeGift()
+        On Error GoTo auerr
+        WinConn = New Odbc.OdbcConnection(WinGiftStr)
+        WinConn.Open()
+        For i = 0 To Grid1.Rows.Count - 1
+            If Grid1.Rows(i).Cells(0).Value <> "" Then
+                Dim giftNo As String = Replace(CStr(Grid1.Rows(i).Cells(0).Value), "'", "''")
+                If EXCOME = False Then  '判斷是正常兌換or 退贈品
+                    SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no) " & _
+                        "values ('" & LogDay & " " & LogTime & "','" & giftNo & "','" & _
+                        tTransfer(Grid1.Rows(i).Cells(1).Value) & "','" & Val(Grid1.Rows(i).Cells(2).Value) & "','" & _
+                        Val(Grid1.Rows(i).Cells(3).Value) & "','" & Replace(Cardname, "'", "''") & "','','" & Replace(memberno.Text, "'", "''") & "','" & Replace(member_no.Text, "'", "''") & "')"
+                    If EXCOME = False And kindclass.Text = "M" Then
+                        If Val(Grid1.Rows(i).Cells(5).Value) > 0 Then
+                            SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no) " & _
+                             "values ('" & LogDay & " " & LogTime & "','" & giftNo & "','" & _
+                             tTransfer(Grid1.Rows(i).Cells(1).Value) & "','" & Val(Grid1.Rows(i).Cells(5).Value) & "','" & _
+                             Val(Grid1.Rows(i).Cells(3).Value) & "','" & Replace(Cardname, "'", "''") & "','*','" & Replace(memberno.Text, "'", "''") & "','" & Replace(member_no.Text, "'", "''") & "')"
+                        Else
+                            SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no) " & _
+                             "values ('" & LogDay & " " & LogTime & "','" & giftNo & "','" & _
+                             tTransfer(Grid1.Rows(i).Cells(1).Value) & "','" & Val(Grid1.Rows(i).Cells(2).Value) & "','" & _
+                             Val(Grid1.Rows(i).Cells(3).Value) & "','" & Replace(Cardname, "'", "''") & "','*','" & Replace(memberno.Text, "'", "''") & "','" & Replace(member_no.Text, "'", "''") & "')"
+                        End If
+                    End If
+                    WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
+                    WinConnCom.ExecuteNonQuery()
+                Else '退贈品
+                    '會不會回沖??
+                End If
+                '//成本
+                SQL = "select * from fgift where giftno='" & giftNo _
+                    & "' and logbrano='" & userlogin.Branch_NO & "' and  booth='" & userlogin.Booth_No & "'"
+                WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
+                rs = WinConnCom.ExecuteReader
+                If rs.Read Then
+                    Tcost = Tcost + (rs("unpri") * Val(Grid1.Rows(i).Cells(3).Value))
+                    'update daylist table
+                    SQL = "select * from daylist where booth ='" & userlogin.Booth_No & "' and giftno='" & _
+                         giftNo & "' and logbrano='" & userlogin.Branch_NO & "'"
+                    WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
+                    rs1 = WinConnCom.ExecuteReader
+                    If rs1.Read = False Then
+                        If EXCOME = False Then  '判斷是正常兌換or 退贈品
+                            SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,beuse,stock,talking) values ('" & _
+                                userlogin.Branch_NO & "','" & userlogin.Booth_No & "','" & giftNo & "','" & tTransfer(Grid1.Rows(i).Cells(1).Value) & "','" & _
+                                Val(Grid1.Rows(i).Cells(2).Value) & "'," & _
+                                "'" & rs("unpri") & "','" & rs("fstock") & "','" & Val(Grid1.Rows(i).Cells(3).Value) & "','" & _
+                                rs("talking") - Val(Grid1.Rows(i).Cells(3).Value) & "','" & rs("talking") - Val(Grid1.Rows(i).Cells(3).Value) & "');"
+                        Else '回沖
+                            SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,comeback,stock,talking) values ('" & _
+                               userlogin.Branch_NO & "','" & userlogin.Booth_No & "','" & giftNo & "','" & tTransfer(Grid1.Rows(i).Cells(1).Value) & "','" & _
+                               Val(Grid1.Rows(i).Cells(2).Value) & "'," & _
+                               "'" & rs("unpri") & "','" & rs("fstock") & "','" & Val(Grid1.Rows(i).Cells(3).Value) & "','" & _
+                               rs("talking") + Val(Grid1.Rows(i).Cells(3).Value) & "','" & rs("talking") + Val(Grid1.Rows(i).Cells(3).Value) & "');"
+                        End If
+                    Else
+                        If EXCOME = False Then
+                            SQL = "update daylist set beuse=beuse+'" & Val(Grid1.Rows(i).Cells(3).Value) & "',stock=stock-'" & Val(Grid1.Rows(i).Cells(3).Value) & _
+                                "',talking=talking-'" & Val(Grid1.Rows(i).Cells(3).Value) & "' where booth ='" & userlogin.Booth_No & _
+                             "' and giftno='" & giftNo & "' and logbrano='" & userlogin.Branch_NO & "'"
+                        Else
+                            SQL = "update daylist set comeback=comeback+'" & Val(Grid1.Rows(i).Cells(3).Value) & "',stock=stock+'" & Val(Grid1.Rows(i).Cells(3).Value) & _
+                                "',talking=talking+'" & Val(Grid1.Rows(i).Cells(3).Value) & "' where booth ='" & userlogin.Booth_No & _
+                             "' and giftno='" & giftNo & "' and logbrano='" & userlogin.Branch_NO & "'"
+                        End If
+                    End If
+                    WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
+                    WinConnCom.ExecuteNonQuery()
+                    rs1.Close()
+                End If
+                rs.Close()
+                '更新 fgift
+                If EXCOME = False Then
+                    SQL = "update fgift set stock=stock-'" & Val(Grid1.Rows(i).Cells(3).Value) & "',talking=talking-'" & Val(Grid1.Rows(i).Cells(3).Value) & "',beuse=beuse+'" & _
+                        Val(Grid1.Rows(i).Cells(3).Value) & "' where giftno='" & giftNo & _
+                        "' and logbrano='" & userlogin.Branch_NO & "' and  booth='" & userlogin.Booth_No & "'"
+                Else
+                    SQL = "update fgift set stock=stock+'" & Val(Grid1.Rows(i).Cells(3).Value) & "',talking=talking+'" & Val(Grid1.Rows(i).Cells(3).Value) & "',comeback=comeback+'" & _
+                        Val(Grid1.Rows(i).Cells(3).Value) & "' where giftno='" & giftNo & _
+                        "' and logbrano='" & userlogin.Branch_NO & "' and  booth='" & userlogin.Booth_No & "'"
+                End If
+                WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
+                WinConnCom.ExecuteNonQuery()
+            End If
+        Next
+
+        '更新totalrate tickin (票券成本)
+        SQL = "select * from totalrate where logbrano='" & userlogin.Branch_NO _
+            & "' and date='" & YY & "/" & MM & "' and kindno='A'"
+        WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
+        rs = WinConnCom.ExecuteReader
+        If rs.Read = False Then
+            SQL = "insert into totalrate (logbrano,date,kindno,lottcost) values ('" _
+               & userlogin.Branch_NO & "','" & YY & "/" & MM & "','A','" & Tcost & "')"
+        Else
+            SQL = "update totalrate set lottcost=lottcost+'" & Tcost & "' where logbrano='" & userlogin.Branch_NO _
+              & "' and date='" & YY & "/" & MM & "' and kindno='A'"
+        End If
+        WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
+        WinConnCom.ExecuteNonQuery()
+        rs.Close()
+        '更新 teater 累計使用票劵張數
+        SQL = "select * from teater where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "'"
+        WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
+        rs = WinConnCom.ExecuteReader
+        If rs.Read = False Then
+            If EXCOME = False Then
+                SQL = "insert into teater (date,logbrano,tickin) values ('" & LogDay & "','" & userlogin.Branch_NO & "','" & ToTalPoint & "');"
+            Else
+                SQL = "insert into teater (date,logbrano,cometick) values ('" & LogDay & "','" & userlogin.Branch_NO & "','" & ToTalPoint & "');"
+            End If
+        Else
+            If EXCOME = False Then
+                SQL = "update teater set tickin=tickin+'" & ToTalPoint & "'  where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "';"
+            Else
+                SQL = "update teater set cometick=cometick+'" & ToTalPoint & "'  where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "';"
+            End If
+        End If
+        WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
+        WinConnCom.ExecuteNonQuery()
+        rs.Close()
+        WinConn.Close()
+        Msg.Text = "交易完成"
+        MsgBox("交易完成", MsgBoxStyle.OkOnly, "完成")
+        '交易完成結
+        ShowGift.Image = Nothing
+        Button4.Enabled = True
+        Button16.Enabled = False
+        exticket.Text = 0
+        Grid1.Rows.Clear()
+        EXCOME = False
+        InsrtMSG.Text = "請放上會員卡"
+        Msg.Text = "請掃描贈品條碼"
+        exlable.Text = "兌換贈品"
+        exlable.BackColor = Color.Blue
+        exbarcode.Focus()
+        GroupBox4.Text = "品名"
+        ShowGift.Image = Nothing
+        Grid1.Rows.Clear()
+
+        For i As Integer = 1 To 12
+            Grid1.Rows.Add("")
+        Next
+        exbarcode.Focus()
+        '完
+        Exit Sub
+auerr:
+        _cardPolling.StopPolling()
+        InsrtMSG.Visible = False
+        MsgBox(Err.Number & Err.Description, , "error")
+        If (pConn.State = ConnectionState.Open) Then pConn.Close()
+        If (WinConn.State = ConnectionState.Open) Then WinConn.Close()
+    End Sub
+
+End Class

@@ -1,0 +1,49 @@
+Partial Class tmenu
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents System08ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Data09ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents System09ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents System10ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents System11ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents System12ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report021ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report022ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report023ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report024ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report03ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report04ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report05ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report06ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Front081ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Front082ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Fron083ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day05ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day051ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day052ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day053ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day06ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day07ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Day08ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report031ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report032ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report033ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report051ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report052ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report053ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report054ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report055ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report056ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report057ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report058ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report059ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report059ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents report07ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report08ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Report09ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Front09ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Front053ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Front054ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InquireToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
