@@ -52,7 +52,7 @@ Partial Public Class combocard
         ' pads to two digits, so 9:05:07 becomes "09:05:07".
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
         ' Year is not padded; month 3 and day 9 give "-03-09" after the year.
-        LogDay = Trim(Str(Year(Today()))) + "-" + Strings.Right("00" & Trim(Str(Month(Today()))), 2) + "-" + Strings.Right("00" & Trim(Str(Day(Today()))), 2)
+        LogDay = Trim(Str(Year(Today()))) + "-" + Strings.Right("00" & Trim(Str(Month(Today()))), 2) + "-" + Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today()))), 2)
         InsrtMSG.Visible = True
         ReadCardOnly = 1
         If RF_ST = True Then _cardPolling.StopPolling()

@@ -58,7 +58,7 @@ Public Class backupdata
         PCOINStr = userlogin.PCOIN_Str
         ' Str puts a leading space before positive numbers, so Trim is needed. Right("00" & n, 2)
         ' pads to two digits, so month 3 becomes "03" and the result reads yyyy-MM-dd.
-        Logday = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        Logday = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         ' Only supervisors see the structure backup button; the check ignores case.
         If UCase(userlogin.Opertor_Kind) = "SUPERVISOR" Then Button3.Visible = True
     End Sub

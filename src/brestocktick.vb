@@ -79,7 +79,7 @@ Public Class brestocktick
         rs = ConnCom.ExecuteReader()
 
         While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add({LogDay, rs("floatno"), rs("compno"), rs("ecomp"), FormatNumber(Math.Round(rs("amount"), userlogin.Dig_Qty), userlogin.Dig_Qty)})
         End While
         rs.Close()
@@ -640,7 +640,7 @@ Public Class brestocktick
         rs = ConnCom.ExecuteReader()
         Grid1.Rows.Clear()
         While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add({LogDay, rs("floatno"), rs("compno"), rs("ecomp"), FormatNumber(Math.Round(rs("amount"), userlogin.Dig_Qty), userlogin.Dig_Qty)})
         End While
         rs.Close()

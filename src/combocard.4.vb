@@ -11,9 +11,9 @@ Partial Public Class combocard
 
         Crt_Year = Trim(Str(Year(Today)))
         Crt_Month = Strings.Right("00" + Trim(Str(Month(Today))), 2)
-        Crt_Day = Strings.Right("00" + Trim(Str(Day(Today))), 2)
+        Crt_Day = Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         ' yyyymmdd with month and day zero padded to two digits. The card stores it as a number.
-        Crt_Date = Trim(Str(Year(Today))) + Strings.Right("00" + Trim(Str(Month(Today))), 2) + Strings.Right("00" + Trim(Str(Day(Today))), 2)
+        Crt_Date = Trim(Str(Year(Today))) + Strings.Right("00" + Trim(Str(Month(Today))), 2) + Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         InsrtMSG.Visible = False
 
@@ -335,7 +335,7 @@ Partial Public Class combocard
                 ticket.Text = Pcrs("newticket")
                 level.Text = Pcrs("class")
                 point.Text = Pcrs("lastpoint")
-                redate.Text = Trim(Str(Year(Pcrs("lastdate")))) + "-" + Strings.Right("00" + Trim(Str(Month(Pcrs("lastdate")))), 2) + "-" + Strings.Right("00" + Trim(Str(Day(Pcrs("lastdate")))), 2)
+                redate.Text = Trim(Str(Year(Pcrs("lastdate")))) + "-" + Strings.Right("00" + Trim(Str(Month(Pcrs("lastdate")))), 2) + "-" + Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Pcrs("lastdate")))), 2)
                 total.Text = Pcrs("amount")
 
                 addtick.Text = -1 * Val(ticket.Text)

@@ -10,8 +10,8 @@ Partial Public Class combocard
         Dim DataStr As String
         yy = Trim(Str(Year(Today)))
         NowMonth = Strings.Right("00" & Trim(Str(Month(Today))), 2)
-        Nowday = Strings.Right("00" & Trim(Str(Day(Today))), 2)
-        CardstDate = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        Nowday = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        CardstDate = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         InsrtMSG.Visible = False
 
         _cardPolling.StopPolling()
@@ -215,7 +215,7 @@ Partial Public Class combocard
                 ticket.Text = Pcrs.Item("newticket")
                 level.Text = Pcrs.Item("class")
                 point.Text = Pcrs.Item("lastpoint")
-                redate.Text = Trim(Str(Year(Pcrs.Item("lastdate")))) & "-" & Strings.Right("00" & Trim(Str(Month(Pcrs.Item("lastdate")))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Pcrs.Item("lastdate")))), 2)
+                redate.Text = Trim(Str(Year(Pcrs.Item("lastdate")))) & "-" & Strings.Right("00" & Trim(Str(Month(Pcrs.Item("lastdate")))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Pcrs.Item("lastdate")))), 2)
                 total.Text = Pcrs.Item("amount")
                 addtick.Text = Val(eticket.Text)
                 newtick.Text = Val(ticket.Text) + Val(addtick.Text)

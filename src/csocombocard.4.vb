@@ -12,10 +12,10 @@ Partial Public Class csocombocard
         Dim mnText As String, mdText As String, mmText As String, mText As String, QueryValueStr As String, VipLastDate As String, mPlus As String
         mmText = Trim(Str(Year(Today)))
         mdText = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
-        mPlus = Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        mPlus = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         ' This is yyyymmdd with month and day padded to two digits, so month 5 becomes "05". Its
         ' numeric value is written as the card's last-use date.
-        VipLastDate = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        VipLastDate = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         InsrtMSG.Visible = False
         ' Polling is halted before the card is read directly. Only a failure of this first read
         ' restarts it; the other early returns leave it stopped.
@@ -250,7 +250,7 @@ Partial Public Class csocombocard
                         ticket.Text = Pcrs("newticket")
                         level.Text = Pcrs("class")
                         point.Text = Pcrs("lastpoint")
-                        redate.Text = Trim(Str(Year(Pcrs("lastdate")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Pcrs("lastdate")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Pcrs("lastdate")))), 2)
+                        redate.Text = Trim(Str(Year(Pcrs("lastdate")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Pcrs("lastdate")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Pcrs("lastdate")))), 2)
                         total.Text = Pcrs("amount")
                         addtick.Text = Val(eticket.Text)
                         newtick.Text = Val(ticket.Text) + Val(addtick.Text)

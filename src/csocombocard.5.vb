@@ -12,10 +12,10 @@ Partial Public Class csocombocard
     Sub IC_Zero()
         YY = Trim(Str(Year(Today)))
         MM = Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2)
-        DD = Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Today))), 2)
+        DD = Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         ' Today as yyyymmdd with month and day zero-padded to two digits; it is written to the
         ' card's date field below.
-        Dim gissudate As String = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Today))), 2)
+        Dim gissudate As String = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         Dim Cardname As String = ""
 

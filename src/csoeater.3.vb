@@ -140,7 +140,7 @@ Partial Public Class csoeater
         kindno.Text = Pcoin_Data.SelData("C", ResData, 3, 1)
         storeno.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 4, 2))
         ' Zero-padded to 8 digits, so card 1234 shows as 00001234.
-        cardno.Text = Right("00000000" & Trim(Str((Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 6, 3))))), 8)
+        cardno.Text = Microsoft.VisualBasic.Right("00000000" & Trim(Str((Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 6, 3))))), 8)
         credit.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 9, 3))
         ticket.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 12, 3))
         level.Text = Pcoin_Data.SelData("C", ResData, 15, 1)

@@ -15,7 +15,7 @@ Partial Public Class csoeater
         card_no.Text = ""
         y2 = Trim(Str(Year(Today)))
         m1 = Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2)
-        d1 = Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Today))), 2)
+        d1 = Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         debticket = 0
         addtick.Text = Val(vticket.Text) 'use for eater
 

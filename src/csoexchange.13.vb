@@ -22,11 +22,11 @@ Partial Public Class csoexchange
             ' padding.
             cSdate = "Phiếu có giá trị trong ngày " & Trim(Str(Year(DateAdd("d", UseDay, Today)))) & "-" &
                 Strings.Right("00" & Trim(Str(Month(DateAdd("d", UseDay, Today)))), 2) & "-" &
-                Strings.Right("00" & Trim(Str(Day(DateAdd("d", UseDay, Today)))), 2)
+                Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(DateAdd("d", UseDay, Today)))), 2)
         Else
             cSdate = "本券有效日期至 " & Trim(Str(Year(DateAdd("d", UseDay, Today)))) & "-" &
                 Strings.Right("00" & Trim(Str(Month(DateAdd("d", UseDay, Today)))), 2) & "-" &
-                Strings.Right("00" & Trim(Str(Day(DateAdd("d", UseDay, Today)))), 2) & " 止"
+                Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(DateAdd("d", UseDay, Today)))), 2) & " 止"
         End If
 
         ' The ticket count is zero-padded to 5 digits, so 42 becomes "00042". Counts above 99999

@@ -456,7 +456,7 @@ Partial Public Class csoexchange
         WinConn.Close()
 
         ' TCode is today as the number yyyymmdd, stored in 4 bytes on the card.
-        TCode = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        TCode = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         If SelReader = 2 Then
             ' The checksum is summed over a copy that starts with "02," so that SelData positions

@@ -20,7 +20,7 @@ Partial Public Class csoposeater
         card_no.Text = ""
         yyyy = Trim(Str(Year(Today))) ' yyyy
         mm = Strings.Right("00" + Trim(Str(Month(Today))), 2) 'mm
-        dd = Strings.Right("00" + Trim(Str(Day(Today))), 2) 'dd 
+        dd = Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2) 'dd 
         debticket = 0
         addtick.Text = Val(vticket.Text)
         InsrtMSG.Visible = False
@@ -273,7 +273,7 @@ Partial Public Class csoposeater
                 point.Text = Pcrs("lastpoint")
                 If Val(point.Text) > 100000 Then point.Text = 0
                 If IsDate(Pcrs("lastdate")) Then
-                    redate.Text = Trim(Str(Year(Pcrs("lastdate")))) & "-" & Strings.Right("00" + Trim(Str(Month(Pcrs("lastdate")))), 2) & "-" & Strings.Right("00" + Trim(Str(Day(Pcrs("lastdate")))), 2)
+                    redate.Text = Trim(Str(Year(Pcrs("lastdate")))) & "-" & Strings.Right("00" + Trim(Str(Month(Pcrs("lastdate")))), 2) & "-" & Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Pcrs("lastdate")))), 2)
                 Else
                     redate.Text = LogDay
                 End If

@@ -17,10 +17,10 @@ Partial Public Class csoposeater
         Dim J As Integer
 
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) + "-" + Strings.Right("00" & Trim(Str(Month(Today))), 2) + "-" + Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) + "-" + Strings.Right("00" & Trim(Str(Month(Today))), 2) + "-" + Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         YY = Trim(Str(Year(Today)))
         MM = Strings.Right("00" & Trim(Str(Month(Today))), 2)
-        DD = Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        DD = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         member_no.Text = ""
         card_no.Text = ""
         Dim sqlx As String

@@ -48,7 +48,7 @@ Partial Public Class csoposexchange
         ' Both strings are zero-padded as HH:mm:ss and yyyy-MM-dd. The same format is used for the
         ' stored intime and for the expiry comparison.
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If Asc(e.KeyChar) = 13 Then
             If Len(paperno.Text) <> 17 Then
                 paperno.Text = ""

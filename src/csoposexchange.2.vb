@@ -186,7 +186,7 @@ Partial Public Class csoposexchange
                 ' This path shows the date with dashes, while the card-data path uses slashes.
                 redate.Text = Trim(Str(Year(Pcrs.Item("lastdate")))) & "-" &
                     Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Pcrs.Item("lastdate")))), 2) & "-" &
-                    Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Pcrs.Item("lastdate")))), 2)
+                    Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Pcrs.Item("lastdate")))), 2)
                 total.Text = Pcrs.Item("amount")
                 newtick.Text = Val(ticket.Text) - Val(addtick.Text)
                 Pcrs.Close()

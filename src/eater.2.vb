@@ -9,12 +9,12 @@ Partial Public Class eater
 
         PmYr = Trim(Str(Year(Today)))
         PmMon = Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2)
-        PmDay = Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Today))), 2)
+        PmDay = Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         member_no.Text = ""
         card_no.Text = ""
         LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Today))), 2)
-        bDate = Trim(Str(Year(Today))) + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        bDate = Trim(Str(Year(Today))) + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         addtick.Text = Val(vticket.Text)
         Cardname = ""

@@ -15,13 +15,13 @@ Partial Public Class eater
         Dim li, j, i As Integer
         sp = True
         LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         Rfnewcard = False
         member_no.Text = ""
         card_no.Text = ""
         y = Trim(Str(Year(Today)))
         m = Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2)
-        d = Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Today))), 2)
+        d = Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         debticket = 0
         addtick.Text = Val(vticket.Text)
         InsrtMSG.Visible = False
@@ -233,7 +233,7 @@ Partial Public Class eater
                 point.Text = Pcrs("lastpoint")
                 If Val(point.Text) > 100000 Then point.Text = 0
                 If IsDate(Pcrs("lastdate")) = True Then
-                    redate.Text = Trim(Str(Year(Pcrs("lastdate")))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Pcrs("lastdate")))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Pcrs("lastdate")))), 2)
+                    redate.Text = Trim(Str(Year(Pcrs("lastdate")))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Pcrs("lastdate")))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Pcrs("lastdate")))), 2)
                 Else
                     redate.Text = LogDay
                 End If
@@ -319,8 +319,8 @@ Partial Public Class eater
 
         Pcrs.Close() : pConn.Close()
         LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Today))), 2)
-        halt = Trim(Str(Year(Today))) + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + Microsoft.VisualBasic.Right("00" + Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        halt = Trim(Str(Year(Today))) + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If SelReader = 2 Then
             S = "02," & CStr(Asc("C")) & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & CStr(Asc("N")) & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & CStr(Asc(1)) & "," & Pcoin_Data.DecByte(4, Hex(Val(halt))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
 

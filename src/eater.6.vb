@@ -59,7 +59,7 @@ Partial Public Class eater
         If DIG > 0 Then
             ' Zero-pads each part, so 9:05:07 becomes "09:05:07" and LogDay becomes yyyy-MM-dd.
             LogTime = Strings.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
-            LogDay = Trim(Str(Year(Today))) + "-" + Strings.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Strings.Right("00" + Trim(Str(Day(Today))), 2)
+            LogDay = Trim(Str(Year(Today))) + "-" + Strings.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
             vticket.Text = DIG
             addtick.Text = DIG
             PressSTOP = False
@@ -332,7 +332,7 @@ Partial Public Class eater
             ' Enter is ignored while a card prompt is showing.
             If InsrtMSG.Visible = True Then Exit Sub
             LogTime = Strings.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
-            LogDay = Trim(Str(Year(Today))) + "-" + Strings.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Strings.Right("00" + Trim(Str(Day(Today))), 2)
+            LogDay = Trim(Str(Year(Today))) + "-" + Strings.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
             ' Val normalizes the entry, so "0012" becomes "12", and non-numeric text becomes "0".
             vticket.Text = Val(vticket.Text)
             ' The limit applies only after IDoK has been set to 1.
@@ -427,9 +427,9 @@ Partial Public Class eater
         ' The voucher is valid through today plus Useday - 1 days, so Useday 1 means today only.
         If Useday > 0 Then
             If userlogin.Area_Loca = "V" Then
-                VsUse = "Phiếu có giá trị trong ngày " + Trim(Str(Year(DateAdd("d", Useday - 1, Today)))) + "-" + Strings.Right("00" + Trim(Str(Month(DateAdd("d", Useday - 1, Today)))), 2) + "-" + Strings.Right("00" + Trim(Str(Day(DateAdd("d", Useday - 1, Today)))), 2)
+                VsUse = "Phiếu có giá trị trong ngày " + Trim(Str(Year(DateAdd("d", Useday - 1, Today)))) + "-" + Strings.Right("00" + Trim(Str(Month(DateAdd("d", Useday - 1, Today)))), 2) + "-" + Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(DateAdd("d", Useday - 1, Today)))), 2)
             Else
-                VsUse = "本券有效日期至 " + Trim(Str(Year(DateAdd("d", Useday - 1, Today)))) + "-" + Strings.Right("00" + Trim(Str(Month(DateAdd("d", Useday - 1, Today)))), 2) + "-" + Strings.Right("00" + Trim(Str(Day(DateAdd("d", Useday - 1, Today)))), 2) + " 止"
+                VsUse = "本券有效日期至 " + Trim(Str(Year(DateAdd("d", Useday - 1, Today)))) + "-" + Strings.Right("00" + Trim(Str(Month(DateAdd("d", Useday - 1, Today)))), 2) + "-" + Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(DateAdd("d", Useday - 1, Today)))), 2) + " 止"
             End If
         End If
         ' The barcode value is cbDayTime followed by the amount padded to 5 digits, for example 37

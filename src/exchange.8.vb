@@ -47,9 +47,9 @@ Partial Public Class exchange
         Dim Pos As Integer
 
         ' LogDay is yyyy-MM-dd and LogTime is HH:mm. LastDay is the same date as yyyyMMdd.
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2)
-        LastDay = Trim(Str(Year(LogDay))) & Strings.Right("00" & Trim(Str(Month(LogDay))), 2) & Strings.Right("00" & Trim(Str(Day(LogDay))), 2)
+        LastDay = Trim(Str(Year(LogDay))) & Strings.Right("00" & Trim(Str(Month(LogDay))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(LogDay))), 2)
         InsrtMSG.Visible = False
 
         On Error GoTo ErrHandle
@@ -359,7 +359,7 @@ Partial Public Class exchange
             If Val(CardDayNo) > 0 Then
                 ' The timestamps are taken again, now with seconds, because vtime combines date
                 ' and time.
-                LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+                LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
                 LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
 
 
@@ -385,7 +385,7 @@ Partial Public Class exchange
                 ' The second entry is stamped two seconds later, so its vtime comes after the
                 ' HANDCARD entry.
                 LastTime = DateAdd("S", 2, Now)
-                LogDay = Trim(Str(Year(LastTime))) & "-" & Strings.Right("00" & Trim(Str(Month(LastTime))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(LastTime))), 2)
+                LogDay = Trim(Str(Year(LastTime))) & "-" & Strings.Right("00" & Trim(Str(Month(LastTime))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(LastTime))), 2)
                 LogTime = Strings.Right("00" & Trim(Str(Hour(LastTime))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(LastTime))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(LastTime))), 2)
 
                 SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban,memberno,member_no) " & _

@@ -18,7 +18,7 @@ Partial Public Class exchange
 			PressSTOP = True
 		End If
 		LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-		LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+		LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
 		member_no.Text = ""
 		card_no.Text = ""
@@ -27,7 +27,7 @@ Partial Public Class exchange
 
 		haha = Trim(Str(Year(Today)))
 		wuk = Strings.Right("00" & Trim(Str(Month(Today))), 2)
-		dday = Strings.Right("00" & Trim(Str(Day(Today))), 2)
+		dday = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 		' Processing stops before printing or logging unless Workmon equals the current year and
 		' month as "yyyy/MM".
 		If Not Workmon = haha + "/" + wuk Then
@@ -43,7 +43,7 @@ Partial Public Class exchange
 		On Error GoTo fullerr
 		' Built once so the printed barcode and the logged paperno share the same second-level
 		' timestamp.
-		cbDayTime = Strings.Right(Trim(Str(Year(Today))), 2) + Strings.Right("00" & Trim(Str(Month(Today))), 2) + Strings.Right("00" & Trim(Str(Day(Today))), 2) + Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
+		cbDayTime = Strings.Right(Trim(Str(Year(Today))), 2) + Strings.Right("00" & Trim(Str(Month(Today))), 2) + Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2) + Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
 		' Print must run before the inserts. PrintPage sets ResData from cbDayTime, and the
 		' paperout rows use ResData. PrintDocument.Print raises PrintPage before it returns.
 		sPrint.PrinterSettings.PrinterName = cbPrinter
@@ -105,9 +105,9 @@ fullerr:
 				If userlogin.Area_Loca = "V" Then
 					' The voucher is valid through today plus UseDay - 1 days, so UseDay 1 means
 					' today only. With UseDay 0 or less, no validity line is printed.
-					vUseDay = "Phiếu có giá trị trong ngày " + Trim(Str(Year(DateAdd("d", UseDay - 1, Today)))) + "-" & Strings.Right("00" & Trim(Str(Month(DateAdd("d", UseDay - 1, Today)))), 2) + "-" & Strings.Right("00" & Trim(Str(Day(DateAdd("d", UseDay - 1, Today)))), 2)
+					vUseDay = "Phiếu có giá trị trong ngày " + Trim(Str(Year(DateAdd("d", UseDay - 1, Today)))) + "-" & Strings.Right("00" & Trim(Str(Month(DateAdd("d", UseDay - 1, Today)))), 2) + "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(DateAdd("d", UseDay - 1, Today)))), 2)
 				Else
-					vUseDay = "本券有效日期至 " + Trim(Str(Year(DateAdd("d", UseDay - 1, Today)))) + "-" & Strings.Right("00" & Trim(Str(Month(DateAdd("d", UseDay - 1, Today)))), 2) + "-" & Strings.Right("00" & Trim(Str(Day(DateAdd("d", UseDay - 1, Today)))), 2) + " 止"
+					vUseDay = "本券有效日期至 " + Trim(Str(Year(DateAdd("d", UseDay - 1, Today)))) + "-" & Strings.Right("00" & Trim(Str(Month(DateAdd("d", UseDay - 1, Today)))), 2) + "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(DateAdd("d", UseDay - 1, Today)))), 2) + " 止"
 				End If
 
 			End If

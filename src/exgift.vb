@@ -42,7 +42,7 @@ Public Class exgift
     Private Sub exgift_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Gives HH:mm:ss with zero padding, e.g. 9:05:07 becomes "09:05:07".
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today()))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today()))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         VNGiftStr = userlogin.WinGift_Str
         MDBStr = userlogin.MDB_Str
         '開啟資料庫
@@ -61,7 +61,7 @@ Public Class exgift
         ConnCom.Parameters.AddWithValue("@booth", userlogin.Booth_No)
         rs = ConnCom.ExecuteReader()
         While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Strings.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Strings.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add(LogDay, rs("untick"), rs("prestk"), rs("adjin"), rs("adjout"), rs("comeback"), rs("beuse"), rs("stock"), rs("talking"))
         End While
         rs.Close()
@@ -106,7 +106,7 @@ Public Class exgift
         While rs.Read
             ' Str puts a leading space before positive numbers, which Trim removes. Right("00" &
             ' n, 2) pads to two digits, so 2024, 3, 7 gives "2024-03-07".
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Strings.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Strings.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add(LogDay, rs("time"), rs("prestk"), rs("adjin"), rs("adjout"), rs("comeback"), rs("beuse"), rs("stock"), rs("talking"))
         End While
         rs.Close()

@@ -58,7 +58,7 @@ Public Class handcard
     Dim RowList As Integer
     Private Sub handcard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LogTime = VB.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & VB.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & VB.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & VB.Right("00" & Trim(Str(Month(Today))), 2) & "-" & VB.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & VB.Right("00" & Trim(Str(Month(Today))), 2) & "-" & VB.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         VIPCARDStr = userlogin.VIPCard_Str
         WinGiftStr = userlogin.WinGift_Str
@@ -71,11 +71,11 @@ Public Class handcard
 
         byy.Text = Trim(Str(Year(Today)))
         bmm.Text = VB.Right("00" & Trim(Str(Month(Today))), 2)
-        bdd.Text = VB.Right("00" & Trim(Str(Day(Today))), 2)
+        bdd.Text = VB.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         eyy.Text = Trim(Str(Year(Today)))
         emm.Text = VB.Right("00" & Trim(Str(Month(Today))), 2)
-        edd.Text = VB.Right("00" & Trim(Str(Day(Today))), 2)
+        edd.Text = VB.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
         eYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 24:00:00"
 
@@ -88,7 +88,7 @@ Public Class handcard
         WinConnCom.Parameters.AddWithValue("@edate", eYYMMDD)
         rs = WinConnCom.ExecuteReader
         Do While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add(rs("vtime"), rs("handname") & "(" & rs("cardname") & "-" & rs("cardkind") & ")", rs("machno"), rs("machine"), rs("handkind"), rs("cardno"), rs("fntick"), rs("addtick"), rs("fntick") + rs("addtick"), rs("user"), rs("memberno"), rs("member_no"))
         Loop
         rs.Close()
@@ -100,7 +100,7 @@ Public Class handcard
         WinConnCom.Parameters.AddWithValue("@edate", eYYMMDD)
         rs = WinConnCom.ExecuteReader
         Do While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add(rs("vtime"), rs("handname") & "(" & rs("cardname") & "-" & rs("cardkind") & ")", rs("machno"), rs("machine"), rs("handkind"), rs("cardno"), rs("fntick"), rs("addtick"), rs("fntick") + rs("addtick"), rs("user"), rs("memberno"), rs("member_no"))
         Loop
         rs.Close()
@@ -138,7 +138,7 @@ Public Class handcard
         WinConnCom.Parameters.AddWithValue("@edate", eYYMMDD)
         rs = WinConnCom.ExecuteReader
         Do While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add(rs("vtime"), rs("handname") & "(" & rs("cardname") & "-" & rs("cardkind") & ")", rs("machno"), rs("machine"), rs("handkind"), rs("cardno"), rs("fntick"), rs("addtick"), rs("fntick") + rs("addtick"), rs("user"), rs("memberno"), rs("member_no"))
         Loop
         rs.Close()
@@ -150,7 +150,7 @@ Public Class handcard
         WinConnCom.Parameters.AddWithValue("@edate", eYYMMDD)
         rs = WinConnCom.ExecuteReader
         Do While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add(rs("vtime"), rs("handname") & "(" & rs("cardname") & "-" & rs("cardkind") & ")", rs("machno"), rs("machine"), rs("handkind") & "*", rs("cardno"), rs("fntick"), rs("addtick"), rs("fntick") + rs("addtick"), rs("user"), rs("memberno"), rs("member_no"))
         Loop
         rs.Close()
@@ -280,7 +280,7 @@ Public Class handcard
         WinConnCom.Parameters.AddWithValue("@edate", eYYMMDD)
         rs = WinConnCom.ExecuteReader
         Do While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add(rs("vtime"), rs("handname"), rs("machno"), rs("machine"), rs("handkind"), rs("cardno"), rs("fntick"), rs("addtick"), rs("fntick") + rs("addtick"), rs("user"), rs("memberno"), rs("member_no"))
         Loop
         rs.Close()
@@ -290,7 +290,7 @@ Public Class handcard
         WinConnCom.Parameters.AddWithValue("@edate", eYYMMDD)
         rs = WinConnCom.ExecuteReader
         Do While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & VB.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & VB.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add(rs("vtime"), rs("handname"), rs("machno"), rs("machine"), rs("handkind") & "*", rs("cardno"), rs("fntick"), rs("addtick"), rs("fntick") + rs("addtick"), rs("user"), rs("memberno") & "*", rs("member_no"))
         Loop
         rs.Close()
@@ -305,7 +305,7 @@ Public Class handcard
         Grid1.Focus()
         amount = 0
         LogTime = VB.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & VB.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & VB.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & VB.Right("00" & Trim(Str(Month(Today))), 2) & "-" & VB.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & VB.Right("00" & Trim(Str(Month(Today))), 2) & "-" & VB.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         TotalLines = 0
         Page = 0
         Count = 0

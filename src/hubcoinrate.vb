@@ -80,13 +80,13 @@ Public Class hubcoinrate
 
     Private Sub hubcoinrate_Load_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         eyy.Text = Trim(Str(Year(Today)))
         emm.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
-        edd.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        edd.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         byy.Text = Trim(Str(Year(Today)))
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
-        bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text
         eYYMMDD = eyy.Text & "-" & emm.Text & "-" & edd.Text
         RM = New Resources.ResourceManager("stgs.setsystem", System.Reflection.Assembly.GetExecutingAssembly) '多國語言

@@ -52,7 +52,7 @@ Public Class issuelist
 
     Private Sub issuelist_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Minute(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         DColor.ForeColor = Color.White
         DColor.BackColor = Color.Red
         PCOINStr = userlogin.PCOIN_Str
@@ -61,10 +61,10 @@ Public Class issuelist
         MDBStr = userlogin.MDB_Str
         eyy.Text = Trim(Str(Year(Today)))
         emm.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
-        edd.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        edd.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         byy.Text = Trim(Str(Year(Today)))
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
-        bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
         eYYMMDD = eyy.Text & "-" & emm.Text & "-" & edd.Text & " 24:00:00"
         Grid1.Rows.Clear()

@@ -61,13 +61,13 @@ Public Class machticket
         LogTime = Strings.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Strings.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Strings.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
 
         ' Month and day are zero-padded to two digits, so month 3 gives "03".
-        LogDay = Trim(Str(Year(Today()))) + "-" + Microsoft.VisualBasic.Strings.Right("00" + Trim(Str(Month(Today()))), 2) + "-" + Microsoft.VisualBasic.Strings.Right("00" + Trim(Str(Day(Today()))), 2)
+        LogDay = Trim(Str(Year(Today()))) + "-" + Microsoft.VisualBasic.Strings.Right("00" + Trim(Str(Month(Today()))), 2) + "-" + Microsoft.VisualBasic.Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today()))), 2)
         eyy.Text = Trim(Str(Year(Today())))
         emm.Text = Strings.Right("00" + Trim(Str(Month(Today()))), 2)
-        edd.Text = Strings.Right("00" + Trim(Str(Day(Today()))), 2)
+        edd.Text = Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today()))), 2)
         byy.Text = Trim(Str(Year(Today())))
         bmm.Text = Strings.Right("00" + Trim(Str(Month(Today()))), 2)
-        bdd.Text = Strings.Right("00" + Trim(Str(Day(Today()))), 2)
+        bdd.Text = Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today()))), 2)
         ' Both ends start at today, so the default search covers a single day.
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text
         eYYMMDD = eyy.Text & "-" & emm.Text & "-" & edd.Text

@@ -99,7 +99,7 @@ Public Class missue
         Do While rs.Read
             ' LogDay is reused here for each row's date. Button1 and Button4 recompute it before
             ' they use it.
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Strings.Right("00" & Trim$(Str(Month(rs("date")))), 2) & "-" & Strings.Right("00" & Trim$(Str(Day(rs("date")))), 2) & ""
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Strings.Right("00" & Trim$(Str(Month(rs("date")))), 2) & "-" & Strings.Right("00" & Trim$(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2) & ""
 
             Grid1.Rows.Add(LogDay, rs("machno"), rs("machine"), rs("giftno"), rs("gift"), rs("qty"), rs("vtime"), rs("id"))
         Loop
@@ -365,7 +365,7 @@ Public Class missue
         ' in place.
         Grid1.Rows.Clear()
         Do While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Strings.Right("00" & Trim$(Str(Month(rs("date")))), 2) & "-" & Strings.Right("00" & Trim$(Str(Day(rs("date")))), 2) & ""
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Strings.Right("00" & Trim$(Str(Month(rs("date")))), 2) & "-" & Strings.Right("00" & Trim$(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2) & ""
             Grid1.Rows.Add(LogDay, rs("machno"), rs("machine"), rs("giftno"), rs("gift"), rs("qty"), rs("vtime"), rs("id"))
         Loop
         rs.Close()

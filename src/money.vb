@@ -54,10 +54,10 @@ Public Class money
 
     Private Sub money_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         yy = Trim(Str(Year(Today)))
         mm = Strings.Right("00" & Trim(Str(Month(Today))), 2)
-        dd = Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        dd = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
 
         VNGiftStr = userlogin.WinGift_Str
@@ -90,7 +90,7 @@ Public Class money
         ConnCom = New OdbcCommand(SQL, Conn)
         rs = ConnCom.ExecuteReader
         While rs.Read
-            LogDay = Trim(Str(Year(rs!date))) & "-" & Strings.Right("00" & Trim(Str(Month(rs!date))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(rs!date))), 2)
+            LogDay = Trim(Str(Year(rs!date))) & "-" & Strings.Right("00" & Trim(Str(Month(rs!date))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs!date))), 2)
             Grid1.Rows.Add(LogDay, rs!machno, rs!machine, rs!money, rs!vtime, rs!id)
         End While
         rs.Close()
@@ -101,7 +101,7 @@ Public Class money
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         vtime.Text = LogDay & " " & LogTime
         edate.Text = LogDay
         id.Text = userlogin.Branch_User
@@ -186,7 +186,7 @@ Public Class money
         Dim XYM As String
 
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If Conn.State = ConnectionState.Open Then
             Exit Sub
         End If
@@ -210,7 +210,7 @@ Public Class money
         rs = ConnCom.ExecuteReader
         Grid1.Rows.Clear()
         While rs.Read
-            LogDay = Trim(Str(Year(rs!date))) & "-" & Strings.Right("00" & Trim(Str(Month(rs!date))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(rs!date))), 2)
+            LogDay = Trim(Str(Year(rs!date))) & "-" & Strings.Right("00" & Trim(Str(Month(rs!date))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs!date))), 2)
             Grid1.Rows.Add(LogDay, rs!machno, rs!machine, rs!money, rs!vtime, rs!id)
         End While
         rs.Close()
@@ -309,7 +309,7 @@ Public Class money
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         EYY.Text = Trim(Str(Year(Today)))
         EMM.Text = Strings.Right("00" & Trim(Str(Month(Today))), 2)
@@ -466,7 +466,7 @@ ReadEnd:
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         Dim i As Integer
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         Label3.Text = 0
         Conn = New OdbcConnection(VNGiftStr)
         Conn.Open()
@@ -495,7 +495,7 @@ ReadEnd:
         rs = ConnCom.ExecuteReader
         Grid1.Rows.Clear()
         While rs.Read
-            LogDay = Trim(Str(Year(rs!date))) & "-" & Strings.Right("00" & Trim(Str(Month(rs!date))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(rs!date))), 2)
+            LogDay = Trim(Str(Year(rs!date))) & "-" & Strings.Right("00" & Trim(Str(Month(rs!date))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs!date))), 2)
             Grid1.Rows.Add((LogDay), rs!machno, rs!machine, rs!money, rs!vtime, rs!id)
         End While
         rs.Close()

@@ -48,7 +48,7 @@ Partial Public Class papercard
         ' Both strings are zero-padded and taken fresh on every key, for example 9:5:7 becomes
         ' "09:05:07".
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If Asc(e.KeyChar) = 13 Then
             ' Enter on an empty box with a non-zero total completes the batch through Button12.
             If paperno.Text = "" And Paper_total.Text <> 0 Then

@@ -107,7 +107,7 @@ Public Class playcredit
         ' Zero-padded yyyy-MM-dd; for example, year 2021, month 8, day 9 gives "2021-08-09". This
         ' matches begdate's "0000-00-00" mask, and the masked text is what Button1 sends as
         ' lastdate.
-        LogDay = Trim(Str(Year(Today))) + "-" + Strings.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Strings.Right("00" + Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) + "-" + Strings.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         LogTime = Strings.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
         begdate.Text = LogDay
         xKindno = "A"

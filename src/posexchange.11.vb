@@ -81,7 +81,7 @@ Partial Public Class posexchange
             ' A UseDay of zero turns off the expiry check. A ticket exactly UseDay days old is
             ' still accepted.
             If UseDay <> 0 Then
-                If DateDiff(DateInterval.Day, Day & " " & time, LogDay & " " & LogTime) > UseDay Then
+                If DateDiff(DateInterval.Day, CDate(Day & " " & time), CDate(LogDay & " " & LogTime)) > UseDay Then
                     MsgBox("已過有效期", , "Error")
                     paperno.Text = ""
                     paperno.Focus()

@@ -6,7 +6,6 @@ Imports System.Math
 Imports EZWeb.ConvertType
 Imports EZWeb.ezweb
 Imports QRCoder
-Imports System.String
 
 Partial Public Class posexchange
     Inherits System.Windows.Forms.Form

@@ -22,7 +22,7 @@ Partial Public Class pospromo
         ' Padding with "00" and keeping the right two characters turns 3 into "03" and leaves
         ' 12 as "12".
         tmpStr_2 = Strings.Right("00" & Trim(Str(Month(Today))), 2)
-        tmpStr_1 = Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        tmpStr_1 = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         ' Any runtime error below jumps to DiaErr1. The handler stops polling, shows
         ' Err.Number and Err.Description, and closes whichever of the three connections is
@@ -271,7 +271,7 @@ Partial Public Class pospromo
                     level.Text = Pcrs("class")
                     point.Text = Pcrs("lastpoint")
                     ' Online dates show as YYYY-MM-DD, while card dates show as YYYY/MM/DD.
-                    redate.Text = Trim(Str(Year(Pcrs("lastdate")))) & "-" & Strings.Right("00" & Trim(Str(Month(Pcrs("lastdate")))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Pcrs("lastdate")))), 2)
+                    redate.Text = Trim(Str(Year(Pcrs("lastdate")))) & "-" & Strings.Right("00" & Trim(Str(Month(Pcrs("lastdate")))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Pcrs("lastdate")))), 2)
                     total.Text = Pcrs("amount")
                     newtick.Text = Val(ticket.Text) + Val(addtick.Text)
                 End If
@@ -352,7 +352,7 @@ Partial Public Class pospromo
         ' RefundCode is YYYYMMDD from the system date, with month and day padded to two
         ' digits. It goes into the card's four-byte date field, so the next read shows today
         ' in redate.
-        RefundCode = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        RefundCode = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         FunCardCon = New OdbcConnection(FunCardStr)
         FunCardCon.Open()
 

@@ -68,7 +68,7 @@ Partial Public Class pospromo
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
         ' Str puts a leading space before a non-negative number, so Trim removes it before
         ' padding. Right("00" & n, 2) turns 9 into "09" and keeps 23 as "23".
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If begdate.Text <> "" Then
             ' Dates compare as plain strings, which works only because both sides are zero-padded
             ' yyyy-MM-dd. Both ends are inclusive. The end date is trusted to be set whenever the
@@ -267,7 +267,7 @@ Partial Public Class pospromo
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs)
         RemTimes = 0
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If begdate.Text <> "" Then
             If LogDay < begdate.Text Or LogDay > enddate.Text Then
                 MsgBox("該活動已過期", MsgBoxStyle.OkOnly, "Error")
@@ -313,7 +313,7 @@ Partial Public Class pospromo
     Private Sub Button4_Click(sender As System.Object, e As System.EventArgs)
         RemTimes = 0
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If begdate.Text <> "" Then
             If LogDay < begdate.Text Or LogDay > enddate.Text Then
                 MsgBox("該活動已過期", MsgBoxStyle.OkOnly, "Error")

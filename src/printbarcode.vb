@@ -481,7 +481,7 @@ Public Class printbarcode
         MISGiftRs = MISGiftConCom.ExecuteReader()
         Do While MISGiftRs.Read
             Application.DoEvents()
-            LogDay = Trim(Str(Year(CDate(MISGiftRs("pt1date"))))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(CDate(MISGiftRs("pt1date"))))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(CDate(MISGiftRs("pt1date"))))), 2)
+            LogDay = Trim(Str(Year(CDate(MISGiftRs("pt1date"))))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(CDate(MISGiftRs("pt1date"))))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(CDate(MISGiftRs("pt1date"))))), 2)
             Grid1.Rows.Add(LogDay, MISGiftRs("giftno"), MISGiftRs("gift"), MISGiftRs("model"), MISGiftRs("unit"), MISGiftRs("point"), 0, 0)
         Loop
         MISGiftRs.Close()
@@ -518,7 +518,7 @@ L0:
         MISGiftConCom.Parameters.AddWithValue("@giftno", UCase(wkGiftNo))
         MISGiftRs = MISGiftConCom.ExecuteReader()
         If MISGiftRs.Read Then
-            LogDay = Trim(Str(Year(CDate(MISGiftRs("pt1date"))))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(CDate(MISGiftRs("pt1date"))))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(CDate(MISGiftRs("pt1date"))))), 2)
+            LogDay = Trim(Str(Year(CDate(MISGiftRs("pt1date"))))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(CDate(MISGiftRs("pt1date"))))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(CDate(MISGiftRs("pt1date"))))), 2)
             Grid1.Rows.Add(LogDay, MISGiftRs("giftno"), MISGiftRs("gift"), MISGiftRs("model"), MISGiftRs("unit"), MISGiftRs("point"), 0, 1)
         End If
         MISGiftRs.Close()

@@ -55,7 +55,7 @@ Public Class restock
     Private Sub restock_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '(二) 初值設定
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2) 'Log_時間
-        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2) 'Log_日
+        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2) 'Log_日
         MISgiftStr = userlogin.SQLGift_STR
         VNGiftStr = userlogin.WinGift_Str
         VNVipStr = userlogin.PCOIN_Str
@@ -88,7 +88,7 @@ Public Class restock
         rs = ConnCom.ExecuteReader
         Do While rs.Read
             System.Windows.Forms.Application.DoEvents()
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(rs("date")))), 2) 'Log_日
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2) 'Log_日
             Grid1.Rows.Add(LogDay, rs("floatno"), rs("compno"), rs("ecomp"), FormatNumber(System.Math.Round(rs("amount"), userlogin.Dig_Qty), userlogin.Dig_Qty))
             rdate.Text = LogDay
             floatno.Text = rs("floatno")
@@ -138,7 +138,7 @@ Public Class restock
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If Conn.State = ConnectionState.Open Then Exit Sub
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2) 'Log_時間
-        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2) 'Log_日
+        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2) 'Log_日
 
         compno.Text = ""
         ecomp.Text = ""
@@ -365,7 +365,7 @@ L0:
         If Conn.State = ConnectionState.Open Then Exit Sub
         Grid1.Enabled = False
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2) 'Log_時間
-        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2) 'Log_日
+        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2) 'Log_日
 
         TotalLines = 0
         ' 起始化頁數
@@ -702,7 +702,7 @@ L0:
         End If
         If Conn.State = ConnectionState.Open Then Exit Sub
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2) 'Log_時間
-        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2) 'Log_日
+        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2) 'Log_日
         Conn = New OdbcConnection(VNGiftStr)
         Conn.Open()
         SQL = "update mgift set date=?,unpri=?,restcost=restcost+?,rqty=rqty+?,stock=stock+?,talking=talking+? where logbrano=? and giftno=?"
@@ -790,7 +790,7 @@ L0:
         rs = ConnCom.ExecuteReader
         Grid1.Rows.Clear()
         Do While rs.Read
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(rs("date")))), 2)             'Log_日
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)             'Log_日
             Grid1.Rows.Add(LogDay, rs("floatno"), rs("compno"), rs("ecomp"), FormatNumber(System.Math.Round(rs("amount"), userlogin.Dig_Qty), userlogin.Dig_Qty))
         Loop
         rs.Close()

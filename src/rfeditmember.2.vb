@@ -25,7 +25,7 @@ Partial Public Class rfeditmember
         ' Keeps the first three characters and left-pads the rest to exactly nine, so several
         ' typed forms of one card match one stored key; a tail longer than nine keeps only its
         ' last nine characters.
-        memberno.Text = Mem1 & Right(FillChar(9, "0") & Mid(memberno.Text, 4, Len(memberno.Text) - 3), 9)
+        memberno.Text = Mem1 & Microsoft.VisualBasic.Right(FillChar(9, "0") & Mid(memberno.Text, 4, Len(memberno.Text) - 3), 9)
         isudate.Text = ""
         Panel1.Enabled = False
         edittime.Text = ""
@@ -90,7 +90,7 @@ Partial Public Class rfeditmember
             vstoreno.Text = VIPrs("storeno")
             kindclass.Text = VIPrs("class")
             ' Month and day are zero-padded to two digits, so month 3 becomes "03".
-            IsueLogDay = Trim(Str(Year(VIPrs("date")))) & "-" & Right("00" & Trim(Str(Month(VIPrs("date")))), 2) & "-" & Right("00" & Trim(Str(Day(VIPrs("date")))), 2)
+            IsueLogDay = Trim(Str(Year(VIPrs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(VIPrs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(VIPrs("date")))), 2)
             isudate.Text = IsueLogDay
             ch_date.Text = IsueLogDay
             memberno.Text = VIPrs("memberno")
@@ -129,8 +129,8 @@ Partial Public Class rfeditmember
                 out.Checked = False
             End If
             yy.Text = Trim(Str(Year(VIPrs("birthday"))))
-            mm.Text = Right("00" & Trim(Str(Month(VIPrs("birthday")))), 2)
-            dd.Text = Right("00" & Trim(Str(Day(VIPrs("birthday")))), 2)
+            mm.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(VIPrs("birthday")))), 2)
+            dd.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(VIPrs("birthday")))), 2)
             birthday = Trim(Str(Val(yy.Text))) & "-" & mm.Text & "-" & dd.Text
             ' An invalid birthday only warns; loading continues.
             If Not IsDate(birthday) Then MsgBox(GLang(userlogin.Area_Loca, "msgdateerror"), 0, GLang(userlogin.Area_Loca, "msgerror"))
@@ -184,7 +184,7 @@ Partial Public Class rfeditmember
                 End If
                 level.Text = VIPrs("class")
                 point.Text = VIPrs("lastpoint")
-                redate.Text = Trim(Str(Year(VIPrs("lastdate")))) & "-" & Right("00" & Trim(Str(Month(VIPrs("lastdate")))), 2) & "-" & Right("00" & Trim(Str(Day(VIPrs("lastdate")))), 2)
+                redate.Text = Trim(Str(Year(VIPrs("lastdate")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(VIPrs("lastdate")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(VIPrs("lastdate")))), 2)
                 total.Text = VIPrs("amount")
             Else
                 ' A missing cardno row for an unlocked member offers Button18 to resend the
@@ -194,7 +194,7 @@ Partial Public Class rfeditmember
             Cardname = ""
             ' The card name is brano plus the card number padded to fill ten characters: brano
             ' "AB" and cardno "123" give "AB" & Right("0000000123", 8) = "AB00000123".
-            Cardname = Trim(brano.Text) & Right("0000000" & Trim(Str(Val(cardno.Text))), 10 - Len(Trim(brano.Text)))
+            Cardname = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(Val(cardno.Text))), 10 - Len(Trim(brano.Text)))
             'Read branch data
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
@@ -210,7 +210,7 @@ Partial Public Class rfeditmember
                 sbranch.Text = rs("branch")
                 brano.Text = rs("brano")
                 ' Rebuilt because brano was just replaced by the branch record's code.
-                Cardname = Trim(brano.Text) & Right("0000000" & Trim(Str(Val(cardno.Text))), 10 - Len(Trim(brano.Text)))
+                Cardname = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(Val(cardno.Text))), 10 - Len(Trim(brano.Text)))
             End If
             rs.Close()
             WinConn.Close()
@@ -253,10 +253,10 @@ Partial Public Class rfeditmember
                     End If
                     level.Text = VIPrs("class")
                     point.Text = VIPrs("lastpoint")
-                    redate.Text = Trim(Str(Year(VIPrs("lastdate")))) & "-" & Right("00" & Trim(Str(Month(VIPrs("lastdate")))), 2) & "-" & Right("00" & Trim(Str(Day(VIPrs("lastdate")))), 2)
+                    redate.Text = Trim(Str(Year(VIPrs("lastdate")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(VIPrs("lastdate")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(VIPrs("lastdate")))), 2)
                     total.Text = VIPrs("amount")
                     Cardname = ""
-                    Cardname = Trim(brano.Text) & Right("0000000" & Trim(Str(Val(cardno.Text))), 10 - Len(Trim(brano.Text)))
+                    Cardname = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(Val(cardno.Text))), 10 - Len(Trim(brano.Text)))
                     'Read branch data
                     WinConn = New OdbcConnection(WinGiftStr)
                     WinConn.Open()
@@ -266,7 +266,7 @@ Partial Public Class rfeditmember
                     If rs.Read Then
                         sbranch.Text = rs("branch")
                         brano.Text = rs("brano")
-                        Cardname = Trim(brano.Text) & Right("0000000" & Trim(Str(Val(cardno.Text))), 10 - Len(Trim(brano.Text)))
+                        Cardname = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(Val(cardno.Text))), 10 - Len(Trim(brano.Text)))
                     End If
                     rs.Close()
                     WinConn.Close()

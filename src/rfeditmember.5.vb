@@ -21,7 +21,7 @@ Partial Public Class rfeditmember
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
         ' The date is built as year-month-day, with the month and day padded to two digits, so
         ' month 3 becomes "03".
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If MsgBox("確定要解除恢復卡片嗎?", MsgBoxStyle.YesNo, "Block") = MsgBoxResult.Yes Then
             If VIPConn.State = ConnectionState.Open Then Exit Sub
             ' From here on, any error jumps to ErrProc. Statements that have already run are not

@@ -29,10 +29,10 @@ Partial Public Class rfeditmember
         ' Zero-padded HH:mm:ss, e.g. 9:05:07 becomes "09:05:07". The cardno inserts keep only the
         ' first five characters, "09:05".
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         ' The date as yyyyMMdd. It is written to the card as a hex number, e.g. 20240507 is
         ' &H134D87B.
-        IsueLogDay = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Day(Today))), 2)
+        IsueLogDay = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         Msg.Text = "換卡中..."
         ' Polling stays stopped for the rest of this routine. No path here restarts it.

@@ -15,7 +15,7 @@ Partial Public Class substock
         ' Str turns the year into a number and back, so "0113" becomes "113".
         yy.Text = Trim(Str(yy.Text))
         ' Pads the month to two digits, so "3" becomes "03" and YYMM becomes "11303".
-        mm.Text = Right("00" + Trim(mm.Text), 2)
+        mm.Text = Microsoft.VisualBasic.Right("00" + Trim(mm.Text), 2)
         YYMM = yy.Text + mm.Text
         Try
             Conn = New Odbc.OdbcConnection(VNGiftStr)

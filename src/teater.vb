@@ -46,7 +46,7 @@ Public Class teater
         ' Zero-padded hh:mm:ss and yyyy-MM-dd strings for the print header. For example, hour 9,
         ' minute 5, second 7 gives "09:05:07".
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         FunCardStr = userlogin.VIPCard_Str
         VNGiftStr = userlogin.WinGift_Str
@@ -162,7 +162,7 @@ Public Class teater
             Tnewticket = Tnewticket + rs("newticket")
             ' LogDay is reused here for the row date, which leaves it holding the last row's date
             ' after the loop.
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             ' Rows.Add fills cells by position in the column order given to
             ' Grid1.Columns.AddRange. The argument order must follow that order, not the column
             ' names.
@@ -284,7 +284,7 @@ Public Class teater
             Tbpaperin = Tbpaperin + rs("bpaperin")
             Tshorttick = Tshorttick + rs("shorttick")
             Tnewticket = Tnewticket + rs("newticket")
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add(LogDay, rs("tickout") - rs("tpaperout"), rs("bonusout"), rs("tpaperout"), rs("bpaperout"), rs("reissue"), rs("detick"), rs("tickin") - rs("tpaperin") - rs("bpaperin"), rs("bonusin"), rs("cometick"), rs("tpaperin"), rs("bpaperin"), rs("shorttick"), rs("newticket"))
 
         End While
@@ -349,7 +349,7 @@ Public Class teater
             ' Keeps the form responsive during the per-day loop. A second click is turned away by
             ' the Conn.State check.
             Application.DoEvents()
-            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(rs("date")))), 2)
+            LogDay = Trim(Str(Year(rs("date")))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             ticketout.Text = Val(ticketout.Text) + rs("tickout")
             ' T9Amount cancels out, so each row adds tickin + bonusin + cometick. This runs before
             ' T9Amount is reset, so the value in use is still the previous day's.
@@ -419,7 +419,7 @@ ErrHandler:
         ' Recomputed because the load loops overwrite LogDay with row dates, and the header must
         ' show the print time.
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
-        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Day(Today))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         On Error GoTo ErrHandler
 
         ' Yes opens the preview, No goes to the printer dialog and then prints.

@@ -151,7 +151,7 @@ Partial Public Class tmenu
             ' numbers, so Trim is needed. Padding with "00" and taking the right 2 characters
             ' gives two digits: month 3 becomes " 3", then "3", then "003", then "03". The
             ' fixed-width, year-first form keeps text order the same as date order.
-            LogDay = Trim(Str(Year(Today100))) + "-" + Strings.Right("00" + Trim(Str(Month(Today100))), 2) + "-" + Strings.Right("00" + Trim(Str(Day(Today100))), 2)
+            LogDay = Trim(Str(Year(Today100))) + "-" + Strings.Right("00" + Trim(Str(Month(Today100))), 2) + "-" + Strings.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today100))), 2)
             ' All four deletes share one connection and run as separate statements with no
             ' transaction. If one fails, the tables already purged stay purged and the later ones
             ' are untouched.

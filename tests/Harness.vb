@@ -1,0 +1,86 @@
+Imports System.Data.Odbc
+Imports System.Reflection
+
+' What the tests share: the program's own default form instances, the dialogs a job shows,
+' and the rows the tests seed and read back.
+Public Module Harness
+
+    ' The default instance My.Forms.<name> of the program, the one its code reaches by the form's name.
+    Public Function AppForm(name As String) As Form
+        Dim myProject = GetType(ALDERIX.userlogin).Assembly.GetType("ALDERIX.My.MyProject")
+        Dim forms = myProject.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(forms), Form)
+    End Function
+
+    ' A control of a form by its name, as the user finds it on the screen.
+    Public Function Ctl(f As Form, name As String) As Control
+        Dim found = f.Controls.Find(name, True)
+        If found.Length = 0 Then Throw New ArgumentException(f.Name & " has no control " & name)
+        Return found(0)
+    End Function
+
+    Public Sub Click(f As Form, button As String)
+        CType(Ctl(f, button), Button).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Public Function IsOpen(name As String) As Boolean
+        For Each f As Form In Application.OpenForms
+            If String.Equals(f.Name, name, StringComparison.OrdinalIgnoreCase) AndAlso f.Visible Then Return True
+        Next
+        Return False
+    End Function
+
+    ' Runs one statement on an ODBC DSN of the program, with ? parameters.
+    Public Function Exec(dsn As String, sql As String, ParamArray values() As Object) As Integer
+        Using conn As New OdbcConnection("DSN=" & dsn)
+            conn.Open()
+            Using cmd As New OdbcCommand(sql, conn)
+                For Each v In values
+                    cmd.Parameters.AddWithValue("?", v)
+                Next
+                Return cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Function
+
+    Public Function Scalar(dsn As String, sql As String, ParamArray values() As Object) As Object
+        Using conn As New OdbcConnection("DSN=" & dsn)
+            conn.Open()
+            Using cmd As New OdbcCommand(sql, conn)
+                For Each v In values
+                    cmd.Parameters.AddWithValue("?", v)
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+End Module
+
+' Closes each message box the program shows while a test runs, keeping "caption: text",
+' and answers it with Answer.
+Public Class Dialogs
+    Public Shared ReadOnly Seen As New List(Of String)
+    Public Shared Answer As DialogResult = DialogResult.OK
+    Private Shared WithEvents Ticker As New Timer With {.Interval = 100}
+
+    Public Shared Sub Start(Optional reply As DialogResult = DialogResult.OK)
+        Seen.Clear()
+        Answer = reply
+        Ticker.Start()
+    End Sub
+
+    Public Shared Sub [Stop]()
+        Ticker.Stop()
+    End Sub
+
+    Private Shared Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                Seen.Add(f.Text & ": " & If(text Is Nothing, "", CStr(text.GetValue(f))))
+                f.DialogResult = Answer
+            End If
+        Next
+    End Sub
+End Class
