@@ -30,7 +30,7 @@ register_odbc() {
     [ -n "$drv" ] || { echo "db.sh: libmaodbc.so not found (apt-get install odbc-mariadb)" >&2; exit 1; }
     t=$(mktemp)
     for name in "MariaDB Unicode" "MySQL ODBC 5.1 Driver"; do
-        odbcinst -u -d -n "$name" >/dev/null 2>&1 || true
+        odbcinst -q -d -n "$name" >/dev/null 2>&1 && continue
         printf '[%s]\nDescription=MariaDB Connector/ODBC\nDriver=%s\nThreading=0\n' "$name" "$drv" > "$t"
         odbcinst -i -d -f "$t" >/dev/null
     done
@@ -46,9 +46,9 @@ register_odbc() {
 
 dbstart() {
     dbstop
-    mkdir -p "$BASE"
+    mkdir -p "$BASE/pic"
     rm -rf "$DATA"
-    if ss -ltn | awk '{print $4}' | grep -q ":$PORT\$"; then
+    if (exec 3<>"/dev/tcp/127.0.0.1/$PORT") 2>/dev/null; then
         echo "db.sh: port $PORT is busy (set ALDERIX_DB_PORT)" >&2; exit 1
     fi
     mariadb-install-db --no-defaults --datadir="$DATA" --user=root --auth-root-authentication-method=socket \
@@ -62,8 +62,8 @@ dbstart() {
         mariadb-admin --no-defaults -S "$SOCK" -u root ping >/dev/null 2>&1 && break
         sleep 0.5
     done
+    mariadb-admin --no-defaults -S "$SOCK" -u root ping >/dev/null 2>&1 || { echo "db.sh: MariaDB did not start, see $LOG" >&2; exit 1; }
     m="mariadb --no-defaults -S $SOCK -u root"
-    $m -e "ping" >/dev/null 2>&1 || true
     $m <<'EOF'
 CREATE DATABASE pcoin DEFAULT CHARSET utf8mb3;
 CREATE DATABASE wingift DEFAULT CHARSET utf8mb3;

@@ -16,10 +16,17 @@ piddir=$run/devices
 export ALDERIX_ICCARD=${ALDERIX_ICCARD:-$run/iccard.bin}
 
 stop() {
-	local p
+	local p pid i
 	for p in "$piddir"/*.pid; do
 		[ -f "$p" ] || continue
-		kill "$(cat "$p")" 2>/dev/null || true
+		pid=$(cat "$p")
+		if [ "$(cat "/proc/$pid/comm" 2>/dev/null)" = serdev ]; then
+			kill "$pid"
+			for i in $(seq 20); do
+				case $(awk '{print $3}' "/proc/$pid/stat" 2>/dev/null) in Z | X | "") break ;; esac
+				sleep 0.1
+			done
+		fi
 		rm -f "$p"
 	done
 	for p in COM3 COM4 COM5 COM6 COM7 COM8; do

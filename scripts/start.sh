@@ -9,4 +9,4 @@ bin="$root/src/bin/Debug/net48"
 bash scripts/services.sh start "$bin"
 [ -f /tmp/alderix/devices.env ] && . /tmp/alderix/devices.env
 cd "$bin"
-if [ -n "${DISPLAY:-}" ]; then exec mono alderix.exe; else exec xvfb-run -a -s "-screen 0 1280x1024x24" mono alderix.exe; fi
+if [ -n "${DISPLAY:-}" ]; then exec env LD_PRELOAD="${ALDERIX_TTYSHIM:-}" mono alderix.exe; else exec xvfb-run -a -s "-screen 0 1280x1024x24" env LD_PRELOAD="${ALDERIX_TTYSHIM:-}" mono alderix.exe; fi

@@ -11,7 +11,7 @@ bash scripts/services.sh start "$bin"
 [ -f /tmp/alderix/devices.env ] && . /tmp/alderix/devices.env
 cd "$bin"
 status=0
-xvfb-run -a -s "-screen 0 1280x1024x24" mono alderix-tests.exe "$@" || status=$?
+xvfb-run -a -s "-screen 0 1280x1024x24" env LD_PRELOAD="${ALDERIX_TTYSHIM:-}" mono alderix-tests.exe "$@" || status=$?
 cd "$root"
 bash scripts/services.sh stop "$bin" || true
 exit $status

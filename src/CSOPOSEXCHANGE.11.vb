@@ -3,7 +3,7 @@ Imports System.Data.Odbc
 Partial Public Class csoposexchange
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         ' Str puts a leading space before positive numbers, so Trim is needed. Right("00" & ...)
         ' pads to two digits, so month 3 gives "03".
         YY = Trim(Str(Year(Today)))
@@ -178,7 +178,7 @@ Partial Public Class csoposexchange
         GroupBox6.Text = "兌換券兌換"
     End Sub
 
-    Private Sub Pollreader_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Pollreader_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pollreader.Tick
         ' Polling only does anything when VIP_ST is set.
         If VIP_ST = True Then
             ' A stop request ends polling and closes the reader on the next tick.
@@ -207,11 +207,11 @@ Partial Public Class csoposexchange
 
     End Sub
 
-    Private Sub GroupBox6_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox6_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox6.Enter
 
     End Sub
 
-    Private Sub Button13_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button13_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button13.Click
         memberpromo.Show()
     End Sub
 
@@ -219,7 +219,7 @@ Partial Public Class csoposexchange
 
     End Sub
 
-    Private Sub Button14_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button14_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button14.Click
         csocombocard.Show()
     End Sub
 
@@ -244,7 +244,7 @@ Partial Public Class csoposexchange
         End If
     End Sub
 
-    Private Sub Button15_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button15_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button15.Click
         paperno.Text = ""
         paperno.Focus()
     End Sub

@@ -157,11 +157,11 @@ Partial Public Class csoposexchange
         exbarcode.Focus()
     End Sub
 
-    Private Sub exbarcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub exbarcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles exbarcode.Click
         exbarcode.Text = ""
     End Sub
 
-    Private Sub exbarcode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub exbarcode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles exbarcode.KeyPress
         ' Scans are ignored while InsrtMSG is showing.
         If InsrtMSG.Visible = True Then
             Exit Sub

@@ -31,7 +31,7 @@ Partial Public Class combocard
 
     End Sub
 
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         Call ClearDATA()
         InsrtMSG.Visible = False
         If RF_ST = True Then _cardPolling.StopPolling()
@@ -46,7 +46,7 @@ Partial Public Class combocard
         End If
     End Sub
 
-    Private Sub Button8_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button8_Click(sender As System.Object, e As System.EventArgs) Handles Button8.Click
         Call ClearDATA()
         ' Str gives positive numbers a leading space, which Trim removes; Right("00" & x, 2) then
         ' pads to two digits, so 9:05:07 becomes "09:05:07".

@@ -73,7 +73,7 @@ Public Module ModWinsCard
     Public Declare Function SCardEstablishContext Lib "winscard.dll" (ByVal dwScope As Integer, ByVal pvReserved1 As Integer, ByVal pvReserved2 As Integer, ByRef phContext As Integer) As Integer
     Public Declare Function SCardReleaseContext Lib "winscard.dll" (ByVal hContext As Integer) As Integer
     ' ByVal String in a Declare is passed by reference, so the NUL-separated list comes back in mszReaders.
-    Public Declare Ansi Function SCardListReaders Lib "winscard.dll" Alias "SCardListReadersA" (ByVal hContext As Integer, ByVal mszGroups As String, ByVal mszReaders As String, ByRef pcchReaders As Integer) As Integer
+    Public Declare Ansi Function SCardListReaders Lib "winscard.dll" Alias "SCardListReadersA" (ByVal hContext As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal mszGroups As String, ByVal mszReaders As String, ByRef pcchReaders As Integer) As Integer
     Public Declare Ansi Function SCardGetStatusChange Lib "winscard.dll" Alias "SCardGetStatusChangeA" (ByVal hContext As Integer, ByVal dwTimeout As Integer, ByRef rgReaderState As SCARD_READERSTATE, ByVal cReaders As Integer) As Integer
     Public Declare Ansi Function SCardConnect Lib "winscard.dll" Alias "SCardConnectA" (ByVal hContext As Integer, ByVal szReader As String, ByVal dwShareMode As Integer, ByVal dwPreferredProtocols As Integer, ByRef phCard As Integer, ByRef pdwActiveProtocol As Integer) As Integer
     Public Declare Function SCardTransmit Lib "winscard.dll" (ByVal hCard As Integer, ByRef pioSendPci As SCARD_IO_REQUEST, ByVal pbSendBuffer() As Byte, ByVal cbSendLength As Integer, ByVal pioRecvPci As IntPtr, ByVal pbRecvBuffer() As Byte, ByRef pcbRecvLength As Integer) As Integer

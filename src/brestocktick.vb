@@ -608,7 +608,7 @@ Public Class brestocktick
         Grid1.Enabled = True
         Call ShowData()
     End Sub
-    Private Sub rdate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub rdate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles rdate.KeyPress
         If (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) Or Asc(e.KeyChar) = 45 Or Asc(e.KeyChar) = 8 Then  '此段表示欄位只能輸入數字
         Else
             e.KeyChar = Chr(0)  '如不是數字則取消

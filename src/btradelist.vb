@@ -63,7 +63,7 @@ Public Class btradelist
     Dim All_Mach, Mach_N, Mach_X As String
     Dim DColor As New DataGridViewCellStyle
     Dim OColor As New DataGridViewCellStyle
-    Private Sub btradelist_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btradelist_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Memberno.Focus()
     End Sub
 

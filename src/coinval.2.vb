@@ -23,6 +23,63 @@ Partial Public Class coinval
         End Select
     End Sub
 
+    Private Sub coinval_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        VNGiftStr = userlogin.WinGift_Str
+        FunCardStr = userlogin.VIPCard_Str
+        MDBStr = userlogin.MDB_Str
+        yy.Text = Trim(Str(Year(Today)))
+        mm.Text = Strings.Right("00" & Trim(Str(Month(Today))), 2)
+        YYMM = yy.Text + mm.Text
+    End Sub
+
+    ''' <summary>
+    ''' The month's balance row gives the header figures; statistic, summed per machine kind, gives
+    ''' one grid row per kind (exchange cost = issued tickets x real ticket value + bonus x gift
+    ''' ticket value, as lottery computes it).
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If Conn.State = ConnectionState.Open Then Exit Sub
+        yy.Text = Trim(Str(yy.Text))
+        mm.Text = Strings.Right("00" & Trim(mm.Text), 2)
+        YYMM = yy.Text + mm.Text
+        Try
+            Conn = New Odbc.OdbcConnection(VNGiftStr)
+            Conn.Open()
+        Catch ex As Exception
+            MsgBox("無法連線到資料庫:" + ex.Message)
+            Exit Sub
+        End Try
+        Grid1.Rows.Clear()
+        ticketvalue.Text = 0 : TRUEGIFT.Text = 0 : tremoney.Text = 0 : coin_out.Text = 0
+        coin_in.Text = 0 : paybox.Text = 0 : erprate.Text = 0 : Label8.Text = 0
+        ConnCom = New Odbc.OdbcCommand("select * from balance where date=? and logbrano=?", Conn)
+        ConnCom.Parameters.AddWithValue("date", YYMM)
+        ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
+        rs = ConnCom.ExecuteReader()
+        If rs.Read Then
+            ticketvalue.Text = Val("" & rs("truepri")) : TRUEGIFT.Text = Val("" & rs("truegift"))
+            tremoney.Text = Val("" & rs("truemoney")) : coin_out.Text = Val("" & rs("coinout"))
+            coin_in.Text = Val("" & rs("coinin")) : paybox.Text = Val("" & rs("paybox"))
+            erprate.Text = Val("" & rs("coinval"))
+        End If
+        rs.Close()
+        ConnCom = New Odbc.OdbcCommand("select kindno, kind, sum(money) as money, sum(giftcost) as giftcost, sum(ticket) as ticket, sum(ticksave) as ticksave, sum(bonus) as bonus from statistic where date=? and logbrano=? group by kindno, kind order by kindno", Conn)
+        ConnCom.Parameters.AddWithValue("date", YYMM)
+        ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
+        rs = ConnCom.ExecuteReader()
+        While rs.Read
+            Application.DoEvents()
+            Label8.Text = Val(Label8.Text) + 1
+            Grid1.Rows.Add(rs("kindno"), rs("kind"), Val("" & rs("money")), Math.Round((Val("" & rs("ticket")) - Val("" & rs("ticksave"))) * Val(ticketvalue.Text), 2) + Math.Round(Val("" & rs("bonus")) * Val(TRUEGIFT.Text), 2), Math.Round(Val("" & rs("giftcost")), 3, MidpointRounding.AwayFromZero), Val("" & rs("ticket")), Val("" & rs("bonus")))
+        End While
+        rs.Close()
+        Conn.Close()
+        If Grid1.Rows.Count > 0 Then Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
+        Grid1.Focus()
+    End Sub
+
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' Any failure jumps to the handler below. Excel stays open and visible with the rows
         ' written so far.

@@ -435,7 +435,7 @@ Partial Public Class combocard
 
     End Sub
 
-    Private Sub Button5_Click(sender As Object, e As EventArgs)
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
 
         Call ClearDATA()
 

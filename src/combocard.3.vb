@@ -11,7 +11,7 @@ Imports EZWeb
 Partial Public Class combocard
     Inherits System.Windows.Forms.Form
 
-    Private Sub Pollreader_Tick(sender As Object, e As EventArgs)
+    Private Sub Pollreader_Tick(sender As Object, e As EventArgs) Handles Pollreader.Tick
         If VIP_ST = True Then
             If PressSTOP = True Then
                 Pollreader.Enabled = False

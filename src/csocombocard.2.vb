@@ -8,7 +8,7 @@ Partial Public Class csocombocard
     Inherits System.Windows.Forms.Form
 
 #Region "check coin"
-    Private Sub Pollreader_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub Pollreader_Tick(sender As System.Object, e As System.EventArgs) Handles Pollreader.Tick
         If VIP_ST = True Then
             If PressSTOP = True Then
                 Pollreader.Enabled = False

@@ -360,7 +360,45 @@ Partial Public Class csocombocard
 
     '初始化 時間日期
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+        Call ClearDATA()
+        InsrtMSG.Visible = False
+        If RF_ST = True Then _cardPolling.StopPolling()
+        If VIP_ST = True Then PressSTOP = True
+        If ReadCardOnly = 2 Then
+            Button5.Enabled = True
+            Button8.Enabled = False
+        Else
+            Button5.Enabled = False
+            Button8.Enabled = True
+        End If
+    End Sub
+
+    Private Sub Button8_Click(sender As System.Object, e As System.EventArgs) Handles Button8.Click
+        Call ClearDATA()
+        LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
+        LogDay = Trim(Str(Year(Today()))) + "-" + Strings.Right("00" & Trim(Str(Month(Today()))), 2) + "-" + Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today()))), 2)
+        InsrtMSG.Visible = True
+        ReadCardOnly = 1
+        If RF_ST = True Then _cardPolling.StopPolling()
+        PressSTOP = True
+        If _cardPolling Is Nothing Then
+            Exit Sub
+        Else
+            If _cardPolling.isBusy Then
+                _cardPolling.StopPolling()
+                _cardPolling.start(cbReader)
+            Else
+                _cardPolling.start(cbReader)
+            End If
+            If VIP_ST = True Then
+                PressSTOP = False
+                Pollreader.Enabled = True
+            End If
+        End If
+    End Sub
+
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ClearDATA()
         RF_only = False
         eticket.Text = 0

@@ -6,6 +6,6 @@ Partial Public Class csoeater
     ''' <summary>
     ''' Runs on QR code text changes; the empty body takes no action.
     ''' </summary>
-    Private Sub QrCode_TextChanged(sender As Object, e As EventArgs)
+    Private Sub QrCode_TextChanged(sender As Object, e As EventArgs) Handles QrCode.TextChanged
     End Sub
 End Class

@@ -10,7 +10,7 @@ Imports System.Runtime.InteropServices
 Partial Public Class csoeater
     Inherits System.Windows.Forms.Form
 
-    Private Sub f1button_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub f1button_Click(sender As System.Object, e As System.EventArgs) Handles f1button.Click
         CKID = 0
         IDoK = 0
         fungroup.Enabled = False
@@ -185,7 +185,7 @@ Partial Public Class csoeater
 
     End Function
 
-    Private Sub machno_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub machno_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles machno.KeyPress
         ' Upper-cases a to z using the offset of 32 between the ASCII cases.
         If Asc(e.KeyChar) >= Asc("a") And Asc(e.KeyChar) <= Asc("z") Then
             e.KeyChar = Chr(Asc(e.KeyChar) - 32)
@@ -223,7 +223,7 @@ Partial Public Class csoeater
         End If
     End Sub
 
-    Private Sub f2button_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub f2button_Click(sender As System.Object, e As System.EventArgs) Handles f2button.Click
         ' Function keys are ignored while a transaction is waiting for F8.
         If f8button.Enabled = True Then Exit Sub
         CKID = 1
@@ -247,7 +247,7 @@ Partial Public Class csoeater
 
     End Sub
 
-    Private Sub f3button_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub f3button_Click(sender As System.Object, e As System.EventArgs) Handles f3button.Click
         If f8button.Enabled = True Then Exit Sub
         CKID = 1
         InsrtMSG.Text = "請放上ID卡"
@@ -269,7 +269,7 @@ Partial Public Class csoeater
     End Sub
 
 
-    Private Sub f5button_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub f5button_Click(sender As System.Object, e As System.EventArgs) Handles f5button.Click
         If f8button.Enabled = True Then Exit Sub
         CKID = 1
         InsrtMSG.Text = "請放上ID卡"
@@ -290,7 +290,7 @@ Partial Public Class csoeater
 
     End Sub
 
-    Private Sub f6button_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub f6button_Click(sender As System.Object, e As System.EventArgs) Handles f6button.Click
         If f8button.Enabled = True Then Exit Sub
         CKID = 1
         InsrtMSG.Text = "請放上ID卡"
@@ -312,7 +312,7 @@ Partial Public Class csoeater
 
     End Sub
 
-    Private Sub escbutton_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub escbutton_Click(sender As System.Object, e As System.EventArgs) Handles escbutton.Click
 
         CKID = 0
         IDoK = 0
@@ -337,17 +337,17 @@ Partial Public Class csoeater
         connActive = False
     End Sub
 
-    Private Sub f4button_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub f4button_Click(sender As System.Object, e As System.EventArgs) Handles f4button.Click
         InsrtMSG.Text = "請放上ID卡"
         InsrtMSG.Visible = True
 
     End Sub
 
-    Private Sub vticket_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub vticket_Click(sender As System.Object, e As System.EventArgs) Handles vticket.Click
 
     End Sub
 
-    Private Sub vticket_KeyPress1(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub vticket_KeyPress1(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles vticket.KeyPress
 
         If Asc(e.KeyChar) = 13 Then
             ' While a card prompt is showing, Enter is ignored.
@@ -427,24 +427,24 @@ Partial Public Class csoeater
         End If
     End Sub
 
-    Private Sub vticket_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub vticket_TextChanged(sender As System.Object, e As System.EventArgs) Handles vticket.TextChanged
 
     End Sub
 
 
-    Private Sub Panel2_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Panel2_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
 
     End Sub
 
-    Private Sub machno_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub machno_TextChanged(sender As System.Object, e As System.EventArgs) Handles machno.TextChanged
 
     End Sub
 
-    Private Sub group1_Enter(sender As System.Object, e As System.EventArgs)
+    Private Sub group1_Enter(sender As System.Object, e As System.EventArgs) Handles group1.Enter
 
     End Sub
 
-    Private Sub sPrint_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub sPrint_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrint.PrintPage
         Dim gSets As New Font("CODE 3of9", 25, FontStyle.Regular)
         Dim gSmall As New Font("新細明體", 9, FontStyle.Bold)
         Dim gMid As New Font("新細明體", 10, FontStyle.Bold)
@@ -497,7 +497,7 @@ Partial Public Class csoeater
 
     End Sub
 
-    Private Sub f8button_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub f8button_Click(sender As System.Object, e As System.EventArgs) Handles f8button.Click
         ' Acts only while a transaction is pending, which is when fungroup has been disabled.
         If fungroup.Enabled = True Then Exit Sub
         InsrtMSG.Visible = False

@@ -257,7 +257,7 @@ Partial Public Class csoexchange
         memberpromo.Show()
     End Sub
 
-    Private Sub Grid1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub Grid1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid1.CellContentClick
 
     End Sub
 

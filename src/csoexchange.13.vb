@@ -1,7 +1,7 @@
 Partial Public Class csoexchange
     Inherits System.Windows.Forms.Form
 
-    Private Sub sPrint_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub sPrint_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrint.PrintPage
         Dim sG As Graphics = e.Graphics
         Dim sFont As New Font("CODE 3of9", 25, FontStyle.Regular)
         Dim vFONT As Font
@@ -57,13 +57,13 @@ Partial Public Class csoexchange
         End If
 
     End Sub
-    Private Sub Grid1_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs)
+    Private Sub Grid1_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles Grid1.RowsRemoved
 
     End Sub
     Private Sub InsrtMSG_Click(sender As Object, e As EventArgs) Handles InsrtMSG.Click
     End Sub
 
-    Private Sub QrCode_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub QrCode_KeyPress(sender As Object, e As KeyPressEventArgs) Handles QrCode.KeyPress
         ' 13 is the Enter key.
         If Asc(e.KeyChar) = 13 Then
             Panel3.Visible = False
@@ -71,11 +71,11 @@ Partial Public Class csoexchange
         End If
     End Sub
 
-    Private Sub QrCode_TextChanged(sender As Object, e As EventArgs)
+    Private Sub QrCode_TextChanged(sender As Object, e As EventArgs) Handles QrCode.TextChanged
 
     End Sub
 
-    Private Sub Button17_Click(sender As Object, e As EventArgs)
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         ' Skip empty or keyless rows, rows already marked "D" (so a rate is applied only once),
         ' zero base values, and rates of 0 or 100. Or does not short-circuit, so every cell is
         ' read.

@@ -295,7 +295,7 @@ Partial Public Class csoexchange
         End If
     End Sub
 
-    Private Sub Grid1_DoubleClick(sender As System.Object, e As System.EventArgs)
+    Private Sub Grid1_DoubleClick(sender As System.Object, e As System.EventArgs) Handles Grid1.DoubleClick
         If Grid1.Rows.Count = 0 OrElse Grid1.CurrentRow.Cells(0).Value = "" Then
             Exit Sub
         End If

@@ -85,7 +85,7 @@ L2:
             KeyData.Focus()
         End If
     End Sub
-    Private Sub Grid1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Grid1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.SelectionChanged
         If Grid1.Rows.Count > 0 Then
             If Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value <> "" Then
                 GroupBox4.Text = Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(1).Value

@@ -13,7 +13,7 @@ Imports QRCoder
 Partial Public Class csoposexchange
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         '刪除
         If Grid2.Rows.Count > 0 Then
             If Grid2.Rows(Grid2.CurrentCell.RowIndex).Cells(0).Value = "" Then Exit Sub
@@ -41,7 +41,7 @@ Partial Public Class csoposexchange
         '票號
     End Sub
 
-    Private Sub paperno_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub paperno_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles paperno.KeyPress
         Dim yymmdd As String
         Dim hhmmss As String
         Dim number As Integer
@@ -181,11 +181,11 @@ Partial Public Class csoposexchange
 
     End Sub
 
-    Private Sub paperno_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub paperno_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles paperno.MouseMove
         '票券條碼
     End Sub
 
-    Private Sub paperno_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub paperno_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles paperno.TextChanged
 
     End Sub
 

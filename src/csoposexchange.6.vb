@@ -283,7 +283,7 @@ Partial Public Class csoposexchange
         exbarcode.Focus()
 
     End Sub
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
 
         ClearData()
         InsrtMSG.Visible = False

@@ -12,7 +12,7 @@ Imports System.Data.Odbc
 Partial Public Class csoposexchange
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim FBColor As System.Drawing.Color
         If Grid1.Rows.Count > 0 Then
             ' Rows with a blank code are not gifts and are never removed.
@@ -105,7 +105,7 @@ L2:
         End If
 
     End Sub
-    Private Sub Button11_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button11.Click
         Dim i As Integer
         Dim FBColor As System.Drawing.Color
 
@@ -133,7 +133,7 @@ L2:
         GroupBox6.ForeColor = Color.Black
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.Click
         GroupBox6.Visible = True
         GroupBox3.Enabled = False
         GroupBox6.Text = "兌換券兌換"
@@ -148,7 +148,7 @@ L2:
 
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button9.Click
 
         ' The card can only be activated while no tickets are pending.
         If exticket.Text <> 0 Then

@@ -10,7 +10,7 @@ Partial Public Class eater
         _cardPolling.StopPolling()
         InsrtMSG.Visible = False
         ResData = RF_Read(ViPIDSTR, 5, 3)
-        If ResData = "ERROR"" Then" Then
+        If ResData = "ERROR" Then
             connActive = False
             MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgnotid"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
             Check_IDcard = False

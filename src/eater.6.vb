@@ -3,7 +3,7 @@ Imports System.IO.Ports '使用comport
 Partial Public Class eater
     Inherits System.Windows.Forms.Form
 
-    Private Sub f1button_Click(sender As Object, e As EventArgs)
+    Private Sub f1button_Click(sender As Object, e As EventArgs) Handles f1button.Click
         CKID = 0
         IDoK = 0
         fungroup.Enabled = False
@@ -172,7 +172,7 @@ Partial Public Class eater
         EatCheck = ReadData
     End Function
 
-    Private Sub machno_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub machno_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles machno.KeyPress
         ' Lowercase a to z are shifted by 32 to uppercase, so codes are looked up in capitals.
         If Asc(e.KeyChar) >= 97 And Asc(e.KeyChar) <= 122 Then
             e.KeyChar = Chr(Asc(e.KeyChar) - 32)
@@ -207,7 +207,7 @@ Partial Public Class eater
         End If
     End Sub
 
-    Private Sub f2button_Click(sender As Object, e As EventArgs)
+    Private Sub f2button_Click(sender As Object, e As EventArgs) Handles f2button.Click
         If f8button.Enabled = True Then Exit Sub
         CKID = 1
         InsrtMSG.Text = "請放上ID卡"
@@ -228,7 +228,7 @@ Partial Public Class eater
         PressSTOP = False
     End Sub
 
-    Private Sub f3button_Click(sender As Object, e As EventArgs)
+    Private Sub f3button_Click(sender As Object, e As EventArgs) Handles f3button.Click
         If f8button.Enabled = True Then Exit Sub
         CKID = 1
         InsrtMSG.Text = "請放上ID卡"
@@ -249,7 +249,7 @@ Partial Public Class eater
         PressSTOP = False
     End Sub
 
-    Private Sub f5button_Click(sender As Object, e As EventArgs)
+    Private Sub f5button_Click(sender As Object, e As EventArgs) Handles f5button.Click
         If f8button.Enabled = True Then Exit Sub
         CKID = 1
         InsrtMSG.Text = "請放上ID卡"
@@ -270,7 +270,7 @@ Partial Public Class eater
         PressSTOP = False
     End Sub
 
-    Private Sub f6button_Click(sender As Object, e As EventArgs)
+    Private Sub f6button_Click(sender As Object, e As EventArgs) Handles f6button.Click
         If f8button.Enabled = True Then Exit Sub
         CKID = 1
         InsrtMSG.Text = "請放上ID卡"
@@ -291,7 +291,7 @@ Partial Public Class eater
         PressSTOP = False
     End Sub
 
-    Private Sub escbutton_Click(sender As Object, e As EventArgs)
+    Private Sub escbutton_Click(sender As Object, e As EventArgs) Handles escbutton.Click
         CKID = 0
         IDoK = 0
         InsrtMSG.Visible = False
@@ -319,15 +319,15 @@ Partial Public Class eater
         connActive = False
     End Sub
 
-    Private Sub f4button_Click(sender As Object, e As EventArgs)
+    Private Sub f4button_Click(sender As Object, e As EventArgs) Handles f4button.Click
         InsrtMSG.Text = "請放上ID卡"
         InsrtMSG.Visible = True
     End Sub
 
-    Private Sub vticket_Click(sender As Object, e As EventArgs)
+    Private Sub vticket_Click(sender As Object, e As EventArgs) Handles vticket.Click
     End Sub
 
-    Private Sub vticket_KeyPress1(sender As Object, e As KeyPressEventArgs)
+    Private Sub vticket_KeyPress1(sender As Object, e As KeyPressEventArgs) Handles vticket.KeyPress
         If Asc(e.KeyChar) = 13 Then
             ' Enter is ignored while a card prompt is showing.
             If InsrtMSG.Visible = True Then Exit Sub
@@ -399,21 +399,21 @@ Partial Public Class eater
         End If
     End Sub
 
-    Private Sub vticket_TextChanged(sender As Object, e As EventArgs)
+    Private Sub vticket_TextChanged(sender As Object, e As EventArgs) Handles vticket.TextChanged
     End Sub
 
-    Private Sub Panel2_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Panel2_Paint(sender As Object, e As PaintEventArgs) Handles Panel2.Paint
     End Sub
 
-    Private Sub machno_TextChanged(sender As Object, e As EventArgs)
+    Private Sub machno_TextChanged(sender As Object, e As EventArgs) Handles machno.TextChanged
     End Sub
 
 
-    Private Sub group1_Enter(sender As Object, e As EventArgs)
+    Private Sub group1_Enter(sender As Object, e As EventArgs) Handles group1.Enter
 
     End Sub
 
-    Private Sub sPrint_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub sPrint_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrint.PrintPage
         Dim dc As Graphics = e.Graphics
         Dim cbarcode As New Font("CODE 3of9", 25, FontStyle.Regular)
         Dim vbfont9b As New Font("新細明體", 9, FontStyle.Bold)

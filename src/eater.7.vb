@@ -16,7 +16,7 @@ Partial Public Class eater
         Next
     End Sub
 
-    Private Sub f8button_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub f8button_Click(sender As System.Object, e As System.EventArgs) Handles f8button.Click
         ' This runs only while a function is active, with the function group disabled, and a
         ' positive ticket count.
         If fungroup.Enabled = True Then Exit Sub
@@ -161,7 +161,7 @@ STOP_WORK:
 
     End Sub
 
-    Private Sub Pollreader_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub Pollreader_Tick(sender As System.Object, e As System.EventArgs) Handles Pollreader.Tick
         ' The reader is polled only in VIP mode. A stop request takes priority over card checks.
         If VIP_ST = True Then
             If PressSTOP = True Then
@@ -217,11 +217,11 @@ STOP_WORK:
         End If
     End Sub
 
-    Private Sub fungroup_Enter(sender As System.Object, e As System.EventArgs)
+    Private Sub fungroup_Enter(sender As System.Object, e As System.EventArgs) Handles fungroup.Enter
 
     End Sub
 
-    Private Sub Msg_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Msg_Click(sender As System.Object, e As System.EventArgs) Handles Msg.Click
 
     End Sub
 End Class

@@ -19,7 +19,7 @@ Partial Public Class exchange
         Next
     End Sub
 
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         ' Str puts a leading space before positive numbers, hence Trim. Right("00"+n,2) pads to
         ' two digits, so 9:05:03 becomes "09:05:03".
         LogTime = Strings.Right("00" + Trim(Str(DateAndTime.Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" + Trim(Str(DateAndTime.Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" + Trim(Str(DateAndTime.Second(TimeOfDay))), 2)
@@ -187,7 +187,7 @@ Partial Public Class exchange
     ''' <summary>
     ''' This only acts when VIP_ST is set. PressSTOP stops the timer and closes the reader.
     ''' </summary>
-    Private Sub Pollreader_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Pollreader_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pollreader.Tick
         If VIP_ST Then
             If PressSTOP Then
                 Pollreader.Enabled = False
@@ -241,7 +241,7 @@ Partial Public Class exchange
 
     End Sub
 
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         memberpromo.Show()
     End Sub
 
@@ -249,7 +249,7 @@ Partial Public Class exchange
 
     End Sub
 
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         combocard.Show()
     End Sub
 
@@ -278,7 +278,7 @@ Partial Public Class exchange
         End If
     End Sub
 
-    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         paperno.Text = "" : paperno.Focus()
     End Sub
 

@@ -375,7 +375,7 @@ FinsParaBad:
     End Sub
 
 
-    Private Sub Button11_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button11.Click
         Dim rno As Integer
         If WinConn.State = ConnectionState.Open Then
             Exit Sub

@@ -4,7 +4,7 @@ Imports System.Drawing.Printing
 Partial Public Class exchange
     Inherits System.Windows.Forms.Form
 
-	Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
 		' Without EXCOME set, the click does nothing.
 		If EXCOME = False Then Exit Sub
 		InsrtMSG.Visible = False
@@ -87,7 +87,7 @@ fullerr:
 		If WinConn.State = ConnectionState.Open Then WinConn.Close()
 	End Sub
 
-	Private Sub sPrint_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+	Private Sub sPrint_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrint.PrintPage
 		With e.Graphics
 			Dim F1 As Font, Ftitle As Font, F22 As Font, F4 As Font, F5 As Font, F8 As Font, F14 As Font
 
@@ -145,7 +145,7 @@ fullerr:
 
     End Sub
 
-    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
         InsrtMSG.Text = "請放上ID"
         InsrtMSG.Visible = True
         ReadCardOnly = 4
@@ -162,7 +162,7 @@ fullerr:
         End If
     End Sub
 
-	Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs)
+	Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
 		If KeyOk = False And Not Trim(paperno.Text) = "" Then
 			' Only a 17-character entry, the length of a printed voucher number, is kept. Any
 			' other text typed while KeyOk is False is cleared.

@@ -109,6 +109,15 @@ Public Class headreport
         WinGiftStr = userlogin.WinGift_Str
         PCOINStr = userlogin.PCOIN_Str
         MDBStr = userlogin.MDB_Str
+        Workmon = Trim(Str(Year(Today))) + Strings.Right("00" & Trim(Str(Month(Today))), 2)
+        WinConn = New Odbc.OdbcConnection(WinGiftStr)
+        WinConn.Open()
+        WinConnCom = New Odbc.OdbcCommand("Select * from logstore where brano=?", WinConn)
+        WinConnCom.Parameters.AddWithValue("?", userlogin.Branch_NO & "")
+        Winrs = WinConnCom.ExecuteReader
+        If Winrs.Read Then Workmon = Trim(Str(Year(Winrs.Item("workmon")))) + Strings.Right("00" & Trim(Str(Month(Winrs.Item("workmon")))), 2)
+        Winrs.Close()
+        WinConn.Close()
     End Sub
 
     ''' <summary>
@@ -343,5 +352,35 @@ Public Class headreport
         Next
         ' Total tickets is electronic plus paper, for example 1200 + 300 = 1500.
         tickettotal.Text = Val(eleticket.Text) + Val(realticket.Text)
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        On Error GoTo MyError
+        Dim RowId, ColumnId As Integer
+        Dim excelApp As Object
+        Dim excelBook As Object
+        excelApp = CreateObject("excel.application")
+        excelBook = CreateObject("excel.sheet")
+        excelApp.Visible = True
+        excelApp.workbooks.Add()
+        excelApp.ActiveWorkbook.Saved = True
+        excelApp.Sheets(1).Select()
+        For ColumnId = 0 To 6
+            excelApp.Columns(Chr(65 + ColumnId)).Select()
+            excelApp.selection.columnwidth = If(ColumnId = 1, 25, 10)
+            excelApp.selection.HorizontalAlignment = If(ColumnId < 2, -4131, -4152)
+            excelApp.selection.NumberFormatLocal = "@"
+        Next
+        For ColumnId = 0 To Grid1.ColumnCount - 1
+            excelApp.Cells(1, ColumnId + 1).Value = Me.Grid1.Columns.Item(ColumnId).HeaderText
+        Next
+        For RowId = 0 To Grid1.Rows.Count - 1
+            For ColumnId = 0 To Grid1.ColumnCount - 1
+                excelApp.Cells(RowId + 2, ColumnId + 1).Value = Me.Grid1.Rows(RowId).Cells(ColumnId).Value
+            Next
+        Next
+        Exit Sub
+MyError:
+        MsgBox(Err.Description, , "錯誤 " & Err.Number)
     End Sub
 End Class

@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Partial Public Class memberpromo
     Inherits System.Windows.Forms.Form
 
-    Private Sub memberpromo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub memberpromo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim bc As Integer = 0
         Dim cb As Integer = 0
         Dim cp As Integer = 0
@@ -80,6 +80,7 @@ Partial Public Class memberpromo
         MDBConn.Close()
 
         ' The display port comes from userlogin and replaces the showlcd value read from comports.
+        ReDim Bonus(14), Custmer(14), Promo(14), bDataOut(256)
         LCD = userlogin.LCD_Port
         If LCD > 0 Then
             Send_Display(LCD, Chr(&HC))
@@ -93,6 +94,7 @@ Partial Public Class memberpromo
 
 
         vbFP = New Font("Arial", 12, FontStyle.Bold)
+        s1 = New System.Drawing.Size(130, 78)
         For i = 0 To 14
             Bonus(i) = New Button
             Me.Controls.Add(Bonus(i))

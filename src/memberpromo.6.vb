@@ -182,7 +182,7 @@ Partial Public Class memberpromo
         GiftQTY.Text = 0
     End Sub
 
-    Private Sub Pollreader_Tick(sender As Object, e As EventArgs)
+    Private Sub Pollreader_Tick(sender As Object, e As EventArgs) Handles Pollreader.Tick
         ' A stop request set by Button1 takes effect here. The reader is closed on the next tick,
         ' not in the click handler.
         If VIP_ST = True And PressSTOP = True Then
@@ -244,7 +244,7 @@ Partial Public Class memberpromo
     End Sub
 
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         RemTimes = 0
         LogTime = Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Second(TimeOfDay))), 2)
         LogDay = Microsoft.VisualBasic.Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Month(Today))), 2) + "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(DateAndTime.Day(Today))), 2)
@@ -282,7 +282,7 @@ Partial Public Class memberpromo
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Call ClearData()
         QRCODE.Visible = False
         InsrtMSG.Visible = False
@@ -293,7 +293,7 @@ Partial Public Class memberpromo
         If VIP_ST = True Then PressSTOP = True
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         RemTimes = 0
         LogTime = Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Second(TimeOfDay))), 2)
         LogDay = Microsoft.VisualBasic.Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Month(Today))), 2) + "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(DateAndTime.Day(Today))), 2)

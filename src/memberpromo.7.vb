@@ -3,7 +3,7 @@ Imports System.Data.Odbc
 Partial Public Class memberpromo
     Inherits System.Windows.Forms.Form
 
-    Private Sub QRCODE_KeyPress1(sender As Object, e As KeyPressEventArgs)
+    Private Sub QRCODE_KeyPress1(sender As Object, e As KeyPressEventArgs) Handles QRCODE.KeyPress
         ' Only Enter (code 13) submits the scan; every other key is left to the text box.
         If Asc(e.KeyChar) <> 13 Then
             Exit Sub

@@ -6,7 +6,7 @@ Partial Public Class memberpromo
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub QRCODE_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub QRCODE_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles QRCODE.LostFocus
 
         ' Only a visible box reclaims focus, so scans land here; once hidden, focus may move
         ' elsewhere.
@@ -22,12 +22,12 @@ Partial Public Class memberpromo
 
 
 
-    Private Sub QRCODE_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub QRCODE_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QRCODE.TextChanged
 
 
     End Sub
 
-    Private Sub InsrtMSG_Click(sender As Object, e As EventArgs)
+    Private Sub InsrtMSG_Click(sender As Object, e As EventArgs) Handles InsrtMSG.Click
 
     End Sub
 End Class

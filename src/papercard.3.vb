@@ -154,9 +154,8 @@ Partial Public Class papercard
             ' plus Hex turn it into four hex digits, which are sent as lead and trail bytes. For
             ' example, Chr(13) gives "D", padded to "0D", and sent as one byte.
             Send_One = Hex(CShort(Asc(Mid(LCD_Data, i, 1))))
-            ' Bytes are written only when Win7ok is set. Otherwise the loop runs but sends
-            ' nothing.
-            If Not My.Forms.userlogin.Win7ok Then
+            ' Bytes are written only when Win7ok is not set, as on the other screens.
+            If My.Forms.userlogin.Win7ok Then
             Else
 
                 ' Only one, two or four hex digits produce output. A single digit is zero-padded

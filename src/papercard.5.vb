@@ -221,7 +221,7 @@ Partial Public Class papercard
 
 
     End Sub
-    Private Sub Button12_Click(sender As Object, e As EventArgs)
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
         ' A zero total starts nothing.
         If Paper_total.Text = 0 Then Exit Sub
         ' LogTime is hours, minutes and seconds. Writes to the cardno table keep only the first

@@ -4,7 +4,7 @@ Imports System.Data.Odbc
 Partial Public Class papercard
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         ClearData()
         LocalUser = userlogin.User_Name
         FirstVip = False
@@ -42,7 +42,7 @@ Partial Public Class papercard
     End Sub
 
 
-    Private Sub paperno_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub paperno_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles paperno.KeyPress
         Dim Datein, Carno As String
         Dim Ban As Integer
         ' Both strings are zero-padded and taken fresh on every key, for example 9:5:7 becomes
@@ -189,7 +189,7 @@ Partial Public Class papercard
         End If
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         If Grid2.Rows.Count > 0 Then
             If Grid2.Rows(Grid2.CurrentCell.RowIndex).Cells(0).Value = "" Then Exit Sub
             If WinConn.State = ConnectionState.Open Then Exit Sub
@@ -208,7 +208,7 @@ Partial Public Class papercard
         paperno.Focus()
     End Sub
 
-    Private Sub paperno_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub paperno_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles paperno.TextChanged
         If KeyOk = False Then
             Timer1.Enabled = True
         Else
@@ -216,7 +216,7 @@ Partial Public Class papercard
         End If
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If KeyOk = False And Trim(paperno.Text) <> "" Then
             ' Tick fires only on text that is not 17 characters. A scanner delivers the full
             ' barcode before the tick, so shorter text is taken as hand typing and cleared.
@@ -231,7 +231,7 @@ Partial Public Class papercard
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         InsrtMSG.Text = "請放上ID"
         InsrtMSG.Visible = True
         ' The prompt and FirstVip are set before the null check, so they apply even without a

@@ -41,7 +41,7 @@ Partial Public Class posexchange
         End If
         paperno.Focus()
     End Sub
-    Private Sub KeyData_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub KeyData_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KeyData.TextChanged
     End Sub
 
     Private Sub paperno_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles paperno.KeyPress

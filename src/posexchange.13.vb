@@ -152,7 +152,7 @@ ErrTrap:
 
         End With
     End Sub
-    Private Sub Grid1_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs)
+    Private Sub Grid1_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles Grid1.RowsRemoved
 
     End Sub
     Private Sub Button17_Click(sender As System.Object, e As System.EventArgs) Handles Button17.Click
@@ -175,7 +175,7 @@ ErrTrap:
 
         Exit Sub
     End Sub
-    Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         If KeyOk = False And Trim(paperno.Text) <> "" Then
             ' Scanner input arrives as the full 17-character ResData, so any other length is
             ' treated as typed input and cleared.

@@ -127,7 +127,7 @@ Partial Public Class posexchange
     Private Sub exbarcode_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles exbarcode.TextChanged
     End Sub
 
-    Private Sub Grid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Grid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.DoubleClick
         Dim x As Integer
         Dim y As Integer
         Dim mRec As Rectangle
@@ -151,7 +151,7 @@ Partial Public Class posexchange
             KeyData.Focus()
         End If
     End Sub
-    Private Sub KeyData_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub KeyData_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KeyData.KeyPress
         Dim GiftNo As String
         Dim qty As Integer
         Dim i As Integer
@@ -296,13 +296,13 @@ Open_Error:
     ''' <summary>
     ''' Keeps focus in the editor while it is shown, so only Enter closes it.
     ''' </summary>
-    Private Sub KeyData_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub KeyData_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KeyData.LostFocus
         If KeyData.Visible = True Then
             KeyData.Focus()
         End If
     End Sub
 
-    Private Sub Grid1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Grid1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.SelectionChanged
         If Grid1.Rows.Count() > 0 Then
             If Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value <> "" Then
                 GroupBox4.Text = Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(1).Value

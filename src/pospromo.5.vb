@@ -5,7 +5,7 @@ Imports System.Data.Odbc
 Partial Public Class pospromo
     Inherits System.Windows.Forms.Form
 
-    Private Sub pospromo_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub pospromo_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Dim cout, m, j, k As Integer
         cout = 0 : m = 0 : j = 0 : k = 0
         AreaNO = userlogin.Area_Loca '設定初始值
@@ -87,6 +87,7 @@ Partial Public Class pospromo
         MDBConn.Close()
         ' The display port from comports is replaced here, so userlogin.LCD_Port alone decides
         ' where the display is written.
+        ReDim Bonus(14), Custmer(14), Promo(14), bDataOut(256)
         LCD = userlogin.LCD_Port
         If LCD > 0 Then
             ' Chr(12) clears the display before the two count lines are written.
@@ -102,6 +103,7 @@ Partial Public Class pospromo
         End If
         '載入promo按鈕
         vbFP = New Font("Arial", 10, FontStyle.Bold)
+        s1 = New System.Drawing.Size(105, 78)
         ' Fifteen buttons are laid out five per row in three rows, with a 1-pixel gap. For i = 7
         ' the row is Int(7 / 5) = 1 and the column is 2, so Top = Height + 1 and Left = 10 + 2 *
         ' Width + 2.

@@ -202,7 +202,7 @@ Partial Public Class pospromo
     ''' Each tick first disables the timer, so no tick overlaps a serial exchange. Polling resumes
     ''' only after all three reader commands answer with something other than "NULL".
     ''' </summary>
-    Private Sub Pollreader_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub Pollreader_Tick(sender As System.Object, e As System.EventArgs) Handles Pollreader.Tick
 
         If VIP_ST = False Then
             Exit Sub
@@ -264,7 +264,7 @@ Partial Public Class pospromo
     ''' Starts waiting for a member card. Only the date range is rechecked here, not the weekday
     ''' limit.
     ''' </summary>
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         RemTimes = 0
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
         LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
@@ -297,7 +297,7 @@ Partial Public Class pospromo
         End If
     End Sub
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         ClearData()
         QRCODE.Visible = False
         InsrtMSG.Visible = False
@@ -310,7 +310,7 @@ Partial Public Class pospromo
         End If
     End Sub
 
-    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
         RemTimes = 0
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
         LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)

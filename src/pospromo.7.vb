@@ -4,7 +4,7 @@ Imports System.Data.Odbc
 Partial Public Class pospromo
     Inherits System.Windows.Forms.Form
 
-    Private Sub QRCODE_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub QRCODE_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles QRCODE.KeyPress
         If Asc(e.KeyChar) <> 13 Then Exit Sub
         Me.QRCODE.Visible = False
         Me.QRCODE.Text = UCase(Trim(QRCODE.Text))

@@ -7,7 +7,7 @@ Partial Public Class pospromo
     Inherits System.Windows.Forms.Form
 
     'SCANNO DEL CODICE
-    Private Sub QRCODE_LostFocus(sender As Object, e As EventArgs)
+    Private Sub QRCODE_LostFocus(sender As Object, e As EventArgs) Handles QRCODE.LostFocus
         ' Refocus only while visible, so scanned codes keep landing here; a hidden field lets
         ' focus move on normally.
         If QRCODE.Visible = True Then
@@ -15,11 +15,11 @@ Partial Public Class pospromo
         End If
     End Sub
 
-    Private Sub QRCODE_TextChanged(sender As Object, e As EventArgs)
+    Private Sub QRCODE_TextChanged(sender As Object, e As EventArgs) Handles QRCODE.TextChanged
     End Sub
-    Private Sub InsrtMSG_Click(sender As Object, e As EventArgs)
+    Private Sub InsrtMSG_Click(sender As Object, e As EventArgs) Handles InsrtMSG.Click
     End Sub
-    Private Sub Msg_Click(sender As Object, e As EventArgs)
+    Private Sub Msg_Click(sender As Object, e As EventArgs) Handles Msg.Click
     End Sub
 
 End Class

@@ -757,7 +757,7 @@ L0:
     End Sub
 
 
-    Private Sub rdate_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub rdate_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles rdate.KeyPress
         If Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57 Or Asc(e.KeyChar) = 45 Or Asc(e.KeyChar) = 8 Then
         Else
             e.KeyChar = Chr(0)

@@ -240,7 +240,7 @@ erre1:
     ''' <summary>
     ''' Without a Handles clause, this runs only if attached with AddHandler.
     ''' </summary>
-    Private Sub Button20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button20.Click
 		If Trim(AccountNO.Text) = "" Then Exit Sub
 		If VIPConn.State = ConnectionState.Open Then Exit Sub
 		On Error GoTo erre1

@@ -2,7 +2,7 @@ Imports System.Data.Odbc
 Partial Public Class rfeditmember
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
 
         If userlogin.Area_Loca = "C" Then
             Exit Sub
@@ -96,7 +96,7 @@ eerro:
         Exit Sub
     End Sub
 
-    Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
         GroupBox9.Visible = False
         Msg.Text = "請先按查詢"
         If VIPConn.State = ConnectionState.Open Then Exit Sub
@@ -126,7 +126,38 @@ eerro:
     End Sub
 
 
-    Private Sub GroupBox9_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox9_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox9.Enter
 
+    End Sub
+
+    Private Sub GroupBox5_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox5.Enter
+
+    End Sub
+
+    Private Sub rfeditmember_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        PCOINStr = userlogin.PCOIN_Str
+        WinGiftStr = userlogin.WinGift_Str
+        VIPCARDStr = userlogin.VIPCard_Str
+        MDBStr = userlogin.MDB_Str
+        ViPIDSTR = userlogin.VipID_STR
+        newViPIDSTR = userlogin.NewViPID_STR
+        newViPIDSTR2 = userlogin.NewViPID_STR2
+        HostURL = userlogin.Host_URL
+        URL = userlogin.Branch_Url
+        RF_ST = False
+        MDBConn = New OleDb.OleDbConnection(MDBStr)
+        MDBConn.Open()
+        SQL = "select * from comports"
+        MDBCom = New OleDb.OleDbCommand(SQL, MDBConn)
+        Mrs = MDBCom.ExecuteReader
+        If Mrs.Read Then
+            RFcbReader = Trim(Mrs("rfport"))
+            If UCase(RFcbReader) <> "NULL" Then
+                RF_ST = True
+                InitReader(RFcbReader)
+            End If
+        End If
+        Mrs.Close()
+        MDBConn.Close()
     End Sub
 End Class

@@ -1,20 +1,20 @@
 Partial Public Class stock
     Inherits System.Windows.Forms.Form
 
-    Private Sub yy_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub yy_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles yy.KeyPress
         If (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) Or Asc(e.KeyChar) = 8 Then
         Else
             e.KeyChar = Chr(0)
         End If
     End Sub
-    Private Sub mm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub mm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles mm.KeyPress
         If (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) Or Asc(e.KeyChar) = 8 Then
         Else
             e.KeyChar = Chr(0)
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' Any COM failure, such as Excel not being installed, jumps to ErrHand. Excel stays open
         ' and partly filled because it was made visible first.
         On Error GoTo ErrHand
@@ -82,7 +82,7 @@ ErrHand:
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' Str adds a leading space that Trim removes. Right("00" + x, 2) pads to two digits, so
         ' hour 9 becomes "09".
         LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" _
@@ -106,6 +106,118 @@ ErrHand:
         Exit Sub
 ErrHand:
         MsgBox(Err.Number & Err.Description, , "error")
+    End Sub
+
+    Private Sub stock_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
+        LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        VNGiftStr = userlogin.WinGift_Str
+        MDBStr = userlogin.MDB_Str
+        yy.Text = Trim(Str(Year(Today)))
+        mm.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
+        YYMM = yy.Text + mm.Text
+    End Sub
+
+    ''' <summary>
+    ''' The month's stock rows, one grid row per gift, with the cost totals that substock shows;
+    ''' GRID2 lists the totals.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim wprecost, wrestcost, wrtncost, wsalecost, wbeuse, wstock, wtalking, beuse As Double
+        If Conn.State = ConnectionState.Open Then Exit Sub
+        yy.Text = Trim(Str(yy.Text))
+        mm.Text = Microsoft.VisualBasic.Right("00" + Trim(mm.Text), 2)
+        YYMM = yy.Text + mm.Text
+        Try
+            Conn = New Odbc.OdbcConnection(VNGiftStr)
+            Conn.Open()
+        Catch ex As Exception
+            MsgBox("無法連線到資料庫:" + ex.Message)
+            Exit Sub
+        End Try
+        Grid1.Rows.Clear()
+        GRID2.Rows.Clear()
+        Button3.Enabled = False
+        ConnCom = New Odbc.OdbcCommand("Select * from stock where date=? and logbrano=? order by giftno", Conn)
+        ConnCom.Parameters.AddWithValue("date", YYMM)
+        ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
+        rs = ConnCom.ExecuteReader
+        While (rs.Read)
+            System.Windows.Forms.Application.DoEvents()
+            beuse = Math.Round(rs("avepri") * (rs("fbeuse") + rs("mbeuse") - rs("comeback")), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
+            wprecost = wprecost + Math.Round(rs("precost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
+            wrestcost = wrestcost + Math.Round(rs("restcost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
+            wrtncost = wrtncost + Math.Round(rs("rtncost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
+            wsalecost = wsalecost + Math.Round(rs("salecost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
+            wbeuse = wbeuse + beuse
+            wstock = wstock + Math.Round(rs("avepri") * rs("stock"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
+            wtalking = wtalking + Math.Round(rs("avepri") * rs("talking"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
+            Grid1.Rows.Add(rs("giftno"), rs("gift"), Math.Round(rs("precost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero), Math.Round(rs("restcost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero), Math.Round(rs("rtncost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero), Math.Round(rs("salecost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero), beuse, Math.Round(rs("avepri") * (rs("stock") - rs("talking")), userlogin.Dig_Qty, MidpointRounding.AwayFromZero), rs("talking"), Math.Round(rs("stock") * rs("avepri"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero), Math.Round(rs("talking") * rs("avepri"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero))
+        End While
+        rs.Close()
+        Conn.Close()
+        tprecost.Text = wprecost
+        trestcost.Text = wrestcost
+        trtncost.Text = wrtncost
+        tsalecost.Text = wsalecost
+        tbeuse.Text = wbeuse
+        tlost.Text = wstock - wtalking
+        ttalking.Text = wtalking
+        GRID2.Rows.Add(Label1.Text, tprecost.Text)
+        GRID2.Rows.Add(Label2.Text, trestcost.Text)
+        GRID2.Rows.Add(Label3.Text, trtncost.Text)
+        GRID2.Rows.Add(label11.Text, tsalecost.Text)
+        GRID2.Rows.Add(Label5.Text, tbeuse.Text)
+        GRID2.Rows.Add(Label6.Text, tlost.Text)
+        GRID2.Rows.Add(Label7.Text, ttalking.Text)
+        If Grid1.Rows.Count > 0 Then Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
+        Grid1.Focus()
+        Button3.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Prints Grid1, Lines rows a page; the last page adds GRID2.
+    ''' </summary>
+    Private Sub sPrintDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrintDoc.PrintPage
+        Dim font As New Font("新細明體", 8)
+        Dim FONTH As New Font("新細明體", 14)
+        Dim G As Graphics = e.Graphics
+        Dim w As Integer = (e.PageBounds.Width - 20) \ Grid1.ColumnCount
+        Dim i, c As Integer
+        Count = Page * Lines
+        RowList = 1
+        G.DrawString("(" & Me.Text & ")", FONTH, Brushes.Black, 310, 16 * RowList)
+        RowList = RowList + 2
+        G.DrawString(GLang(userlogin.Area_Loca, "msgprintdate") & " : " & LogDay & " " & LogTime, font, Brushes.Black, 10, 16 * RowList)
+        G.DrawString("報表月份: " & yy.Text & "/" & mm.Text, font, Brushes.Black, 320, 16 * RowList)
+        G.DrawString(GLang(userlogin.Area_Loca, "msgpage") & " : " & Page + 1, font, Brushes.Black, 700, 16 * RowList)
+        RowList = RowList + 2
+        For c = 0 To Grid1.ColumnCount - 1
+            G.DrawString(Grid1.Columns(c).HeaderText, font, Brushes.Black, 10 + c * w, 16 * RowList)
+        Next
+        RowList = RowList + 1
+        For i = Count To Math.Min(Count + Lines, Grid1.Rows.Count) - 1
+            If Not Grid1.Rows(i).IsNewRow Then
+                For c = 0 To Grid1.ColumnCount - 1
+                    G.DrawString("" & Grid1.Rows(i).Cells(c).Value, font, Brushes.Black, 10 + c * w, 16 * RowList)
+                Next
+                RowList = RowList + 1
+            End If
+        Next
+        If Count + Lines < Grid1.Rows.Count Then
+            e.HasMorePages = True
+            Page = Page + 1
+            Exit Sub
+        End If
+        RowList = RowList + 1
+        For i = 0 To GRID2.Rows.Count - 1
+            If Not GRID2.Rows(i).IsNewRow Then
+                G.DrawString(GRID2.Rows(i).Cells(0).Value & " : " & GRID2.Rows(i).Cells(1).Value, font, Brushes.Black, 10, 16 * RowList)
+                RowList = RowList + 1
+            End If
+        Next
+        e.HasMorePages = False
+        Page = 0
     End Sub
 
 End Class

@@ -110,7 +110,7 @@ Public Class tmatreport
         gift.Text = Mid(gift.Text, 10, Len(gift.Text) - 9)
     End Sub
 
-    Private Sub gift_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub gift_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gift.Click
         giftno.Text = ""
     End Sub
 

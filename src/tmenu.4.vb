@@ -88,7 +88,7 @@ Partial Public Class tmenu
     End Sub
 
 
-    Private Sub ToolStripMenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem13.Click
 
     End Sub
 
@@ -251,7 +251,7 @@ Partial Public Class tmenu
     End Sub
 
     Private Sub Inquire08ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Inquire08ToolStripMenuItem.Click
-        countreport.Show()
+        machticket.Show()
     End Sub
 
     Private Sub Inquire09ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Inquire09ToolStripMenuItem.Click

@@ -44,6 +44,41 @@ Partial Public Class urlsmall
         money.Text = money.Text & Key9.Text
         If AccountNO.Text = "" Then Start_cardIn = True
     End Sub
+    Private Sub Key0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Key0.Click, Key00.Click, Key000.Click, Key1.Click, Key2.Click, Key3.Click, Key4.Click
+        If InsrtMSG.Visible = True Then Exit Sub
+        If money.Text = "0" Then money.Text = ""
+        money.Text = money.Text & CType(sender, System.Windows.Forms.Button).Text
+        If AccountNO.Text = "" Then Start_cardIn = True
+    End Sub
+    Private Sub urlsmall_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        rBonus = True
+        URL = userlogin.Branch_Url
+        HostURL = userlogin.Host_URL
+        UserName = userlogin.User_Name
+        SmallURL = userlogin.URL_Small
+        BranchNO = userlogin.Branch_NO
+        PCOINStr = userlogin.PCOIN_Str
+        WinGiftStr = userlogin.WinGift_Str
+        MDBStr = userlogin.MDB_Str
+        ViPIDSTR = userlogin.VipID_STR
+        newViPIDSTR = userlogin.NewViPID_STR
+        newViPIDSTR2 = userlogin.NewViPID_STR2
+        RF_ST = False
+        MDBConn = New OleDb.OleDbConnection(MDBStr)
+        MDBConn.Open()
+        SQL = "select * from comports"
+        MDBCom = New OleDb.OleDbCommand(SQL, MDBConn)
+        Mrs = MDBCom.ExecuteReader
+        If Mrs.Read Then
+            cbReader = Strings.Trim(Mrs("rfport"))
+            If UCase(cbReader) <> "NULL" Then
+                RF_ST = True
+                InitReader(cbReader)
+            End If
+        End If
+        Mrs.Close()
+        MDBConn.Close()
+    End Sub
     Private Sub Button2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If InsrtMSG.Visible = True Then Exit Sub
         money.Text = 0

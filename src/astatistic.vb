@@ -1,0 +1,3 @@
+Public Class astatistic
+
+End Class

@@ -1,0 +1,3 @@
+Public Class autoreader
+
+End Class

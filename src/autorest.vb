@@ -1,0 +1,3 @@
+Public Class autorest
+
+End Class

@@ -1,0 +1,3 @@
+Public Class bcomeback
+
+End Class

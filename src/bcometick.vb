@@ -1,0 +1,3 @@
+Public Class bcometick
+
+End Class

@@ -1,0 +1,3 @@
+Public Class blueissue
+
+End Class

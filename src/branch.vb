@@ -1,0 +1,3 @@
+Public Class branch
+
+End Class

@@ -1,0 +1,3 @@
+Public Class brestock
+
+End Class

@@ -1,0 +1,3 @@
+Public Class bstatistic
+
+End Class

@@ -1,0 +1,3 @@
+Public Class codeid
+
+End Class

@@ -1,0 +1,3 @@
+Public Class comeback
+
+End Class

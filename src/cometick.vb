@@ -1,0 +1,3 @@
+Public Class cometick
+
+End Class

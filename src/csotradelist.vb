@@ -1,0 +1,3 @@
+Public Class csotradelist
+
+End Class

@@ -1,0 +1,3 @@
+Public Class cstatistic
+
+End Class

@@ -1,0 +1,3 @@
+Public Class daylist
+
+End Class

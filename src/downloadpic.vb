@@ -1,0 +1,3 @@
+Public Class downloadpic
+
+End Class

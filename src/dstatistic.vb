@@ -1,0 +1,3 @@
+Public Class dstatistic
+
+End Class

@@ -1,0 +1,3 @@
+Public Class erasecard
+
+End Class

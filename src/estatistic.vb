@@ -1,0 +1,3 @@
+Public Class estatistic
+
+End Class

@@ -1,0 +1,3 @@
+Public Class fixfuncard
+
+End Class

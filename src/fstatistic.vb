@@ -1,0 +1,3 @@
+Public Class fstatistic
+
+End Class

@@ -1,0 +1,3 @@
+Public Class gift
+
+End Class

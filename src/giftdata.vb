@@ -1,0 +1,3 @@
+Public Class giftdata
+
+End Class

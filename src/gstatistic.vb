@@ -1,0 +1,3 @@
+Public Class gstatistic
+
+End Class

@@ -1,0 +1,3 @@
+Public Class idlegift
+
+End Class

@@ -1,0 +1,3 @@
+Public Class logstore
+
+End Class

@@ -1,0 +1,3 @@
+Public Class machcurr
+
+End Class

@@ -1,0 +1,3 @@
+Public Class mgift
+
+End Class

@@ -1,0 +1,34 @@
+Partial Public Class posexchange
+    ''' <summary>
+    ''' Creates the RF poller and joins its events; the screen starts polling when it needs a card.
+    ''' </summary>
+    Sub InitReader(ByVal reader As String)
+        cbReader = reader
+        RfReaderName = reader
+        _cardPolling = New CardPolling
+        AddHandler _cardPolling.OnCardFound, AddressOf cardPolling_OnCardFound
+        AddHandler _cardPolling.OnCardRemoved, AddressOf cardPolling_OnCardRemoved
+        AddHandler _cardPolling.OnError, AddressOf cardPolling_OnError
+    End Sub
+
+    ' A card on the RF reader runs the card routine of the current mode, as the IC poller does.
+    Private Sub cardPolling_OnCardFound(ByVal sender As Object, ByVal e As CardPollingEventArg)
+        CardRD = True
+        connActive = True
+        RfReaderName = cbReader
+        Select Case ReadCardOnly
+            Case 2
+                CardDES()
+            Case 3
+                ReNewRf_Card()
+            Case 4
+                RF_ID()
+            Case Else
+                RF_Start()
+        End Select
+    End Sub
+
+    Private Sub cardPolling_OnCardRemoved(ByVal sender As Object, ByVal e As CardPollingEventArg)
+        CardRD = False
+    End Sub
+End Class

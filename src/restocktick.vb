@@ -1,0 +1,3 @@
+Public Class restocktick
+
+End Class

@@ -1,0 +1,3 @@
+Public Class rfmember
+
+End Class

@@ -1,0 +1,3 @@
+Public Class sale
+
+End Class

@@ -1,0 +1,3 @@
+Public Class shiyuissue
+
+End Class

@@ -1,0 +1,3 @@
+Public Class smallcard
+
+End Class

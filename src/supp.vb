@@ -1,0 +1,3 @@
+Public Class supp
+
+End Class

@@ -1,0 +1,3 @@
+Public Class talkfgift
+
+End Class

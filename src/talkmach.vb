@@ -1,0 +1,3 @@
+Public Class talkmach
+
+End Class

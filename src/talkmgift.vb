@@ -1,0 +1,3 @@
+Public Class talkmgift
+
+End Class

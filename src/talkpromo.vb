@@ -1,0 +1,3 @@
+Public Class talkpromo
+
+End Class

@@ -1,0 +1,3 @@
+Public Class tempcard
+
+End Class

@@ -1,0 +1,3 @@
+Public Class tmat
+
+End Class

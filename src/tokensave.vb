@@ -1,0 +1,3 @@
+Public Class tokensave
+
+End Class

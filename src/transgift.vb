@@ -1,0 +1,3 @@
+Public Class transgift
+
+End Class

@@ -1,0 +1,3 @@
+Public Class tsale
+
+End Class
