@@ -84,3 +84,54 @@ Public Class Dialogs
         Next
     End Sub
 End Class
+
+' The session every screen reads: userlogin logged in as the seeded admin, and the main menu.
+Public Module Session
+    Private loggedIn As Boolean
+
+    Public Function Menu() As Form
+        If Not loggedIn Then
+            Dim login = AppForm("userlogin")
+            login.Show()
+            Application.DoEvents()
+            Dialogs.Start()
+            Ctl(login, "userid").Text = "admin"
+            Ctl(login, "usercode").Text = "1234"
+            Click(login, "OK")
+            Dialogs.Stop()
+            loggedIn = True
+        End If
+        Return AppForm("tmenu")
+    End Function
+
+    ' Opens a screen as the user does, by its item of the main menu, and gives the form the item opened.
+    Public Function Open(item As String, form As String) As Form
+        Dim strip = CType(Ctl(Menu(), "mainMenu"), MenuStrip)
+        MenuItem(strip.Items, item).PerformClick()
+        Application.DoEvents()
+        Return AppForm(form)
+    End Function
+
+    Public Function MenuItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
+        For Each i As ToolStripItem In items
+            If String.Equals(i.Name, name, StringComparison.OrdinalIgnoreCase) Then Return CType(i, ToolStripMenuItem)
+            Dim sub_ = TryCast(i, ToolStripMenuItem)
+            If sub_ IsNot Nothing Then
+                Dim found = MenuItem(sub_.DropDownItems, name)
+                If found IsNot Nothing Then Return found
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    ' Lets the program's timers and posted events run until cond holds (or the time is up).
+    Public Function WaitUntil(cond As Func(Of Boolean), Optional ms As Integer = 5000) As Boolean
+        Dim t = Stopwatch.StartNew()
+        While Not cond()
+            If t.ElapsedMilliseconds > ms Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return True
+    End Function
+End Module

@@ -14,6 +14,8 @@ Public Class LoginTests
         Assert.That(Dialogs.Seen, Has.Some.Contains("無此使用者或密碼有誤"))
         Assert.That(IsOpen("tmenu"), [Is].False)
 
+        Assert.That(Ctl(login, "userid").Text, [Is].Empty)
+        Ctl(login, "userid").Text = "admin"
         Ctl(login, "usercode").Text = "1234"
         Click(login, "OK")
         Dialogs.Stop()

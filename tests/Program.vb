@@ -30,6 +30,7 @@ Public Class Program
         If result.Test.IsSuite Then Return
         Out.WriteLine(result.ResultState.Status.ToString().ToUpper() & " " & result.FullName)
         If result.ResultState.Status = TestStatus.Failed Then Out.WriteLine("  " & result.Message & vbLf & result.StackTrace)
+        If result.Output <> "" Then Out.Write(result.Output)
     End Sub
 
     Public Sub TestOutput(output As TestOutput) Implements ITestListener.TestOutput
