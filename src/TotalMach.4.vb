@@ -566,7 +566,7 @@ Partial Public Class totalmach
 
             ' Grid cells 10 and 11 start from ShowTable columns 10 and 11 and are filled by the
             ' machine lookup below.
-            Grid1.Rows.Add(ShowTable(cnt, 0), ShowTable(cnt, 1), Val(ShowTable(cnt, 2)), Val(ShowTable(cnt, 3)), Val(ShowTable(cnt, 4)), Val(ShowTable(cnt, 5)), Val(ShowTable(cnt, 6)), ss5, Tickcost, rate, ShowTable(cnt, 9), ShowTable(cnt, 10), ShowTable(cnt, 11))
+            Grid1.Rows.Add(ShowTable(cnt, 0), ShowTable(cnt, 1), Val(ShowTable(cnt, 2)), Val(ShowTable(cnt, 3)), Val(ShowTable(cnt, 4)), Val(ShowTable(cnt, 5)), Val(ShowTable(cnt, 6)), ss5, Tickcost, rate, ShowTable(cnt, 9), ShowTable(cnt, 10))
         Next
 
 

@@ -423,7 +423,7 @@ Err_Han:
                 SQL = "update teater set bonusout=bonusout-? where date=? and logbrano=?"
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
                 WinConnCom.Parameters.AddWithValue("bonusout", CStr(Val(Grid1.Rows.Item(i).Cells(3).Value)))
-                WinConnCom.Parameters.AddWithValue("date", Grid1.Rows.Item(i).Cells(0).Value & "")
+                WinConnCom.Parameters.AddWithValue("date", Mid(Grid1.Rows.Item(i).Cells(0).Value & "", 1, 10))
                 WinConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO & "")
                 WinConnCom.ExecuteNonQuery()
             End If

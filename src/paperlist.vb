@@ -78,7 +78,7 @@ Public Class paperlist
             ' Characters 7 to 12 of paperno give the issue time as hh, mm and ss. That time is
             ' appended to outdate to form the sort key for column 0.
             LogDay = rs("outdate") & " " & Mid(rs("paperno"), 7, 2) & ":" & Mid(rs("paperno"), 9, 2) & ":" & Mid(rs("paperno"), 11, 2)
-            Grid1.Rows.Add(LogDay, rs("paperno"), Val(Mid(rs("paperno"), 13, 5)), rs("intime"), rs("user"), rs("cardkind"), rs("useday"), rs("ban"), rs("mark"))
+            Grid1.Rows.Add(LogDay, rs("paperno"), Val(Mid(rs("paperno"), 13, 5)), rs("intime"), rs("user"), rs("cardkind"), rs("useday"), rs("ban"))
             If rs("intime") <> "" Then
                 QTYIN.Text = Val(QTYIN.Text) + Val(Mid(rs("paperno"), 13, 5))
             Else
@@ -121,7 +121,7 @@ Public Class paperlist
         Do While rs.Read
             Application.DoEvents()
             LogDay = rs("outdate") & " " & Mid(rs("paperno"), 7, 2) & ":" & Mid(rs("paperno"), 9, 2) & ":" & Mid(rs("paperno"), 11, 2)
-            Grid1.Rows.Add(LogDay, rs("paperno"), Val(Mid(rs("paperno"), 13, 5)), rs("intime"), rs("user"), rs("cardkind"), rs("useday"), rs("ban"), rs("mark"))
+            Grid1.Rows.Add(LogDay, rs("paperno"), Val(Mid(rs("paperno"), 13, 5)), rs("intime"), rs("user"), rs("cardkind"), rs("useday"), rs("ban"))
             If rs("intime") <> "" Then
                 QTYIN.Text = Val(QTYIN.Text) + Val(Mid(rs("paperno"), 13, 5))
             Else

@@ -150,7 +150,7 @@ Public Class playcredit
         pConnCom.Parameters.AddWithValue("lastbrano", If(userlogin.Branch_NO, ""))
         rs = pConnCom.ExecuteReader
         If rs.Read Then
-            If Not IsDBNull(rs("qty")) Then
+            If Not IsDBNull(rs("tikcet")) Then
                 QTY.Text = rs("qty")
                 Ticket.Text = rs("tikcet")
                 credit.Text = rs("tcredit")
@@ -189,7 +189,7 @@ Public Class playcredit
                 ' The value order must match GRID1's column order. The double-click handler reads
                 ' cells 6 (memberno) and 7 (member_no) by index. "yyy" pads the year to at least
                 ' three digits, so four-digit years print unchanged.
-                GRID1.Rows.Add(Format(rs("issuedate"), "yyy-MM-dd"), Format(rs("lastdate"), "yyy-MM-dd"), rs("newcredit") + rs("newbonus"), rs("newticket"), rs("lastpoint"), rs("amount"), rs("memberno"), rs("member_no"), rs("card_no"))
+                GRID1.Rows.Add(Format(CDate(rs("issuedate")), "yyy-MM-dd"), Format(CDate(rs("lastdate")), "yyy-MM-dd"), rs("newcredit") + rs("newbonus"), rs("newticket"), rs("lastpoint"), rs("amount"), rs("memberno"), rs("member_no"), rs("card_no"))
 
             Loop
 

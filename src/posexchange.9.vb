@@ -354,7 +354,7 @@ Open_Error:
         Paper_total.Text = 0
         exbarcode.Text = ""
         exbarcode.Focus()
-        GroupBox6.Enabled = False
+        GroupBox6.Visible = False
         GroupBox3.Enabled = True
         GroupBox6.Text = "兌換券兌換"
         GroupBox6.ForeColor = Color.Black
@@ -365,7 +365,7 @@ Open_Error:
     ''' Starts a fresh paper-ticket intake with all counters zeroed.
     ''' </summary>
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        GroupBox6.Enabled = True
+        GroupBox6.Visible = True
         GroupBox3.Enabled = False
         GroupBox6.Text = "兌換券兌換"
         GroupBox6.ForeColor = Color.Black

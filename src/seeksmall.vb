@@ -94,7 +94,7 @@ Public Class seeksmall
     Private newViPIDSTR2 As String
     Private xKindno As String
 
-    Dim DColor As DataGridViewCellStyle
+    Dim DColor As New DataGridViewCellStyle
 
     ''' <summary>
     ''' Refocuses the ID box every time the form is brought to the front.

@@ -68,7 +68,7 @@ Public Class subcardlist
             ' Column order is fixed here: 0 issue date, 1 time, 2 sub-card member number, 3 card
             ' number, 4 main card's member number, 5 master_no, 6 ban flag. The void button reads
             ' cells 2, 3 and 6 by index.
-            Grid1.Rows.Add(Format(rs("issuedate"), "yyyy-MM-dd"), rs("lasttime"), rs("memberno"), rs("card_no"), subcardno, rs("master_no"), rs("ban"))
+            Grid1.Rows.Add(Format(CDate(rs("issuedate")), "yyyy-MM-dd"), rs("lasttime"), rs("memberno"), rs("card_no"), subcardno, rs("master_no"), rs("ban"))
             ' "*" in ban marks a locked card: it is counted and its two number cells turn red.
             If rs("ban") = "*" Then
                 Label2.Text = Val(Label2.Text) + 1

@@ -1,4 +1,5 @@
 ' The start: userlogin is the program's main form, and a login opens the main menu.
+<Order(0)>
 Public Class LoginTests
 
     <Test> Public Sub LoginRefusesAWrongPasswordThenOpensTheMenu()

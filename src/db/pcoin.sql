@@ -25,6 +25,7 @@ CREATE TABLE cardno (
   member_no varchar(60) NOT NULL DEFAULT '',
   memberno varchar(60) NOT NULL DEFAULT '',
   newbonus int NOT NULL DEFAULT '0',
+  newcard varchar(60) NOT NULL DEFAULT '',
   newcredit int NOT NULL DEFAULT '0',
   newticket int NOT NULL DEFAULT '0',
   storeno int NOT NULL DEFAULT '0'
@@ -157,11 +158,11 @@ CREATE TABLE promono (
   promoser int NOT NULL DEFAULT '0'
 ) ENGINE=MyISAM DEFAULT CHARSET=utf8;
 CREATE TABLE promoset (
-  begtime char(8) NOT NULL DEFAULT '',
+  begtime char(16) NOT NULL DEFAULT '',
   bonus int NOT NULL DEFAULT '0',
   credit int NOT NULL DEFAULT '0',
   daylim varchar(60) NOT NULL DEFAULT '',
-  endtime char(8) NOT NULL DEFAULT '',
+  endtime char(16) NOT NULL DEFAULT '',
   friok int NOT NULL DEFAULT '0',
   honly int NOT NULL DEFAULT '0',
   limqty int NOT NULL DEFAULT '0',

@@ -1,5 +1,6 @@
 CREATE TABLE areacode (
   areacode varchar(60) NOT NULL DEFAULT '',
+  cityarea varchar(60) NOT NULL DEFAULT '',
   citycode varchar(60) NOT NULL DEFAULT ''
 ) ENGINE=MyISAM DEFAULT CHARSET=utf8;
 CREATE TABLE branch (
@@ -39,14 +40,17 @@ CREATE TABLE cardno (
   vtime char(19) NOT NULL DEFAULT ''
 ) ENGINE=MyISAM DEFAULT CHARSET=utf8;
 CREATE TABLE citycode (
-  citycode varchar(60) NOT NULL DEFAULT ''
+  citycode varchar(60) NOT NULL DEFAULT '',
+  cityname varchar(60) NOT NULL DEFAULT ''
 ) ENGINE=MyISAM DEFAULT CHARSET=utf8;
 CREATE TABLE creditpaybox (
+  bonus double NOT NULL DEFAULT '0',
   brano varchar(60) NOT NULL DEFAULT '',
   coin double NOT NULL DEFAULT '0',
   cost double NOT NULL DEFAULT '0',
   date char(6) NOT NULL DEFAULT '',
-  logbrano varchar(60) NOT NULL DEFAULT ''
+  logbrano varchar(60) NOT NULL DEFAULT '',
+  ticket double NOT NULL DEFAULT '0'
 ) ENGINE=MyISAM DEFAULT CHARSET=utf8;
 CREATE TABLE exgcard (
   addtick int NOT NULL DEFAULT '0',
@@ -136,6 +140,7 @@ CREATE TABLE mempromo (
 CREATE TABLE paybox (
   bonus int NOT NULL DEFAULT '0',
   brano varchar(60) NOT NULL DEFAULT '',
+  coin double NOT NULL DEFAULT '0',
   cost double NOT NULL DEFAULT '0',
   date char(6) NOT NULL DEFAULT '',
   logbrano varchar(60) NOT NULL DEFAULT '',

@@ -26,6 +26,7 @@ CREATE TABLE balance (
   beusecost double NOT NULL DEFAULT '0',
   bonus int NOT NULL DEFAULT '0',
   coin double NOT NULL DEFAULT '0',
+  coinval double NOT NULL DEFAULT '0',
   coinin double NOT NULL DEFAULT '0',
   coinout double NOT NULL DEFAULT '0',
   comecost double NOT NULL DEFAULT '0',
@@ -97,6 +98,7 @@ CREATE TABLE daylist (
 CREATE TABLE exglist (
   ban varchar(60) NOT NULL DEFAULT '',
   cardno varchar(60) NOT NULL DEFAULT '',
+  exrate int NOT NULL DEFAULT '0',
   gift varchar(60) NOT NULL DEFAULT '',
   giftno varchar(60) NOT NULL DEFAULT '',
   member_no varchar(60) NOT NULL DEFAULT '',
@@ -217,7 +219,7 @@ CREATE TABLE mgift (
   logbrano varchar(60) NOT NULL DEFAULT '',
   memo varchar(60) NOT NULL DEFAULT '',
   natcode varchar(60) NOT NULL DEFAULT '',
-  prestk varchar(60) NOT NULL DEFAULT '',
+  prestk int NOT NULL DEFAULT '0',
   restcost double NOT NULL DEFAULT '0',
   returnqty int NOT NULL DEFAULT '0',
   rqty int NOT NULL DEFAULT '0',
@@ -240,7 +242,7 @@ CREATE TABLE money (
   machine varchar(60) NOT NULL DEFAULT '',
   machno varchar(60) NOT NULL DEFAULT '',
   money double NOT NULL DEFAULT '0',
-  vtime char(8) NOT NULL DEFAULT ''
+  vtime char(19) NOT NULL DEFAULT ''
 ) ENGINE=MyISAM DEFAULT CHARSET=utf8;
 CREATE TABLE mstock (
   adjin double NOT NULL DEFAULT '0',
@@ -512,7 +514,7 @@ CREATE TABLE tickout (
   machine varchar(60) NOT NULL DEFAULT '',
   machno varchar(60) NOT NULL DEFAULT '',
   ticket int NOT NULL DEFAULT '0',
-  vtime char(8) NOT NULL DEFAULT ''
+  vtime char(19) NOT NULL DEFAULT ''
 ) ENGINE=MyISAM DEFAULT CHARSET=utf8;
 CREATE TABLE tmat (
   beuse int NOT NULL DEFAULT '0',

@@ -1,0 +1,406 @@
+Imports System.IO
+Imports System.Reflection
+Imports Newtonsoft.Json.Linq
+
+' Member-card jobs through the screens, with the stand-in PC/SC reader (card image $ALDERIX_CARD)
+' and the stand-in IC reader on COM3 (card image $ALDERIX_ICCARD).
+Public Class CardTests
+    Const RfReader As String = "ACS ACR1281 1S Dual Reader PICC 0"
+
+    Shared ReadOnly Property CardFile As String
+        Get
+            Return If(Environment.GetEnvironmentVariable("ALDERIX_CARD"), "/tmp/alderix/card.bin")
+        End Get
+    End Property
+
+    Shared ReadOnly Property IcCardFile As String
+        Get
+            Return If(Environment.GetEnvironmentVariable("ALDERIX_ICCARD"), "/tmp/alderix/iccard.bin")
+        End Get
+    End Property
+
+    ' comports of the alderix.mdb beside the test exe, through the program's own OleDb stand-in.
+    Shared Sub SetPorts(rfport As String, icreader As Integer, Optional more As String = "")
+        Dim asm = GetType(ALDERIX.userlogin).Assembly
+        Dim conn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"), New Object() {"Data Source=" & Path.Combine(Application.StartupPath, "alderix.mdb")})
+        conn.Open()
+        Dim cmd As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbCommand"), New Object() {"update comports set rfport='" & rfport & "', icreader=" & icreader & more, conn})
+        cmd.ExecuteNonQuery()
+        conn.Close()
+    End Sub
+
+    Shared Function Key(name As String) As Byte()
+        Menu()
+        Dim s = Replace(CStr(CallByName(AppForm("userlogin"), name, CallType.Get)), " ", "")
+        Return Enumerable.Range(0, 6).Select(Function(i) Convert.ToByte(s.Substring(2 * i, 2), 16)).ToArray()
+    End Function
+
+    Shared Sub Put(img() As Byte, offset As Integer, value As Long, n As Integer)
+        For i = 0 To n - 1
+            img(offset + i) = CByte((value >> (8 * i)) And 255)
+        Next
+    End Sub
+
+    Shared Sub PutText(img() As Byte, offset As Integer, s As String)
+        Dim b = Text2Bytes(s)
+        Array.Copy(b, 0, img, offset, b.Length)
+    End Sub
+
+    Shared Function Text2Bytes(s As String) As Byte()
+        Return Text.Encoding.ASCII.GetBytes(s)
+    End Function
+
+    ' A 1K card (card-reader.md §8): every trailer keyed with key (VipID_STR unless given), sector 5
+    ' the member header, sector 6 the purse with its checksum; copy = the member-no copy at 6/32.
+    Shared Function Card(kind As String, memberNo As String, storeNo As Integer, cardNo As Integer, tickets As Integer,
+                         Optional copy As String = "", Optional keyName As String = "VipID_STR") As Byte()
+        Dim img(1023) As Byte
+        Dim k = Key(keyName)
+        Put(img, 0, &HA1B2C3D4L Xor cardNo, 4)
+        For s = 0 To 15
+            Dim t = s * 64 + 48
+            Array.Copy(k, 0, img, t, 6)
+            Array.Copy(New Byte() {&HFF, 7, &H80, &H69}, 0, img, t + 6, 4)
+            Array.Copy(k, 0, img, t + 10, 6)
+        Next
+        If kind <> "" Then
+            PutText(img, 320, kind & "001 ")
+            Put(img, 325, 20240105, 4)
+            PutText(img, 329, memberNo.PadRight(12) & "   ")
+            Array.Copy(img, 0, img, 352, 16)
+            PutText(img, 384, "C")
+            Put(img, 385, storeNo, 2)
+            Put(img, 387, cardNo, 3)
+            Put(img, 390, 0, 3)
+            Put(img, 393, tickets, 3)
+            PutText(img, 396, "N")
+            PutText(img, 400, "1")
+            Put(img, 401, 20240105, 4)
+            Put(img, 405, 1000, 3)
+            Dim sum = 2
+            For i = 384 To 407
+                sum += img(i)
+            Next
+            img(408) = CByte(sum Mod 256)
+            If copy <> "" Then PutText(img, 416, copy.PadRight(12))
+        End If
+        Return img
+    End Function
+
+    Shared Sub Place(file As String, img() As Byte)
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        IO.File.WriteAllBytes(file & ".tmp", img)
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        IO.File.Move(file & ".tmp", file)
+    End Sub
+
+    Shared Sub Lift()
+        If IO.File.Exists(CardFile) Then IO.File.Delete(CardFile)
+        If IO.File.Exists(IcCardFile) Then IO.File.Delete(IcCardFile)
+        Application.DoEvents()
+    End Sub
+
+    Shared Function Tickets(file As String) As Integer
+        Dim img = IO.File.ReadAllBytes(file)
+        Return img(393) Or (CInt(img(394)) << 8) Or (CInt(img(395)) << 16)
+    End Function
+
+    Shared Sub KeyIn(box As Control, s As String)
+        box.Text = s
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {New KeyPressEventArgs(ChrW(13))})
+        Application.DoEvents()
+    End Sub
+
+    Shared Function Uniq() As Integer
+        Static n As Integer = CInt(DateTime.Now.Ticks Mod 90000)
+        n += 1
+        Return 10000 + n
+    End Function
+
+    <OneTimeSetUp> Public Sub Ports()
+        SetPorts(RfReader, 0)
+    End Sub
+
+    <SetUp> Public Sub NoCard()
+        Lift()
+    End Sub
+
+    <TearDown> Public Sub Done()
+        WaitUntil(Function() Not Application.OpenForms.Cast(Of Form).Any(Function(x) x.GetType().Name = "MessageBoxForm"), 3000)
+        Dialogs.Stop()
+        Lift()
+    End Sub
+
+    ' exchange: a gift scanned, Button4, the card's tickets pay for it on the card and in pcoin/wingift.
+    <Test> Public Sub ExchangeAGiftWithTheCardsTickets()
+        Dim n = Uniq(), gift = "GT" & n.ToString("000000"), member = "TM" & n
+        Menu()
+        Dim booth = CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Card gift',50,'50',10,5)", gift)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Card gift',?,5,5,50,10)", gift, booth)
+        Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,500)", n, member)
+        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start()
+        Click(f, "Button2")
+        KeyIn(Ctl(f, "exbarcode"), gift)
+        Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("50"), String.Join(" | ", Dialogs.Seen) & Ctl(f, "InsrtMSG").Visible & Ctl(f, "exbarcode").Text)
+        Click(f, "Button4")
+        Place(CardFile, Card("M", member, 7, n, 500))
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = 450, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text & " / " & String.Join(",", IO.File.ReadAllBytes(CardFile).Skip(384).Take(48)) & " / " & Ctl(f, "newtick").Text)
+        WaitUntil(Function() CInt(Scalar("WINGIFT", "select count(*) from subpaybox where memberno=?", member)) > 0)
+        Assert.That(Scalar("WINGIFT", "select extick from subpaybox where memberno=?", member), [Is].EqualTo(50))
+        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=7", n), [Is].EqualTo(450))
+        Click(f, "Button2")
+    End Sub
+
+    ' exchange Button8: the card's purse shown on the screen (CardDES).
+    <Test> Public Sub ReadACardsBalance()
+        Dim n = Uniq(), member = "TB" & n
+        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start()
+        Click(f, "Button2")
+        Click(f, "Button8")
+        Place(CardFile, Card("M", member, 3, n, 777))
+        Assert.That(WaitUntil(Function() Ctl(f, "ticket").Text = "777"), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(Trim(Ctl(f, "memberno").Text), [Is].EqualTo(member))
+        Assert.That(Val(Ctl(f, "cardno").Text), [Is].EqualTo(n))
+        Click(f, "Button2")
+    End Sub
+
+    ' CardDES refuses a blank card, a card with another key, a bad checksum; with no card nothing is read.
+    <Test> Public Sub BalanceReadRefusesBadCards()
+        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        Dim lang = GetType(ALDERIX.userlogin).Assembly.GetType("ALDERIX.GLanguage").GetMethod("GLang")
+        Dim notvip = CStr(lang.Invoke(Nothing, {"T", "msgnotvip"})), wrerror = CStr(lang.Invoke(Nothing, {"T", "msgwrerror"}))
+        Dialogs.Start()
+        Click(f, "Button2")
+        Click(f, "Button8")
+        Assert.That(WaitUntil(Function() False, 600), [Is].False)
+        Assert.That(Ctl(f, "ticket").Text, [Is].Empty)
+        Assert.That(Dialogs.Seen, [Is].Empty)
+        Click(f, "Button2")
+
+        Dim bad As New List(Of Tuple(Of Byte(), String)) From {
+            Tuple.Create(Card("", "", 0, Uniq(), 0), notvip),
+            Tuple.Create(Card("M", "TK" & Uniq(), 3, Uniq(), 10, keyName:="NewViPID_STR"), wrerror)}
+        Dim sumBad = Card("M", "TC" & Uniq(), 3, Uniq(), 10)
+        sumBad(408) = CByte((sumBad(408) + 1) Mod 255)
+        bad.Add(Tuple.Create(sumBad, "Checksum error"))
+        For Each c In bad
+            Ctl(f, "Msg").Text = ""
+            WaitUntil(Function() False, 300)
+            Click(f, "Button8")
+            Assert.That(Ctl(f, "Msg").Text, [Is].Not.Empty)
+            Place(CardFile, c.Item1)
+            Dim seen = Dialogs.Seen.Count
+            Assert.That(WaitUntil(Function() Ctl(f, "Msg").Text = c.Item2 AndAlso Dialogs.Seen.Count > seen), [Is].True, c.Item2 & " <> " & Ctl(f, "Msg").Text & String.Join(" | ", Dialogs.Seen) & CType(Ctl(f, "Button8"), Button).CanSelect)
+            Assert.That(Ctl(f, "ticket").Text, [Is].Empty)
+            Lift()
+        Next
+        Click(f, "Button2")
+    End Sub
+
+    ' exchange Button9: an old card (member no ?0R…) is activated: sectors 0-4 written and re-keyed,
+    ' sector 6 gets the member-no copy and a zero purse, pcoin.cardno takes the card's tickets.
+    <Test> Public Sub ActivateAnOldCard()
+        Dim n = Uniq(), member = "T0R" & n.ToString("000000000")
+        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start()
+        Click(f, "Button2")
+        Click(f, "Button9")
+        Place(CardFile, Card("M", member, 5, n, 240))
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("激活完成")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Dim img = IO.File.ReadAllBytes(CardFile), k1 = Key("NewViPID_STR"), k2 = Key("NewViPID_STR2"), k0 = Key("VipID_STR")
+        For s = 0 To 6
+            Dim want = If(s < 4, k1, If(s = 4, k2, k0))
+            Assert.That(img.Skip(s * 64 + 48).Take(6).ToArray(), [Is].EqualTo(want), "key A of sector " & s)
+            Assert.That(img.Skip(s * 64 + 58).Take(6).ToArray(), [Is].EqualTo(want), "key B of sector " & s)
+        Next
+        Assert.That(Text.Encoding.ASCII.GetString(img, 416, 12), [Is].EqualTo(member))
+        Assert.That(Tickets(CardFile), [Is].EqualTo(0))
+        Assert.That(img.Skip(16).Take(5).ToArray(), [Is].EqualTo(New Byte() {0, 5, CByte((n >> 16) And 255), CByte((n >> 8) And 255), CByte(n And 255)}))
+        Assert.That(Scalar("PCOIN", "select newticket from cardno where memberno=? and storeno=5", member), [Is].EqualTo(240))
+    End Sub
+
+    ' papercard: a voucher scanned, Button12, its tickets are added to the card and logged in HANDCARD.
+    <Test> Public Sub BackEnterAVoucherOntoTheCard()
+        Dim n = Uniq(), member = "TP" & n
+        Dim paper = Now.ToString("yyMMdd") & n.ToString("000000") & "00080"
+        Exec("WINGIFT", "insert into paperout (paperno,mark,cardkind,outdate,ban) values (?,'','T',?,'F1')", paper, Now.ToString("yyyy-MM-dd"))
+        Dim f = Open("Front03ToolStripMenuItem", "papercard")
+        Dialogs.Start()
+        KeyIn(Ctl(f, "paperno"), paper)
+        Assert.That(Ctl(f, "Paper_total").Text, [Is].EqualTo("80"), String.Join(" | ", Dialogs.Seen))
+        Click(f, "Button12")
+        Place(CardFile, Card("M", member, 6, n, 100))
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = 180, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select count(*) from handcard where memberno=? and addtick=80", member)) = 1), [Is].True)
+        Assert.That(Scalar("WINGIFT", "select mark from paperout where paperno=?", paper), [Is].EqualTo("*"))
+        f.Hide()
+    End Sub
+
+    ' combocard (exchange Button14) Button5: a Funcard's tickets are cleared on the card (RF_Zero).
+    <Test> Public Sub ZeroACardInCombocard()
+        Dim n = Uniq(), member = "TNR" & n.ToString("000000000")
+        Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+        Click(ex, "Button2")
+        Click(ex, "Button14")
+        Dim f = AppForm("combocard")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button5")
+        Place(CardFile, Card("M", member, 8, n, 60))
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = 0, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Ctl(f, "ticket").Text, [Is].EqualTo("60"))
+        f.Hide()
+    End Sub
+
+    ' setsystem: clicking the RF reader box lists the PC/SC readers.
+    <Test> Public Sub SetsystemListsTheReaders()
+        Dim f = Open("System01ToolStripMenuItem", "setsystem")
+        Dim box = CType(Ctl(f, "readera"), ComboBox)
+        Dialogs.Start()
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
+        Assert.That(box.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToList(), [Is].EqualTo({"Null", RfReader, "Null"}))
+        Assert.That(Dialogs.Seen, [Is].Empty)
+        f.Hide()
+    End Sub
+
+    ' exchange with the IC reader on COM3: Button8 reads a card inserted in the IC reader (IC_Read).
+    <Test> Public Sub IcReaderReadsTheBalance()
+        Dim n = Uniq(), member = "TI" & n
+        AppForm("exchange").Close()
+        SetPorts("NULL", 3)
+        Try
+            Dim f = Open("Front02ToolStripMenuItem", "exchange")
+            Dialogs.Start()
+            Place(IcCardFile, Card("M", member, 4, n, 321))
+            Click(f, "Button8")
+            Assert.That(WaitUntil(Function() Ctl(f, "ticket").Text = "321", 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(Trim(Ctl(f, "memberno").Text), [Is].EqualTo(member))
+            Click(f, "Button2")
+            WaitUntil(Function() False, 800)
+            f.Close()
+        Finally
+            SetPorts(RfReader, 0)
+        End Try
+    End Sub
+
+    ' rfeditmember Button8 (換發新卡): a blank card put on the reader becomes the member's new card (RF_Start):
+    ' sectors 5/6 written, sector 0 re-keyed, the old card banned and the member moved to the new card.
+    <Test> Public Sub ReissueACardInRfeditmember()
+        Dim n = Uniq(), member = "TRM" & n.ToString("000000000"), newNo = "T0R" & (n + 1).ToString("000000000")
+        Exec("VIPCARD", "insert into member (memberno,class,certificateno,checkforeign,birthday,date,brano,storeno,cardno,fullname) values (?,'M','X1',1,'1990-01-02','2020-01-01','001',1,?,'Reissue')", member, n)
+        Exec("VIPCARD", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket,lastdate,issuedate,lastbrano) values (?,1,?,'C','N',70,'2024-01-01','2024-01-01','001')", member, n)
+        Dim issued = CInt(Scalar("WINGIFT", "select icissue from branch where brano='001'")) + 1, cardNo = "0001" & issued.ToString("X6")
+        Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
+        Dialogs.Start()
+        Click(f, "Button1")
+        Ctl(f, "memberno").Text = member
+        Click(f, "Button7")
+        Click(f, "Button8")
+        Assert.That(Ctl(f, "newData").Visible, [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "kindclass").Text)
+        Dim img = Card("", "", 0, n + 1, 0)
+        PutText(img, 16, newNo)
+        Place(CardFile, img)
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("已更新完成")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        img = IO.File.ReadAllBytes(CardFile)
+        Assert.That(Text.Encoding.ASCII.GetString(img, 320, 1) & Text.Encoding.ASCII.GetString(img, 329, 12) & Text.Encoding.ASCII.GetString(img, 416, 12), [Is].EqualTo("M" & newNo & newNo))
+        Assert.That(img.Skip(384).Take(6).ToArray(), [Is].EqualTo(New Byte() {67, 1, 0, CByte(issued And 255), CByte((issued >> 8) And 255), CByte(issued >> 16)}))
+        Assert.That(img.Skip(48).Take(6).ToArray(), [Is].EqualTo(Key("NewViPID_STR")))
+        Assert.That(Scalar("PCOIN", "select concat(card_no,'/',newticket) from cardno where memberno=?", newNo), [Is].EqualTo(cardNo & "/70"))
+        Assert.That(Scalar("VIPCARD", "select concat(class,'/',card_no) from member where memberno=?", newNo), [Is].EqualTo("M/" & cardNo))
+        Assert.That(Scalar("VIPCARD", "select ban from cardno where memberno=?", member), [Is].EqualTo("*"))
+        f.Hide()
+    End Sub
+
+    ' eater (area T) F1: the tickets counted by eater 1 are credited to a member card put on the reader
+    ' (RF_Start writes the purse, EditPoint the rows).
+    <Test> Public Sub CreditEaterTicketsToACard()
+        Dim n = Uniq(), member = "TE" & n
+        SetPorts(RfReader, 0, ", ticka=4")
+        IO.File.WriteAllText("/tmp/alderix/eater1.count", "30" & vbLf)
+        Dim f = Open("Front01ToolStripMenuItem", "eater")
+        Dim guard As New Timer With {.Interval = 20000}
+        AddHandler guard.Tick, Sub()
+                                   guard.Stop()
+                                   f.GetType().GetField("PressSTOP", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
+                               End Sub
+        Try
+            Dialogs.Start()
+            guard.Start()
+            Click(f, "f1button")
+            guard.Stop()
+            Assert.That(Ctl(f, "vticket").Text, [Is].EqualTo("30"))
+            guard.Interval = 6000 ' EditPoint clicks F1 again to wait for the next count: stop that wait
+            guard.Start()
+            Place(CardFile, Card("M", member, 9, n, 100))
+            Assert.That(WaitUntil(Function() Tickets(CardFile) = 130, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select count(*) from cardmember where memberno=? and fntick=100 and extick=30", member)) = 1), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=9", n), [Is].EqualTo(130))
+        Finally
+            guard.Stop()
+            Click(f, "escbutton")
+            f.Close()
+            SetPorts(RfReader, 0, ", ticka=0")
+        End Try
+    End Sub
+
+    ' combocard: a Funcard zeroed (Button5), then Button8 merges its tickets into an activated member card
+    ' whose account the branch server knows (RF_ComBo): the server sees the card, pcoin and rfhandcard take the tickets.
+    <Test> Public Sub MergeAnAccountInCombocard()
+        Dim n = Uniq(), src = "TNR" & n.ToString("000000000"), member = "T0R" & n.ToString("000000000"), cardNo = "0002" & n.ToString("X6")
+        Const ServerFile As String = "/tmp/alderix/server/data.json"
+        Exec("PCOIN", "insert into cardno (memberno,card_no,lastbrano,storeno,cardno,cardkind,class,newticket,lastdate) values (?,?,'001',2,?,'C','N',100,'2024-01-01')", member, cardNo, n)
+        Dim data = If(IO.File.Exists(ServerFile), JObject.Parse(IO.File.ReadAllText(ServerFile)), New JObject)
+        If data("cards") Is Nothing Then data("cards") = New JArray
+        CType(data("cards"), JArray).Add(New JObject From {{"card_no", cardNo}, {"memberno", member}, {"lastbrano", "001"}})
+        IO.File.WriteAllText(ServerFile, data.ToString())
+        Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+        Click(ex, "Button2")
+        Click(ex, "Button14")
+        Dim f = AppForm("combocard")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button5")
+        Place(CardFile, Card("M", src, 8, n, 60))
+        Assert.That(WaitUntil(Function() Ctl(f, "eticket").Text = "60", 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Lift()
+        Click(f, "Button8")
+        Dim img = Card("M", member, 2, n, 5, copy:=member), k = Key("NewViPID_STR")
+        Array.Copy(k, 0, img, 48, 6)
+        Array.Copy(k, 0, img, 58, 6)
+        Array.Copy(New Byte() {0, 2, CByte(n >> 16), CByte((n >> 8) And 255), CByte(n And 255)}, 0, img, 16, 5)
+        Place(CardFile, img)
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成合併")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(160))
+        Assert.That(Scalar("WINGIFT", "select concat(fntick,'/',addtick) from rfhandcard where memberno=?", member), [Is].EqualTo("100/60"))
+        Dim seen = Enumerable.First(CType(JObject.Parse(IO.File.ReadAllText(ServerFile))("cards"), JArray), Function(c As JToken) CStr(c("card_no")) = cardNo)
+        Assert.That(CStr(seen("mach_no")), [Is].EqualTo("Booth" & CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))))
+        Assert.That(Tickets(CardFile), [Is].EqualTo(5))
+        f.Hide()
+    End Sub
+
+    ' memberpromo (exchange Button13): a bonus promotion picked by its button, Button2, the member's card
+    ' gets the promotion's tickets (RF_Start writes the purse), pcoin.cardno, HANDCARD and MEMPROMO record it.
+    <Test> Public Sub AwardAPromotionInMemberpromo()
+        Dim n = Uniq(), member = "TQ" & n, promo = "Promo" & n
+        Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,nvip) values ('B','A',?,?,1,25,1)", "P" & n, promo)
+        Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Promo member','1990-01-02')", member)
+        Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket) values (?,4,?,'C','N',100)", member, n)
+        Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+        Click(ex, "Button2")
+        Click(ex, "Button13")
+        Dim f = AppForm("memberpromo")
+        Dialogs.Start()
+        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Assert.That(Ctl(f, "promono").Text, [Is].EqualTo("P" & n), String.Join(" | ", Dialogs.Seen))
+        Click(f, "Button2")
+        Place(CardFile, Card("M", member, 4, n, 100))
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = 125, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成作業"))), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=4", n), [Is].EqualTo(125))
+        Assert.That(Scalar("WINGIFT", "select concat(fntick,'/',addtick,'/',handkind) from handcard where memberno=?", member), [Is].EqualTo("100/25/P" & n))
+        Assert.That(Scalar("PCOIN", "select concat(promono,'/',ticketqty) from mempromo where memberno=?", member), [Is].EqualTo("P" & n & "/25"))
+        f.Hide()
+    End Sub
+End Class

@@ -1,0 +1,789 @@
+Imports System.Reflection
+
+' The Data, receiving, issue/adjust and Day menus' screens: each job run from its menu item on seeded rows.
+Public Class DataDayTests
+
+    Private Shared ReadOnly Today10 As String = Format(Today, "yyyy-MM-dd")
+
+    ' Every message box of a test is answered (OK unless the test says otherwise), so none can block the run.
+    <SetUp> Public Sub AnswerDialogs()
+        Menu()
+        Dialogs.Start()
+    End Sub
+
+    <TearDown> Public Sub StopAnswering()
+        Dialogs.Stop()
+    End Sub
+
+    Private Shared Function Grid(f As Form, Optional name As String = "Grid1") As DataGridView
+        Return CType(Ctl(f, name), DataGridView)
+    End Function
+
+    Private Shared Function Column(g As DataGridView, col As Integer) As List(Of String)
+        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(col).Value & "")).ToList()
+    End Function
+
+    ' Raises a control's own event (OnDoubleClick, OnKeyPress...) as a user's action does.
+    Private Shared Sub Raise(c As Control, method As String, e As EventArgs)
+        c.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub Enter(c As Control)
+        Raise(c, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+    End Sub
+
+    ' Fills the begin/end date boxes byy..edd of a date-range screen.
+    Private Shared Sub Dates(f As Form, b As String, e As String)
+        Ctl(f, "byy").Text = b.Substring(0, 4) : Ctl(f, "bmm").Text = b.Substring(5, 2) : Ctl(f, "bdd").Text = b.Substring(8, 2)
+        Ctl(f, "eyy").Text = e.Substring(0, 4) : Ctl(f, "emm").Text = e.Substring(5, 2) : Ctl(f, "edd").Text = e.Substring(8, 2)
+    End Sub
+
+    ' Answers the print dialog (the form a CommonDialog shows) with OK, so the job prints to the default printer.
+    Private Shared WithEvents PrintTicker As New Timer With {.Interval = 100}
+
+    Private Shared Sub PrintTicker_Tick(sender As Object, e As EventArgs) Handles PrintTicker.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "DialogForm" AndAlso f.Visible Then f.DialogResult = DialogResult.OK
+        Next
+    End Sub
+
+    Private Shared Function PdfCount() As Integer
+        Return If(IO.Directory.Exists("/tmp/alderix/pdf"), IO.Directory.GetFiles("/tmp/alderix/pdf", "*.pdf").Length, 0)
+    End Function
+
+    ' Presses a print button, answers No (no preview) and OK in the print dialog, and gives the text of the PDF printed.
+    Private Shared Function Printed(f As Form, button As String) As String
+        Dim pdfs = PdfCount()
+        Dialogs.Start(DialogResult.No)
+        PrintTicker.Start()
+        Try
+            Click(f, button)
+            Assert.That(WaitUntil(Function() PdfCount() > pdfs, 30000), [Is].True, "no PDF printed; " & String.Join(" | ", Dialogs.Seen))
+        Finally
+            PrintTicker.Stop()
+            Dialogs.Start()
+        End Try
+        Dim pdf = New IO.DirectoryInfo("/tmp/alderix/pdf").GetFiles("*.pdf").OrderBy(Function(x) x.LastWriteTimeUtc).Last().FullName
+        WaitUntil(Function() New IO.FileInfo(pdf).Length > 0, 10000)
+        Threading.Thread.Sleep(500)
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return text
+    End Function
+
+    Private Shared Function Booth() As String
+        Return CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))
+    End Function
+
+    ' spend: double-click a price cell, type, Enter: spend and tmat take the new price.
+    <Test> Public Sub SpendEditsPriceOfAConsumable()
+        Exec("WINGIFT", "insert into spend (giftno,gift,unit,unpri,logbrano) values ('SP01','Tape','roll',10,'001')")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,unit,unpri,logbrano) values ('SP01','Tape','roll',10,'001')")
+        Dim f = Open("Data13ToolStripMenuItem", "spend")
+        Dim g = Grid(f)
+        Dim row = Column(g, 0).IndexOf("SP01")
+        Assert.That(row, [Is].GreaterThanOrEqualTo(0))
+        g.CurrentCell = g.Rows(row).Cells(3)
+        Raise(g, "OnDoubleClick", EventArgs.Empty)
+        Dim box = Ctl(f, "TextBox1")
+        Assert.That(box.Visible, [Is].True)
+        box.Text = "12.5"
+        Enter(box)
+        Assert.That(Scalar("WINGIFT", "select unpri from spend where giftno='SP01'"), [Is].EqualTo(12.5))
+        Assert.That(Scalar("WINGIFT", "select unpri from tmat where giftno='SP01'"), [Is].EqualTo(12.5))
+        Assert.That(box.Visible, [Is].False)
+        f.Close()
+    End Sub
+
+    ' tmenu Data12: postcodes copied from VIPCARD into PCOIN, old rows dropped; No leaves them.
+    <Test> Public Sub Data12CopiesPostcodesIntoPcoin()
+        Exec("VIPCARD", "insert into citycode (citycode,cityname) values ('A1','North')")
+        Exec("VIPCARD", "insert into areacode (citycode,areacode,cityarea) values ('A1','10001','Centre')")
+        Exec("PCOIN", "insert into citycode (citycode,cityname) values ('ZZ','Old')")
+        Dim item = MenuItem(CType(Ctl(Menu(), "mainMenu"), MenuStrip).Items, "Data12ToolStripMenuItem")
+        Dialogs.Start(DialogResult.No)
+        item.PerformClick()
+        Assert.That(Scalar("PCOIN", "select count(*) from citycode where citycode='ZZ'"), [Is].EqualTo(1))
+        Dialogs.Start(DialogResult.Yes)
+        item.PerformClick()
+        Assert.That(Dialogs.Seen, Has.Some.Contains("下載完成"))
+        Assert.That(Scalar("PCOIN", "select count(*) from citycode where citycode='ZZ'"), [Is].EqualTo(0))
+        Assert.That(Scalar("PCOIN", "select cityname from citycode where citycode='A1'"), [Is].EqualTo("North"))
+        Assert.That(Scalar("PCOIN", "select cityarea from areacode where areacode='10001'"), [Is].EqualTo("Centre"))
+    End Sub
+
+    ' seekmach: HQ machine master by code prefix (Button1) and by part of the name (Button2).
+    <Test> Public Sub SeekmachFindsHqMachinesByCodeAndName()
+        Exec("PCOIN", "insert into intranet.bb1 (bb1no,bb1name,bb1eng) values ('SKM01','Claw King','CK'),('SKM02','Drum Hero','DH')")
+        Dim f = Open("Data05ToolStripMenuItem", "seekmach")
+        Ctl(f, "Des_Code").Text = "SKM"
+        Dialogs.Start()
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 0), [Is].EqualTo({"SKM01", "SKM02"}))
+        Ctl(f, "Des_Code").Text = "Drum"
+        Click(f, "Button2")
+        Assert.That(Dialogs.Seen, [Is].Empty)
+        Assert.That(Column(Grid(f), 1), [Is].EqualTo({"Drum Hero"}))
+        f.Close()
+    End Sub
+
+    ' exgift: booth ledger of one gift: its name from fgift and its subdaylist counts by date.
+    <Test> Public Sub ExgiftShowsBoothLedgerOfAGift()
+        Dim b = Booth()
+        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth) values ('EXG01','Owl','001',?)", b)
+        Exec("WINGIFT", "insert into subdaylist (giftno,gift,logbrano,booth,date,time,prestk,stock,talking) values ('EXG01','Owl','001',?,?,'10:00:00','4',6,'2')", b, Today10)
+        Dim f = Open("Day052ToolStripMenuItem", "exgift")
+        Ctl(f, "giftno").Text = "EXG01"
+        Click(f, "Button1")
+        Assert.That(Ctl(f, "gift").Text, [Is].EqualTo("Owl"))
+        Assert.That(Column(Grid(f), 0), [Is].EqualTo({Today10}))
+        Assert.That(CStr(Grid(f).Rows(0).Cells(7).Value), [Is].EqualTo("6"))
+        f.Close()
+    End Sub
+
+    ' paperlist: vouchers issued in a range with totals in and out (paperno: yymmdd, hhmmss, qty in chars 13-17).
+    <Test> Public Sub PaperlistTotalsVouchersOfARange()
+        Exec("WINGIFT", "insert into paperout (paperno,outdate,intime,user) values ('261201100000000401','2026-12-01','','u'),('261202110000000252','2026-12-02','2026-12-03 10:00:00','u'),('261101110000000993','2026-11-01','','u')")
+        Dim f = Open("Day06ToolStripMenuItem", "paperlist")
+        Assert.That(Ctl(f, "total").Text, [Is].EqualTo("139"))
+        Dates(f, "2026-12-01", "2026-12-02")
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 1), [Is].EquivalentTo({"261201100000000401", "261202110000000252"}))
+        Assert.That(Ctl(f, "QTY").Text, [Is].EqualTo("40"))
+        Assert.That(Ctl(f, "QTYIN").Text, [Is].EqualTo("25"))
+        f.Close()
+    End Sub
+
+    ' subdaylist: Button1 lists the count times of a day; picking one lists that count's gifts; Button2 prints it.
+    <Test> Public Sub SubdaylistListsACountOfTheDay()
+        Dim b = Booth()
+        Exec("WINGIFT", "insert into subdaylist (giftno,gift,logbrano,booth,date,time,stock) values ('SDL01','Fox','001',?,'2026-11-20','09:30:00',3),('SDL02','Elk','001',?,'2026-11-20','18:00:00',4)", b, b)
+        Dim f = Open("Day051ToolStripMenuItem", "subdaylist")
+        Ctl(f, "yy").Text = "2026" : Ctl(f, "mm").Text = "11" : Ctl(f, "dd").Text = "20"
+        Click(f, "Button1")
+        Dim vtime = CType(Ctl(f, "vtime"), ComboBox)
+        Assert.That(vtime.Items.Cast(Of Object).Select(Function(i) CStr(i)).ToList(), [Is].EqualTo({"09:30:00", "18:00:00"}))
+        vtime.SelectedItem = vtime.Items(1)
+        Application.DoEvents()
+        Assert.That(Column(Grid(f), 0), [Is].EqualTo({"SDL02"}))
+        Assert.That(Printed(f, "Button2"), Does.Contain("SDL02").And.Contain("Elk"))
+        f.Close()
+    End Sub
+
+    ' exgdaylist: exchanges of one gift in a range, with the quantity total.
+    <Test> Public Sub ExgdaylistListsExchangesOfAGift()
+        Exec("WINGIFT", "insert into exglist (vtime,giftno,gift,untick,qty,cardno) values ('2026-10-05 10:00:00','EGD01','Yak',50,2,'C1'),('2026-10-06 11:00:00','EGD01','Yak',50,3,'C2'),('2026-09-01 11:00:00','EGD01','Yak',50,7,'C3')")
+        Dim f = Open("Day055ToolStripMenuItem", "exgdaylist")
+        Ctl(f, "giftno").Text = "EGD01"
+        Dates(f, "2026-10-01", "2026-10-31")
+        Dialogs.Start()
+        Click(f, "Button1")
+        Assert.That(Ctl(f, "gift").Text, [Is].EqualTo("Yak"))
+        Assert.That(Grid(f, "GRID1").Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow AndAlso CStr(r.Cells(0).Value & "") <> ""), [Is].EqualTo(2))
+        Assert.That(Ctl(f, "Label5").Text, [Is].EqualTo("5"))
+        f.Close()
+    End Sub
+
+    ' disexglist: discounted exchanges (ban D) of a range, tickets qty * round(untick * exrate / 100); printed.
+    <Test> Public Sub DisexglistListsDiscountedExchanges()
+        Exec("WINGIFT", "insert into exglist (vtime,giftno,gift,untick,qty,ban,exrate,cardno) values ('2026-08-05 10:00:00','DEX01','Bee',100,2,'D',80,'C1'),('2026-08-05 11:00:00','DEX02','Ant',100,1,'',100,'C2')")
+        Dim f = Open("Day054ToolStripMenuItem", "disexglist")
+        Dates(f, "2026-08-01", "2026-08-31")
+        Dialogs.Start()
+        Click(f, "Button1")
+        Dim g = Grid(f, "GRID1")
+        Assert.That(Column(g, 1).Where(Function(s) s <> "").ToList(), [Is].EqualTo({"DEX01"}))
+        Assert.That(CStr(g.Rows(0).Cells(6).Value), [Is].EqualTo("160"))
+        Assert.That(Ctl(f, "Label7").Text, [Is].EqualTo("160"))
+        Assert.That(Printed(f, "Button2"), Does.Contain("DEX01").And.Not.Contain("DEX02"))
+        f.Close()
+    End Sub
+
+    ' historylist: card changes of a range from cardmember and handcard, and for one member only.
+    <Test> Public Sub HistorylistListsCardChangesOfARange()
+        Exec("WINGIFT", "insert into cardmember (vtime,fntick,extick,handname,cardno,memberno) values ('2026-07-03 10:00:00',5,10,'open','HC1','T01000000777')")
+        Exec("WINGIFT", "insert into handcard (vtime,fntick,addtick,handname,machno,machine,cardno,memberno) values ('2026-07-04 10:00:00',15,20,'hand','M9','Claw','HC2','T01000000888')")
+        Dim f = Open("Day07ToolStripMenuItem", "historylist")
+        Dates(f, "2026-07-01", "2026-07-31")
+        Ctl(f, "Memberno").Text = ""
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 7), [Is].EquivalentTo({"HC1", "HC2"}))
+        Assert.That(Column(Grid(f), 3), [Is].EquivalentTo({"15", "35"}))
+        Ctl(f, "Memberno").Text = "T01777"
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 7), [Is].EqualTo({"HC1"}))
+        f.Close()
+    End Sub
+
+    ' promolist: promotions awarded in a range (mempromo), listed and printed.
+    <Test> Public Sub PromolistListsPromotionsOfARange()
+        Exec("PCOIN", "insert into mempromo (vtime,promono,promoname,memberno,ticketqty,cardno) values ('2026-06-10 10:00:00','7','Spring','T01000000001',30,11),('2026-05-10 10:00:00','8','Old','T01000000002',5,12)")
+        Dim f = Open("Day02ToolStripMenuItem", "promolist")
+        Dates(f, "2026-06-01", "2026-06-30")
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 2), [Is].EqualTo({"Spring"}))
+        Assert.That(CStr(Grid(f).Rows(0).Cells(4).Value), [Is].EqualTo("30"))
+        Assert.That(Printed(f, "Button2"), Does.Contain("Spring").And.Not.Contain("Old"))
+        f.Close()
+    End Sub
+
+    ' bonuslist: F6 bonus openings of a range, by machine; a machine fix needs user level 18.
+    <Test> Public Sub BonuslistListsBonusOpeningsAndGatesTheFix()
+        Exec("WINGIFT", "insert into handcard (vtime,date,handname,machno,machine,handkind,cardno,addtick,user,memberno) values ('2026-05-02 10:00:00','2026-05-02','bonus','BM1','Claw','F6','BC1',40,'u','T01000000005'),('2026-05-02 11:00:00','2026-05-02','hand','BM2','Drum','F2','BC2',9,'u','T01000000006')")
+        Dim f = Open("Day03ToolStripMenuItem", "bonuslist")
+        Dates(f, "2026-05-01", "2026-05-31")
+        Ctl(f, "machno").Text = ""
+        Click(f, "Button1")
+        Dim g = Grid(f)
+        Assert.That(Column(g, 5), [Is].EqualTo({"BC1"}))
+        Ctl(f, "machno").Text = "BM2"
+        Click(f, "Button1")
+        Assert.That(Column(g, 5), [Is].EqualTo({"BC2"}))
+        Dim levels = CType(CallByName(AppForm("userlogin"), "User_level", CallType.Get), Array)
+        Dim old = levels.GetValue(18)
+        levels.SetValue(CTypeDynamic(0, levels.GetType().GetElementType()), 18)
+        Try
+            g.CurrentCell = g.Rows(0).Cells(2)
+            Dialogs.Start()
+            Raise(g, "OnDoubleClick", EventArgs.Empty)
+            Assert.That(Dialogs.Seen, Has.Some.Contains("未開此權限"))
+            Assert.That(Ctl(f, "TextBox1").Visible, [Is].False)
+        Finally
+            levels.SetValue(old, 18)
+        End Try
+        f.Close()
+    End Sub
+
+    ' dayteater: a month's ticket movement per day, with the day's F2 hand entries.
+    <Test> Public Sub DayteaterSumsTicketMovementOfAMonth()
+        Exec("WINGIFT", "insert into teater (date,logbrano,tickout,bonusout,tpaperout,bpaperout) values ('2026-04-03','001',70,5,1,2)")
+        Exec("WINGIFT", "insert into handcard (vtime,date,handkind,addtick,cardno) values ('2026-04-03 10:00:00','2026-04-03','F2',12,'DT1')")
+        Dim f = Open("Front09ToolStripMenuItem", "dayteater")
+        Ctl(f, "yy").Text = "2026" : Ctl(f, "mm").Text = "4"
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 0), [Is].EqualTo({"2026-04-03"}))
+        Assert.That(Ctl(f, "ticketout").Text, [Is].EqualTo("70"))
+        Assert.That(Ctl(f, "paperout").Text, [Is].EqualTo("3"))
+        Assert.That(CStr(Grid(f).Rows(0).Cells(2).Value), [Is].EqualTo("12"))
+        f.Close()
+    End Sub
+    ' fissue: warehouse to booth; more than the warehouse holds is refused, then the issue moves stock.
+    <Test> Public Sub FissueIssuesWarehouseGiftsToTheBooth()
+        Dim b = Booth()
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,untick,unpri) values ('FIS01','Seal','001',10,10,50,3)")
+        Dim f = Open("Adjust01ToolStripMenuItem", "fissue")
+        Click(f, "Button1")
+        Ctl(f, "giftno").Text = "FIS01"
+        Enter(Ctl(f, "giftno"))
+        Assert.That(Ctl(f, "gift").Text, [Is].EqualTo("Seal"))
+        Dialogs.Start()
+        Ctl(f, "qty").Text = "20"
+        Click(f, "Button6")
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
+        Ctl(f, "qty").Text = "4"
+        Click(f, "Button6")
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
+        Assert.That(Scalar("WINGIFT", "select talking from fgift where giftno='FIS01' and booth=?", b), [Is].EqualTo(4))
+        Assert.That(Scalar("WINGIFT", "select talking from daylist where giftno='FIS01' and booth=?", b), [Is].EqualTo(4))
+        Assert.That(Scalar("WINGIFT", "select talking from mgift where giftno='FIS01'"), [Is].EqualTo(6))
+        Assert.That(Scalar("WINGIFT", "select sum(qty) from issue where giftno='FIS01' and kindno='A'"), [Is].EqualTo(4))
+        Assert.That(Column(Grid(f), 1), Has.Member("FIS01"))
+        f.Close()
+    End Sub
+
+    ' missue / pissue: warehouse to a machine (kinds B and F); an unknown machine is refused.
+    <TestCase("Adjust02ToolStripMenuItem", "missue", "MIS", "B", "A")>
+    <TestCase("Adjust03ToolStripMenuItem", "pissue", "PIS", "F", "F")>
+    Public Sub IssuesWarehouseGiftsToAMachine(item As String, form As String, code As String, kind As String, machKind As String)
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values (?,'Claw',?,'001')", code & "M", machKind)
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,untick,unpri) values (?,'Crab','001',8,8,20,2)", code & "01")
+        Dim f = Open(item, form)
+        Click(f, "Button1")
+        Dialogs.Start()
+        Ctl(f, "machno").Text = "NOSUCH"
+        Enter(Ctl(f, "machno"))
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
+        Ctl(f, "machno").Text = code & "M"
+        Enter(Ctl(f, "machno"))
+        Assert.That(Ctl(f, "machine").Text, [Is].EqualTo("Claw"))
+        Ctl(f, "giftno").Text = code & "01"
+        Enter(Ctl(f, "giftno"))
+        Ctl(f, "qty").Text = "3"
+        Click(f, "Button6")
+        Assert.That(Scalar("WINGIFT", "select talking from vmachine where machno=? and giftno=?", code & "M", code & "01"), [Is].EqualTo(3))
+        Assert.That(Scalar("WINGIFT", "select qty from issue where machno=? and kindno=?", code & "M", kind), [Is].EqualTo(3))
+        Assert.That(Scalar("WINGIFT", "select talking from mgift where giftno=?", code & "01"), [Is].EqualTo(5))
+        f.Close()
+    End Sub
+
+    ' allissue: all warehouse stock of one supplier goes to the booth; an unknown supplier is refused.
+    <Test> Public Sub AllissueIssuesASuppliersWholeStock()
+        Dim b = Booth()
+        Exec("WINGIFT", "insert into supp (compno,comp,ecomp) values ('AQ','Aqua','Aqua Co')")
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,untick,unpri) values ('AQ001','Koi','001',5,5,10,1),('AQ002','Eel','001',0,0,10,1)")
+        Dim f = Open("adjust05ToolStripMenuItem", "allissue")
+        Ctl(f, "compno").Text = "QQ"
+        Dialogs.Start()
+        Click(f, "Button1")
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
+        Ctl(f, "compno").Text = "AQ"
+        Assert.That(Ctl(f, "ecomp").Text, [Is].EqualTo("Aqua Co"))
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 0), [Is].EqualTo({"AQ001"}))
+        Assert.That(Scalar("WINGIFT", "select talking from fgift where giftno='AQ001' and booth=?", b), [Is].EqualTo(5))
+        Assert.That(Scalar("WINGIFT", "select talking from mgift where giftno='AQ001'"), [Is].EqualTo(0))
+        Assert.That(Scalar("WINGIFT", "select qty from issue where giftno='AQ001'"), [Is].EqualTo(5))
+        f.Close()
+    End Sub
+
+    ' handcard: manual card entries of a range, printed; a bonus (F6) row's machine is corrected by double-click.
+    <Test> Public Sub HandcardListsEntriesAndFixesAMachine()
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values ('HCM2','Drum','A','001')")
+        Exec("WINGIFT", "insert into handcard (vtime,date,handname,machno,machine,handkind,cardno,fntick,addtick) values ('2026-03-03 10:00:00','2026-03-03','bonus','HCM1','Claw','F6','HK1',10,30)")
+        Dim f = Open("Day01ToolStripMenuItem", "handcard")
+        Dates(f, "2026-03-01", "2026-03-31")
+        Click(f, "Button1")
+        Dim g = Grid(f)
+        Assert.That(Column(g, 5), [Is].EqualTo({"HK1"}))
+        Assert.That(CStr(g.Rows(0).Cells(8).Value), [Is].EqualTo("40"))
+        Assert.That(Printed(f, "Button2"), Does.Contain("2026-03-03 10:00:00").And.Contain("HCM1"))
+        g.CurrentCell = g.Rows(0).Cells(2)
+        Raise(g, "OnDoubleClick", EventArgs.Empty)
+        Ctl(f, "TextBox1").Text = "HCM2"
+        Enter(Ctl(f, "TextBox1"))
+        Assert.That(Scalar("WINGIFT", "select machine from handcard where cardno='HK1'"), [Is].EqualTo("Drum"))
+        Assert.That(CStr(g.Rows(0).Cells(3).Value), [Is].EqualTo("Drum"))
+        f.Close()
+    End Sub
+
+    ' handcredit: manual game-point entries of a range (PCOIN handcredit), listed and printed.
+    <Test> Public Sub HandcreditListsEntriesOfARange()
+        Exec("PCOIN", "insert into handcredit (vtime,date,handname,machno,machine,handkind,cardno,fntick,addtick) values ('2026-02-03 10:00:00','2026-02-03','pts','HDM1','Claw','F2','HD1',5,25),('2026-01-03 10:00:00','2026-01-03','pts','HDM1','Claw','F2','HD0',5,25)")
+        Dim f = Open("Front10ToolStripMenuItem1", "handcredit")
+        Dates(f, "2026-02-01", "2026-02-28")
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 5), [Is].EqualTo({"HD1"}))
+        Assert.That(CStr(Grid(f).Rows(0).Cells(8).Value), [Is].EqualTo("30"))
+        Assert.That(Printed(f, "Button2"), Does.Contain("2026-02-03 10:00:00").And.Not.Contain("2026-01-03"))
+        f.Close()
+    End Sub
+
+    ' exglist: a member's exchanges found by member no. (short form padded); an unknown one is refused.
+    <Test> Public Sub ExglistListsAMembersExchanges()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno) values ('T01000000321','','CN321',321,1)")
+        Exec("WINGIFT", "insert into exglist (vtime,giftno,gift,untick,qty,memberno,cardno) values ('2026-02-02 10:00:00','EXL01','Pig',30,2,'T01000000321','x')")
+        Dim f = Open("Day053ToolStripMenuItem", "exglist")
+        Dialogs.Start()
+        Ctl(f, "Memberno").Text = "T01999"
+        Click(f, "Button1")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("查無此卡號"))
+        Ctl(f, "Memberno").Text = "T01321"
+        Click(f, "Button1")
+        Assert.That(Ctl(f, "Memberno").Text, [Is].EqualTo("T01000000321"))
+        Dim g = Grid(f, "GRID1")
+        Assert.That(Column(g, 1), [Is].EqualTo({"EXL01"}))
+        Assert.That(CStr(g.Rows(0).Cells(5).Value), [Is].EqualTo("60"))
+        f.Close()
+    End Sub
+
+    ' btradelist: a member's card at this store: balances from PCOIN cardno and its hand entries.
+    <Test> Public Sub BtradelistShowsAMembersCardAndEntries()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,newticket,issuedate) values ('T01000000444','','CN444',444,1,'001',80,'2026-01-01')")
+        Exec("WINGIFT", "insert into handcard (vtime,handname,handkind,cardno,memberno,fntick,addtick) values ('2026-02-02 10:00:00','hand','F2','BT1','T01000000444',1,2)")
+        Dim f = Open("Day04ToolStripMenuItem", "btradelist")
+        Ctl(f, "Memberno").Text = "T01444"
+        Dialogs.Start()
+        Click(f, "Button1")
+        Assert.That(Ctl(f, "Ticket").Text, [Is].EqualTo("80"))
+        Assert.That(Ctl(f, "card_no").Text, [Is].EqualTo("CN444"))
+        Assert.That(Column(Grid(f), 7), Has.Member("BT1"))
+        f.Close()
+    End Sub
+
+    ' restock: a supplier's slip (number from curr), a line found in ERP pt1 (added to mgift) raises stock; the slip prints.
+    <Test> Public Sub RestockReceivesGiftsOnASlip()
+        Exec("WINGIFT", "insert into supp (compno,comp,ecomp) values ('RS','Rose','Rose Co')")
+        Exec("PCOIN", "insert into intranet.pt1 (giftno,pt1code,gift,model,unit,compno,cost,point,point2,flag,del) values ('RS000001','4710000000001','Lamb','m1','pc','RS',12,30,60,'Y','N')")
+        Dim f = Open("Rest01ToolStripMenuItem", "restock")
+        Click(f, "Button1")
+        Ctl(f, "compno").Text = "RS"
+        Assert.That(Ctl(f, "ecomp").Text, [Is].EqualTo("Rose Co"))
+        Dialogs.Start()
+        Click(f, "Button4")
+        Dim slip = Ctl(f, "floatno").Text
+        Assert.That(slip, [Is].EqualTo(Format(Today, "yyMM") & "0001"))
+        Click(f, "Button6")
+        Ctl(f, "giftno").Text = "000001"
+        Enter(Ctl(f, "giftno"))
+        Assert.That(Ctl(f, "gift").Text, [Is].EqualTo("Lamb"))
+        Ctl(f, "qty").Text = "4"
+        Click(f, "Button9")
+        Assert.That(Dialogs.Seen, [Is].Empty)
+        Assert.That(Scalar("WINGIFT", "select talking from mgift where giftno='RS000001'"), [Is].EqualTo(4))
+        Assert.That(Scalar("WINGIFT", "select qty from restock where floatno=? and ban='1'", slip), [Is].EqualTo(4))
+        Assert.That(Scalar("WINGIFT", "select amount from rfloat where floatno=? and ban='1'", slip), [Is].EqualTo(48))
+        Assert.That(Column(Grid(f, "Grid2"), 0), [Is].EqualTo({"RS000001"}))
+        Click(f, "Button5")
+        Assert.That(Printed(f, "Button11"), Does.Contain("RS000001"))
+        f.Close()
+    End Sub
+
+    ' brestocktick: consumables from another branch on a slip; a line raises tmat, the slip prints, deleting the line lowers tmat back.
+    <Test> Public Sub BrestocktickReceivesAndDeletesALine()
+        Exec("WINGIFT", "insert into branch (brano,branch,branchser) values ('B77','Seventh',77)")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,unit,unpri,logbrano) values ('BTK1','Roll','pc',2,'001')")
+        Dim f = Open("Rest04ToolStripMenuItem", "brestocktick")
+        Click(f, "Button1")
+        Ctl(f, "compno").Text = "B77"
+        Assert.That(Ctl(f, "ecomp").Text, [Is].EqualTo("Seventh"))
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button4")
+        Dim slip = Ctl(f, "floatno").Text
+        Click(f, "Button6")
+        Ctl(f, "giftno").Text = "BTK1"
+        Enter(Ctl(f, "giftno"))
+        Ctl(f, "qty").Text = "5"
+        Click(f, "Button9")
+        Assert.That(Scalar("WINGIFT", "select talking from tmat where giftno='BTK1'"), [Is].EqualTo(5))
+        Assert.That(Scalar("WINGIFT", "select amount from rfloat where floatno=? and ban='7'", slip), [Is].EqualTo(10))
+        Click(f, "Button5")
+        Assert.That(Printed(f, "Button11"), Does.Contain("BTK1").And.Contain("B77"))
+        Click(f, "Button3")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button7")
+        Assert.That(Scalar("WINGIFT", "select talking from tmat where giftno='BTK1'"), [Is].EqualTo(0))
+        Assert.That(Scalar("WINGIFT", "select count(*) from restock where floatno=? and ban='7'", slip), [Is].EqualTo(0))
+        f.Close()
+    End Sub
+
+    ' machine: a new machine from its kind head and the HQ name (bb1); saving the same code again is refused.
+    <Test> Public Sub MachineAddsAMachineFromHqData()
+        Exec("WINGIFT", "insert into kind (kindno,kind,meno) values ('Q','Quiz','Q')")
+        Exec("PCOIN", "insert into intranet.bb1 (bb1no,bb1name,bb1eng) values ('Q123','Quiz Star','QS')")
+        Dim f = Open("Data02ToolStripMenuItem", "machine")
+        Click(f, "Button1")
+        Ctl(f, "Headstr").Text = "Q"
+        Enter(Ctl(f, "Headstr"))
+        Assert.That(Ctl(f, "kind").Text, [Is].EqualTo("Quiz"))
+        Ctl(f, "machno").Text = "123"
+        Enter(Ctl(f, "machno"))
+        Assert.That(Ctl(f, "machname").Text, [Is].EqualTo("Quiz Star"))
+        Ctl(f, "qty").Text = "2"
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button6")
+        Assert.That(Scalar("WINGIFT", "select concat(machine,'/',kindno,'/',qty) from machine where machno='Q123' and logbrano='001'"), [Is].EqualTo("Quiz Star/Q/2"))
+        Dim shown = Dialogs.Seen.Count
+        Click(f, "Button1")
+        Ctl(f, "Headstr").Text = "Q" : Ctl(f, "machno").Text = "123" : Ctl(f, "machname").Text = "Again"
+        Click(f, "Button6")
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(shown + 2))
+        Assert.That(Scalar("WINGIFT", "select count(*) from machine where machno='Q123'"), [Is].EqualTo(1))
+        f.Close()
+    End Sub
+
+    ' newsupp: ERP suppliers (su1) listed after Yes, then imported in place of the old supp rows.
+    <Test> Public Sub NewsuppImportsErpSuppliers()
+        Exec("PCOIN", "insert into intranet.su1 (compno,comp,ecomp,jointer,num,tel1) values ('N1','','North Ltd','Ann','123','02-1'),('N2','South','South Ltd','Bob','456','02-2')")
+        Exec("WINGIFT", "insert into supp (compno,comp,ecomp) values ('OLD','Old','Old Co')")
+        Dim f = Open("Data09ToolStripMenuItem", "newsupp")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button7")
+        Assert.That(Column(Grid(f), 0), [Is].EqualTo({"N1", "N2"}))
+        Assert.That(CStr(Grid(f).Rows(0).Cells(1).Value), [Is].EqualTo("North Ltd"))
+        Click(f, "Button1")
+        Assert.That(Scalar("WINGIFT", "select count(*) from supp where compno='OLD'"), [Is].EqualTo(0))
+        Assert.That(Scalar("WINGIFT", "select concat(comp,'/',licno,'/',jointer) from supp where compno='N2'"), [Is].EqualTo("South/456/Bob"))
+        f.Close()
+    End Sub
+
+    ' newstore: this area's ERP branches (depcode) listed after Yes, then added to or updated in branch.
+    <Test> Public Sub NewstoreImportsErpBranches()
+        Exec("PCOIN", "insert into intranet.depcode (dp1no,dp1name,dp1date,dp1lun,dp1over,dp1yn,oy1month) values ('N55','Fifty','2026-01-05','T','Y','Y','2026-01'),('N66','Other','2026-01-05','X','','Y','')")
+        Dim f = Open("Data11ToolStripMenuItem", "newstore")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button7")
+        Assert.That(Column(Grid(f), 1), [Is].EqualTo({"N55"}))
+        Click(f, "Button1")
+        Assert.That(Scalar("WINGIFT", "select concat(branch,'/',dp1over,'/',dp1date,'/',icpass) from branch where brano='N55'"), [Is].EqualTo("Fifty/Y/2026-01-05/1"))
+        Assert.That(Ctl(f, "newbranch").Text, [Is].EqualTo("1"))
+        f.Close()
+    End Sub
+
+    ' updatereport: a month of branch tables copied WINGIFT to STGIFT (statistic takes the balance's truepri);
+    ' a month without a balance row is refused.
+    <Test> Public Sub UpdatereportCopiesAMonthToStgift()
+        Exec("WINGIFT", "insert into balance (logbrano,date,truepri,tick) values ('001','202609',1.5,77)")
+        Exec("WINGIFT", "insert into statistic (logbrano,date,machno,machine,money,ticket) values ('001','202609','UR1','Claw',900,40)")
+        Exec("WINGIFT", "insert into teater (logbrano,date,tickout) values ('001','2026-09-04',11)")
+        Dim f = Open("Data07ToolStripMenuItem", "updatereport")
+        Dialogs.Start(DialogResult.Yes)
+        Ctl(f, "yy").Text = "2026" : Ctl(f, "mm").Text = "8"
+        Click(f, "Button1")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("無該月資料"))
+        Ctl(f, "mm").Text = "9"
+        Click(f, "Button1")
+        Assert.That(Dialogs.Seen.Last(), Does.Contain("上傳結束"))
+        Assert.That(Scalar("STGIFT", "select tick from balance where date='202609' and logbrano='001'"), [Is].EqualTo(77))
+        Assert.That(Scalar("STGIFT", "select concat(money,'/',truepri) from statistic where machno='UR1'"), [Is].EqualTo("900/1.5"))
+        Assert.That(Scalar("STGIFT", "select tickout from teater where date='2026-09-04'"), [Is].EqualTo(11))
+        f.Close()
+    End Sub
+
+    ' payable: a month's game-point payables to other branches (VIPCARD creditpaybox), with totals.
+    <Test> Public Sub PayableListsGamePointPayables()
+        Exec("VIPCARD", "insert into creditpaybox (brano,logbrano,date,cost,coin) values ('P02','001','202610',100,50),('001','001','202610',7,7),('P03','001','202609',9,9)")
+        Exec("WINGIFT", "insert into branch (brano,branch,branchser) values ('P02','Pay Two',82)")
+        Dim f = Open("Data06ToolStripMenuItem", "payable")
+        Ctl(f, "EYY").Text = "2026" : Ctl(f, "EMM").Text = "10"
+        Dialogs.Start()
+        Click(f, "button1")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("下載完成"))
+        Assert.That(Column(Grid(f), 0), [Is].EqualTo({"P02"}))
+        Assert.That(CStr(Grid(f).Rows(0).Cells(1).Value), [Is].EqualTo("Pay Two"))
+        Assert.That(Ctl(f, "money").Text, [Is].EqualTo("100"))
+        Assert.That(Ctl(f, "credit").Text, [Is].EqualTo("50"))
+        f.Close()
+    End Sub
+
+    ' vippromo: promotions counted by promo no.; a double-click lists the members who took one.
+    <Test> Public Sub VippromoCountsPromotionsAndListsMembers()
+        Exec("PCOIN", "insert into mempromo (vtime,promono,promoname,memberno,ticketqty) values ('2026-04-01 10:00:00','91','Gala','T01000000901',10),('2026-04-02 10:00:00','91','Gala','T01000000902',15)")
+        Exec("VIPCARD", "insert into member (memberno,fullname,sex,tel,birthday) values ('T01000000901','Amy Lin','F','0911','1990-01-02')")
+        Dim f = Open("Front11ToolStripMenuItem1", "vippromo")
+        Dim g = Grid(f)
+        Dim row = Column(g, 0).IndexOf("91")
+        Assert.That(row, [Is].GreaterThanOrEqualTo(0))
+        Assert.That(CStr(g.Rows(row).Cells(2).Value) & "/" & CStr(g.Rows(row).Cells(3).Value), [Is].EqualTo("2/25"))
+        g.CurrentCell = g.Rows(row).Cells(0)
+        Raise(g, "OnDoubleClick", EventArgs.Empty)
+        Dim g2 = Grid(f, "Grid2")
+        Assert.That(Column(g2, 2), [Is].EqualTo({"T01000000901", "T01000000902"}))
+        Assert.That(Column(g2, 3), [Is].EqualTo({"Amy Lin", ""}))
+        f.Close()
+    End Sub
+
+    ' memberlist: members (5+ visits by default) whose card holds at least the tickets asked; a negative count is refused.
+    <Test> Public Sub MemberlistFiltersMembersByTickets()
+        Exec("PCOIN", "insert into cardno (memberno,card_no,cardno,lastticket,newticket,ban) values ('T0R000000071','CN71',71,500,0,''),('T0R000000072','CN72',72,5,0,'')")
+        Exec("PCOIN", "insert into member (memberno,fullname,class,birthday,sex,cometimes) values ('T0R000000071','Big Winner','M','1990-05-05','M',6),('T0R000000072','Small','M','1990-05-05','F',6)")
+        Dim f = Open("Front12ToolStripMenuItem1", "memberlist")
+        Ctl(f, "Ticket").Text = "-1"
+        Click(f, "Button1")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("彩票不的低於0張"))
+        Ctl(f, "Ticket").Text = "100"
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 1), [Is].EqualTo({"T0R000000071"}))
+        Assert.That(CStr(Grid(f).Rows(0).Cells(7).Value), [Is].EqualTo("Big Winner"))
+        Assert.That(Ctl(f, "amount").Text, [Is].EqualTo("1"))
+        f.Close()
+    End Sub
+
+    ' subtradelist: all-store ticket history of a card (VIPCARD exgcard and subpaybox) by member no.
+    <Test> Public Sub SubtradelistShowsAllStoreTicketHistory()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno) values ('T01000000555','','CN555',555,55)")
+        Exec("VIPCARD", "insert into branch (brano,branchser) values ('S55','55')")
+        Exec("VIPCARD", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,newticket,issuedate) values ('T01000000555','','CN555',555,55,'001',90,'2026-01-01')")
+        Exec("VIPCARD", "insert into exgcard (vtime,memberno,cardno,fntick,addtick,handname,machno) values ('2026-03-01 10:00:00','T01000000555','SX1',10,5,'hand','M1')")
+        Exec("VIPCARD", "insert into subpaybox (vtime,memberno,cardno,fntick,extick) values ('2026-03-02 10:00:00','T01000000555','SX2',15,3)")
+        Dim f = Open("Day08ToolStripMenuItem", "subtradelist")
+        Ctl(f, "Memberno").Text = "T01555"
+        Click(f, "Button1")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("查詢完成"))
+        Assert.That(Column(Grid(f), 7), [Is].EquivalentTo({"SX1", "SX2"}))
+        Assert.That(Column(Grid(f), 3), [Is].EquivalentTo({"15", "12"}))
+        f.Close()
+    End Sub
+
+    ' adjust: gifts moved from the booth (P) to a machine (M); a machine move without the machine is refused.
+    <Test> Public Sub AdjustMovesGiftsFromBoothToMachine()
+        Dim b = Booth()
+        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,stock,talking,untick,unpri) values ('ADJ01','Newt','001',?,6,6,10,1)", b)
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values ('ADM1','Claw','A','001')")
+        Dim f = Open("Adjust04ToolStripMenuItem", "adjust")
+        Click(f, "Button1")
+        Ctl(f, "outlocal").Text = "P" : Enter(Ctl(f, "outlocal"))
+        Assert.That(Ctl(f, "outbooth").Text, [Is].EqualTo(b))
+        Ctl(f, "inlocal").Text = "M" : Enter(Ctl(f, "inlocal"))
+        Ctl(f, "giftno").Text = "ADJ01" : Enter(Ctl(f, "giftno"))
+        Assert.That(Ctl(f, "reqty").Text, [Is].EqualTo("6"))
+        Ctl(f, "qty").Text = "2"
+        Click(f, "Button6")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("機台資料有誤"))
+        Ctl(f, "inmachno").Text = "ADM1" : Enter(Ctl(f, "inmachno"))
+        Assert.That(Ctl(f, "inmach").Text, [Is].EqualTo("Claw"))
+        Ctl(f, "giftno").Text = "ADJ01" : Enter(Ctl(f, "giftno"))
+        Ctl(f, "qty").Text = "2"
+        Click(f, "Button6")
+        Assert.That(Scalar("WINGIFT", "select talking from vmachine where machno='ADM1' and giftno='ADJ01'"), [Is].EqualTo(2))
+        Assert.That(Scalar("WINGIFT", "select talking from fgift where giftno='ADJ01' and booth=?", b), [Is].EqualTo(4))
+        Assert.That(Scalar("WINGIFT", "select concat(outlocal,inlocal,inmachno,'/',qty) from adjust where giftno='ADJ01'"), [Is].EqualTo("PMADM1/2"))
+        f.Close()
+    End Sub
+
+    ' machine: Button8 copies machine kinds/names into vmachine and last month's statistic; Button5 prints the list; Button2 deletes one.
+    <Test> Public Sub MachineCopiesNamesIntoStockTablesAndDeletes()
+        Dim lastMonth = Format(DateAdd("m", -1, Today), "yyyyMM")
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano,flno) values ('H8','Hoop','H','001','')")
+        Exec("WINGIFT", "insert into vmachine (machno,machine,giftno,kindno,logbrano) values ('H8','Hoop','G8','','001')")
+        Exec("WINGIFT", "insert into statistic (machno,machine,kindno,logbrano,date) values ('H8','old','','001',?)", lastMonth)
+        Dim f = Open("Data02ToolStripMenuItem", "machine")
+        Click(f, "Button8")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("完成"))
+        Assert.That(Scalar("WINGIFT", "select kindno from vmachine where machno='H8'"), [Is].EqualTo("H"))
+        Assert.That(Scalar("WINGIFT", "select concat(machine,'/',kindno) from statistic where machno='H8'"), [Is].EqualTo("Hoop/H"))
+        Assert.That(Printed(f, "Button5"), Does.Contain("H8").And.Contain("Hoop"))
+        f.Close()
+        f = Open("Data02ToolStripMenuItem", "machine")
+        Dim g = Grid(f)
+        g.CurrentCell = g.Rows(Column(g, 0).IndexOf("H8")).Cells(0)
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button2")
+        Assert.That(Scalar("WINGIFT", "select count(*) from machine where machno='H8'"), [Is].EqualTo(0))
+        f.Close()
+    End Sub
+
+    ' vippromo: Button2 exports the promotion's member list to an xlsx.
+    <Test> Public Sub VippromoExportsMembersToExcel()
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "vippromo-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("ALDERIX_REPORT_DIR", dir)
+        Try
+            Exec("PCOIN", "insert into mempromo (vtime,promono,promoname,memberno,ticketqty) values ('2026-04-05 10:00:00','92','Fair','T01000000921',1)")
+            Dim f = Open("Front11ToolStripMenuItem1", "vippromo")
+            Dim g = Grid(f)
+            g.CurrentCell = g.Rows(Column(g, 0).IndexOf("92")).Cells(0)
+            Raise(g, "OnDoubleClick", EventArgs.Empty)
+            Click(f, "Button2")
+            Assert.That(WaitUntil(Function() IO.Directory.Exists(dir) AndAlso IO.Directory.GetFiles(dir, "vippromo-*.xlsx").Length > 0), [Is].True)
+            Using book As New ClosedXML.Excel.XLWorkbook(IO.Directory.GetFiles(dir, "*.xlsx")(0))
+                Assert.That(book.Worksheet(1).Cell(2, 3).GetString(), [Is].EqualTo("T01000000921"))
+            End Using
+            f.Close()
+        Finally
+            Environment.SetEnvironmentVariable("ALDERIX_REPORT_DIR", Nothing)
+        End Try
+    End Sub
+
+    ' payable Button2: gift-fee payables (VIPCARD paybox) plus ERP revenue (in2, be1, sg1, sg5) written to the month's balance.
+    <Test> Public Sub PayableWritesGiftFeesAndErpRevenueToBalance()
+        Exec("VIPCARD", "insert into paybox (brano,logbrano,date,cost,ticket,bonus) values ('Q02','001','202510',30,4,1)")
+        Exec("WINGIFT", "insert into balance (logbrano,date) values ('001','202510')")
+        Exec("PCOIN", "insert into intranet2.in2 (pl1no,bk1date,bk1cah,bk1oth) values ('001','2025-10-09',100,5)")
+        Exec("PCOIN", "insert into intranet2.be1 (pl1no,bh1lst,be1type,be1qty) values ('001','1410A',1,7)")
+        Exec("PCOIN", "insert into intranet.sg1 (pl1no,sg1date,st2no,sg1qty2) values ('001','2025-10-10','M',20)")
+        Exec("PCOIN", "insert into intranet.sg5 (pl1no,sg5ym,sg5pi) values ('001','202510',0.25)")
+        Dim f = Open("Data06ToolStripMenuItem", "payable")
+        Ctl(f, "EYY").Text = "2025" : Ctl(f, "EMM").Text = "10"
+        Click(f, "Button2")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("下載完成"))
+        Assert.That(Column(Grid(f), 0), [Is].EqualTo({"Q02"}))
+        Assert.That(Scalar("WINGIFT", "select concat(truemoney,'/',paybox,'/',tick,'/',bonus,'/',coinout,'/',coinin,'/',coinval) from balance where date='202510' and logbrano='001'"), [Is].EqualTo("105/30/4/1/20/7/0.25"))
+        f.Close()
+    End Sub
+
+    ' brestocktick: find slips by number prefix and supplier (Button2, Button13).
+    <Test> Public Sub BrestocktickFindsSlips()
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001','2025-03-04','7','25030009','F01','Far',12),('001','2025-03-05','7','25030010','G01','Gone',5)")
+        Dim f = Open("Rest04ToolStripMenuItem", "brestocktick")
+        Click(f, "Button2")
+        Ctl(f, "sfloatno").Text = "2503"
+        Ctl(f, "scompno").Text = "F"
+        Click(f, "Button13")
+        Assert.That(Column(Grid(f), 1), [Is].EqualTo({"25030009"}))
+        Assert.That(Ctl(f, "ecomp").Text, [Is].EqualTo("Far"))
+        f.Close()
+    End Sub
+
+    ' restock: the clearance supplier AU is taken only by supervisors in area T.
+    <Test> Public Sub RestockTakesSupplierAuOnlyForSupervisors()
+        Exec("WINGIFT", "insert into supp (compno,comp,ecomp) values ('AU','Clear','Clearance')")
+        Dim login = AppForm("userlogin")
+        Dim kind = CStr(CallByName(login, "Opertor_Kind", CallType.Get))
+        Dim f = Open("Rest01ToolStripMenuItem", "restock")
+        Try
+            CallByName(login, "Opertor_Kind", CallType.Let, "CLERK")
+            Click(f, "Button1")
+            Ctl(f, "compno").Text = "AU"
+            Assert.That(Ctl(f, "compno").Text, [Is].Empty)
+            CallByName(login, "Opertor_Kind", CallType.Let, kind)
+            Ctl(f, "compno").Text = "AU"
+            Assert.That(Ctl(f, "ecomp").Text, [Is].EqualTo("Clearance"))
+        Finally
+            CallByName(login, "Opertor_Kind", CallType.Let, kind)
+        End Try
+        f.Close()
+    End Sub
+
+    ' btradelist Button2: the card's member no. and card no. written back to VIPCARD cardno and member.
+    <Test> Public Sub BtradelistLinksTheAccountInVipcard()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,issuedate) values ('T01000000446','MN446','CN446',446,1,'001','2026-01-01')")
+        Exec("VIPCARD", "insert into cardno (memberno,member_no,card_no) values ('T01000000446','','')")
+        Exec("VIPCARD", "insert into member (memberno,member_no,card_no) values ('T01000000446','','')")
+        Dim f = Open("Day04ToolStripMenuItem", "btradelist")
+        Ctl(f, "Memberno").Text = "T01446"
+        Click(f, "Button1")
+        Click(f, "Button2")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("done"))
+        Assert.That(Scalar("VIPCARD", "select concat(member_no,'/',card_no) from cardno where memberno='T01000000446'"), [Is].EqualTo("MN446/CN446"))
+        Assert.That(Scalar("VIPCARD", "select concat(member_no,'/',card_no) from member where memberno='T01000000446'"), [Is].EqualTo("MN446/CN446"))
+        f.Close()
+    End Sub
+
+    ' payable Button3: receivables from other branches re-uploaded to ERP oy1, except a branch closed before the month.
+    <Test> Public Sub PayableReuploadsReceivablesToErp()
+        Exec("VIPCARD", "insert into paybox (brano,logbrano,date,cost,ticket,bonus) values ('001','R02','202507',40,3,2),('001','R03','202507',30,1,1)")
+        Exec("WINGIFT", "insert into branch (brano,branch,branchser,oy1month) values ('R02','Open',92,''),('R03','Closed',93,'202501')")
+        Dim f = Open("Data06ToolStripMenuItem", "payable")
+        Ctl(f, "EYY").Text = "2025" : Ctl(f, "EMM").Text = "7"
+        Click(f, "Button3")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("上傳完成"))
+        Assert.That(Scalar("PCOIN", "select concat(oy1no1,'/',oy1no2,'/',cast(oy1mon as signed),'/',cast(oy1ticket as signed)) from intranet.oy1 where oy1ym='11407'"), [Is].EqualTo("001/R02/40/3"))
+        Assert.That(Scalar("PCOIN", "select oy1yn from intranet.oy1yn where oy1ym='11407' and pl1no='001'"), [Is].EqualTo("N"))
+        Assert.That(Ctl(f, "Label5").Text, [Is].EqualTo("40"))
+        Assert.That(Ctl(f, "mlost").Text, [Is].EqualTo("30"))
+        f.Close()
+    End Sub
+
+    ' memberlist Button2: members by birth month (class X left out), whatever their tickets.
+    <Test> Public Sub MemberlistListsMembersByBirthMonth()
+        Exec("PCOIN", "insert into member (memberno,fullname,class,birthday,cometimes) values ('T0R000000081','Mar Guy','M','1985-03-01',9),('T0R000000082','Mar X','X','1985-03-02',9),('T0R000000083','Apr Guy','M','1985-04-01',9)")
+        Dim f = Open("Front12ToolStripMenuItem1", "memberlist")
+        CType(Ctl(f, "birth"), ComboBox).SelectedIndex = 3
+        Click(f, "Button2")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("下载完成"))
+        Assert.That(Column(Grid(f), 1), [Is].EqualTo({"T0R000000081"}))
+        Assert.That(CStr(Grid(f).Rows(0).Cells(7).Value), [Is].EqualTo("Mar Guy"))
+        f.Close()
+    End Sub
+
+    ' subtradelist Button6: a card's game points by day (VIPCARD exgcredit in, subcredit out), balances walked back from today's.
+    <Test> Public Sub SubtradelistShowsGamePointsByDay()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno) values ('T01000000556','','CN556',556,56)")
+        Exec("VIPCARD", "insert into branch (brano,branchser) values ('S56','56')")
+        Exec("VIPCARD", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,newcredit,issuedate) values ('T01000000556','','CN556',556,56,'001',50,'2026-01-01')")
+        Exec("VIPCARD", "insert into exgcredit (vtime,memberno,addtick) values ('2026-03-05 10:00:00','T01000000556',20)")
+        Exec("VIPCARD", "insert into subcredit (vtime,memberno,extick) values ('2026-03-05 11:00:00','T01000000556',5),('2026-03-06 11:00:00','T01000000556',8)")
+        Dim f = Open("Day08ToolStripMenuItem", "subtradelist")
+        Ctl(f, "Memberno").Text = "T01556"
+        Click(f, "Button6")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("查詢完成"))
+        Dim g = Grid(f, "Grid2")
+        Assert.That(Column(g, 0), [Is].EqualTo({"2026-03-06", "2026-03-05"}))
+        Assert.That(Column(g, 1), [Is].EqualTo({"58", "43"}))
+        f.Close()
+    End Sub
+
+    ' memberlist Button3: members whose card has spent at least the amount asked.
+    <Test> Public Sub MemberlistFiltersMembersBySpend()
+        Exec("PCOIN", "insert into cardno (memberno,card_no,cardno,amount,ban) values ('T0R000000091','CN91',91,9000,''),('T0R000000092','CN92',92,100,'')")
+        Exec("PCOIN", "insert into member (memberno,fullname,class,birthday,cometimes) values ('T0R000000091','Spender','M','1980-02-02',6),('T0R000000092','Saver','M','1980-02-02',6)")
+        Dim f = Open("Front12ToolStripMenuItem1", "memberlist")
+        Ctl(f, "money").Text = "5000"
+        Click(f, "Button3")
+        Assert.That(Column(Grid(f), 1), [Is].EqualTo({"T0R000000091"}))
+        Assert.That(CStr(Grid(f).Rows(0).Cells(7).Value), [Is].EqualTo("Spender"))
+        f.Close()
+    End Sub
+End Class
