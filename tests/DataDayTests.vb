@@ -73,6 +73,30 @@ Public Class DataDayTests
         Return text
     End Function
 
+    ' Answers the next InputBox (a plain Form holding a TextBox) with text, then OK.
+    Private Shared WithEvents InputTicker As New Timer With {.Interval = 100}
+    Private Shared InputReplies As New Queue(Of String)
+
+    Private Shared Sub Reply(ParamArray texts() As String)
+        For Each t In texts
+            InputReplies.Enqueue(t)
+        Next
+        InputTicker.Start()
+    End Sub
+
+    Private Shared Sub InputTicker_Tick(sender As Object, e As EventArgs) Handles InputTicker.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType() Is GetType(Form) AndAlso f.Visible Then
+                Dim box = f.Controls.OfType(Of TextBox)().FirstOrDefault()
+                If box IsNot Nothing AndAlso InputReplies.Count > 0 Then
+                    box.Text = InputReplies.Dequeue()
+                    f.DialogResult = DialogResult.OK
+                End If
+            End If
+        Next
+        If InputReplies.Count = 0 Then InputTicker.Stop()
+    End Sub
+
     Private Shared Function Booth() As String
         Return CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))
     End Function
@@ -784,6 +808,89 @@ Public Class DataDayTests
         Click(f, "Button3")
         Assert.That(Column(Grid(f), 1), [Is].EqualTo({"T0R000000091"}))
         Assert.That(CStr(Grid(f).Rows(0).Cells(7).Value), [Is].EqualTo("Spender"))
+        f.Close()
+    End Sub
+
+    ' machine Button4: the InputBox prefix finds the branch's machines; Button3 edits the one shown and saves its new name.
+    <Test> Public Sub MachineSeeksByPrefixAndEditsAMachine()
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano,flno,qty) values ('KZ91','Kite','K','001','',1),('KZ92','Kelp','K','001','',1),('KY93','Kiwi','K','001','',1)")
+        Dim f = Open("Data02ToolStripMenuItem", "machine")
+        Reply("KZ9")
+        Click(f, "Button4")
+        Assert.That(Column(Grid(f), 0), [Is].EqualTo({"KZ91", "KZ92"}))
+        Assert.That(Ctl(f, "machname").Text, [Is].EqualTo("Kite"))
+        Click(f, "Button3")
+        Ctl(f, "machname").Text = "Kitten"
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button6")
+        Assert.That(Scalar("WINGIFT", "select machine from machine where machno='KZ91'"), [Is].EqualTo("Kitten"))
+        Assert.That(Scalar("WINGIFT", "select machine from machine where machno='KZ92'"), [Is].EqualTo("Kelp"))
+        f.Close()
+    End Sub
+
+    ' fissue / missue / pissue / adjust Button4: the InputBox date prefix lists that screen's transfers of the branch.
+    <TestCase("Adjust01ToolStripMenuItem", "fissue", "issue", "A", 1)>
+    <TestCase("Adjust02ToolStripMenuItem", "missue", "issue", "B", 3)>
+    <TestCase("Adjust03ToolStripMenuItem", "pissue", "issue", "F", 3)>
+    <TestCase("Adjust04ToolStripMenuItem", "adjust", "adjust", "", 9)>
+    Public Sub IssueScreensSeekTransfersByDate(item As String, form As String, table As String, kind As String, giftCol As Integer)
+        Dim b = Booth()
+        Dim kindCol = If(table = "issue", ",kindno,booth", "")
+        Dim kindVal = If(table = "issue", ",'" & kind & "','" & b & "'", "")
+        Exec("WINGIFT", "insert into " & table & " (date,giftno,gift,logbrano,qty" & kindCol & ") values ('2024-07-03','SK" & form & "','Seek','001',2" & kindVal & "),('2024-08-03','SX" & form & "','Seek','001',2" & kindVal & ")")
+        Dim f = Open(item, form)
+        Reply("2024-07")
+        Click(f, "Button4")
+        Assert.That(Column(Grid(f), giftCol), [Is].EqualTo({"SK" & form}))
+        Assert.That(Column(Grid(f), 0), [Is].EqualTo({"2024-07-03"}))
+        f.Close()
+    End Sub
+
+    ' restock: find slips (ban 1) by number prefix and supplier (Button2, Button13).
+    <Test> Public Sub RestockFindsSlips()
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001','2024-03-04','1','24030007','RF1','Reef',12),('001','2024-03-05','1','24030008','RG1','Rig',5),('001','2024-03-06','7','24030009','RF1','Reef',5)")
+        Dim f = Open("Rest01ToolStripMenuItem", "restock")
+        Click(f, "Button2")
+        Ctl(f, "sfloatno").Text = "2403"
+        Ctl(f, "scompno").Text = "RF"
+        Click(f, "Button13")
+        Assert.That(Column(Grid(f), 1), [Is].EqualTo({"24030007"}))
+        Assert.That(Ctl(f, "ecomp").Text, [Is].EqualTo("Reef"))
+        f.Close()
+    End Sub
+
+    ' subtradelist Button2: a card's game-point history (VIPCARD exgcredit in, subcredit out) with the remaining points.
+    <Test> Public Sub SubtradelistShowsGamePointHistory()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno) values ('T01000000557','','CN557',557,57)")
+        Exec("VIPCARD", "insert into branch (brano,branchser) values ('S57','57')")
+        Exec("VIPCARD", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,newcredit,issuedate) values ('T01000000557','','CN557',557,57,'001',40,'2026-01-01')")
+        Exec("VIPCARD", "insert into exgcredit (vtime,memberno,cardno,fntick,addtick,handname) values ('2026-03-01 10:00:00','T01000000557','PX1',10,30,'hand')")
+        Exec("VIPCARD", "insert into subcredit (vtime,memberno,cardno,fntick,extick,machno) values ('2026-03-02 10:00:00','T01000000557','PX2',40,6,'M7')")
+        Dim f = Open("Day08ToolStripMenuItem", "subtradelist")
+        Ctl(f, "Memberno").Text = "T01557"
+        Click(f, "Button2")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("查詢完成"))
+        Assert.That(Ctl(f, "credit").Text, [Is].EqualTo("40"))
+        Assert.That(Column(Grid(f), 7), [Is].EqualTo({"PX2", "PX1"}))
+        Assert.That(Column(Grid(f), 3), [Is].EqualTo({"34", "40"}))
+        f.Close()
+    End Sub
+
+    ' subtradelist Button3: tickets stored and redeemed by day (exgcard, subpaybox), walked back from the card's tickets, with totals.
+    <Test> Public Sub SubtradelistShowsTicketsByDay()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno) values ('T01000000558','','CN558',558,58)")
+        Exec("VIPCARD", "insert into branch (brano,branchser) values ('S58','58')")
+        Exec("VIPCARD", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,lastticket,newticket,issuedate) values ('T01000000558','','CN558',558,58,'001',70,70,'2026-01-01')")
+        Exec("VIPCARD", "insert into exgcard (vtime,memberno,cardno,addtick) values ('2026-03-05 10:00:00','T01000000558','TX1',20),('2026-03-05 12:00:00','T01000000558','TX1',5)")
+        Exec("VIPCARD", "insert into subpaybox (vtime,memberno,cardno,extick) values ('2026-03-06 10:00:00','T01000000558','TX1',9)")
+        Dim f = Open("Day08ToolStripMenuItem", "subtradelist")
+        Ctl(f, "Memberno").Text = "T01558"
+        Click(f, "Button3")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("總存票: 25"))
+        Assert.That(Dialogs.Seen, Has.Some.Contains("總兌換: 9"))
+        Dim g = Grid(f, "Grid2")
+        Assert.That(Column(g, 0), [Is].EqualTo({"2026-03-06", "2026-03-05"}))
+        Assert.That(Column(g, 1), [Is].EqualTo({"79", "54"}))
         f.Close()
     End Sub
 End Class

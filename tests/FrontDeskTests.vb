@@ -480,4 +480,204 @@ Public Class FrontDeskTests
         Assert.That(Ctl(f, "qrcodeno").Text, [Is].Empty)
         f.Hide()
     End Sub
+
+    Private Shared Sub SetRange(f As Form, y As String, m As String, d1 As String, d2 As String)
+        For Each n In {"byy", "eyy"} : Ctl(f, n).Text = y : Next
+        For Each n In {"bmm", "emm"} : Ctl(f, n).Text = m : Next
+        Ctl(f, "bdd").Text = d1 : Ctl(f, "edd").Text = d2
+    End Sub
+
+    ' bonusonline recompute: the range's bonusout is zeroed, then rebuilt from the stored records
+    ' and the F6/B handcard rows, with the total and count shown.
+    <Test> Public Sub BonusonlineRecomputesBonusout()
+        Login()
+        Exec("PCOIN", "insert into bonusonline (vtime,memberid,machno,machine,ticket,mark) values ('2020-08-09 09:00:00','BR1','BX1','Claw',7,'B')")
+        Exec("WINGIFT", "insert into handcard (date,vtime,handkind,cardkind,addtick) values ('2020-08-09','2020-08-09 10:00:00','F6','B',5),('2020-08-09','2020-08-09 10:00:00','F5','B',60)")
+        Exec("WINGIFT", "insert into teater (date,logbrano,bonusout) values ('2020-08-09','001',99),('2020-08-10','001',50)")
+        Dim f = Open("Front072ToolStripMenuItem", "bonusonline")
+        SetRange(f, "2020", "8", "9", "10")
+        Dialogs.Start()
+        Click(f, "Button5")
+        Dialogs.Stop()
+        Assert.That(Dialogs.Seen, Has.Some.Contains("完成"))
+        Assert.That(Scalar("WINGIFT", "select bonusout from teater where date='2020-08-09' and logbrano='001'"), [Is].EqualTo(12))
+        Assert.That(Scalar("WINGIFT", "select bonusout from teater where date='2020-08-10' and logbrano='001'"), [Is].EqualTo(0))
+        Assert.That(Ctl(f, "Label6").Text, [Is].EqualTo("12"))
+        Assert.That(Ctl(f, "Label5").Text, [Is].EqualTo("2"))
+        f.Close()
+    End Sub
+
+    ' bonusonline delete is for supervisors and administrators only: another user's click does nothing.
+    <Test> Public Sub BonusonlineDeleteNeedsSupervisor()
+        Dim lg = Login()
+        Exec("PCOIN", "insert into bonusonline (vtime,memberid,machno,machine,ticket,mark) values ('2020-09-03 09:00:00','BG1','BX1','Claw',4,'B')")
+        Dim f = Open("Front072ToolStripMenuItem", "bonusonline")
+        SetRange(f, "2020", "9", "3", "3")
+        Click(f, "Button3")
+        Dim kind = Field(lg, "Opertor_Kind")
+        CallByName(lg, "Opertor_Kind", CallType.Let, "CLERK")
+        Dialogs.Start(DialogResult.Yes)
+        Try
+            Click(f, "Button4")
+        Finally
+            CallByName(lg, "Opertor_Kind", CallType.Let, kind)
+            Dialogs.Stop()
+        End Try
+        Assert.That(Dialogs.Seen, [Is].Empty)
+        Assert.That(Scalar("PCOIN", "select count(*) from bonusonline where memberid='BG1'"), [Is].EqualTo(1))
+        Assert.That(Column(Grid(f, "Grid1"), 4), [Is].EqualTo({"BG1"}))
+        f.Close()
+    End Sub
+
+    ' printbarcode ERP finds: Button1 lists live pt1 gifts by upper-cased prefix at count 0 (a
+    ' one-letter prefix is ignored); Button9 adds one exact 8-character code at count 1.
+    <Test> Public Sub PrintbarcodeFindsErpGiftsByPrefixAndCode()
+        Login()
+        Exec("PCOIN", "insert into intranet.pt1 (giftno,gift,model,unit,point,del,pt1date) values ('ERQ00001','Kite','K1','pc',30,'N','2021-04-05'),('ERQ00002','Drum','D1','pc',20,'Y','2021-04-05'),('ERQ00003','Harp','H1','pc',40,'N','2021-04-06')")
+        Dim f = Open("Front06ToolStripMenuItem", "printbarcode")
+        Dim g = Grid(f, "Grid1")
+        Dialogs.Start()
+        Reply("erq")
+        Click(f, "Button1")
+        Assert.That(Column(g, 1), [Is].EqualTo({"ERQ00001", "ERQ00003"}))
+        Assert.That(Column(g, 0)(0), [Is].EqualTo("2021-04-05"))
+        Assert.That(Column(g, 7), [Is].EqualTo({"0", "0"}))
+        Reply("E")
+        Click(f, "Button1")
+        Assert.That(Column(g, 1), [Is].EqualTo({"ERQ00001", "ERQ00003"}))
+        Reply("erq00003")
+        Click(f, "Button9")
+        Reply("ERQ0001")
+        Click(f, "Button9")
+        Dialogs.Stop()
+        Assert.That(Column(g, 1), [Is].EqualTo({"ERQ00001", "ERQ00003", "ERQ00003"}))
+        Assert.That(g.Rows(2).Cells(7).Value, [Is].EqualTo(1))
+        Assert.That(Dialogs.Seen, [Is].Empty)
+        f.Close()
+    End Sub
+
+    ' printbarcode slip: the gifts of one restock slip number, at the slip's quantities.
+    <Test> Public Sub PrintbarcodeListsRestockSlip()
+        Login()
+        Exec("WINGIFT", "insert into mgift (giftno,gift,memo,unit,untick,logbrano) values ('PBS01','Sail','m','pc',15,'001'),('PBS02','Cup','m','pc',25,'001')")
+        Exec("WINGIFT", "insert into restock (date,floatno,giftno,gift,qty,logbrano,ban) values ('2021-03-04','21039901','PBS01','Sail',6,'001','1'),('2021-03-04','21039901','PBS02','Cup',2,'001','1'),('2021-03-04','21039902','PBS02','Cup',8,'001','1')")
+        Dim f = Open("Front06ToolStripMenuItem", "printbarcode")
+        Ctl(f, "yy").Text = "2021" : Ctl(f, "mm").Text = "03"
+        Reply("21039901")
+        Click(f, "Button15")
+        Dim g = Grid(f, "Grid1")
+        Assert.That(Column(g, 1), [Is].EqualTo({"PBS01", "PBS02"}))
+        Assert.That(Column(g, 7), [Is].EqualTo({"6", "2"}))
+        Assert.That(Column(g, 5), [Is].EqualTo({"15", "25"}))
+        Assert.That(Ctl(f, "Button15").Enabled, [Is].True)
+        f.Close()
+    End Sub
+
+    ' rfeditmember by account: the members of one account, newest first; an unknown account is reported.
+    <Test> Public Sub RfeditmemberFindsMembersByAccount()
+        Login()
+        Exec("VIPCARD", "insert into member (memberno,fullname,tel,certificateno,date,member_no) values ('RFA000000001','Old Wu','0922','B1','2021-01-01','ACX90001'),('RFA000000002','New Wu','0933','B2','2022-02-02','ACX90001')")
+        Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
+        Dim acct = CType(Ctl(f, "AccountNO"), TextBox)
+        Dialogs.Start()
+        Click(f, "Button1")
+        acct.ReadOnly = False
+        acct.Text = "ACX99999"
+        Click(f, "Button20")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("查無此帳號"))
+        acct.ReadOnly = False
+        acct.Text = "ACX90001"
+        Click(f, "Button20")
+        Dialogs.Stop()
+        Assert.That(Column(Grid(f, "Grid1"), 0), [Is].EqualTo({"RFA000000002", "RFA000000001"}))
+        Assert.That(Column(Grid(f, "Grid1"), 1), [Is].EqualTo({"New Wu", "Old Wu"}))
+        Assert.That(acct.ReadOnly, [Is].True)
+        acct.ReadOnly = False
+        f.Hide()
+    End Sub
+
+    Private Shared Sub FillAccount(f As Form, member As String, lastBranch As String)
+        For Each kv In {({"memberno", member}), ({"lastbrano", lastBranch}), ({"storeno", "26104"}), ({"AccountNO", "AC" & member}), ({"cardno", "777"}),
+                        ({"Card_no", "0001" & member.Substring(member.Length - 4)}), ({"level", "N"}), ({"ticket", "30"}), ({"creditsum", "10"}), ({"total", "0"}), ({"point", "0"})}
+            Ctl(f, kv(0)).Text = kv(1)
+        Next
+    End Sub
+
+    ' rfeditmember restore account: only for a card last used here; the member's rows elsewhere give
+    ' way to one row of this branch with the screen's balances; a second restore is refused.
+    <Test> Public Sub RfeditmemberRestoresAccountAtThisBranch()
+        Login()
+        Exec("PCOIN", "insert into cardno (memberno,lastbrano,newticket) values ('RFS000000001','002',5)")
+        Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
+        Dialogs.Start()
+        Click(f, "Button1")
+        FillAccount(f, "RFS000000001", "002")
+        Click(f, "Button11")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("卡片位置非本店無法更新"))
+        Ctl(f, "lastbrano").Text = "001"
+        Click(f, "Button11")
+        Click(f, "Button11")
+        Dialogs.Stop()
+        Assert.That(Dialogs.Seen, Has.Some.Contains("新增完成").And.Some.Contains("重複新增"))
+        Assert.That(Scalar("PCOIN", "select group_concat(concat(lastbrano,'/',newticket,'/',member_no,'/',card_no)) from cardno where memberno='RFS000000001'"), [Is].EqualTo("001/30/ACRFS000000001/00010001"))
+        f.Hide()
+    End Sub
+
+    ' rfeditmember cross-store repair: the account is written into the pcoin of the branch the card was
+    ' last at (found in the central branch list), tagged with that branch.
+    <Test> Public Sub RfeditmemberPushesAccountToLastBranch()
+        Login()
+        Exec("VIPCARD", "insert into branch (brano,branchser,branchip) values ('0X7','SX7','127.0.0.1')")
+        Exec("PCOIN", "insert into cardno (memberno,lastbrano,newticket) values ('RFX000000002','001',3)")
+        Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
+        Dialogs.Start()
+        Click(f, "Button1")
+        FillAccount(f, "RFX000000002", "0X7")
+        CType(Ctl(f, "Button19"), Button).Enabled = True
+        Click(f, "Button19")
+        Dialogs.Stop()
+        Assert.That(Dialogs.Seen, Has.Some.Contains("新增完成"), String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("PCOIN", "select group_concat(concat(lastbrano,'/',newticket,'/',storeno)) from cardno where memberno='RFX000000002'"), [Is].EqualTo("0X7/30/26104"))
+        f.Hide()
+    End Sub
+
+    ' rfeditmember re-upload: the account is fetched from the pcoin of the branch the store number names
+    ' and written to the central cards with that branch; an account the branch lacks is reported.
+    <Test> Public Sub RfeditmemberReuploadsAccountFromBranch()
+        Login()
+        Exec("VIPCARD", "insert into branch (brano,branchser,branchip) values ('0X8','SX8','127.0.0.1')")
+        Exec("PCOIN", "insert into cardno (memberno,lastbrano,storeno,cardno,card_no,member_no,newticket,cardkind,class,lastdate) values ('RFU000000001','0X8',26104,888,'0001AB88','ACU1',17,'C','N','2024-01-02')")
+        Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
+        Dialogs.Start()
+        Click(f, "Button1")
+        Ctl(f, "vstoreno").Text = "SX8"
+        For Each m In {"RFU000000009", "RFU000000001"}
+            Ctl(f, "memberno").Text = m
+            CType(Ctl(f, "Button18"), Button).Enabled = True
+            Click(f, "Button18")
+        Next
+        Dialogs.Stop()
+        Assert.That(Dialogs.Seen, Has.Some.Contains("查無帳戶資料").And.Some.Contains("帳戶完成上傳"), String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("VIPCARD", "select group_concat(concat(brano,'/',newticket,'/',card_no,'/',lastdate)) from cardno where memberno like 'RFU%'"), [Is].EqualTo("0X8/17/0001AB88/2024-01-02"))
+        f.Hide()
+    End Sub
+
+    ' rfeditmember new account: a central card row from the screen's balances, only when the member has none.
+    <Test> Public Sub RfeditmemberOpensCentralAccountOnce()
+        Login()
+        Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
+        Dialogs.Start()
+        Click(f, "Button1")
+        For Each kv In {({"memberno", "RFN000000001"}), ({"vstoreno", "26104"}), ({"vcardno", "4321"}), ({"eticket", "12"}), ({"ecredit", "3"}), ({"ebonus", "0"}),
+                        ({"epoint", "0"}), ({"etotal", "0"}), ({"Card_no", "00014321"}), ({"AccountNO", "ACN1"}), ({"brano", "002"})}
+            Ctl(f, kv(0)).Text = kv(1)
+        Next
+        Click(f, "Button13")
+        Ctl(f, "eticket").Text = "99"
+        Click(f, "Button13")
+        Dialogs.Stop()
+        Assert.That(Dialogs.Seen.Where(Function(d) d.Contains("已結束作業")).Count(), [Is].EqualTo(2))
+        Assert.That(Scalar("VIPCARD", "select group_concat(concat(cardkind,'/',newticket,'/',cardno,'/',lastbrano,'/',brano)) from cardno where memberno='RFN000000001'"), [Is].EqualTo("C/12/4321/002/001"))
+        f.Hide()
+    End Sub
 End Class

@@ -639,4 +639,99 @@ Public Class KeyinSystemTests
         End Try
         Assert.That(Field(login, "Branch_User"), [Is].EqualTo("admin"))
     End Sub
+
+    ' ---- issue 11: jobs not covered above ----
+
+    <Test> Public Sub BackupdataButton2DumpsPcoin()
+        Exec("PCOIN", "insert into promono (promodate, promoser) values ('BK2P', 77)")
+        Dim f = Open("System05ToolStripMenuItem", "backupdata")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button2")
+        Dialogs.Stop()
+        Assert.That(Dialogs.Seen, Has.Some.Contains("是否要備份會員資料庫").And.Some.Contains("備份完成"))
+        Dim text = IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "backup", "001" & Format(Today, "yyyy-MM-dd") & "pcoin.sql"))
+        Assert.That(text, Does.Contain("create table promono (").And.Contain("insert into promono values ('BK2P','77')").And.Contain("#cardno------  Done"))
+        f.Close()
+    End Sub
+
+    <Test> Public Sub TickoutSearchListsADatePrefixOrToday()
+        Dim day = Format(Today, "yyyy-MM-dd")
+        Exec("WINGIFT", "insert into tickout (logbrano, machno, machine, date, ticket) values ('001', 'TKS01', 'S1', '2015-03-10', 5), " &
+             "('001', 'TKS02', 'S2', '2015-04-02', 6), ('002', 'TKS03', 'S3', '2015-03-11', 7), ('001', 'TKS04', 'S4', ?, 8)", day)
+        Dim f = Open("Keyin02ToolStripMenuItem", "tickout")
+        AnswerInput("2015-03")
+        Click(f, "Button4")
+        Assert.That(Cells(Grid(f), 1), [Is].EqualTo({"TKS01"}))
+        Assert.That(Cells(Grid(f), 0), [Is].EqualTo({"2015-03-10"}))
+        AnswerInput("")
+        Click(f, "Button4")
+        Assert.That(Cells(Grid(f), 1), Has.Member("TKS04").And.No.Member("TKS01"))
+        f.Close()
+    End Sub
+
+    <Test> Public Sub RemainderSavesANoteInAnyMonth()
+        Exec("WINGIFT", "insert into statistic (logbrano, machno, machine, date, ticket, note) values ('001', 'RMN01', 'Rn', '201402', 9, 'old')")
+        Dim f = Open("Keyin03ToolStripMenuItem", "remainder")
+        Dim g = Grid(f)
+        Ctl(f, "yy").Text = "2014"
+        Ctl(f, "mm").Text = "02"
+        Click(f, "Button1")
+        Dim r = RowOf(g, 1, "RMN01")
+        Assert.That(r, [Is].GreaterThanOrEqualTo(0))
+        g.CurrentCell = g.Rows(r).Cells(8)
+        Dialogs.Start()
+        Handler(f, "Grid1_DoubleClick")
+        Assert.That(Ctl(f, "TextBox1").Visible, [Is].True)
+        Assert.That(Ctl(f, "TextBox1").Text, [Is].EqualTo("old"))
+        Ctl(f, "TextBox1").Text = "Jammed"
+        Press(f, "TextBox1", ChrW(13))
+        Dialogs.Stop()
+        Assert.That(Dialogs.Seen, [Is].Empty)
+        Assert.That(Scalar("WINGIFT", "select note from statistic where machno='RMN01' and date='201402'"), [Is].EqualTo("Jammed"))
+        Assert.That(Scalar("WINGIFT", "select ticksave from statistic where machno='RMN01' and date='201402'"), [Is].EqualTo(0))
+        Assert.That(CStr(g.Rows(r).Cells(8).Value), [Is].EqualTo("Jammed"))
+        f.Close()
+    End Sub
+
+    <Test> Public Sub UpdateantCheckBox1RenewsCardInfoFirst()
+        Exec("PCOIN", "insert into cardno (card_no, member_no, memberno, giftcard_no, cardkind, lastbrano, ban, issuedate, lastdate, storeno, cardno, amount) " &
+             "values ('UPC01', 'UPCB1', 'UPCM1', 'UPG01', 'C', '001', '', '2020-01-01', '2020-01-02', 1, 5, 100)")
+        Dim f = Open("System12ToolStripMenuItem", "updateant")
+        Dim box = CType(Ctl(f, "CheckBox1"), CheckBox)
+        box.Checked = True
+        Try
+            Dialogs.Start()
+            Click(f, "Button3")
+            Dialogs.Stop()
+        Finally
+            box.Checked = False
+        End Try
+        Assert.That(Dialogs.Seen, Has.Some.Contains("上傳完成"))
+        Dim lines = IO.File.ReadAllLines("/tmp/alderix/server/data.json")
+        Assert.That(lines.Any(Function(l) l.Contains("central.renewcardinfo") AndAlso l.Contains("UPCM1") AndAlso l.Contains("UPG01")), [Is].True)
+        Assert.That(lines.Any(Function(l) l.Contains("central.insert") AndAlso l.Contains("UPCM1")), [Is].True)
+    End Sub
+
+    <Test> Public Sub PromosetRefusesChangingTheKindOfAPackageInUse()
+        Exec("PCOIN", "insert into promoset (promono, promoname, promoban, begtime, endtime, startok, daylim, promokind) values " &
+             "('PSK01', 'Used', 'A', '2000-01-01 00:00', '2099-01-01 00:00', 1, '1', 2), ('PSK02', 'Free', 'A', '2000-01-01 00:00', '2099-01-01 00:00', 1, '1', 2)")
+        Exec("PCOIN", "insert into refillcoins (promono, card_no) values ('PSK01', 'PSKC1')")
+        Dim f = Open("System08ToolStripMenuItem1", "promoset")
+        Dim g = Grid(f)
+        Click(f, "Button4")
+        For Each no In {"PSK01", "PSK02"}
+            g.CurrentCell = g.Rows(RowOf(g, 0, no)).Cells(0)
+            Handler(f, "Grid1_Click")
+            Click(f, "Button3")
+            CType(Ctl(f, "promo5"), RadioButton).Checked = True
+            Dialogs.Start()
+            Handler(f, "promo5_Click")
+            Dialogs.Stop()
+            Assert.That(Dialogs.Seen.Where(Function(m) m.Contains("使用中的類別不可更換")).Count(), [Is].EqualTo(If(no = "PSK01", 1, 0)), no)
+            Click(f, "saveok")
+        Next
+        Assert.That(Scalar("PCOIN", "select promokind from promoset where promono='PSK01'"), [Is].EqualTo(2))
+        Assert.That(Scalar("PCOIN", "select promokind from promoset where promono='PSK02'"), [Is].EqualTo(5))
+        f.Close()
+    End Sub
 End Class
