@@ -73,30 +73,6 @@ Public Class DataDayTests
         Return text
     End Function
 
-    ' Answers the next InputBox (a plain Form holding a TextBox) with text, then OK.
-    Private Shared WithEvents InputTicker As New Timer With {.Interval = 100}
-    Private Shared InputReplies As New Queue(Of String)
-
-    Private Shared Sub Reply(ParamArray texts() As String)
-        For Each t In texts
-            InputReplies.Enqueue(t)
-        Next
-        InputTicker.Start()
-    End Sub
-
-    Private Shared Sub InputTicker_Tick(sender As Object, e As EventArgs) Handles InputTicker.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType() Is GetType(Form) AndAlso f.Visible Then
-                Dim box = f.Controls.OfType(Of TextBox)().FirstOrDefault()
-                If box IsNot Nothing AndAlso InputReplies.Count > 0 Then
-                    box.Text = InputReplies.Dequeue()
-                    f.DialogResult = DialogResult.OK
-                End If
-            End If
-        Next
-        If InputReplies.Count = 0 Then InputTicker.Stop()
-    End Sub
-
     Private Shared Function Booth() As String
         Return CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))
     End Function
@@ -815,7 +791,7 @@ Public Class DataDayTests
     <Test> Public Sub MachineSeeksByPrefixAndEditsAMachine()
         Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano,flno,qty) values ('KZ91','Kite','K','001','',1),('KZ92','Kelp','K','001','',1),('KY93','Kiwi','K','001','',1)")
         Dim f = Open("Data02ToolStripMenuItem", "machine")
-        Reply("KZ9")
+        AnswerInput("KZ9")
         Click(f, "Button4")
         Assert.That(Column(Grid(f), 0), [Is].EqualTo({"KZ91", "KZ92"}))
         Assert.That(Ctl(f, "machname").Text, [Is].EqualTo("Kite"))
@@ -839,7 +815,7 @@ Public Class DataDayTests
         Dim kindVal = If(table = "issue", ",'" & kind & "','" & b & "'", "")
         Exec("WINGIFT", "insert into " & table & " (date,giftno,gift,logbrano,qty" & kindCol & ") values ('2024-07-03','SK" & form & "','Seek','001',2" & kindVal & "),('2024-08-03','SX" & form & "','Seek','001',2" & kindVal & ")")
         Dim f = Open(item, form)
-        Reply("2024-07")
+        AnswerInput("2024-07")
         Click(f, "Button4")
         Assert.That(Column(Grid(f), giftCol), [Is].EqualTo({"SK" & form}))
         Assert.That(Column(Grid(f), 0), [Is].EqualTo({"2024-07-03"}))

@@ -4,30 +4,6 @@ Imports System.Reflection
 ' members, front lists and uploads.
 Public Class FrontDeskTests
 
-    ' Answers the next InputBox (a plain Form holding a TextBox) with text, then OK.
-    Private Shared WithEvents InputTicker As New Timer With {.Interval = 100}
-    Private Shared InputReplies As New Queue(Of String)
-
-    Private Shared Sub Reply(ParamArray texts() As String)
-        For Each t In texts
-            InputReplies.Enqueue(t)
-        Next
-        InputTicker.Start()
-    End Sub
-
-    Private Shared Sub InputTicker_Tick(sender As Object, e As EventArgs) Handles InputTicker.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType() Is GetType(Form) AndAlso f.Visible Then
-                Dim box = f.Controls.OfType(Of TextBox)().FirstOrDefault()
-                If box IsNot Nothing AndAlso InputReplies.Count > 0 Then
-                    box.Text = InputReplies.Dequeue()
-                    f.DialogResult = DialogResult.OK
-                End If
-            End If
-        Next
-        If InputReplies.Count = 0 Then InputTicker.Stop()
-    End Sub
-
     Private Shared Function Login() As Form
         Menu()
         Return AppForm("userlogin")
@@ -80,7 +56,7 @@ Public Class FrontDeskTests
         Dim g = Grid(f, "Grid1")
         Assert.That(Column(g, 0), Has.Member("FGT01").And.No.Member("FGT02"))
         CType(Ctl(f, "stockok"), CheckBox).Checked = False
-        Reply("FGT0")
+        AnswerInput("FGT0")
         Click(f, "Button2")
         Assert.That(Column(g, 0), [Is].EqualTo({"FGT01", "FGT02"}))
         Assert.That(g.Rows(0).Cells(1).Value, [Is].EqualTo("Bear"))
@@ -93,10 +69,10 @@ Public Class FrontDeskTests
         Dim f = Open("Fron083ToolStripMenuItem", "vmachine")
         Dim g = Grid(f, "Grid1")
         Assert.That(Column(g, 2), Has.Member("VGT01").And.No.Member("VGT02"))
-        Reply("VGT02")
+        AnswerInput("VGT02")
         Click(f, "Button2")
         Assert.That(Column(g, 0), [Is].EqualTo({"VM2"}))
-        Reply("VM1")
+        AnswerInput("VM1")
         Click(f, "Button1")
         Assert.That(Column(g, 3), [Is].EqualTo({"Duck"}))
         f.Close()
@@ -242,10 +218,10 @@ Public Class FrontDeskTests
         Dim f = Open("Front06ToolStripMenuItem", "printbarcode")
         Dim g = Grid(f, "Grid1")
         Assert.That(Column(g, 1), Has.Member("PBT01").And.No.Member("PBT02"))
-        Reply("PBT")
+        AnswerInput("PBT")
         Click(f, "Button2")
         Assert.That(Column(g, 1), [Is].EqualTo({"PBT01", "PBT02"}))
-        Reply("PBT02")
+        AnswerInput("PBT02")
         Click(f, "Button8")
         Assert.That(Column(g, 1), [Is].EqualTo({"PBT02", "PBT01", "PBT02"}))
         g.CurrentCell = g.Rows(0).Cells(7)
@@ -537,17 +513,17 @@ Public Class FrontDeskTests
         Dim f = Open("Front06ToolStripMenuItem", "printbarcode")
         Dim g = Grid(f, "Grid1")
         Dialogs.Start()
-        Reply("erq")
+        AnswerInput("erq")
         Click(f, "Button1")
         Assert.That(Column(g, 1), [Is].EqualTo({"ERQ00001", "ERQ00003"}))
         Assert.That(Column(g, 0)(0), [Is].EqualTo("2021-04-05"))
         Assert.That(Column(g, 7), [Is].EqualTo({"0", "0"}))
-        Reply("E")
+        AnswerInput("E")
         Click(f, "Button1")
         Assert.That(Column(g, 1), [Is].EqualTo({"ERQ00001", "ERQ00003"}))
-        Reply("erq00003")
+        AnswerInput("erq00003")
         Click(f, "Button9")
-        Reply("ERQ0001")
+        AnswerInput("ERQ0001")
         Click(f, "Button9")
         Dialogs.Stop()
         Assert.That(Column(g, 1), [Is].EqualTo({"ERQ00001", "ERQ00003", "ERQ00003"}))
@@ -563,7 +539,7 @@ Public Class FrontDeskTests
         Exec("WINGIFT", "insert into restock (date,floatno,giftno,gift,qty,logbrano,ban) values ('2021-03-04','21039901','PBS01','Sail',6,'001','1'),('2021-03-04','21039901','PBS02','Cup',2,'001','1'),('2021-03-04','21039902','PBS02','Cup',8,'001','1')")
         Dim f = Open("Front06ToolStripMenuItem", "printbarcode")
         Ctl(f, "yy").Text = "2021" : Ctl(f, "mm").Text = "03"
-        Reply("21039901")
+        AnswerInput("21039901")
         Click(f, "Button15")
         Dim g = Grid(f, "Grid1")
         Assert.That(Column(g, 1), [Is].EqualTo({"PBS01", "PBS02"}))

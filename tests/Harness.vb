@@ -124,6 +124,30 @@ Public Module Session
         Return Nothing
     End Function
 
+    ' Answers the next InputBoxes (a plain Form holding a TextBox) with these texts, then OK.
+    Private WithEvents InputTicker As New Timer With {.Interval = 100}
+    Private ReadOnly InputReplies As New Queue(Of String)
+
+    Public Sub AnswerInput(ParamArray texts() As String)
+        For Each t In texts
+            InputReplies.Enqueue(t)
+        Next
+        InputTicker.Start()
+    End Sub
+
+    Private Sub InputTicker_Tick(sender As Object, e As EventArgs) Handles InputTicker.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType() Is GetType(Form) AndAlso f.Visible Then
+                Dim box = f.Controls.OfType(Of TextBox)().FirstOrDefault()
+                If box IsNot Nothing AndAlso InputReplies.Count > 0 Then
+                    box.Text = InputReplies.Dequeue()
+                    f.DialogResult = DialogResult.OK
+                End If
+            End If
+        Next
+        If InputReplies.Count = 0 Then InputTicker.Stop()
+    End Sub
+
     ' Lets the program's timers and posted events run until cond holds (or the time is up).
     Public Function WaitUntil(cond As Func(Of Boolean), Optional ms As Integer = 5000) As Boolean
         Dim t = Stopwatch.StartNew()

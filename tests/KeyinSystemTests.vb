@@ -32,23 +32,6 @@ Public Class KeyinSystemTests
         Application.DoEvents()
     End Sub
 
-    ' Answers the next InputBox (a plain Form with a TextBox) with text.
-    Private Shared WithEvents InputTicker As New Timer With {.Interval = 100}
-    Private Shared InputReply As String
-    Private Shared Sub AnswerInput(text As String)
-        InputReply = text
-        InputTicker.Start()
-    End Sub
-    Private Shared Sub InputTicker_Tick(sender As Object, e As EventArgs) Handles InputTicker.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox).Any() Then
-                f.Controls.OfType(Of TextBox).First().Text = InputReply
-                f.DialogResult = DialogResult.OK
-                InputTicker.Stop()
-            End If
-        Next
-    End Sub
-
     ' A statement on a database of the SQL Server stand-in (MariaDB intranet, intranet2).
     Private Shared Sub ExecDb(db As String, sql As String, ParamArray values() As Object)
         Using conn As New Odbc.OdbcConnection("Driver=MariaDB Unicode;Server=127.0.0.1;Port=3306;Database=" & db & ";User=alderix;Password=alderix")

@@ -26,22 +26,6 @@ Public Class ReportInquireTests
         Next
     End Sub
 
-    ' Answers the next InputBox (a plain Form with one TextBox) with text.
-    Private Shared WithEvents InputTimer As New Timer With {.Interval = 100}
-    Private Shared InputReply As String
-    Private Shared Sub Reply(text As String)
-        InputReply = text : InputTimer.Start()
-    End Sub
-    Private Shared Sub InputTimer_Tick(sender As Object, e As EventArgs) Handles InputTimer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox).Any() Then
-                f.Controls.OfType(Of TextBox).First().Text = InputReply
-                f.DialogResult = DialogResult.OK
-                InputTimer.Stop()
-            End If
-        Next
-    End Sub
-
     ' Points the Excel stand-in at a fresh folder; Xlsx then waits for the workbook it saves there
     ' and gives its rows as "a|b|c" lines.
     Private Shared ReportDir As String
@@ -108,7 +92,7 @@ Public Class ReportInquireTests
         Exec("WINGIFT", "insert into fgift (logbrano,giftno,talking) values ('001','GT77A',3)")
         Exec("WINGIFT", "insert into vmachine (logbrano,giftno,machno,talking) values ('001','GT77A','M1',5)")
         Dim f = Open("Take06ToolStripMenuItem", "gifttotal")
-        Reply("GT77")
+        AnswerInput("GT77")
         Click(f, "Button2")
         Assert.That(Rows(f, "Grid1"), [Is].EqualTo({"GT77A|Bear|5|4|2|3|5|10|40"}))
         Assert.That(Ctl(f, "Label2").Text, [Is].EqualTo("40"))
@@ -614,7 +598,7 @@ Public Class ReportInquireTests
         Click(f, "Button1")
         Assert.That(Rows(f, "Grid1").Select(Function(r) r.Split("|"c)(1)), [Is].EqualTo({"SB01", "SB02", "XB03"}))
         CType(Ctl(f, "CheckBox1"), CheckBox).Checked = True
-        Reply("SB")
+        AnswerInput("SB")
         Click(f, "Button2")
         Assert.That(Rows(f, "Grid1").Select(Function(r) r.Split("|"c)(1)), [Is].EqualTo({"SB02"}))
         NewReportDir()
@@ -650,16 +634,16 @@ Public Class ReportInquireTests
         Exec("WINGIFT", "insert into statistic (logbrano,date,machno,machine,qty,ticksave) values ('001',?,'TS1','Pusher',1,7)", yymm)
         Dim f = Open("Transfer02ToolStripMenuItem", "transtick")
         Dialogs.Start(DialogResult.Yes)
-        Reply("190001")
+        AnswerInput("190001")
         Click(f, "Button1")
         Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
         SetText(f, "code", "bad")
-        Reply(yymm)
+        AnswerInput(yymm)
         Click(f, "Button1")
         Assert.That(Dialogs.Seen, Has.Some.Contains("密碼不符"))
         Assert.That(Scalar("WINGIFT", "select count(*) from matstock where giftno='TICKET'"), [Is].EqualTo(0))
         SetText(f, "code", "1234")
-        Reply(yymm)
+        AnswerInput(yymm)
         Click(f, "Button1")
         Dialogs.Stop()
         Assert.That(Scalar("WINGIFT", "select concat(date,'/',talking) from matstock where giftno='TICKET'"), [Is].EqualTo(yymm & "/80"))
