@@ -178,7 +178,7 @@ STOP_WORK:
                 If IcCardIn() = True Then
                     Pollreader.Enabled = False
                     InsrtMSG.Visible = False
-                    _cardPolling.StopPolling()
+                    If RF_ST Then _cardPolling.StopPolling()
                     If CKID = 1 Then
                         ClearDATA()
                         ICcheckID()

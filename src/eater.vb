@@ -213,7 +213,7 @@ Partial Public Class eater
         SQL = "select * from userid where id=? order by id"
         WinConnCom = New System.Data.Odbc.OdbcCommand(SQL, WinConn)
         ' Spaces are trimmed from the 12-character id field before it is compared.
-        WinConnCom.Parameters.AddWithValue("@id", Trim(SelData("C", ResData, 11, 12)))
+        WinConnCom.Parameters.AddWithValue("@id", Trim(SelData("C", ResData, 12, 12)))
         rs = WinConnCom.ExecuteReader()
 
         ' Only the first matching row is used.

@@ -403,4 +403,242 @@ Public Class CardTests
         Assert.That(Scalar("PCOIN", "select concat(promono,'/',ticketqty) from mempromo where memberno=?", member), [Is].EqualTo("P" & n & "/25"))
         f.Hide()
     End Sub
+
+    ' A private field of a form.
+    Shared Function Priv(o As Object, name As String) As Object
+        Return o.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
+    End Function
+
+    Shared Function Lang(key As String) As String
+        Return CStr(GetType(ALDERIX.userlogin).Assembly.GetType("ALDERIX.GLanguage").GetMethod("GLang").Invoke(Nothing, {"T", key}))
+    End Function
+
+    ' Today's total of one teater column at branch 001 (0 with no row yet).
+    Shared Function Teater(col As String) As Integer
+        Return CInt(If(Scalar("WINGIFT", "select " & col & " from teater where date=? and logbrano='001'", Today.ToString("yyyy-MM-dd")), 0))
+    End Function
+
+    ' eater (area T): a function key pressed and the staff ID card of a new user (sector 5 kind D,
+    ' branch 001, user id) put on the reader and taken off again; answers go to an InputBox it shows.
+    Shared Function EaterStaff(key As String, user As String, limit As Integer, ParamArray answers() As String) As Form
+        Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,?)", user, "Staff" & user, limit)
+        Dim f = Open("Front01ToolStripMenuItem", "eater")
+        Dialogs.Start()
+        Click(f, "escbutton")
+        Click(f, key)
+        If answers.Length > 0 Then AnswerInput(answers)
+        Place(CardFile, Card("D", user, 0, 0, 0))
+        Assert.That(WaitUntil(Function() CInt(Priv(f, "IDoK")) = 1, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Lift()
+        Return f
+    End Function
+
+    ' The amount keyed in, then a member card with 100 tickets: it ends with want tickets and the desk says done.
+    Shared Sub EaterMemberCard(f As Form, amount As String, member As String, n As Integer, want As Integer)
+        KeyIn(Ctl(f, "vticket"), amount)
+        Assert.That(Ctl(f, "InsrtMSG").Text, [Is].EqualTo("請放上會員卡"), String.Join(" | ", Dialogs.Seen))
+        Place(CardFile, Card("M", member, 9, n, 100))
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = want, 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone")))), [Is].True, String.Join(" | ", Dialogs.Seen))
+    End Sub
+
+    ' eater F2 手動開票: after the staff ID card, the tickets keyed in go onto the member card, logged
+    ' in HANDCARD under the staff name and added to the day's tickout.
+    <Test> Public Sub IssueTicketsByHandInEater()
+        Dim n = Uniq(), member = "TH" & n, out0 = Teater("tickout")
+        Dim f = EaterStaff("f2button", "S" & n, 500)
+        EaterMemberCard(f, "40", member, n, 140)
+        Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardkind,'/',cardname,'/',fntick,'/',addtick,'/',user) from handcard where memberno=?", member), [Is].EqualTo("F2/T/Ticket/100/40/StaffS" & n))
+        Assert.That(Teater("tickout"), [Is].EqualTo(out0 + 40))
+        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=9", n), [Is].EqualTo(140))
+        f.Close()
+    End Sub
+
+    ' A card the branch card server knows (data.json, read back by the test).
+    Const ServerData As String = "/tmp/alderix/server/data.json"
+    Shared Sub ServerCard(cardNo As String, member As String, lastBranch As String)
+        Dim data = If(IO.File.Exists(ServerData), JObject.Parse(IO.File.ReadAllText(ServerData)), New JObject)
+        If data("cards") Is Nothing Then data("cards") = New JArray
+        CType(data("cards"), JArray).Add(New JObject From {{"card_no", cardNo}, {"memberno", member}, {"lastbrano", lastBranch}})
+        IO.File.WriteAllText(ServerData, data.ToString())
+    End Sub
+
+    Shared Function ServerSeen(cardNo As String) As String
+        Dim c = Enumerable.First(CType(JObject.Parse(IO.File.ReadAllText(ServerData))("cards"), JArray), Function(x As JToken) CStr(x("card_no")) = cardNo)
+        Return CStr(c("mach_no"))
+    End Function
+
+    ' eater F2 on an activated card (member-no copy set, the balance kept in pcoin): the branch server is told
+    ' of the card, the account's newticket goes up and RFHANDCARD logs it; the card's purse is left alone.
+    <Test> Public Sub IssueTicketsToAnActivatedCardInEater()
+        Dim n = Uniq(), member = "T0R" & n.ToString("000000000"), cardNo = "0002" & n.ToString("X6")
+        Exec("PCOIN", "insert into cardno (memberno,card_no,member_no,lastbrano,storeno,cardno,cardkind,class,newticket,lastdate) values (?,?,?,'001',2,?,'C','N',100,'2024-01-01')", member, cardNo, "AE" & n, n)
+        ServerCard(cardNo, member, "001")
+        Dim f = EaterStaff("f2button", "S" & n, 500)
+        KeyIn(Ctl(f, "vticket"), "45")
+        Dim img = Card("M", member, 2, n, 5, copy:=member), k = Key("NewViPID_STR")
+        Array.Copy(k, 0, img, 48, 6)
+        Array.Copy(k, 0, img, 58, 6)
+        Array.Copy(New Byte() {0, 2, CByte(n >> 16), CByte((n >> 8) And 255), CByte(n And 255)}, 0, img, 16, 5)
+        Place(CardFile, img)
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone"))), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(145))
+        Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',fntick,'/',addtick,'/',member_no) from rfhandcard where memberno=?", member), [Is].EqualTo("F2/100/45/AE" & n))
+        Assert.That(ServerSeen(cardNo), [Is].EqualTo("Booth" & CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))))
+        Assert.That(Tickets(CardFile), [Is].EqualTo(5))
+        f.Close()
+    End Sub
+
+    ' eater F3 故障補發: the re-issued tickets go onto the card and count as the day's reissue.
+    <Test> Public Sub ReissueFaultTicketsInEater()
+        Dim n = Uniq(), member = "TF" & n, re0 = Teater("reissue"), out0 = Teater("tickout")
+        Dim f = EaterStaff("f3button", "S" & n, 500)
+        EaterMemberCard(f, "25", member, n, 125)
+        Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',fntick,'/',addtick) from handcard where memberno=?", member), [Is].EqualTo("F3/100/25"))
+        Assert.That(Teater("reissue"), [Is].EqualTo(re0 + 25))
+        Assert.That(Teater("tickout"), [Is].EqualTo(out0))
+        f.Close()
+    End Sub
+
+    ' eater F5 扣除: the staff picks 1 (T card) in the InputBox; the amount is taken off the card and
+    ' logged negative in HANDCARD and the day's detick.
+    <Test> Public Sub DeductTicketsInEater()
+        Dim n = Uniq(), member = "TD" & n, de0 = Teater("detick")
+        Dim f = EaterStaff("f5button", "S" & n, 500, "1")
+        EaterMemberCard(f, "30", member, n, 70)
+        Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardkind,'/',fntick,'/',addtick) from handcard where memberno=?", member), [Is].EqualTo("F5/T/100/-30"))
+        Assert.That(Teater("detick"), [Is].EqualTo(de0 - 30))
+        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=9", n), [Is].EqualTo(70))
+        f.Close()
+    End Sub
+
+    ' eater F5 with 2 (B card) picked: the machine is keyed in, the amount is taken off the card, logged
+    ' as a B-card HANDCARD row with the machine, and the day's bonusout goes down.
+    <Test> Public Sub DeductFromABonusCardInEater()
+        Dim n = Uniq(), member = "TDB" & n, mach = "BD" & n, bonus0 = Teater("bonusout")
+        Exec("WINGIFT", "insert into machine (machno,machine,logbrano) values (?,'Deduct Claw','001')", mach)
+        Dim f = EaterStaff("f5button", "S" & n, 500, "2")
+        KeyIn(Ctl(f, "machno"), mach)
+        EaterMemberCard(f, "20", member, n, 80)
+        Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardkind,'/',cardname,'/',addtick,'/',machno) from handcard where memberno=?", member), [Is].EqualTo("F5/B/PBonus/-20/" & mach))
+        Assert.That(Teater("bonusout"), [Is].EqualTo(bonus0 - 20))
+        f.Close()
+    End Sub
+
+    ' eater F6 加贈: after the staff card the machine code is keyed in, then the bonus goes onto the card,
+    ' logged as a B-card HANDCARD row with the machine and added to the day's bonusout; the desk stays on F6.
+    <Test> Public Sub GiveBonusTicketsInEater()
+        Dim n = Uniq(), member = "TG" & n, mach = "BX" & n, bonus0 = Teater("bonusout")
+        Exec("WINGIFT", "insert into machine (machno,machine,logbrano) values (?,'Bonus Claw','001')", mach)
+        Dim f = EaterStaff("f6button", "S" & n, 500)
+        Assert.That(CType(Ctl(f, "machno"), TextBox).ReadOnly, [Is].False)
+        KeyIn(Ctl(f, "machno"), mach)
+        Assert.That(Ctl(f, "machine").Text, [Is].EqualTo("Bonus Claw"))
+        EaterMemberCard(f, "15", member, n, 115)
+        Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardkind,'/',cardname,'/',addtick,'/',machno,'/',machine) from handcard where memberno=?", member), [Is].EqualTo("F6/B/PBonus/15/" & mach & "/Bonus Claw"))
+        Assert.That(Teater("bonusout"), [Is].EqualTo(bonus0 + 15))
+        Assert.That(CType(Ctl(f, "machno"), TextBox).ReadOnly, [Is].False)
+        Click(f, "escbutton")
+        f.Close()
+    End Sub
+
+    ' eater staff card rules: a member card or an unknown staff id is refused (the key is cancelled); a bonus
+    ' needs a machine code; an amount above the staff's bonus limit is refused and nothing waits for a card.
+    <Test> Public Sub EaterStaffCardRules()
+        Dim n = Uniq()
+        Dim f = Open("Front01ToolStripMenuItem", "eater")
+        Dialogs.Start()
+        For Each c In {Tuple.Create(Card("M", "TW" & n, 9, n, 10), Lang("msgnotid")), Tuple.Create(Card("D", "NOBODY" & n, 0, 0, 0), "ID" & Lang("msgseekerror"))}
+            Click(f, "escbutton")
+            Click(f, "f2button")
+            Dialogs.Seen.Clear()
+            Place(CardFile, c.Item1)
+            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.EndsWith(": " & c.Item2)), 8000), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(Ctl(f, "fungroup").Enabled, [Is].True)
+            Assert.That(Priv(f, "IDoK"), [Is].EqualTo(0))
+            Lift()
+        Next
+        Exec("WINGIFT", "insert into machine (machno,machine,logbrano) values (?,'Rule Claw','001')", "BR" & n)
+        f = EaterStaff("f6button", "S" & n, 20)
+        KeyIn(Ctl(f, "vticket"), "5")
+        Assert.That(Dialogs.Seen, Has.Some.EqualTo("Error: 無輸入機台代碼"))
+        KeyIn(Ctl(f, "machno"), "BR" & n)
+        KeyIn(Ctl(f, "vticket"), "21")
+        Assert.That(Dialogs.Seen, Has.Some.Contains(Lang("msgticketlimit") & ">20"))
+        Assert.That(Ctl(f, "vticket").Text, [Is].Empty)
+        Assert.That(Ctl(f, "InsrtMSG").Visible, [Is].False)
+        Click(f, "escbutton")
+        f.Close()
+    End Sub
+    ' rfeditmember Button12 跨店轉移: a member's card last used elsewhere is refused (repair offered); with an
+    ' account at this branch the branch server is told the card is at this booth and the account takes the birthday.
+    <Test> Public Sub CrossStoreTransferInRfeditmember()
+        Dim n = Uniq(), member = "TXM" & n.ToString("000000000"), cardNo = "0003" & n.ToString("X6"), acct = "AX" & n
+        Exec("VIPCARD", "insert into member (memberno,class,certificateno,checkforeign,birthday,date,brano,storeno,cardno,fullname,card_no,member_no) values (?,'M','X1',1,'1991-03-04','2020-01-01','001',1,?,'Transfer',?,?)", member, n, cardNo, acct)
+        Exec("VIPCARD", "insert into cardno (memberno,storeno,cardno,cardkind,class,newticket,lastdate,issuedate,lastbrano,card_no,member_no) values (?,1,?,'C','N',70,'2024-01-01','2024-01-01','002',?,?)", member, n, cardNo, acct)
+        ServerCard(cardNo, member, "002")
+        Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
+        Dialogs.Start()
+        Click(f, "Button1")
+        Ctl(f, "memberno").Text = member
+        Click(f, "Button7")
+        Click(f, "Button12")
+        Assert.That(Dialogs.Seen, Has.Some.EqualTo("Error: 查無此卡號"), String.Join(" | ", Dialogs.Seen))
+        Assert.That(Ctl(f, "Button19").Enabled, [Is].True)
+        Exec("PCOIN", "insert into cardno (memberno,card_no,member_no,lastbrano,storeno,cardno,cardkind,class,newticket,newcredit,newbonus,lastdate) values (?,?,?,'001',1,?,'C','N',55,3,2,'2024-02-03')", member, cardNo, acct, n)
+        Click(f, "Button12")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("已結束作業").And.Some.Contains(cardNo), String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("PCOIN", "select bday from cardno where memberno=? and lastbrano='001'", member), [Is].EqualTo("1991-03-04"))
+        Assert.That(ServerSeen(cardNo), [Is].EqualTo("Booth" & CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))))
+        Assert.That(Ctl(f, "memberno").Text, [Is].Empty)
+        f.Hide()
+    End Sub
+    ' eater F6 then F8 兌換券: the bonus is printed as a voucher instead: a PDF on the ticket printer, a B-card
+    ' paperout row, a PAPER HANDCARD row with the machine, bonusout and bpaperout up, one PAPER form used.
+    <Test> Public Sub PrintABonusVoucherInEater()
+        Dim n = Uniq(), mach = "BV" & n, staff = "StaffS" & n, bonus0 = Teater("bonusout"), paper0 = Teater("bpaperout")
+        Dim pdfs = If(Directory.Exists("/tmp/alderix/pdf"), Directory.GetFiles("/tmp/alderix/pdf", "*.pdf").Length, 0)
+        Exec("WINGIFT", "insert into machine (machno,machine,logbrano) values (?,'Voucher Claw','001')", mach)
+        Exec("WINGIFT", "delete from tmat where giftno='PAPER' and logbrano='001'")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,logbrano,stock,talking,beuse) values ('PAPER','Voucher','001',50,50,0)")
+        Dim f = EaterStaff("f6button", "S" & n, 500)
+        KeyIn(Ctl(f, "machno"), mach)
+        KeyIn(Ctl(f, "vticket"), "12")
+        Click(f, "f8button")
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgremovepaper")))), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("WINGIFT", "select concat(ban,'/',cardkind,'/',right(paperno,5)) from paperout where user=?", staff), [Is].EqualTo("F6/B/00012"))
+        Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardkind,'/',cardname,'/',addtick,'/',machno,'/',machine) from handcard where user=?", staff), [Is].EqualTo("F6/B/PAPER/12/" & mach & "/Voucher Claw"))
+        Assert.That(Teater("bonusout") & "/" & Teater("bpaperout"), [Is].EqualTo((bonus0 + 12) & "/" & (paper0 + 12)))
+        Assert.That(Scalar("WINGIFT", "select concat(stock,'/',talking,'/',beuse) from tmat where giftno='PAPER' and logbrano='001'"), [Is].EqualTo("49/49/1"))
+        Assert.That(WaitUntil(Function() Directory.GetFiles("/tmp/alderix/pdf", "*.pdf").Length > pdfs, 30000), [Is].True)
+        Assert.That(Ctl(f, "fungroup").Enabled, [Is].True)
+        f.Close()
+    End Sub
+    ' eater F3 with the IC reader on COM3 (no RF reader): the staff ID card, then the member card, inserted in the
+    ' IC reader (ICcheckID, IC_Start): the purse on the card is rewritten and the re-issue logged.
+    <Test> Public Sub ReissueWithTheIcReaderInEater()
+        Dim n = Uniq(), member = "TJ" & n, user = "S" & n, re0 = Teater("reissue")
+        Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,500)", user, "Staff" & user)
+        AppForm("eater").Close()
+        SetPorts("NULL", 3)
+        Try
+            Dim f = Open("Front01ToolStripMenuItem", "eater")
+            Dialogs.Start()
+            Click(f, "f3button")
+            Place(IcCardFile, Card("D", user, 0, 0, 0))
+            Assert.That(WaitUntil(Function() CInt(Priv(f, "IDoK")) = 1 OrElse Dialogs.Seen.Count > 0, 8000), [Is].True)
+            Assert.That(Dialogs.Seen, [Is].Empty)
+            Lift()
+            KeyIn(Ctl(f, "vticket"), "35")
+            Place(IcCardFile, Card("M", member, 9, n, 100))
+            Assert.That(WaitUntil(Function() Tickets(IcCardFile) = 135, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone")))), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',fntick,'/',addtick,'/',user) from handcard where memberno=?", member), [Is].EqualTo("F3/100/35/Staff" & user))
+            Assert.That(Teater("reissue"), [Is].EqualTo(re0 + 35))
+            WaitUntil(Function() False, 800)
+            f.Close()
+        Finally
+            SetPorts(RfReader, 0)
+        End Try
+    End Sub
 End Class

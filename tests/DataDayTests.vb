@@ -64,13 +64,7 @@ Public Class DataDayTests
             PrintTicker.Stop()
             Dialogs.Start()
         End Try
-        Dim pdf = New IO.DirectoryInfo("/tmp/alderix/pdf").GetFiles("*.pdf").OrderBy(Function(x) x.LastWriteTimeUtc).Last().FullName
-        WaitUntil(Function() New IO.FileInfo(pdf).Length > 0, 10000)
-        Threading.Thread.Sleep(500)
-        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim text = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return text
+        Return LastPdfText()
     End Function
 
     Private Shared Function Booth() As String
@@ -867,6 +861,84 @@ Public Class DataDayTests
         Dim g = Grid(f, "Grid2")
         Assert.That(Column(g, 0), [Is].EqualTo({"2026-03-06", "2026-03-05"}))
         Assert.That(Column(g, 1), [Is].EqualTo({"79", "54"}))
+        f.Close()
+    End Sub
+
+    ' memberlist exportdata: Yes writes the list to report/member.csv, No copies it into an Excel sheet.
+    <Test> Public Sub MemberlistExportsTheListToCsvAndExcel()
+        Exec("PCOIN", "insert into cardno (memberno,card_no,cardno,amount,ban) values ('T0R000000095','CN95',95,4000,'')")
+        Exec("PCOIN", "insert into member (memberno,fullname,class,birthday,cometimes) values ('T0R000000095','Export Guy','M','1980-07-07',6)")
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "memberlist-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("ALDERIX_REPORT_DIR", dir)
+        Try
+            Dim f = Open("Front12ToolStripMenuItem1", "memberlist")
+            Ctl(f, "money").Text = "3900"
+            Click(f, "Button3")
+            Dim row = Column(Grid(f), 1).IndexOf("T0R000000095")
+            Assert.That(row, [Is].GreaterThanOrEqualTo(0))
+            Dim csv = IO.Path.Combine(Application.StartupPath, "report", "member.csv")
+            If IO.File.Exists(csv) Then IO.File.Delete(csv)
+            Dialogs.Start(DialogResult.Yes)
+            Click(f, "exportdata")
+            Assert.That(Dialogs.Seen, Has.Some.Contains("member.csv"))
+            Dim line = IO.File.ReadAllText(csv).Split({vbNewLine & Chr(3)}, StringSplitOptions.None).Single(Function(l) l.Contains("T0R000000095"))
+            Assert.That(line.Split(","c)(7), [Is].EqualTo("Export Guy"))
+            Dialogs.Start(DialogResult.No)
+            Click(f, "exportdata")
+            Assert.That(WaitUntil(Function() IO.Directory.Exists(dir) AndAlso IO.Directory.GetFiles(dir, "memberlist-*.xlsx").Length > 0), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Using book As New ClosedXML.Excel.XLWorkbook(IO.Directory.GetFiles(dir, "*.xlsx")(0))
+                Assert.That(book.Worksheet(1).Cell(1, 2).GetString(), [Is].EqualTo(Grid(f).Columns(1).HeaderText))
+                Assert.That(book.Worksheet(1).Cell(row + 2, 2).GetString(), [Is].EqualTo("T0R000000095"))
+                Assert.That(book.Worksheet(1).Cell(row + 2, 8).GetString(), [Is].EqualTo("Export Guy"))
+            End Using
+            f.Close()
+        Finally
+            Environment.SetEnvironmentVariable("ALDERIX_REPORT_DIR", Nothing)
+        End Try
+    End Sub
+
+    ' spend: double-click a unit cell, type, Enter: spend takes the unit for every branch, tmat for this branch only.
+    <Test> Public Sub SpendEditsUnitOfAConsumable()
+        Exec("WINGIFT", "insert into spend (giftno,gift,unit,unpri,logbrano) values ('SP02','Glue','tube',3,'001'),('SP02','Glue','tube',3,'002')")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,unit,unpri,logbrano) values ('SP02','Glue','tube',3,'001'),('SP02','Glue','tube',3,'002')")
+        Dim f = Open("Data13ToolStripMenuItem", "spend")
+        Dim g = Grid(f)
+        g.CurrentCell = g.Rows(Column(g, 0).IndexOf("SP02")).Cells(2)
+        Raise(g, "OnDoubleClick", EventArgs.Empty)
+        Dim box = Ctl(f, "TextBox1")
+        Assert.That(box.Text, [Is].EqualTo("tube"))
+        box.Text = "box"
+        Enter(box)
+        Assert.That(Scalar("WINGIFT", "select count(*) from spend where giftno='SP02' and unit='box'"), [Is].EqualTo(2))
+        Assert.That(Scalar("WINGIFT", "select group_concat(concat(logbrano,unit) order by logbrano) from tmat where giftno='SP02'"), [Is].EqualTo("001box,002tube"))
+        Assert.That(CStr(g.CurrentCell.Value), [Is].EqualTo("box"))
+        f.Close()
+    End Sub
+
+    ' bonuslist: an RF (F6) entry's machine is fixed in rfhandcard only; an unknown code is refused.
+    <Test> Public Sub BonuslistFixesTheMachineOfAnRfEntry()
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values ('BFM2','Drum','A','001')")
+        Exec("WINGIFT", "insert into rfhandcard (vtime,date,handname,machno,machine,handkind,cardno,addtick,user,memberno) values ('2026-06-02 10:00:00','2026-06-02','bonus','BFM1','Claw','F6','RF1',20,'u','T01000000007')")
+        Exec("WINGIFT", "insert into handcard (vtime,date,handname,machno,machine,handkind,cardno,addtick,user,memberno) values ('2026-06-02 10:00:00','2026-06-02','hand','BFM1','Claw','F2','HC1',5,'u','T01000000008')")
+        Dim f = Open("Day03ToolStripMenuItem", "bonuslist")
+        Dates(f, "2026-06-01", "2026-06-30")
+        Ctl(f, "machno").Text = ""
+        Click(f, "Button1")
+        Dim g = Grid(f)
+        Assert.That(Column(g, 5), [Is].EqualTo({"RF1"}))
+        Dim box = Ctl(f, "TextBox1")
+        g.CurrentCell = g.Rows(0).Cells(2)
+        Raise(g, "OnDoubleClick", EventArgs.Empty)
+        box.Text = "NOPE"
+        Enter(box)
+        Assert.That(Dialogs.Seen, Has.Some.Contains("代碼有誤"))
+        Assert.That(Scalar("WINGIFT", "select machno from rfhandcard where cardno='RF1'"), [Is].EqualTo("BFM1"))
+        Raise(g, "OnDoubleClick", EventArgs.Empty)
+        box.Text = "BFM2"
+        Enter(box)
+        Assert.That(Scalar("WINGIFT", "select concat(machno,'/',machine) from rfhandcard where cardno='RF1'"), [Is].EqualTo("BFM2/Drum"))
+        Assert.That(Scalar("WINGIFT", "select machno from handcard where cardno='HC1'"), [Is].EqualTo("BFM1"))
+        Assert.That(CStr(g.Rows(0).Cells(3).Value), [Is].EqualTo("Drum"))
         f.Close()
     End Sub
 End Class

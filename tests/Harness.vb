@@ -148,6 +148,17 @@ Public Module Session
         If InputReplies.Count = 0 Then InputTicker.Stop()
     End Sub
 
+    ' The text of the newest PDF in the PDF queue's folder.
+    Public Function LastPdfText() As String
+        Dim pdf = New IO.DirectoryInfo("/tmp/alderix/pdf").GetFiles("*.pdf").OrderBy(Function(x) x.LastWriteTimeUtc).Last().FullName
+        WaitUntil(Function() New IO.FileInfo(pdf).Length > 0, 10000)
+        Threading.Thread.Sleep(500)
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return text
+    End Function
+
     ' Lets the program's timers and posted events run until cond holds (or the time is up).
     Public Function WaitUntil(cond As Func(Of Boolean), Optional ms As Integer = 5000) As Boolean
         Dim t = Stopwatch.StartNew()

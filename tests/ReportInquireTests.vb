@@ -688,4 +688,35 @@ Public Class ReportInquireTests
         Assert.That(Rows(f, "Grid1")(0), Does.StartWith("2018-12-05|"))
         f.Close()
     End Sub
+
+    ' Button3 "離開" leaves the shift preview (its close button goes with it), Button5 "離開" the screen.
+    <Test> Public Sub RealcounterAndTransatmLeaveTheShiftPreviewThenTheScreen()
+        Exec("WINGIFT", "insert into atmip (machno,machine,kindno) values ('RC3','Desk3','A'),('TA3','Atm3','B')")
+        For Each s In {({"Inquire15ToolStripMenuItem", "realcounter", "RC3-Desk3"}), ({"Inquire14ToolStripMenuItem", "transatm", "TA3-Atm3"})}
+            Dim f = Open(s(0), s(1))
+            CType(Ctl(f, "atm"), ComboBox).SelectedItem = s(2)
+            Click(f, "Button2")
+            Assert.That(Ctl(f, "GroupBox2").Visible, [Is].True, s(1))
+            Click(f, "Button3")
+            Assert.That(Ctl(f, "GroupBox2").Visible, [Is].False, s(1))
+            Assert.That(Ctl(f, "Button4").Visible, [Is].False, s(1))
+            Assert.That(IsOpen(s(1)), [Is].True, s(1))
+            Click(f, "Button5")
+            Assert.That(IsOpen(s(1)), [Is].False, s(1))
+        Next
+    End Sub
+
+    <Test> Public Sub CoinvalPrintsTheMonthsEvaluation()
+        Exec("WINGIFT", "insert into balance (date,logbrano,truepri,truegift,truemoney) values ('201512','001',0.5,2,4321)")
+        Exec("WINGIFT", "insert into statistic (date,logbrano,kindno,kind,money,ticket,ticksave,bonus,giftcost) values ('201512','001','CV1','CvKind',250,40,10,3,9)")
+        Dim f = Open("Report051ToolStripMenuItem", "coinval")
+        SetText(f, "yy", "2015", "mm", "12")
+        Click(f, "Button1")
+        Assert.That(Rows(f, "Grid1"), Has.Exactly(1).StartsWith("CV1|CvKind|250|21|9|40|3|"))
+        Assert.That(Prints(f, "Button4"), [Is].True, String.Join("; ", Dialogs.Seen))
+        Dim text = LastPdfText()
+        Assert.That(text, Does.Contain("報表月份: 2015/12").And.Contain("4321"))
+        Assert.That(text, Does.Match("CV1\s+CvKind\s+250\s+21\s+9\s+40"))
+        f.Close()
+    End Sub
 End Class
