@@ -464,10 +464,8 @@ Partial Public Class combocard
         ' Stops any IC polling that is still running before a new read starts.
         PressSTOP = True
 
-        ' With no polling object the handler exits here, so the IC poll timer below is not started
-        ' either.
+        ' With no polling object only the IC poll timer below is started.
         If _cardPolling Is Nothing Then
-            Exit Sub
         Else
             ' A busy poller is stopped before it is restarted, so only one polling run is active.
             If _cardPolling.isBusy Then

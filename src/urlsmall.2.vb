@@ -189,7 +189,7 @@ Partial Public Class urlsmall
             Application.DoEvents()
             HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
             HttpClient.SetTimeOuts(10000, 10000, 10000, 10000)
-            HttpClient.Open("POST", URL, False)
+            HttpClient.Open("POST", userlogin.Branch_Url, False)
             HttpClient.setRequestHeader("Content-Type", "application/json")
             PostData = Txt_Str
             HttpClient.send(PostData)

@@ -123,6 +123,9 @@ Public Class CardTests
 
     <SetUp> Public Sub NoCard()
         Lift()
+        ' The card poller posts its events to the context current at its start; with no message loop running, the
+        ' end of a modal box can leave the test thread without one (the events would then run on the poll thread).
+        If Threading.SynchronizationContext.Current Is Nothing Then Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
     End Sub
 
     <TearDown> Public Sub Done()
@@ -313,6 +316,32 @@ Public Class CardTests
         f.Hide()
     End Sub
 
+    ' An activated card of member (5 tickets, the member-no copy set, sector 1 under the new key) with store
+    ' and card no. n in block 4.
+    Shared Function ActivatedCard(member As String, n As Integer, store As Byte) As Byte()
+        Dim img = Card("M", member, 2, n, 5, copy:=member), k = Key("NewViPID_STR")
+        Array.Copy(k, 0, img, 48, 6)
+        Array.Copy(k, 0, img, 58, 6)
+        Array.Copy(New Byte() {0, store, CByte(n >> 16), CByte((n >> 8) And 255), CByte(n And 255)}, 0, img, 16, 5)
+        Return img
+    End Function
+
+    ' eater desks' F1: waits for eater 1's count, a guard stopping that wait after 20 s; then the guard stops, after
+    ' 6 s, the wait for the next count the job starts again at its end (the test stops the guard when done).
+    Shared Guard As Timer
+    Shared Sub PressF1(f As Form)
+        Guard = New Timer With {.Interval = 20000}
+        AddHandler Guard.Tick, Sub()
+                                   Guard.Stop()
+                                   f.GetType().GetField("PressSTOP", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
+                               End Sub
+        Guard.Start()
+        Click(f, "f1button")
+        Guard.Stop()
+        Guard.Interval = 6000
+        Guard.Start()
+    End Sub
+
     ' eater (area T) F1: the tickets counted by eater 1 are credited to a member card put on the reader
     ' (RF_Start writes the purse, EditPoint the rows).
     <Test> Public Sub CreditEaterTicketsToACard()
@@ -320,25 +349,16 @@ Public Class CardTests
         SetPorts(RfReader, 0, ", ticka=4")
         IO.File.WriteAllText("/tmp/alderix/eater1.count", "30" & vbLf)
         Dim f = Open("Front01ToolStripMenuItem", "eater")
-        Dim guard As New Timer With {.Interval = 20000}
-        AddHandler guard.Tick, Sub()
-                                   guard.Stop()
-                                   f.GetType().GetField("PressSTOP", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
-                               End Sub
         Try
             Dialogs.Start()
-            guard.Start()
-            Click(f, "f1button")
-            guard.Stop()
+            PressF1(f)
             Assert.That(Ctl(f, "vticket").Text, [Is].EqualTo("30"))
-            guard.Interval = 6000 ' EditPoint clicks F1 again to wait for the next count: stop that wait
-            guard.Start()
             Place(CardFile, Card("M", member, 9, n, 100))
             Assert.That(WaitUntil(Function() Tickets(CardFile) = 130, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
             Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select count(*) from cardmember where memberno=? and fntick=100 and extick=30", member)) = 1), [Is].True, String.Join(" | ", Dialogs.Seen))
             Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=9", n), [Is].EqualTo(130))
         Finally
-            guard.Stop()
+            Guard.Stop()
             Click(f, "escbutton")
             f.Close()
             SetPorts(RfReader, 0, ", ticka=0")
@@ -365,11 +385,7 @@ Public Class CardTests
         Assert.That(WaitUntil(Function() Ctl(f, "eticket").Text = "60", 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Lift()
         Click(f, "Button8")
-        Dim img = Card("M", member, 2, n, 5, copy:=member), k = Key("NewViPID_STR")
-        Array.Copy(k, 0, img, 48, 6)
-        Array.Copy(k, 0, img, 58, 6)
-        Array.Copy(New Byte() {0, 2, CByte(n >> 16), CByte((n >> 8) And 255), CByte(n And 255)}, 0, img, 16, 5)
-        Place(CardFile, img)
+        Place(CardFile, ActivatedCard(member, n, 2))
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成合併")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(160))
         Assert.That(Scalar("WINGIFT", "select concat(fntick,'/',addtick) from rfhandcard where memberno=?", member), [Is].EqualTo("100/60"))
@@ -422,7 +438,11 @@ Public Class CardTests
     ' branch 001, user id) put on the reader and taken off again; answers go to an InputBox it shows.
     Shared Function EaterStaff(key As String, user As String, limit As Integer, ParamArray answers() As String) As Form
         Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,?)", user, "Staff" & user, limit)
-        Dim f = Open("Front01ToolStripMenuItem", "eater")
+        Return StaffCard(Open("Front01ToolStripMenuItem", "eater"), key, user, answers)
+    End Function
+
+    ' The same on a ticket desk already open (f).
+    Shared Function StaffCard(f As Form, key As String, user As String, answers() As String) As Form
         Dialogs.Start()
         Click(f, "escbutton")
         Click(f, key)
@@ -476,11 +496,7 @@ Public Class CardTests
         ServerCard(cardNo, member, "001")
         Dim f = EaterStaff("f2button", "S" & n, 500)
         KeyIn(Ctl(f, "vticket"), "45")
-        Dim img = Card("M", member, 2, n, 5, copy:=member), k = Key("NewViPID_STR")
-        Array.Copy(k, 0, img, 48, 6)
-        Array.Copy(k, 0, img, 58, 6)
-        Array.Copy(New Byte() {0, 2, CByte(n >> 16), CByte((n >> 8) And 255), CByte(n And 255)}, 0, img, 16, 5)
-        Place(CardFile, img)
+        Place(CardFile, ActivatedCard(member, n, 2))
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone"))), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(145))
         Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',fntick,'/',addtick,'/',member_no) from rfhandcard where memberno=?", member), [Is].EqualTo("F2/100/45/AE" & n))
@@ -639,6 +655,550 @@ Public Class CardTests
             f.Close()
         Finally
             SetPorts(RfReader, 0)
+        End Try
+    End Sub
+
+    ' Opens the desk the menu item picks for this area and POS setting, with message boxes answered.
+    Shared Function Desk(item As String, form As String, area As String, pos As Integer) As Form
+        Dialogs.Start(Dialogs.Answer)
+        Return OpenDesk(item, form, area, pos)
+    End Function
+
+    Shared Sub Press(f As Form, k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {New KeyEventArgs(k)})
+        Application.DoEvents()
+    End Sub
+
+    Shared Function Booth() As String
+        Menu()
+        Return CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))
+    End Function
+
+    ' The other gift counters (POS, area C, area C with POS): a gift scanned, Button4, the card's tickets pay
+    ' for it on the card, in pcoin.cardno and the booth's stock.
+    <TestCase("T", 1, "posexchange")>
+    <TestCase("C", 0, "csoexchange")>
+    <TestCase("C", 1, "csoposexchange")>
+    Public Sub ExchangeAGiftWithTheCardsTicketsAtEachCounter(area As String, pos As Integer, form As String)
+        Dim n = Uniq(), gift = "GK" & n.ToString("000000"), member = "TK" & n
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Card gift',50,'50',10,5)", gift)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Card gift',?,5,5,50,10)", gift, Booth())
+        Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,500)", n, member)
+        Dialogs.Start()
+        Dim f = Desk("Front02ToolStripMenuItem", form, area, pos)
+        Click(f, "Button2")
+        KeyIn(Ctl(f, "exbarcode"), gift)
+        Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("50"), String.Join(" | ", Dialogs.Seen))
+        Click(f, "Button4")
+        Place(CardFile, Card("M", member, 7, n, 500))
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = 450, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 4), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=7", n), [Is].EqualTo(450))
+        Click(f, "Button2")
+        f.Hide()
+    End Sub
+
+    ' csoeater / csoposeater F2: after the staff ID card, the tickets keyed in go onto the member card,
+    ' logged in HANDCARD and added to the day's tickout.
+    <TestCase("C", 0, "csoeater")>
+    <TestCase("C", 1, "csoposeater")>
+    Public Sub IssueTicketsByHandInTheCsoDesks(area As String, pos As Integer, form As String)
+        Dim n = Uniq(), member = "TY" & n, user = "S" & n, out0 = Teater("tickout")
+        Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,500)", user, "Staff" & user)
+        Dialogs.Start()
+        Dim f = StaffCard(Desk("Front01ToolStripMenuItem", form, area, pos), "f2button", user, {})
+        EaterMemberCard(f, "40", member, n, 140)
+        Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardkind,'/',fntick,'/',addtick,'/',user) from handcard where memberno=?", member), [Is].EqualTo("F2/T/100/40/Staff" & user))
+        Assert.That(Teater("tickout"), [Is].EqualTo(out0 + 40))
+        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=9", n), [Is].EqualTo(140))
+        f.Close()
+    End Sub
+
+    ' csoeater / csoposeater F9 掃碼 (f8button): the tickets keyed in go to the member's mini-program account
+    ' named by the QR code (id, time, md5 of id+time+token): the server's balance goes up, HANDCARD and tickout record it.
+    <TestCase("C", 0, "csoeater")>
+    <TestCase("C", 1, "csoposeater")>
+    Public Sub PostTicketsByQrCodeInTheCsoDesks(area As String, pos As Integer, form As String)
+        Dim n = Uniq(), id = "MQ" & n, code = "QR" & n, user = "S" & n, out0 = Teater("tickout")
+        Dim data = If(IO.File.Exists(ServerData), JObject.Parse(IO.File.ReadAllText(ServerData)), New JObject)
+        If data("members") Is Nothing Then data("members") = New JArray
+        CType(data("members"), JArray).Add(New JObject From {{"member_id", id}, {"code", code}, {"coin_num", 0}, {"ticket_num", 10}})
+        IO.File.WriteAllText(ServerData, data.ToString())
+        Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,500)", user, "Staff" & user)
+        Dialogs.Start()
+        Dim f = StaffCard(Desk("Front01ToolStripMenuItem", form, area, pos), "f2button", user, {})
+        KeyIn(Ctl(f, "vticket"), "35")
+        Click(f, "f8button")
+        Assert.That(Ctl(f, "Panel3").Visible, [Is].True)
+        Dim t = "20260101120000"
+        Dim sum = String.Concat(Security.Cryptography.MD5.Create().ComputeHash(Text.Encoding.ASCII.GetBytes(code & t & "YOUR_API_TOKEN")).Select(Function(b) b.ToString("x2")))
+        KeyIn(Ctl(f, "QrCode"), code & "," & t & "," & sum)
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Contains(id & ": 存票完成"), 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Dim m = Enumerable.First(CType(JObject.Parse(IO.File.ReadAllText(ServerData))("members"), JArray), Function(x As JToken) CStr(x("member_id")) = id)
+        Assert.That(CInt(m("ticket_num")), [Is].EqualTo(45))
+        Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardno,'/',fntick,'/',addtick) from handcard where memberno=?", id), [Is].EqualTo("F2/" & id & "/10/35"))
+        Assert.That(Teater("tickout"), [Is].EqualTo(out0 + 35))
+        Click(f, "escbutton")
+        f.Close()
+    End Sub
+
+    ' pospromo (posexchange Button13): a promotion picked by its button, Button2, the member's card gets the
+    ' promotion's tickets, pcoin.cardno, HANDCARD and MEMPROMO record it.
+    <Test> Public Sub AwardAPromotionInPospromo()
+        Dim n = Uniq(), member = "TV" & n, promo = "PosPromo" & n
+        Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,nvip) values ('B','A',?,?,1,25,1)", "V" & n, promo)
+        Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Promo member','1990-01-02')", member)
+        Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket) values (?,4,?,'C','N',100)", member, n)
+        Dialogs.Start()
+        AppForm("pospromo").Close()
+        Dim ex = Desk("Front02ToolStripMenuItem", "posexchange", "T", 1)
+        Click(ex, "Button2")
+        Click(ex, "Button13")
+        Dim f = AppForm("pospromo")
+        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Assert.That(Ctl(f, "promono").Text, [Is].EqualTo("V" & n), String.Join(" | ", Dialogs.Seen))
+        Click(f, "Button2")
+        Place(CardFile, Card("M", member, 4, n, 100))
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = 125, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成作業"))), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=4", n), [Is].EqualTo(125))
+        Assert.That(Scalar("WINGIFT", "select concat(fntick,'/',addtick,'/',handkind) from handcard where memberno=?", member), [Is].EqualTo("100/25/V" & n))
+        Assert.That(Scalar("PCOIN", "select concat(promono,'/',ticketqty) from mempromo where memberno=?", member), [Is].EqualTo("V" & n & "/25"))
+        Click(f, "Button1")
+        f.Close()
+        ex.Hide()
+    End Sub
+
+    ' csocombocard (csoexchange Button14): Button5 zeroes a Funcard, then Button8 merges its tickets into an
+    ' activated member card whose account the branch server knows: pcoin and rfhandcard take the tickets.
+    <Test> Public Sub MergeAnAccountInCsocombocard()
+        Dim n = Uniq(), src = "TNR" & n.ToString("000000000"), member = "T0R" & n.ToString("000000000"), cardNo = "0004" & n.ToString("X6")
+        Exec("PCOIN", "insert into cardno (memberno,card_no,lastbrano,storeno,cardno,cardkind,class,newticket,lastdate) values (?,?,'001',2,?,'C','N',100,'2024-01-01')", member, cardNo, n)
+        ServerCard(cardNo, member, "001")
+        Dialogs.Start(DialogResult.Yes)
+        Dim ex = Desk("Front02ToolStripMenuItem", "csoexchange", "C", 0)
+        Click(ex, "Button2")
+        Click(ex, "Button14")
+        Dim f = AppForm("csocombocard")
+        Click(f, "Button5")
+        Place(CardFile, Card("M", src, 8, n, 60))
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = 0 AndAlso Ctl(f, "eticket").Text = "60", 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Lift()
+        Click(f, "Button8")
+        Place(CardFile, ActivatedCard(member, n, 4))
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成合併")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(160))
+        Assert.That(Scalar("WINGIFT", "select concat(fntick,'/',addtick) from rfhandcard where memberno=?", member), [Is].EqualTo("100/60"))
+        Assert.That(Tickets(CardFile), [Is].EqualTo(5))
+        f.Hide()
+        ex.Hide()
+    End Sub
+
+    ' exchange Button3 贈出退回 (Yes), a gift scanned, Button4 then Button16: the returned gift goes back to the
+    ' booth's stock and a voucher for its tickets is printed (a CB paperout row, one PAPER form used).
+    <Test> Public Sub ReturnAGiftForAVoucherInExchange()
+        Dim n = Uniq(), gift = "GR" & n.ToString("000000")
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Back gift',37,'37',10,5)", gift)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Back gift',?,5,5,37,10)", gift, Booth())
+        Exec("WINGIFT", "delete from tmat where giftno='PAPER' and logbrano='001'")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,logbrano,stock,talking,beuse) values ('PAPER','Voucher','001',50,50,0)")
+        Dim cb0 = CInt(Scalar("WINGIFT", "select count(*) from paperout where ban='CB' and right(paperno,5)='00037'"))
+        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button2")
+        Click(f, "Button3")
+        Assert.That(Ctl(f, "exlable").Text, [Is].EqualTo(Ctl(f, "Button3").Text))
+        KeyIn(Ctl(f, "exbarcode"), gift)
+        Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("37"), String.Join(" | ", Dialogs.Seen))
+        Click(f, "Button4")
+        Click(f, "Button16")
+        Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 6), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("WINGIFT", "select count(*) from paperout where ban='CB' and right(paperno,5)='00037'"), [Is].EqualTo(cb0 + 1))
+        Assert.That(Scalar("WINGIFT", "select stock from tmat where giftno='PAPER' and logbrano='001'"), [Is].EqualTo(49))
+        Click(f, "Button2")
+        f.Hide()
+    End Sub
+
+    ' exchange: selecting a line shows its name; Button6 (F2) changes a line's quantity (KeyData, Enter), as does a double-click on it: the line and the total follow; Button10 takes
+    ' a scanned voucher out again (paperout mark cleared); the keys F8 / F5 open the voucher box and confirm.
+    <Test> Public Sub ChangeQuantityAndRemoveAVoucherInExchange()
+        Dim n = Uniq(), gift = "GQ" & n.ToString("000000"), paper = Format(Now, "yyMMdd") & "4" & (n Mod 100000).ToString("00000") & "00015"
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Qty gift',20,'20',10,5)", gift)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Qty gift',?,5,5,20,10)", gift, Booth())
+        Exec("WINGIFT", "insert into paperout (paperno,outdate,cardkind,mark) values (?,?,'T','')", paper, Today.ToString("yyyy-MM-dd"))
+        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start()
+        Click(f, "Button2")
+        KeyIn(Ctl(f, "exbarcode"), gift)
+        Dim g = CType(Ctl(f, "Grid1"), DataGridView)
+        g.CurrentCell = g.Rows(1).Cells(0)
+        g.CurrentCell = g.Rows(0).Cells(0)
+        Assert.That(Ctl(f, "GroupBox4").Text, [Is].EqualTo("Qty gift"))
+        Click(f, "Button6")
+        Assert.That(Ctl(f, "KeyData").Visible, [Is].True)
+        KeyIn(Ctl(f, "KeyData"), "3")
+        Assert.That(CStr(g.Rows(0).Cells(3).Value) & "/" & Ctl(f, "exticket").Text, [Is].EqualTo("3/60"))
+        g.CurrentCell = g.Rows(0).Cells(3)
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, {EventArgs.Empty})
+        KeyIn(Ctl(f, "KeyData"), "2")
+        Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("40"))
+        Press(f, Keys.F8)
+        Assert.That(Ctl(f, "GroupBox6").Visible, [Is].True)
+        KeyIn(Ctl(f, "paperno"), paper)
+        Assert.That(Scalar("WINGIFT", "select mark from paperout where paperno=?", paper), [Is].EqualTo("*"))
+        Click(f, "Button10")
+        Assert.That(Scalar("WINGIFT", "select mark from paperout where paperno=?", paper), [Is].EqualTo(""))
+        Assert.That(Ctl(f, "Paper_total").Text, [Is].EqualTo("0"))
+        Press(f, Keys.F5)
+        Assert.That(Dialogs.Seen, Has.Some.Contains("兌換券未輸入"))
+        Click(f, "Button11")
+        Click(f, "Button2")
+        f.Hide()
+    End Sub
+
+    ' eater F2 then F8 兌換券: the hand-issued tickets are printed as a T voucher: a T paperout row, a PAPER
+    ' HANDCARD row, the day's tickout and tpaperout up.
+    <Test> Public Sub PrintATicketVoucherInEater()
+        Dim n = Uniq(), staff = "StaffS" & n, out0 = Teater("tickout"), paper0 = Teater("tpaperout")
+        Exec("WINGIFT", "delete from tmat where giftno='PAPER' and logbrano='001'")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,logbrano,stock,talking,beuse) values ('PAPER','Voucher','001',50,50,0)")
+        Dim f = EaterStaff("f2button", "S" & n, 500)
+        KeyIn(Ctl(f, "vticket"), "13")
+        Click(f, "f8button")
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgremovepaper")))), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("WINGIFT", "select concat(ban,'/',cardkind,'/',right(paperno,5)) from paperout where user=?", staff), [Is].EqualTo("F2/T/00013"))
+        Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardkind,'/',cardname,'/',fntick,'/',addtick) from handcard where user=?", staff), [Is].EqualTo("F2/T/PAPER/0/13"))
+        Assert.That(Teater("tickout") & "/" & Teater("tpaperout"), [Is].EqualTo((out0 + 13) & "/" & (paper0 + 13)))
+        Assert.That(Ctl(f, "fungroup").Enabled, [Is].True)
+        f.Close()
+    End Sub
+
+    ' eater keys: F3 works as f3button; while a job waits for the member card (fungroup off) F6 is ignored;
+    ' Esc clears the job, after which F6 works again.
+    <Test> Public Sub EaterFunctionKeys()
+        Dim n = Uniq()
+        Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,500)", "S" & n, "StaffS" & n)
+        Dim f = Open("Front01ToolStripMenuItem", "eater")
+        Dialogs.Start()
+        Press(f, Keys.Escape)
+        Press(f, Keys.F3)
+        Assert.That(Ctl(f, "funhead").Text & "/" & Ctl(f, "InsrtMSG").Text, [Is].EqualTo(Ctl(f, "f3button").Text & "/請放上ID卡"))
+        Place(CardFile, Card("D", "S" & n, 0, 0, 0))
+        Assert.That(WaitUntil(Function() CInt(Priv(f, "IDoK")) = 1, 8000), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Lift()
+        KeyIn(Ctl(f, "vticket"), "5")
+        Assert.That(Ctl(f, "fungroup").Enabled, [Is].False)
+        Press(f, Keys.F6)
+        Assert.That(Ctl(f, "funhead").Text, [Is].EqualTo(Ctl(f, "f3button").Text))
+        Press(f, Keys.Escape)
+        Assert.That(Ctl(f, "InsrtMSG").Visible Or Not Ctl(f, "fungroup").Enabled, [Is].False)
+        Press(f, Keys.F6)
+        Assert.That(Ctl(f, "funhead").Text, [Is].EqualTo(Ctl(f, "f6button").Text))
+        Click(f, "escbutton")
+        f.Close()
+    End Sub
+
+    ' csoexchange / csoposexchange: Button17 (the system's exrate, here 80%) discounts the line; Button4 then
+    ' Button16 (F9 掃碼) pays with the member's mini-program QR code: the server's balance, the booth's stock
+    ' and subpaybox take the discounted tickets.
+    <TestCase("C", 0, "csoexchange")>
+    <TestCase("C", 1, "csoposexchange")>
+    Public Sub PayADiscountedGiftByQrCodeAtTheCsoCounters(area As String, pos As Integer, form As String)
+        Dim n = Uniq(), gift = "GZ" & n.ToString("000000"), id = "MZ" & n, code = "QZ" & n
+        Dim data = If(IO.File.Exists(ServerData), JObject.Parse(IO.File.ReadAllText(ServerData)), New JObject)
+        If data("members") Is Nothing Then data("members") = New JArray
+        CType(data("members"), JArray).Add(New JObject From {{"member_id", id}, {"code", code}, {"coin_num", 0}, {"ticket_num", 100}})
+        IO.File.WriteAllText(ServerData, data.ToString())
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Qr gift',30,'30',10,5)", gift)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Qr gift',?,5,5,30,10)", gift, Booth())
+        Exec("WINGIFT", "update system set exrate=80")
+        Dialogs.Start()
+        Try
+            AppForm(form).Close()
+            Dim f = Desk("Front02ToolStripMenuItem", form, area, pos)
+            Click(f, "Button2")
+            KeyIn(Ctl(f, "exbarcode"), gift)
+            Dim g = CType(Ctl(f, "Grid1"), DataGridView)
+            g.CurrentCell = g.Rows(0).Cells(0)
+            Click(f, "Button17")
+            Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("24"), String.Join(" | ", Dialogs.Seen))
+            Click(f, "Button4")
+            Click(f, "Button16")
+            Dim t = "20260101120000"
+            Dim sum = String.Concat(Security.Cryptography.MD5.Create().ComputeHash(Text.Encoding.ASCII.GetBytes(code & t & "YOUR_API_TOKEN")).Select(Function(b) b.ToString("x2")))
+            KeyIn(Ctl(f, "QrCode"), code & "," & t & "," & sum)
+            Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select count(*) from subpaybox where memberno=?", id)) > 0, 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(Scalar("WINGIFT", "select extick from subpaybox where memberno=?", id), [Is].EqualTo(24))
+            Dim m = Enumerable.First(CType(JObject.Parse(IO.File.ReadAllText(ServerData))("members"), JArray), Function(x As JToken) CStr(x("member_id")) = id)
+            Assert.That(CInt(m("ticket_num")), [Is].EqualTo(76))
+            Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 4), [Is].True)
+            Click(f, "Button2")
+            f.Close()
+        Finally
+            Exec("WINGIFT", "update system set exrate=100")
+        End Try
+    End Sub
+
+    ' memberpromo Button4 掃碼: the member no. scanned instead of a card: the branch server is asked for the card,
+    ' the member's account at this branch takes the promotion's tickets and MEMPROMO records it.
+    <Test> Public Sub AwardAPromotionByQrCodeInMemberpromo()
+        Dim n = Uniq(), member = "TQR" & n.ToString("000000000"), cardNo = "0005" & n.ToString("X6"), promo = "QrPromo" & n
+        Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,nvip) values ('B','A',?,?,1,25,1)", "Q" & n, promo)
+        Exec("VIPCARD", "insert into member (memberno,class,certificateno,checkforeign,birthday,date,brano,storeno,cardno,fullname,card_no,member_no) values (?,'M','X1',1,'1990-01-02','2020-01-01','001',1,?,'Qr member',?,?)", member, n, cardNo, "AQ" & n)
+        Exec("PCOIN", "insert into cardno (memberno,card_no,member_no,lastbrano,storeno,cardno,cardkind,class,newticket,lastdate) values (?,?,?,'001',1,?,'C','N',100,'2024-01-01')", member, cardNo, "AQ" & n, n)
+        ServerCard(cardNo, member, "001")
+        AppForm("memberpromo").Close()
+        Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start()
+        Click(ex, "Button2")
+        Click(ex, "Button13")
+        Dim f = AppForm("memberpromo")
+        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Click(f, "Button4")
+        Assert.That(Ctl(f, "QRCODE").Visible, [Is].True)
+        KeyIn(Ctl(f, "QRCODE"), LCase(member))
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Contains("結束: 完成兌換"), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(125))
+        Assert.That(Scalar("PCOIN", "select concat(promono,'/',ticketqty) from mempromo where memberno=?", member), [Is].EqualTo("Q" & n & "/25"))
+        Click(f, "Button1")
+        f.Close()
+    End Sub
+
+    ' exchange voucher box: a number typed by hand (not the 17 characters of a scan) is refused by the scanner
+    ' guard (Timer1) and cleared; after Button17 and a staff ID card, hand entry is let through.
+    <Test> Public Sub HandTypedVoucherNeedsAStaffCardInExchange()
+        Dim n = Uniq(), user = "S" & n
+        Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,0)", user, "Staff" & user)
+        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start()
+        Click(f, "Button2")
+        Click(f, "Button7")
+        Ctl(f, "paperno").Text = "12345"
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Contains("Error: 請使用掃描槍"), 8000), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(WaitUntil(Function() Ctl(f, "paperno").Text = ""), [Is].True)
+        Click(f, "Button17")
+        Place(CardFile, Card("D", user, 0, 0, 0))
+        Assert.That(WaitUntil(Function() CBool(Priv(f, "KeyOk")), 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Priv(f, "LocalUser"), [Is].EqualTo("Staff" & user))
+        Lift()
+        Dialogs.Seen.Clear()
+        Ctl(f, "paperno").Text = "12345"
+        WaitUntil(Function() False, 4000)
+        Assert.That(Dialogs.Seen, [Is].Empty)
+        Assert.That(Ctl(f, "paperno").Text, [Is].EqualTo("12345"))
+        Click(f, "Button7")
+        Assert.That(Priv(f, "KeyOk"), [Is].False)
+        Click(f, "Button11")
+        Click(f, "Button2")
+        f.Hide()
+    End Sub
+
+    ' exchange Button3 贈出退回 (after Button5 back and forth), a gift scanned, Button4 and the member card: the
+    ' returned gift's tickets go back onto the card and into pcoin, the gift back into the booth's stock.
+    <Test> Public Sub ReturnAGiftOntoTheCardInExchange()
+        Dim n = Uniq(), gift = "GB" & n.ToString("000000"), member = "TR" & n
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Back gift',37,'37',10,5)", gift)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Back gift',?,5,5,37,10)", gift, Booth())
+        Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,200)", n, member)
+        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button2")
+        Click(f, "Button3")
+        Click(f, "Button5")
+        Assert.That(Ctl(f, "exlable").Text, [Is].EqualTo("兌換贈品"))
+        Click(f, "Button3")
+        Assert.That(Ctl(f, "exlable").Text, [Is].EqualTo(Ctl(f, "Button3").Text))
+        KeyIn(Ctl(f, "exbarcode"), gift)
+        Click(f, "Button4")
+        Place(CardFile, Card("M", member, 7, n, 200))
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = 237, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 6), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=7", n), [Is].EqualTo(237))
+        Click(f, "Button2")
+        f.Hide()
+    End Sub
+
+    ' memberpromo birthday gift (promotion PA): a member whose birthday is not this month is refused, one who took
+    ' this year's gift (3001 in MEMPROMO) is refused too; the card keeps its tickets.
+    <Test> Public Sub BirthdayPromotionRulesInMemberpromo()
+        Dim n = Uniq(), m = Uniq(), away = "TBA" & n, taken = "TBB" & m, promo = "Birthday" & n
+        Exec("WINGIFT", "delete from promoset where ban='P' and itemno='A'")
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,nvip) values ('P','A','3001',?,1,25,1)", promo)
+        Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Away',?),(?,'M','Taken',?)", away, Today.AddMonths(6).ToString("1990-MM-15"), taken, Today.ToString("1990-MM-15"))
+        Exec("VIPCARD", "insert into mempromo (date,vtime,promono,memberno) values (?,?,3001,?)", Today.ToString("yyyy-MM-dd"), Today.ToString("yyyy-MM-dd") & " 09:00:00", taken)
+        Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket) values (?,4,?,'C','N',100),(?,4,?,'C','N',100)", away, n, taken, m)
+        AppForm("memberpromo").Close()
+        Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start()
+        Click(ex, "Button2")
+        Click(ex, "Button13")
+        Dim f = AppForm("memberpromo")
+        For Each c In {Tuple.Create(away, n, "Error: 本月非壽星"), Tuple.Create(taken, m, "本年度生日禮已領取過")}
+            CType(f.Controls.Cast(Of Control).First(Function(x) TypeOf x Is Button AndAlso x.Text = promo), Button).PerformClick()
+            Click(f, "Button2")
+            Place(CardFile, Card("M", c.Item1, 4, c.Item2, 100))
+            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(c.Item3)), 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(Tickets(CardFile), [Is].EqualTo(100))
+            Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=4", c.Item2), [Is].EqualTo(100))
+            Lift()
+            Click(f, "Button1")
+        Next
+        f.Close()
+    End Sub
+
+    ' combocard: leaving the screen while it waits for a card asks to cancel; Yes stops the wait, so a card put on
+    ' the reader afterwards is left alone, and Button5 is offered again.
+    <Test> Public Sub LeavingCombocardWhileWaitingCancels()
+        Dim n = Uniq(), member = "TNR" & n.ToString("000000000")
+        Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+        Click(ex, "Button2")
+        Click(ex, "Button14")
+        Dim f = AppForm("combocard")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button5")
+        Assert.That(Ctl(f, "InsrtMSG").Visible, [Is].True)
+        GetType(Form).GetMethod("OnDeactivate", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {EventArgs.Empty})
+        Assert.That(Dialogs.Seen, Has.Some.StartsWith("取消作業: "))
+        Assert.That(Ctl(f, "InsrtMSG").Visible, [Is].False)
+        Assert.That(Ctl(f, "Button5").Enabled, [Is].True)
+        Place(CardFile, Card("M", member, 8, n, 60))
+        WaitUntil(Function() False, 2000)
+        Assert.That(Tickets(CardFile), [Is].EqualTo(60))
+        f.Hide()
+    End Sub
+
+    ' eater F1 then F8 兌換券: the tickets counted by eater 1 are printed as a voucher instead of going onto a card:
+    ' a T paperout row (ban F1), the day's tickout and tpaperout up; then the desk waits for the next count.
+    <Test> Public Sub PrintEaterTicketsAsAVoucher()
+        Dim out0 = Teater("tickout"), paper0 = Teater("tpaperout")
+        Dim f1 = CInt(Scalar("WINGIFT", "select count(*) from paperout where ban='F1' and cardkind='T' and right(paperno,5)='00027'"))
+        Exec("WINGIFT", "delete from tmat where giftno='PAPER' and logbrano='001'")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,logbrano,stock,talking,beuse) values ('PAPER','Voucher','001',50,50,0)")
+        SetPorts(RfReader, 0, ", ticka=4")
+        IO.File.WriteAllText("/tmp/alderix/eater1.count", "27" & vbLf)
+        Dim f = Open("Front01ToolStripMenuItem", "eater")
+        Try
+            Dialogs.Start()
+            PressF1(f)
+            Assert.That(Ctl(f, "vticket").Text, [Is].EqualTo("27"))
+            Click(f, "f8button")
+            Assert.That(Dialogs.Seen, Has.Some.Contains(Lang("msgremovepaper")))
+            Assert.That(Teater("tickout") & "/" & Teater("tpaperout"), [Is].EqualTo((out0 + 27) & "/" & (paper0 + 27)))
+            Assert.That(Scalar("WINGIFT", "select count(*) from paperout where ban='F1' and cardkind='T' and right(paperno,5)='00027'"), [Is].EqualTo(f1 + 1))
+            Assert.That(Scalar("WINGIFT", "select stock from tmat where giftno='PAPER' and logbrano='001'"), [Is].EqualTo(49))
+        Finally
+            Guard.Stop()
+            Click(f, "escbutton")
+            f.Close()
+            SetPorts(RfReader, 0, ", ticka=0")
+        End Try
+    End Sub
+
+    ' exchange with the IC reader on COM3 (no RF reader): a gift scanned, Button4, the member card inserted in the IC
+    ' reader pays for it (Pollreader, IC_Start): the card's purse, pcoin.cardno and the booth's stock.
+    <Test> Public Sub ExchangeAGiftWithTheIcReader()
+        Dim n = Uniq(), gift = "GI" & n.ToString("000000"), member = "TJ" & n
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Ic gift',50,'50',10,5)", gift)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Ic gift',?,5,5,50,10)", gift, Booth())
+        Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,500)", n, member)
+        AppForm("exchange").Close()
+        SetPorts("NULL", 3)
+        Try
+            Dim f = Open("Front02ToolStripMenuItem", "exchange")
+            Dialogs.Start()
+            Click(f, "Button2")
+            KeyIn(Ctl(f, "exbarcode"), gift)
+            Click(f, "Button4")
+            Place(IcCardFile, Card("M", member, 7, n, 500))
+            Assert.That(WaitUntil(Function() Tickets(IcCardFile) = 450, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 4), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=7", n), [Is].EqualTo(450))
+            Click(f, "Button2")
+            WaitUntil(Function() False, 800)
+            f.Close()
+        Finally
+            SetPorts(RfReader, 0)
+        End Try
+    End Sub
+
+    ' memberpromo with the IC reader on COM3 (no RF reader): a promotion awarded to a card inserted in the IC reader
+    ' (Pollreader, IC_Start): the card's purse and MEMPROMO.
+    <Test> Public Sub AwardAPromotionWithTheIcReader()
+        Dim n = Uniq(), member = "TQI" & n, promo = "IcPromo" & n
+        Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,nvip) values ('B','A',?,?,1,25,1)", "I" & n, promo)
+        Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Ic member','1990-01-02')", member)
+        Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket) values (?,4,?,'C','N',100)", member, n)
+        AppForm("exchange").Close()
+        AppForm("memberpromo").Close()
+        SetPorts("NULL", 3)
+        Try
+            Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+            Dialogs.Start()
+            Click(ex, "Button2")
+            Click(ex, "Button13")
+            Dim f = AppForm("memberpromo")
+            CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+            Click(f, "Button2")
+            Place(IcCardFile, Card("M", member, 4, n, 100))
+            Assert.That(WaitUntil(Function() Tickets(IcCardFile) = 125, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(WaitUntil(Function() CInt(If(Scalar("PCOIN", "select ticketqty from mempromo where memberno=?", member), 0)) = 25), [Is].True, String.Join(" | ", Dialogs.Seen))
+            WaitUntil(Function() False, 800)
+            f.Close()
+            ex.Close()
+        Finally
+            SetPorts(RfReader, 0)
+        End Try
+    End Sub
+
+    ' combocard with the IC reader on COM3 (no RF reader): Button5 zeroes a Funcard inserted in the IC reader (IC_Zero).
+    <Test> Public Sub ZeroACardWithTheIcReader()
+        Dim n = Uniq(), fun = "TNR" & n.ToString("000000000")
+        AppForm("exchange").Close()
+        AppForm("combocard").Close()
+        SetPorts("NULL", 3)
+        Try
+            Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+            Click(ex, "Button2")
+            Click(ex, "Button14")
+            Dim f = AppForm("combocard")
+            Dialogs.Start(DialogResult.Yes)
+            Click(f, "Button5")
+            Place(IcCardFile, Card("M", fun, 8, n, 60))
+            Assert.That(WaitUntil(Function() Tickets(IcCardFile) = 0, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(Ctl(f, "ticket").Text, [Is].EqualTo("60"))
+            WaitUntil(Function() False, 800)
+            f.Close()
+            ex.Close()
+        Finally
+            SetPorts(RfReader, 0)
+        End Try
+    End Sub
+
+    ' csoeater / csoposeater F1: the tickets counted by eater 1 are credited to a member card put on the reader
+    ' (the purse and pcoin.cardno), and the day's tickout goes up.
+    <TestCase("C", 0, "csoeater")>
+    <TestCase("C", 1, "csoposeater")>
+    Public Sub CreditEaterTicketsToACardInTheCsoDesks(area As String, pos As Integer, form As String)
+        Dim n = Uniq(), member = "TW" & n, out0 = Teater("tickout")
+        SetPorts(RfReader, 0, ", ticka=4")
+        IO.File.WriteAllText("/tmp/alderix/eater1.count", "33" & vbLf)
+        AppForm(form).Close()
+        Dim f = Desk("Front01ToolStripMenuItem", form, area, pos)
+        Try
+            PressF1(f)
+            Assert.That(Ctl(f, "vticket").Text, [Is].EqualTo("33"))
+            Place(CardFile, Card("M", member, 9, n, 100))
+            Assert.That(WaitUntil(Function() Tickets(CardFile) = 133, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(WaitUntil(Function() CInt(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=9", n)) = 133), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(Teater("tickout"), [Is].EqualTo(out0 + 33))
+        Finally
+            Guard.Stop()
+            Click(f, "escbutton")
+            f.Close()
+            SetPorts(RfReader, 0, ", ticka=0")
         End Try
     End Sub
 End Class

@@ -941,4 +941,432 @@ Public Class DataDayTests
         Assert.That(CStr(g.Rows(0).Cells(3).Value), [Is].EqualTo("Drum"))
         f.Close()
     End Sub
+    ' machine Button9: this year's ERP machines (bd1, counted per code and floor, named from bb1) are added, floor A with no
+    ' suffix; a machine already kept is left as it is, a code HQ does not name is skipped.
+    <Test> Public Sub MachineDownloadsMachinesFromErp()
+        Dim y = CStr(Year(Today))
+        Exec("WINGIFT", "insert into kind (kindno,kind,meno,memo) values ('W','Wave','W','wm')")
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano,qty) values ('W457','Kept','W','001',9)")
+        Exec("PCOIN", "insert into intranet.bb1 (bb1no,bb1name,bb1eng) values ('W456','Whale','WH'),('W457','Walrus','WA')")
+        Exec("PCOIN", "insert into intranet2.bd1 (pl1no,bb1yyyy,bb1no,fe1no) values ('001',?,'W456','A'),('001',?,'W456','A'),('001',?,'W456','2F'),('001',?,'W457','A'),('001',?,'W458','A')", y, y, y, y, y)
+        Dim f = Open("Data02ToolStripMenuItem", "machine")
+        Click(f, "Button9")
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
+        Assert.That(Scalar("WINGIFT", "select group_concat(concat(machno,'/',machine,'/',qty,'/',flno,'/',kind,'/',memo) order by machno separator ';') from machine where machno like 'W45%'"),
+                    [Is].EqualTo("W456/Whale/2//Wave/wm;W4562F/Whale/1/2F/Wave/wm;W457/Kept/9///"))
+        f.Close()
+    End Sub
+
+    ' machine: a kind picked from the list fills the kind boxes; an unknown head letter or HQ code is refused and cleared;
+    ' Button7 leaves an edit unsaved and shows the stored machine again.
+    <Test> Public Sub MachineRefusesUnknownCodesAndCancelsAnEdit()
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano,flno,qty) values ('KC71','Kayak','K','001','',1)")
+        Exec("WINGIFT", "insert into kind (kindno,kind,meno) values ('C','Cab','C')")
+        Dim f = Open("Data02ToolStripMenuItem", "machine")
+        Click(f, "Button1")
+        Dim kinds = CType(Ctl(f, "ComboBox1"), ComboBox)
+        kinds.SelectedIndex = kinds.Items.IndexOf("C.Cab")
+        Assert.That(Ctl(f, "kindno").Text & "/" & Ctl(f, "kind").Text, [Is].EqualTo("C/Cab"))
+        Ctl(f, "Headstr").Text = "#" : Enter(Ctl(f, "Headstr"))
+        Assert.That(Ctl(f, "Headstr").Text, [Is].Empty)
+        Ctl(f, "Headstr").Text = "K" : Ctl(f, "machno").Text = "000" : Enter(Ctl(f, "machno"))
+        Assert.That(Ctl(f, "machno").Text, [Is].Empty)
+        Assert.That(Dialogs.Seen.Where(Function(s) s.Contains("代碼有誤")).Count(), [Is].EqualTo(2))
+        Click(f, "Button7")
+        AnswerInput("KC7")
+        Click(f, "Button4")
+        Click(f, "Button3")
+        Ctl(f, "machname").Text = "Canoe"
+        Click(f, "Button7")
+        Assert.That(Ctl(f, "machname").Text, [Is].EqualTo("Kayak"))
+        Assert.That(Scalar("WINGIFT", "select machine from machine where machno='KC71'"), [Is].EqualTo("Kayak"))
+        f.Close()
+    End Sub
+
+    ' payable button1: a branch closed (oy1month) before the month is marked red and its payable counted as lost.
+    <Test> Public Sub PayableCountsAClosedBranchAsLost()
+        Exec("VIPCARD", "insert into creditpaybox (brano,logbrano,date,cost,coin) values ('P05','001','202611',60,6),('P06','001','202611',20,2)")
+        Exec("WINGIFT", "insert into branch (brano,branch,branchser,oy1month) values ('P05','Shut',85,'202601'),('P06','Open6',86,'')")
+        Dim f = Open("Data06ToolStripMenuItem", "payable")
+        Ctl(f, "EYY").Text = "2026" : Ctl(f, "EMM").Text = "11"
+        Click(f, "button1")
+        Dim g = Grid(f)
+        Assert.That(Column(g, 0), [Is].EqualTo({"P05", "P06"}))
+        Assert.That(Ctl(f, "money").Text & "/" & Ctl(f, "mlost").Text, [Is].EqualTo("80/60"))
+        Assert.That(g.Rows(0).Cells(2).Style.BackColor, [Is].EqualTo(System.Drawing.Color.Red))
+        Assert.That(g.Rows(1).Cells(2).Style.BackColor, [Is].Not.EqualTo(System.Drawing.Color.Red))
+        f.Close()
+    End Sub
+
+    ' newstore Button1: a branch already kept keeps its name and serial; its end flag, end date and closing month come from ERP.
+    <Test> Public Sub NewstoreRefreshesAKnownBranch()
+        Exec("WINGIFT", "insert into branch (brano,branch,branchser,icpass) values ('N77','Local',77,0)")
+        Exec("PCOIN", "insert into intranet.depcode (dp1no,dp1name,dp1date,dp1lun,dp1over,dp1yn,oy1month) values ('N77','Erp Name','2026-02-01','T','Y','Y','202602')")
+        Try
+            Dim f = Open("Data11ToolStripMenuItem", "newstore")
+            Dialogs.Start(DialogResult.Yes)
+            Click(f, "Button7")
+            Click(f, "Button1")
+            Assert.That(Scalar("WINGIFT", "select group_concat(concat(branch,'/',branchser,'/',icpass,'/',dp1over,'/',dp1date,'/',oy1month)) from branch where brano='N77'"), [Is].EqualTo("Local/77/1/Y/2026-02-01/202602"))
+            f.Close()
+        Finally
+            Exec("PCOIN", "delete from intranet.depcode where dp1no='N77'")
+        End Try
+    End Sub
+
+    ' updatereport: the month's warehouse, machine-stock, stock and ticket-rate tables are copied too; other branches'
+    ' slips (restock ban 5) of the month set stock's brqty first; paygift sums other branches' IC payables.
+    <Test> Public Sub UpdatereportCopiesStockTablesOfAMonth()
+        Exec("WINGIFT", "insert into balance (logbrano,date,truepri) values ('001','202604',2.5)")
+        Exec("WINGIFT", "insert into icpaybox (logbrano,brano,date,cost) values ('001','X09','2026-04',12),('001','001','2026-04',99)")
+        Exec("WINGIFT", "insert into matstock (logbrano,date,giftno,gift,stock) values ('001','202604','UMT1','Mop',3)")
+        Exec("WINGIFT", "insert into mstock (logbrano,date,giftno,gift,machno,machine,stock) values ('001','202604','UMS1','Cat','UM9','Claw',4)")
+        Exec("WINGIFT", "insert into totalrate (logbrano,date,kindno,kind,money) values ('001','2026/04','U','Ufo',50)")
+        Exec("WINGIFT", "insert into stock (logbrano,date,giftno,gift,stock) values ('001','202604','UST1','Yak',6)")
+        Exec("WINGIFT", "insert into restock (logbrano,ban,floatno,giftno,qty) values ('001','5','26040003','UST1',4)")
+        Dim f = Open("Data07ToolStripMenuItem", "updatereport")
+        Dialogs.Start(DialogResult.Yes)
+        Ctl(f, "yy").Text = "2026" : Ctl(f, "mm").Text = "4"
+        Click(f, "Button1")
+        Assert.That(Dialogs.Seen.Last(), Does.Contain("上傳結束"))
+        Assert.That(Scalar("STGIFT", "select paygift from balance where date='202604' and logbrano='001'"), [Is].EqualTo("12"))
+        Assert.That(Scalar("STGIFT", "select stock from matstock where giftno='UMT1'"), [Is].EqualTo(3))
+        Assert.That(Scalar("STGIFT", "select concat(machno,'/',stock) from mstock where giftno='UMS1'"), [Is].EqualTo("UM9/4"))
+        Assert.That(Scalar("STGIFT", "select concat(money,'/',truepri) from totalrate where kindno='U' and date='2026/04'"), [Is].EqualTo("50/2.5"))
+        Assert.That(Scalar("STGIFT", "select concat(stock,'/',brqty) from stock where giftno='UST1'"), [Is].EqualTo("6/4"))
+        f.Close()
+    End Sub
+
+    ' restock Button7: deleting a slip line takes its quantity back off the warehouse and re-totals the slip;
+    ' a line the warehouse no longer holds is refused.
+    <Test> Public Sub RestockDeletesALine()
+        Dim slip = Format(Today, "yyMM") & "9001"
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001',?,'1',?,'RD','Reed Co',17)", Today10, slip)
+        Exec("WINGIFT", "insert into restock (logbrano,ban,floatno,giftno,gift,unpri,qty,vtime,date,compno) values ('001','1',?,'RD000001','Rye',3,5,'2026-01-01 10:00:00',?,'RD'),('001','1',?,'RD000002','Oat',1,2,'2026-01-01 11:00:00',?,'RD')", slip, Today10, slip, Today10)
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,rqty,restcost) values ('RD000001','Rye','001',5,5,5,15),('RD000002','Oat','001',1,1,2,2)")
+        Dim f = Open("Rest01ToolStripMenuItem", "restock")
+        Click(f, "Button2")
+        Ctl(f, "sfloatno").Text = slip
+        Ctl(f, "scompno").Text = "RD"
+        Click(f, "Button13")
+        Dim g = Grid(f, "Grid2")
+        Assert.That(Column(g, 0), [Is].EqualTo({"RD000002", "RD000001"}))
+        Click(f, "Button3")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button7")
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(2))
+        Assert.That(Scalar("WINGIFT", "select count(*) from restock where floatno=?", slip), [Is].EqualTo(2))
+        g.CurrentCell = g.Rows(1).Cells(0)
+        Click(f, "Button7")
+        Assert.That(Scalar("WINGIFT", "select concat(talking,'/',rqty,'/',restcost) from mgift where giftno='RD000001'"), [Is].EqualTo("0/0/0"))
+        Assert.That(Scalar("WINGIFT", "select group_concat(giftno) from restock where floatno=?", slip), [Is].EqualTo("RD000002"))
+        Assert.That(Scalar("WINGIFT", "select amount from rfloat where floatno=?", slip), [Is].EqualTo(2))
+        Assert.That(Column(g, 0), [Is].EqualTo({"RD000002"}))
+        f.Close()
+    End Sub
+
+    ' restock, by keyboard (Enter in compno confirms the slip, Insert opens a line, Enter in qty saves it): a slip dated outside
+    ' the work month is refused; a new slip's number follows the month's counter (curr); a 13-digit barcode finds the gift in ERP pt1 and refreshes its mgift row; another
+    ' supplier's barcode and an unknown code are refused.
+    <Test> Public Sub RestockFindsGiftsByBarcode()
+        Dim smm = Format(Today, "yyMM")
+        Exec("WINGIFT", "insert into supp (compno,comp,ecomp) values ('RB','Robin','Robin Co')")
+        Exec("WINGIFT", "delete from curr where logbrano='001' and ban='1' and tfloat=?", smm)
+        Exec("WINGIFT", "insert into curr (logbrano,ban,tfloat,currno) values ('001','1',?,7)", smm)
+        Exec("PCOIN", "insert into intranet.pt1 (giftno,pt1code,gift,model,unit,compno,cost,point,point2,flag,del) values ('RB000002','4710000000022','Bison','m2','pc','RB',7,25,50,'Y','N'),('RC000003','4710000000033','Crow','m3','pc','RC',5,20,40,'Y','N')")
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,unpri,untick) values ('RB000002','Old name','001',1,1)")
+        Try
+            Dim f = Open("Rest01ToolStripMenuItem", "restock")
+            Click(f, "Button1")
+            Ctl(f, "rdate").Text = Format(DateAdd("m", -1, Today), "yyyy-MM-dd")
+            Ctl(f, "compno").Text = "RB" : Enter(Ctl(f, "compno"))
+            Assert.That(Dialogs.Seen.Count = 1 AndAlso Ctl(f, "floatno").Text = "", [Is].True, "a slip outside the work month")
+            Ctl(f, "rdate").Text = Today10
+            Enter(Ctl(f, "compno"))
+            Dim slip = Ctl(f, "floatno").Text
+            Assert.That(slip, [Is].EqualTo(smm & "0008"))
+            Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Insert))
+            Dim giftno = Ctl(f, "giftno")
+            giftno.Text = "4710000000033" : Enter(giftno)
+            Assert.That(Dialogs.Seen, Has.Some.Contains("廠商碼不同"))
+            Assert.That(giftno.Text, [Is].Empty)
+            giftno.Text = "999999" : Enter(giftno)
+            Assert.That(Dialogs.Seen.Count, [Is].EqualTo(3))
+            giftno.Text = "4710000000022" : Enter(giftno)
+            Assert.That(giftno.Text & "/" & Ctl(f, "gift").Text, [Is].EqualTo("000002/Bison"))
+            Assert.That(Scalar("WINGIFT", "select concat(gift,'/',unpri,'/',untick,'/',sectick) from mgift where giftno='RB000002'"), [Is].EqualTo("Bison/7/25/50"))
+            Ctl(f, "qty").Text = "2" : Enter(Ctl(f, "qty"))
+            Assert.That(Scalar("WINGIFT", "select qty from restock where floatno=? and giftno='RB000002'", slip), [Is].EqualTo(2))
+            f.Close()
+        Finally
+            Exec("WINGIFT", "delete from curr where logbrano='001' and ban='1' and tfloat=?", smm)
+        End Try
+    End Sub
+
+    ' brestocktick, by keyboard (Enter in compno confirms the slip, Enter in qty saves the line): an unknown consumable code is
+    ' refused; a line on a slip dated outside the work month is refused and changes nothing.
+    <Test> Public Sub BrestocktickRefusesUnknownCodesAndOffMonthLines()
+        Exec("WINGIFT", "insert into branch (brano,branch,branchser) values ('B78','Eighth',78)")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,unit,unpri,logbrano) values ('BTK2','Tape','pc',2,'001')")
+        Dim f = Open("Rest04ToolStripMenuItem", "brestocktick")
+        Click(f, "Button1")
+        Ctl(f, "compno").Text = "B78"
+        Ctl(f, "rdate").Text = Format(DateAdd("m", -1, Today), "yyyy-MM-dd")
+        Enter(Ctl(f, "compno"))
+        Dim slip = Ctl(f, "floatno").Text
+        Click(f, "Button6")
+        Ctl(f, "giftno").Text = "NOPE" : Enter(Ctl(f, "giftno"))
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
+        Assert.That(Ctl(f, "giftno").Text, [Is].Empty)
+        Ctl(f, "giftno").Text = "BTK2" : Enter(Ctl(f, "giftno"))
+        Assert.That(Ctl(f, "gift").Text, [Is].EqualTo("Tape"))
+        Ctl(f, "qty").Text = "3" : Enter(Ctl(f, "qty"))
+        Assert.That(Dialogs.Seen.Last(), Does.Contain(Year(Today) & "/" & Month(Today)))
+        Assert.That(Scalar("WINGIFT", "select talking from tmat where giftno='BTK2'"), [Is].EqualTo(0))
+        Assert.That(Scalar("WINGIFT", "select count(*) from restock where floatno=? and ban='7'", slip), [Is].EqualTo(0))
+        f.Close()
+    End Sub
+
+    ' fissue, by keyboard (Insert opens an entry, Enter in qty saves it): an unknown gift and a date outside the work month are
+    ' refused; an issue to a booth row the gift already has adds to it, and the day's new row starts from the booth's opening stock.
+    <Test> Public Sub FissueRefusesAndAddsToABoothRow()
+        Dim b = Booth()
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,untick,unpri) values ('FIS02','Lark','001',10,10,40,2)")
+        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,fstock,stock,talking) values ('FIS02','Lark','001',?,3,3,3)", b)
+        Dim f = Open("Adjust01ToolStripMenuItem", "fissue")
+        Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Insert))
+        Assert.That(Ctl(f, "GroupBox1").Enabled, [Is].True)
+        Ctl(f, "giftno").Text = "NOSUCH" : Enter(Ctl(f, "giftno"))
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
+        Ctl(f, "giftno").Text = "FIS02" : Enter(Ctl(f, "giftno"))
+        Assert.That(Ctl(f, "reqty").Text, [Is].EqualTo("10"))
+        Ctl(f, "edate").Text = Format(DateAdd("m", -1, Today), "yyyy-MM-dd")
+        Ctl(f, "qty").Text = "2"
+        Click(f, "Button6")
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(2))
+        Assert.That(Scalar("WINGIFT", "select talking from fgift where giftno='FIS02' and booth=?", b), [Is].EqualTo(3))
+        Ctl(f, "edate").Text = Today10
+        Ctl(f, "qty").Text = "2" : Enter(Ctl(f, "qty"))
+        Assert.That(Scalar("WINGIFT", "select concat(talking,'/',adjin) from fgift where giftno='FIS02' and booth=?", b), [Is].EqualTo("5/2"))
+        Assert.That(Scalar("WINGIFT", "select concat(prestk,'/',stock) from daylist where giftno='FIS02' and booth=?", b), [Is].EqualTo("3/5"))
+        Assert.That(Scalar("WINGIFT", "select talking from mgift where giftno='FIS02'"), [Is].EqualTo(8))
+        f.Close()
+    End Sub
+
+    ' missue, by keyboard (Insert opens an entry, Enter in qty saves it): a machine of kind F (promotion machines) is not offered;
+    ' issuing to a machine that already holds the gift adds to its row.
+    <Test> Public Sub MissueAddsToAMachinesGiftAndSkipsKindF()
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values ('MIF1','Fan','F','001'),('MIU1','Claw','A','001')")
+        Exec("WINGIFT", "insert into vmachine (machno,machine,giftno,gift,logbrano,stock,talking) values ('MIU1','Claw','MIS02','Crab','001',4,4)")
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,untick,unpri) values ('MIS02','Crab','001',8,8,20,2)")
+        Dim f = Open("Adjust02ToolStripMenuItem", "missue")
+        Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Insert))
+        Assert.That(Ctl(f, "GroupBox1").Enabled, [Is].True)
+        Ctl(f, "machno").Text = "MIF1" : Enter(Ctl(f, "machno"))
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
+        Ctl(f, "machno").Text = "MIU1" : Enter(Ctl(f, "machno"))
+        Assert.That(Ctl(f, "machine").Text, [Is].EqualTo("Claw"))
+        Ctl(f, "giftno").Text = "MIS02" : Enter(Ctl(f, "giftno"))
+        Ctl(f, "qty").Text = "3" : Enter(Ctl(f, "qty"))
+        Assert.That(Scalar("WINGIFT", "select group_concat(concat(talking,'/',adjin)) from vmachine where machno='MIU1' and giftno='MIS02'"), [Is].EqualTo("7/3"))
+        Assert.That(Scalar("WINGIFT", "select talking from mgift where giftno='MIS02'"), [Is].EqualTo(5))
+        f.Close()
+    End Sub
+
+    ' adjust, by keyboard (Insert opens an entry, Enter in qty saves it): gifts taken back from a machine (M) to the warehouse (D).
+    <Test> Public Sub AdjustReturnsGiftsFromAMachineToTheWarehouse()
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values ('ADM3','Crane','A','001')")
+        Exec("WINGIFT", "insert into vmachine (machno,machine,giftno,gift,logbrano,stock,talking,unpri) values ('ADM3','Crane','ADJ03','Mole','001',5,5,1)")
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking) values ('ADJ03','Mole','001',1,1)")
+        Dim f = Open("Adjust04ToolStripMenuItem", "adjust")
+        Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Insert))
+        Assert.That(Ctl(f, "GroupBox1").Enabled, [Is].True)
+        Ctl(f, "outlocal").Text = "M" : Enter(Ctl(f, "outlocal"))
+        Ctl(f, "outmachno").Text = "ADM3" : Enter(Ctl(f, "outmachno"))
+        Assert.That(Ctl(f, "outmach").Text, [Is].EqualTo("Crane"))
+        Ctl(f, "inlocal").Text = "D" : Enter(Ctl(f, "inlocal"))
+        Ctl(f, "giftno").Text = "ADJ03" : Enter(Ctl(f, "giftno"))
+        Assert.That(Ctl(f, "reqty").Text, [Is].EqualTo("5"))
+        Ctl(f, "qty").Text = "3" : Enter(Ctl(f, "qty"))
+        Assert.That(Scalar("WINGIFT", "select concat(talking,'/',adjout) from vmachine where machno='ADM3' and giftno='ADJ03'"), [Is].EqualTo("2/3"))
+        Assert.That(Scalar("WINGIFT", "select concat(talking,'/',adjin) from mgift where giftno='ADJ03'"), [Is].EqualTo("4/3"))
+        Assert.That(Scalar("WINGIFT", "select concat(outlocal,inlocal,outmachno,'/',qty) from adjust where giftno='ADJ03'"), [Is].EqualTo("MDADM3/3"))
+        f.Close()
+    End Sub
+
+    ' handcard: RF entries (rfhandcard) are listed marked "*"; the machine fix needs user level 18, refuses an unknown code
+    ' and writes an RF entry's fix to rfhandcard.
+    <Test> Public Sub HandcardFixesTheMachineOfAnRfEntry()
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values ('HCM4','Kiln','A','001')")
+        Exec("WINGIFT", "insert into rfhandcard (vtime,date,handname,machno,machine,handkind,cardno,fntick,addtick,member_no) values ('2025-12-05 10:00:00','2025-12-05','bonus','HCM3','Claw','F6','RH1',10,5,'MN1')")
+        Dim f = Open("Day01ToolStripMenuItem", "handcard")
+        Dates(f, "2025-12-01", "2025-12-31")
+        Click(f, "Button1")
+        Dim g = Grid(f), box = Ctl(f, "TextBox1")
+        Assert.That(Column(g, 5), [Is].EqualTo({"RH1"}))
+        Assert.That(Column(g, 4), [Is].EqualTo({"F6*"}))
+        g.CurrentCell = g.Rows(0).Cells(2)
+        Dim levels = CType(CallByName(AppForm("userlogin"), "User_level", CallType.Get), Array)
+        Dim old = levels.GetValue(18)
+        levels.SetValue(CTypeDynamic(0, levels.GetType().GetElementType()), 18)
+        Try
+            Raise(g, "OnDoubleClick", EventArgs.Empty)
+            Assert.That(Dialogs.Seen, Has.Some.Contains("未開此權限"))
+            Assert.That(box.Visible, [Is].False)
+        Finally
+            levels.SetValue(old, 18)
+        End Try
+        Raise(g, "OnDoubleClick", EventArgs.Empty)
+        box.Text = "NOPE" : Enter(box)
+        Assert.That(Dialogs.Seen, Has.Some.Contains("代碼有誤"))
+        Raise(g, "OnDoubleClick", EventArgs.Empty)
+        box.Text = "HCM4" : Enter(box)
+        Assert.That(Scalar("WINGIFT", "select concat(machno,'/',machine) from rfhandcard where cardno='RH1'"), [Is].EqualTo("HCM4/Kiln"))
+        Assert.That(CStr(g.Rows(0).Cells(3).Value), [Is].EqualTo("Kiln"))
+        f.Close()
+    End Sub
+
+    ' exglist: a member's exchanges are also found by the card's store card number (branch code + card no.) and its account no.
+    <Test> Public Sub ExglistFindsExchangesByCardAndAccount()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno) values ('T01000000322','MN322','CN322',322,32)")
+        Exec("WINGIFT", "insert into branch (brano,branch,branchser) values ('E32','Exg',32)")
+        Exec("WINGIFT", "insert into exglist (vtime,giftno,gift,untick,qty,cardno,memberno,member_no) values ('2026-02-03 10:00:00','EXL02','Ram',10,1,'E320000322','',''),('2026-02-04 10:00:00','EXL03','Emu',10,1,'x','','MN322')")
+        Dim f = Open("Day053ToolStripMenuItem", "exglist")
+        Ctl(f, "Memberno").Text = "T01322"
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f, "GRID1"), 1), [Is].EqualTo({"EXL02", "EXL03"}))
+        f.Close()
+    End Sub
+
+    ' historylist: redemptions (subpaybox; a negative count is a gift return) and the RF tables' openings, entries and redemptions.
+    <Test> Public Sub HistorylistListsRedemptionsAndRfRows()
+        Exec("WINGIFT", "insert into subpaybox (vtime,fntick,extick,cardno,memberno) values ('2025-11-03 10:00:00',50,20,'HS1','m'),('2025-11-03 11:00:00',50,-5,'HS2','m')")
+        Exec("WINGIFT", "insert into rfcardmember (vtime,fntick,extick,handname,cardno,member_no) values ('2025-11-04 10:00:00',1,2,'rfopen','HR1','MR1')")
+        Exec("WINGIFT", "insert into rfhandcard (vtime,fntick,addtick,handname,machno,machine,cardno,member_no) values ('2025-11-05 10:00:00',3,4,'rfhand','HM1','Claw','HR2','MR1')")
+        Exec("WINGIFT", "insert into rfsubpaybox (vtime,fntick,extick,cardno,member_no) values ('2025-11-06 10:00:00',10,4,'HR3','MR1')")
+        Dim f = Open("Day07ToolStripMenuItem", "historylist")
+        Dates(f, "2025-11-01", "2025-11-30")
+        Ctl(f, "Memberno").Text = ""
+        Click(f, "Button1")
+        Dim g = Grid(f)
+        Assert.That(Column(g, 7), [Is].EqualTo({"HR3", "HR2", "HR1", "HS2", "HS1"}))
+        Assert.That(Column(g, 4), [Is].EqualTo({"兌換", "rfhand", "rfopen", "贈退", "兌換"}))
+        Assert.That(Column(g, 3), [Is].EqualTo({"6", "7", "3", "55", "30"}))
+        f.Close()
+    End Sub
+
+    ' btradelist: a card with an account no. lists its openings, redemptions and RF entries by account, and its e-tickets and
+    ' saved tickets (PCOIN) by card no.
+    <Test> Public Sub BtradelistListsEveryKindOfEntry()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,issuedate) values ('T01000000448','MN448','CN448',448,1,'001','2026-01-01')")
+        Exec("WINGIFT", "insert into cardmember (vtime,fntick,extick,handname,cardno,member_no) values ('2026-02-01 10:00:00',0,5,'open','X1','MN448')")
+        Exec("WINGIFT", "insert into subpaybox (vtime,fntick,extick,cardno,member_no) values ('2026-02-02 10:00:00',5,2,'X2','MN448')")
+        Exec("WINGIFT", "insert into rfhandcard (vtime,fntick,addtick,handname,cardno,member_no) values ('2026-02-03 10:00:00',3,1,'rfhand','X3','MN448')")
+        Exec("WINGIFT", "insert into rfcardmember (vtime,fntick,extick,handname,cardno,member_no) values ('2026-02-04 10:00:00',4,1,'rfopen','X4','MN448')")
+        Exec("WINGIFT", "insert into rfsubpaybox (vtime,fntick,extick,cardno,member_no) values ('2026-02-05 10:00:00',5,1,'X5','MN448')")
+        Exec("PCOIN", "insert into eleticket (card_no,vdate,qty,machno,machine,member_no) values ('CN448','2026-02-06',7,'EM','Eater','MN448')")
+        Exec("PCOIN", "insert into saveticket (card_no,vdate,qty,machno,machine,member_no) values ('CN448','2026-02-07',8,'SM','Saver','MN448')")
+        Dim f = Open("Day04ToolStripMenuItem", "btradelist")
+        Ctl(f, "Memberno").Text = "T01448"
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 4), [Is].EqualTo({"自助存票", "電子票", "兌換贈品", "rfopen", "rfhand", "兌換贈品", "open"}))
+        Assert.That(Column(Grid(f), 2), [Is].EqualTo({"8", "7", "1", "1", "1", "2", "5"}))
+        f.Close()
+    End Sub
+
+    ' memberlist Button1: the gender, age-range and visit-count filters.
+    <Test> Public Sub MemberlistFiltersByGenderAgeAndVisits()
+        Dim age = Function(y As Integer) Format(DateAdd("yyyy", -y, Today), "yyyy-MM-dd")
+        Exec("PCOIN", "insert into cardno (memberno,card_no,cardno,lastticket,ban) values ('T0R000000061','CN61',61,700,''),('T0R000000062','CN62',62,700,''),('T0R000000063','CN63',63,700,''),('T0R000000064','CN64',64,700,'')")
+        Exec("PCOIN", "insert into member (memberno,fullname,class,sex,birthday,cometimes) values ('T0R000000061','Fay','M','F',?,9),('T0R000000062','Max','M','M',?,9),('T0R000000063','Old Fay','M','F',?,9),('T0R000000064','Few Fay','M','F',?,2)", age(25), age(25), age(50), age(25))
+        Dim f = Open("Front12ToolStripMenuItem1", "memberlist")
+        Try
+            CType(Ctl(f, "sex2"), RadioButton).Checked = True
+            Ctl(f, "Frmyear").Text = "20" : Ctl(f, "Toyear").Text = "30" : Ctl(f, "Promo_times").Text = "8" : Ctl(f, "Ticket").Text = "600"
+            Click(f, "Button1")
+            Assert.That(Column(Grid(f), 1), [Is].EqualTo({"T0R000000061"}))
+        Finally
+            f.Close()
+            ' These rich cards would pass the other memberlist tests' ticket filter.
+            Exec("PCOIN", "delete from cardno where memberno between 'T0R000000061' and 'T0R000000064'")
+        End Try
+    End Sub
+
+    ' subtradelist: double-clicking the by-day grid (Button6) closes it, back to the transaction grid.
+    <Test> Public Sub SubtradelistClosesTheDailyGrid()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno) values ('T01000000559','','CN559',559,59)")
+        Exec("VIPCARD", "insert into branch (brano,branchser) values ('S59','59')")
+        Exec("VIPCARD", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,newcredit,issuedate) values ('T01000000559','','CN559',559,59,'001',10,'2026-01-01')")
+        Exec("VIPCARD", "insert into subcredit (vtime,memberno,extick) values ('2026-03-07 11:00:00','T01000000559',2)")
+        Dim f = Open("Day08ToolStripMenuItem", "subtradelist")
+        Ctl(f, "Memberno").Text = "T01559"
+        Click(f, "Button6")
+        Dim g = Grid(f, "Grid2")
+        Assert.That(g.Visible AndAlso Column(g, 0).Contains("2026-03-07"), [Is].True)
+        Raise(g, "OnDoubleClick", EventArgs.Empty)
+        Assert.That(g.Visible, [Is].False)
+        f.Close()
+    End Sub
+    ' fissue / missue / pissue / adjust Grid1.Click: the clicked transfer is shown in the entry boxes; Insert then opens a new entry.
+    <TestCase("Adjust01ToolStripMenuItem", "fissue", "issue", "A")>
+    <TestCase("Adjust02ToolStripMenuItem", "missue", "issue", "B")>
+    <TestCase("Adjust03ToolStripMenuItem", "pissue", "issue", "F")>
+    <TestCase("Adjust04ToolStripMenuItem", "adjust", "adjust", "")>
+    Public Sub IssueScreensShowTheClickedTransfer(item As String, form As String, table As String, kind As String)
+        Dim b = Booth()
+        Dim kindCol = If(table = "issue", ",kindno,booth", "")
+        Dim kindVal = If(table = "issue", ",'" & kind & "','" & b & "'", "")
+        Exec("WINGIFT", "insert into " & table & " (date,giftno,gift,logbrano,qty" & kindCol & ") values ('2024-05-03','CA" & form & "','Shown','001',2" & kindVal & "),('2024-05-09','CB" & form & "','Shown','001',2" & kindVal & ")")
+        Dim f = Open(item, form)
+        AnswerInput("2024-05")
+        Click(f, "Button4")
+        Assert.That(Ctl(f, "giftno").Text, [Is].EqualTo("CB" & form))
+        Dim g = Grid(f)
+        g.CurrentCell = g.Rows(1).Cells(0)
+        Raise(g, "OnClick", EventArgs.Empty)
+        Assert.That(Ctl(f, "giftno").Text & "/" & Ctl(f, "edate").Text, [Is].EqualTo("CA" & form & "/2024-05-03"))
+        Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Insert))
+        Assert.That(Ctl(f, "GroupBox1").Enabled AndAlso Ctl(f, "giftno").Text = "" AndAlso Ctl(f, "edate").Text = Today10, [Is].True)
+        f.Close()
+    End Sub
+
+    ' restock / brestocktick Grid1.Click: the clicked slip's lines are listed.
+    <TestCase("Rest01ToolStripMenuItem", "restock", "1", "GC")>
+    <TestCase("Rest04ToolStripMenuItem", "brestocktick", "7", "GD")>
+    Public Sub SlipScreensListTheLinesOfTheClickedSlip(item As String, form As String, ban As String, code As String)
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001','2023-02-01',?,?,?,'Co',1),('001','2023-02-02',?,?,?,'Co',1)", ban, "2302" & code & "1", code, ban, "2302" & code & "2", code)
+        Exec("WINGIFT", "insert into restock (logbrano,ban,floatno,giftno,gift,unpri,qty,vtime) values ('001',?,?,?,'One',1,1,'2023-02-01 10:00:00'),('001',?,?,?,'Two',1,1,'2023-02-02 10:00:00')", ban, "2302" & code & "1", code & "L1", ban, "2302" & code & "2", code & "L2")
+        Dim f = Open(item, form)
+        Click(f, "Button2")
+        Ctl(f, "sfloatno").Text = "2302"
+        Ctl(f, "scompno").Text = code
+        Click(f, "Button13")
+        Dim g = Grid(f)
+        Assert.That(Column(g, 1), [Is].EqualTo({"2302" & code & "2", "2302" & code & "1"}))
+        g.CurrentCell = g.Rows(1).Cells(0)
+        Raise(g, "OnClick", EventArgs.Empty)
+        Assert.That(Column(Grid(f, "Grid2"), 0), [Is].EqualTo({code & "L1"}))
+        Assert.That(Ctl(f, "floatno").Text, [Is].EqualTo("2302" & code & "1"))
+        f.Close()
+    End Sub
+    ' brestocktick Button7: a line the store no longer holds (tmat) is not deleted.
+    <Test> Public Sub BrestocktickKeepsALineTheStoreNoLongerHolds()
+        Dim slip = Format(Today, "yyMM") & "8001"
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001',?,'7',?,'B79','Ninth',10)", Today10, slip)
+        Exec("WINGIFT", "insert into restock (logbrano,ban,floatno,giftno,gift,unpri,qty,vtime,date,compno) values ('001','7',?,'BTK3','Cup',2,5,'2026-01-01 10:00:00',?,'B79')", slip, Today10)
+        Exec("WINGIFT", "insert into tmat (giftno,gift,unit,unpri,logbrano,stock,talking) values ('BTK3','Cup','pc',2,'001',2,2)")
+        Dim f = Open("Rest04ToolStripMenuItem", "brestocktick")
+        Click(f, "Button2")
+        Ctl(f, "sfloatno").Text = slip
+        Ctl(f, "scompno").Text = "B79"
+        Click(f, "Button13")
+        Assert.That(Column(Grid(f, "Grid2"), 0), [Is].EqualTo({"BTK3"}))
+        Click(f, "Button3")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button7")
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(2))
+        Assert.That(Scalar("WINGIFT", "select count(*) from restock where floatno=? and ban='7'", slip), [Is].EqualTo(1))
+        Assert.That(Scalar("WINGIFT", "select talking from tmat where giftno='BTK3'"), [Is].EqualTo(2))
+        f.Close()
+    End Sub
 End Class

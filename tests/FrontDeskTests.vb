@@ -28,20 +28,6 @@ Public Class FrontDeskTests
         Application.DoEvents()
     End Sub
 
-    ' Opens the desk the menu item picks for this area and POS setting, then puts the setting back.
-    Private Shared Function OpenDesk(item As String, form As String, area As String, pos As Integer) As Form
-        Dim lg = Login()
-        Dim oldArea = Field(lg, "Area_Loca"), oldPos = Field(lg, "Pos_ready")
-        CallByName(lg, "Area_Loca", CallType.Let, area)
-        CallByName(lg, "Pos_ready", CallType.Let, pos)
-        Try
-            Return Open(item, form)
-        Finally
-            CallByName(lg, "Area_Loca", CallType.Let, oldArea)
-            CallByName(lg, "Pos_ready", CallType.Let, oldPos)
-        End Try
-    End Function
-
     Private Shared Function Filled(g As DataGridView, col As Integer) As List(Of String)
         Return Column(g, col).Where(Function(v) v <> "").ToList()
     End Function
@@ -655,5 +641,558 @@ Public Class FrontDeskTests
         Assert.That(Dialogs.Seen.Where(Function(d) d.Contains("已結束作業")).Count(), [Is].EqualTo(2))
         Assert.That(Scalar("VIPCARD", "select group_concat(concat(cardkind,'/',newticket,'/',cardno,'/',lastbrano,'/',brano)) from cardno where memberno='RFN000000001'"), [Is].EqualTo("C/12/4321/002/001"))
         f.Hide()
+    End Sub
+
+    Private Const RfReader As String = "ACS ACR1281 1S Dual Reader PICC 0"
+    Private Const ServerFile As String = "/tmp/alderix/server/data.json"
+    Private Shared ReadOnly CardFile As String = If(Environment.GetEnvironmentVariable("ALDERIX_CARD"), "/tmp/alderix/card.bin")
+
+    ' Sets the RF reader of comports (alderix.mdb) through the program's own OleDb classes.
+    Private Shared Sub RfPort(port As String)
+        Dim asm = GetType(ALDERIX.userlogin).Assembly
+        Dim conn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"), CType(Login(), ALDERIX.userlogin).MDB_Str)
+        conn.Open()
+        Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbCommand"), "update comports set rfport='" & port & "'", conn).ExecuteNonQuery()
+        conn.Close()
+    End Sub
+
+    Private Shared Function KeyOf(name As String) As Byte()
+        Dim s = Replace(CStr(Field(Login(), name)), " ", "")
+        Return Enumerable.Range(0, 6).Select(Function(i) Convert.ToByte(s.Substring(2 * i, 2), 16)).ToArray()
+    End Function
+
+    ' Puts a card on the RF reader: the card number in block 1 (sector 0, key NewViPID_STR), the other
+    ' sectors keyed VipID_STR; sector 5 = kind, branch, 4 date bytes, member/staff no.; sector 6 = kind
+    ' "C" with the member-no. copy at byte 32.
+    Private Shared Sub PutCard(cardNo() As Byte, kind As String, no As String)
+        Dim img(1023) As Byte
+        Array.Copy(cardNo, 1, img, 0, 4)
+        Array.Copy(cardNo, 0, img, 16, 5)
+        For s = 0 To 15
+            Dim k = KeyOf(If(s = 0, "NewViPID_STR", "VipID_STR"))
+            Array.Copy(k, 0, img, s * 64 + 48, 6)
+            Array.Copy(New Byte() {&HFF, 7, &H80, &H69}, 0, img, s * 64 + 54, 4)
+            Array.Copy(k, 0, img, s * 64 + 58, 6)
+        Next
+        Text.Encoding.ASCII.GetBytes(kind & "001 ").CopyTo(img, 320)
+        Text.Encoding.ASCII.GetBytes(no.PadRight(12)).CopyTo(img, 329)
+        img(384) = Asc("C")
+        Text.Encoding.ASCII.GetBytes(no.PadRight(12)).CopyTo(img, 416)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(CardFile))
+        IO.File.WriteAllBytes(CardFile & ".tmp", img)
+        If IO.File.Exists(CardFile) Then IO.File.Delete(CardFile)
+        IO.File.Move(CardFile & ".tmp", CardFile)
+    End Sub
+
+    Private Shared Sub LiftCard()
+        If IO.File.Exists(CardFile) Then IO.File.Delete(CardFile)
+        Application.DoEvents()
+    End Sub
+
+    ' transmach month rebuild, the other sources: F2 hand entries of T cards (Button5), self-save tickets
+    ' (Button2) and T paper vouchers (Button3) each show their total and add to the day's tickout; the
+    ' rebuild panel is for supervisors only.
+    <Test> Public Sub TransmachAddsHandSaveAndPaperTickets()
+        Dim lg = Login()
+        Exec("WINGIFT", "insert into teater (date,logbrano,tickout) values ('2018-05-03','001',0)")
+        Exec("WINGIFT", "insert into handcard (date,cardkind,cardno,handkind,addtick) values ('2018-05-03','T','H1','F2',6),('2018-05-03','T','H2','F3',100)")
+        Exec("WINGIFT", "insert into rfhandcard (date,cardkind,cardno,handkind,addtick) values ('2018-05-03','T','H3','F2',4)")
+        Exec("PCOIN", "insert into saveticket (vdate,qty,mach_no) values ('2018-05-03',7,'TSX1'),('2018-05-03',3,'TSX1')")
+        Exec("WINGIFT", "insert into paperout (paperno,outdate,cardkind) values ('18050390000100020','2018-05-03','T'),('18050390000200050','2018-05-03','B')")
+        Dim f = Open("Front074ToolStripMenuItem", "transmach")
+        Ctl(f, "EYY").Text = "2018"
+        Ctl(f, "EMM").Text = "5"
+        Dialogs.Start()
+        Click(f, "Button5")
+        Assert.That(Ctl(f, "handtick").Text, [Is].EqualTo("10"))
+        Click(f, "Button2")
+        Assert.That(Ctl(f, "rtick").Text, [Is].EqualTo("10"))
+        Assert.That(Column(Grid(f, "Grid1"), 2), [Is].EqualTo({"TSX1"}))
+        Click(f, "Button3")
+        Dialogs.Stop()
+        Assert.That(Ctl(f, "ptick").Text, [Is].EqualTo("20"))
+        Assert.That(Dialogs.Seen.Where(Function(d) d.EndsWith("done")).Count(), [Is].EqualTo(3))
+        Assert.That(Scalar("WINGIFT", "select tickout from teater where date='2018-05-03' and logbrano='001'"), [Is].EqualTo(40))
+        f.Close()
+        Dim kind = Field(lg, "Opertor_Kind")
+        CallByName(lg, "Opertor_Kind", CallType.Let, "CLERK")
+        Try
+            f = Open("Front074ToolStripMenuItem", "transmach")
+            Assert.That(Ctl(f, "Panel2").Visible, [Is].False)
+            f.Close()
+        Finally
+            CallByName(lg, "Opertor_Kind", CallType.Let, kind)
+        End Try
+    End Sub
+
+    ' uploadtrade stop: pressed while the new cards go up, that part ends after the card in hand and the
+    ' rest wait for the next upload; the other parts still run to the end.
+    <Test> Public Sub UploadtradeStopLeavesTheRestOfTheCards()
+        Login()
+        Exec("PCOIN", "insert into cardno (storeno,cardno,memberno,cardkind,mark,issuedate) values (26104,9201,'US1','T','',?),(26104,9202,'US2','T','',?),(26104,9203,'US3','T','',?)", Today10, Today10, Today10)
+        Dim waiting = Function() CInt(Scalar("PCOIN", "select count(*) from cardno where cardkind<>'S' and mark<>'*' and storeno=26104 and memberno<>''"))
+        Dim before = waiting()
+        Dim f = Open("Front10ToolStripMenuItem", "uploadtrade")
+        Dim current = Ctl(f, "current")
+        Dim stopper As EventHandler = Sub(s, e)
+                                          If current.Text = "1" Then Click(f, "Button2")
+                                      End Sub
+        AddHandler current.TextChanged, stopper
+        Dialogs.Start()
+        Try
+            Click(f, "Button3")
+        Finally
+            RemoveHandler current.TextChanged, stopper
+            Dialogs.Stop()
+        End Try
+        Assert.That(waiting(), [Is].EqualTo(before - 1))
+        Assert.That(Dialogs.Seen, Has.Some.Contains("上傳完成"))
+        Assert.That(IsOpen("uploadtrade"), [Is].False)
+    End Sub
+
+    Private Shared Function Labels(dir As String) As Integer
+        Return If(IO.Directory.Exists(dir), IO.Directory.GetFiles(dir, "*.png").Length, 0)
+    End Function
+
+    Private Shared Function Jobs(dir As String) As String
+        Return String.Join(vbLf, IO.Directory.GetFiles(dir, "*.txt").Select(Function(p) IO.File.ReadAllText(p)))
+    End Function
+
+    ' printbarcode labels: Enter on a count opens its editor; Button5 prints every row at its count; Button11
+    ' zeroes the counts so nothing prints; the stop button ends a run.
+    <Test> Public Sub PrintbarcodePrintsEveryRowZeroesAndStops()
+        Login()
+        Exec("WINGIFT", "insert into mgift (date,giftno,gift,memo,unit,untick,talking,logbrano) values ('2020-01-05','PBL01','Kite','m','pc',30,2,'001'),('2020-01-05','PBL02','Ball','m','pc',20,1,'001'),('2020-01-05','PBX01','Drum','m','pc',20,80,'001')")
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "alderix-pbl-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("ALDERIX_LABELS", dir)
+        Dim f = Open("Front06ToolStripMenuItem", "printbarcode")
+        Dim g = Grid(f, "Grid1")
+        Try
+            Dialogs.Start()
+            AnswerInput("PBL")
+            Click(f, "Button2")
+            g.CurrentCell = g.Rows(1).Cells(7)
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, {New KeyEventArgs(Keys.Enter)})
+            Assert.That(Ctl(f, "TextBox1").Visible, [Is].True)
+            Enter(Ctl(f, "TextBox1"), "3")
+            Click(f, "Button5")
+            Assert.That(Labels(dir), [Is].EqualTo(5))
+            Assert.That(Jobs(dir).Split({"BA,45,15,1,4,60,0,0,PBL02"}, StringSplitOptions.None).Length - 1, [Is].EqualTo(3))
+            Click(f, "Button11")
+            Assert.That(Column(g, 7), [Is].EqualTo({"0", "0"}))
+            Click(f, "Button5")
+            Assert.That(Labels(dir), [Is].EqualTo(5))
+            AnswerInput("PBX")
+            Click(f, "Button2")
+            Dim stopper As New Timer With {.Interval = 1}
+            AddHandler stopper.Tick, Sub()
+                                         stopper.Stop()
+                                         Click(f, "button4")
+                                     End Sub
+            stopper.Start()
+            Click(f, "Button5")
+            Assert.That(Labels(dir), [Is].LessThan(5 + 80))
+            Assert.That(Dialogs.Seen.Count, [Is].EqualTo(3))
+        Finally
+            Dialogs.Stop()
+            Environment.SetEnvironmentVariable("ALDERIX_LABELS", Nothing)
+            f.Close()
+        End Try
+    End Sub
+
+    ' printbarcode free-form label: Button12 opens the panel at one copy, Button14 prints the copies of the typed
+    ' code, note and count, Button13 closes it; Button17 lays the gift names three to a row in an Excel sheet.
+    <Test> Public Sub PrintbarcodePrintsFreeLabelAndNameSheet()
+        Login()
+        Exec("WINGIFT", "insert into mgift (date,giftno,gift,memo,unit,untick,talking,logbrano) values ('2020-01-06','PBN01','Ant','m','pc',1,1,'001'),('2020-01-06','PBN02','Bee','m','pc',1,1,'001'),('2020-01-06','PBN03','Cow','m','pc',1,1,'001'),('2020-01-06','PBN04','Dog','m','pc',1,1,'001')")
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "alderix-pbf-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("ALDERIX_LABELS", dir)
+        Environment.SetEnvironmentVariable("ALDERIX_REPORT_DIR", dir)
+        Dim f = Open("Front06ToolStripMenuItem", "printbarcode")
+        Try
+            Dialogs.Start()
+            Click(f, "Button12")
+            Assert.That(Ctl(f, "Panel1").Visible, [Is].True)
+            Assert.That(Ctl(f, "pqty").Text, [Is].EqualTo("1"))
+            For Each kv In {({"pgiftno", "FREE01"}), ({"note1", "Sale"}), ({"note2", "5"}), ({"pqty", "2"})}
+                Ctl(f, kv(0)).Text = kv(1)
+            Next
+            Click(f, "Button14")
+            Assert.That(Labels(dir), [Is].EqualTo(2))
+            Assert.That(Jobs(dir), Does.Contain("BA,45,15,1,4,60,0,0,FREE01").And.Contain(",Sale,").And.Contain(",5 張,"))
+            Click(f, "Button13")
+            Assert.That(Ctl(f, "Panel1").Visible, [Is].False)
+            AnswerInput("PBN")
+            Click(f, "Button2")
+            Click(f, "Button17")
+            Assert.That(WaitUntil(Function() IO.Directory.GetFiles(dir, "printbarcode-*.xlsx").Length > 0, 10000), [Is].True)
+            WaitUntil(Function() False, 1500)
+            Using book As New ClosedXML.Excel.XLWorkbook(IO.Directory.GetFiles(dir, "printbarcode-*.xlsx")(0))
+                Dim sheet = book.Worksheet(1)
+                Assert.That({sheet.Cell(1, 1).GetString(), sheet.Cell(1, 2).GetString(), sheet.Cell(1, 3).GetString(), sheet.Cell(2, 1).GetString(), sheet.Cell(2, 2).GetString()},
+                            [Is].EqualTo({"Ant", "Bee", "Cow", "Dog", ""}))
+            End Using
+        Finally
+            Dialogs.Stop()
+            Environment.SetEnvironmentVariable("ALDERIX_LABELS", Nothing)
+            Environment.SetEnvironmentVariable("ALDERIX_REPORT_DIR", Nothing)
+            f.Close()
+        End Try
+    End Sub
+
+    ' papercard: text typed by hand is cleared with a warning; manual entry (Button1) asks for a staff ID
+    ' card, refuses a member card, and a known staff card lets typed text stand.
+    <Test> Public Sub PapercardManualEntryNeedsAStaffIdCard()
+        Login()
+        Exec("WINGIFT", "insert into userid (id,name) values ('PCID01','Clerk Pat')")
+        RfPort(RfReader)
+        LiftCard()
+        AppForm("papercard").Close()
+        Dim f = Open("Front03ToolStripMenuItem", "papercard")
+        Dim box = Ctl(f, "paperno")
+        Try
+            Dialogs.Start()
+            Click(f, "Button11")
+            box.Text = "123"
+            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("請使用掃描槍")), 6000), [Is].True)
+            Assert.That(box.Text, [Is].Empty)
+            Click(f, "Button1")
+            Assert.That(Ctl(f, "InsrtMSG").Text, [Is].EqualTo("請放上ID"))
+            PutCard({0, 1, 2, 3, 4}, "M", "PCM000000001")
+            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("非ID卡")), 8000), [Is].True, String.Join(" | ", Dialogs.Seen))
+            LiftCard()
+            Click(f, "Button1")
+            PutCard({0, 1, 2, 3, 5}, "D", "PCID01")
+            Assert.That(WaitUntil(Function() Ctl(f, "Msg").Text = "請掃描贈品條碼", 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Dialogs.Seen.Clear()
+            box.Text = "456"
+            WaitUntil(Function() False, 3500)
+            Assert.That(Dialogs.Seen, [Is].Empty)
+            Assert.That(box.Text, [Is].EqualTo("456"))
+        Finally
+            Dialogs.Stop()
+            LiftCard()
+            f.Close()
+            RfPort("NULL")
+        End Try
+    End Sub
+
+    ' Opens urlsmall with the RF reader, answers its dialogs, runs the job, then puts things back.
+    Private Shared Sub WithUrlsmall(job As Action(Of Form))
+        RfPort(RfReader)
+        LiftCard()
+        AppForm("urlsmall").Close()
+        Dim f = Open("Front123ToolStripMenuItem", "urlsmall")
+        Dialogs.Start()
+        Try
+            job(f)
+        Finally
+            Dialogs.Stop()
+            LiftCard()
+            f.Close()
+            RfPort("NULL")
+        End Try
+    End Sub
+
+    ' urlsmall normal return (Button1): the mini-program card put on the reader shows its balance; checkout
+    ' gives its coins and tickets back to the member, empties and unbinds the card, logs the return and
+    ' takes the card back into stock.
+    <Test> Public Sub UrlsmallNormalReturnOfACard()
+        Login()
+        Dim member = "WXC" & Format(Now, "HHmmss"), memberno = "10R000000071", card = "00017C1171"
+        IO.File.WriteAllText(ServerFile, "{""members"":[{""member_id"":""" & member & """,""code"":""QRC" & member & "0123456789"",""coin_num"":5,""ticket_num"":1}],""cards"":[{""card_no"":""" & card & """,""memberno"":""" & memberno & """}]}")
+        Exec("PCOIN", "insert into cardno (card_no,memberno,member_no,giftcard_no,cardkind,lastbrano,ban,newcredit,newbonus,newticket,lastdate) values (?,?,'ACC71',?,'C','001','',30,0,12,?)", card, memberno, member, Today10)
+        Exec("WINGIFT", "delete from tmat where giftno='VIPCARD' and logbrano='001'")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,logbrano,stock,talking,beuse) values ('VIPCARD','Card','001',10,10,5)")
+        WithUrlsmall(Sub(f)
+                         Click(f, "Button1")
+                         PutCard({0, 1, &H7C, &H11, &H71}, "M", memberno)
+                         Assert.That(WaitUntil(Function() Ctl(f, "Coins").Text = "30", 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+                         Assert.That({Ctl(f, "member_id").Text, Ctl(f, "Ticket").Text}, [Is].EqualTo({member, "12"}))
+                         Click(f, "Button10")
+                         Dim m = Newtonsoft.Json.Linq.JObject.Parse(IO.File.ReadAllText(ServerFile))("members")(0)
+                         Assert.That({CInt(m("coin_num")), CInt(m("ticket_num"))}, [Is].EqualTo({35, 13}), String.Join(" | ", Dialogs.Seen))
+                         Assert.That(Scalar("PCOIN", "select concat(newcredit,'/',newticket,'/',giftcard_no,'/',ban) from cardno where card_no=?", card), [Is].EqualTo("0/0//"))
+                         Assert.That(Scalar("PCOIN", "select concat(kindno,promono,money,'/',ticket,user) from refillcoins where card_no=?", card), [Is].EqualTo("HC0230/12" & member))
+                         Assert.That(Scalar("WINGIFT", "select concat(stock,'/',beuse) from tmat where giftno='VIPCARD' and logbrano='001'"), [Is].EqualTo("11/4"))
+                     End Sub)
+    End Sub
+
+    ' urlsmall issue by vouchers (Button8): the member's QR, a new card on the reader, then the member's
+    ' vouchers (a repeat or another member's is refused); checkout binds the card, adds the vouchers' bonus,
+    ' logs it and takes a card out of stock.
+    <Test> Public Sub UrlsmallIssuesACardForVouchers()
+        Login()
+        Dim u = Format(Now, "HHmmss"), member = "WXF" & u, memberno = "10R000000072", card = "00017C1172"
+        Dim c1 = "CPA" & u & "000000001", c2 = "CPB" & u & "000000002", cx = "CPX" & u & "000000003"
+        IO.File.WriteAllText(ServerFile, "{""members"":[{""member_id"":""" & member & """,""code"":""QRF" & u & "0123456789"",""coin_num"":0,""ticket_num"":0}]," &
+            """coupons"":[{""code"":""" & c1 & """,""member_id"":""" & member & """,""num"":20},{""code"":""" & c2 & """,""member_id"":""" & member & """,""num"":15},{""code"":""" & cx & """,""member_id"":""WXO" & u & """,""num"":9}]," &
+            """cards"":[{""card_no"":""" & card & """,""memberno"":""" & memberno & """}]}")
+        Exec("PCOIN", "insert into cardno (card_no,memberno,member_no,giftcard_no,cardkind,lastbrano,ban,lastdate) values (?,?,'ACF72','','C','001','',?)", card, memberno, Today10)
+        Exec("WINGIFT", "delete from tmat where giftno='VIPCARD' and logbrano='001'")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,logbrano,stock,talking,beuse) values ('VIPCARD','Card','001',10,10,5)")
+        WithUrlsmall(Sub(f)
+                         Dim qr = Ctl(f, "qrcodeno")
+                         Click(f, "Button8")
+                         Enter(qr, "QRF" & u & "0123456789")
+                         Assert.That(Ctl(f, "member_id").Text, [Is].EqualTo(member))
+                         PutCard({0, 1, &H7C, &H11, &H72}, "M", memberno)
+                         Assert.That(WaitUntil(Function() Ctl(f, "Msg").Text = "請掃兌換券二維碼...", 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+                         Enter(qr, c1)
+                         Enter(qr, c1)
+                         Assert.That(Ctl(f, "Msg").Text, [Is].EqualTo("不可重覆使用..."))
+                         Enter(qr, cx)
+                         Assert.That(Ctl(f, "Msg").Text, [Is].EqualTo("兌換券掃碼會員ID有誤"))
+                         Enter(qr, c2)
+                         Assert.That(Column(Grid(f, "Grid1"), 1), [Is].EqualTo({c1, c2}))
+                         Assert.That(Ctl(f, "money").Text, [Is].EqualTo("35"))
+                         Click(f, "Button10")
+                         Assert.That(Scalar("PCOIN", "select concat(newbonus,'/',giftcard_no) from cardno where card_no=?", card), [Is].EqualTo("35/" & member), String.Join(" | ", Dialogs.Seen))
+                         Assert.That(Scalar("PCOIN", "select concat(kindno,promono,bonus,user) from refillcoins where card_no=?", card), [Is].EqualTo("GC1135" & member))
+                         Assert.That(Scalar("WINGIFT", "select concat(stock,'/',beuse) from tmat where giftno='VIPCARD' and logbrano='001'"), [Is].EqualTo("9/6"))
+                     End Sub)
+    End Sub
+
+    ' Opens rfeditmember on a member found by member no. (Button1, Button7).
+    Private Shared Function OpenMember(memberno As String) As Form
+        Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
+        Click(f, "Button1")
+        Ctl(f, "memberno").Text = memberno
+        Click(f, "Button7")
+        Return f
+    End Function
+
+    Private Shared Sub SeedMember(memberno As String, storeno As Integer, cardno As Integer, lastticket As Integer)
+        Exec("VIPCARD", "insert into member (memberno,class,certificateno,checkforeign,birthday,date,brano,storeno,cardno,fullname,tel) values (?,'M',?,1,'1991-03-05','2020-01-01','001',?,?,'Old Name','0911')", memberno, "Z" & memberno.Substring(3), storeno, cardno)
+        Exec("VIPCARD", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket,lastdate,issuedate,lastbrano) values (?,?,?,'C','N',?,'2024-01-01','2024-01-01','001')", memberno, storeno, cardno, lastticket)
+        Exec("PCOIN", "insert into member (memberno,class,fullname,certificateno) values (?,'M','Old Name',?)", memberno, "Z" & memberno.Substring(3))
+        Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,lastbrano) values (?,?,?,'001')", memberno, storeno, cardno)
+    End Sub
+
+    ' rfeditmember save (Button2): the edits go to both member tables (a 2-digit year is a Minguo year);
+    ' a clerk may not change the ID number.
+    <Test> Public Sub RfeditmemberSavesEditsToBothDatabases()
+        Dim lg = Login()
+        SeedMember("RFE000000001", 8, 8001, 9)
+        Dialogs.Start()
+        Dim f = OpenMember("RFE000000001")
+        Dim kind = Field(lg, "Opertor_Kind")
+        CallByName(lg, "Opertor_Kind", CallType.Let, "CLERK")
+        Try
+            Ctl(f, "id").Text = "Z000000009"
+            Click(f, "Button2")
+            Assert.That(Dialogs.Seen, Has.Some.Contains("身份證無法修改"))
+            Ctl(f, "id").Text = "Z000000001"
+            Ctl(f, "fullname").Text = "New Name"
+            Ctl(f, "ltel").Text = "0922"
+            Ctl(f, "yy").Text = "81"
+            Click(f, "Button2")
+        Finally
+            CallByName(lg, "Opertor_Kind", CallType.Let, kind)
+            Dialogs.Stop()
+        End Try
+        Assert.That(Dialogs.Seen, Has.Some.Contains("已更新完成"))
+        For Each dsn In {"VIPCARD", "PCOIN"}
+            Assert.That(Scalar(dsn, "select concat(fullname,'/',tel,'/',birthday,'/',certificateno) from member where memberno='RFE000000001'"), [Is].EqualTo("New Name/0922/1992-03-05/Z000000001"), dsn)
+        Next
+        Assert.That(Ctl(f, "memberno").Text, [Is].Empty)
+        f.Hide()
+    End Sub
+
+    ' rfeditmember block (Button9) and unblock (Button10, level 14 only) in both databases, each logged; the
+    ' promotion log (Button16) lists both; cancel (Button3) clears the screen.
+    <Test> Public Sub RfeditmemberBlocksAndUnblocksACard()
+        Dim lg = CType(Login(), ALDERIX.userlogin)
+        SeedMember("RFK000000001", 7, 7001, 9)
+        Dialogs.Start(DialogResult.Yes)
+        Dim f = OpenMember("RFK000000001")
+        Click(f, "Button9")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("此會員卡已被鎖卡"))
+        Assert.That(Scalar("VIPCARD", "select concat(m.class,c.ban) from member m, cardno c where m.memberno=c.memberno and m.memberno='RFK000000001'"), [Is].EqualTo("X*"))
+        Assert.That(Scalar("PCOIN", "select concat(m.class,c.ban) from member m, cardno c where m.memberno=c.memberno and m.memberno='RFK000000001'"), [Is].EqualTo("X*"))
+        Dim level = lg.User_level(13)
+        lg.User_level(13) = 0
+        Try
+            Click(f, "Button10")
+        Finally
+            lg.User_level(13) = level
+        End Try
+        Assert.That(Dialogs.Seen, Has.Some.Contains("未開此權限"))
+        Assert.That(Scalar("VIPCARD", "select ban from cardno where memberno='RFK000000001'"), [Is].EqualTo("*"))
+        Click(f, "Button10")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("本會員解卡完成"))
+        Assert.That(Scalar("VIPCARD", "select concat(m.class,c.ban) from member m, cardno c where m.memberno=c.memberno and m.memberno='RFK000000001'"), [Is].EqualTo("MU"))
+        Assert.That(Scalar("PCOIN", "select concat(m.class,'/',c.ban) from member m, cardno c where m.memberno=c.memberno and m.memberno='RFK000000001'"), [Is].EqualTo("M/"))
+        Click(f, "Button16")
+        Dialogs.Stop()
+        Assert.That(Ctl(f, "GroupBox8").Visible, [Is].True)
+        Assert.That(Column(Grid(f, "Grid2"), 1).OrderBy(Function(x) x), [Is].EqualTo({"2000", "2001"}))
+        Assert.That(Scalar("PCOIN", "select group_concat(promono order by promono) from mempromo where memberno='RFK000000001'"), [Is].EqualTo("2000,2001"))
+        Click(f, "Button17")
+        Assert.That(Ctl(f, "GroupBox8").Visible, [Is].False)
+        Click(f, "Button3")
+        Assert.That(Ctl(f, "memberno").Text, [Is].Empty)
+        Assert.That(Ctl(f, "GroupBox3").Enabled, [Is].False)
+        f.Hide()
+    End Sub
+
+    ' rfeditmember re-sum of IC tickets: opening a member whose IC card shows no tickets adds up its exchange
+    ' and redemption rows (Button21, newest balance shown); closing the list (Button22) writes that balance.
+    <Test> Public Sub RfeditmemberResumsIcTickets()
+        Login()
+        Exec("VIPCARD", "insert into branch (brano,branchser) values ('0Y1','91')")
+        SeedMember("RFI000000001", 91, 345, 0)
+        Exec("VIPCARD", "insert into exgcard (memberno,cardno,vtime,fntick,addtick,handname) values ('RFI000000001','','2021-01-01 10:00:00',10,5,'Eat')")
+        Exec("VIPCARD", "insert into subpaybox (memberno,cardno,vtime,fntick,extick) values ('','0Y10000345','2021-02-01 10:00:00',15,4)")
+        Dialogs.Start()
+        Dim f = OpenMember("RFI000000001")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("查詢完成"))
+        Assert.That(Ctl(f, "GroupBox9").Visible, [Is].True)
+        Assert.That(Column(Grid(f, "Grid3"), 3), [Is].EqualTo({"11", "15"}))
+        Assert.That({Ctl(f, "Bcardno").Text, Ctl(f, "Bticket").Text, Ctl(f, "ticket").Text}, [Is].EqualTo({"0Y10000345", "11", "11"}))
+        Click(f, "Button22")
+        Dialogs.Stop()
+        Assert.That(Ctl(f, "GroupBox9").Visible, [Is].False)
+        Assert.That(Scalar("VIPCARD", "select lastticket from cardno where memberno='RFI000000001'"), [Is].EqualTo(11))
+        f.Hide()
+    End Sub
+
+    ' The mini-program server knows the member (QR code "QR" & member & "0123456789") with its coins, the
+    ' given vouchers (code:num) and the card; PCOIN holds the card row; the branch has 10 cards in stock.
+    Private Shared Sub SmallSeed(member As String, coins As Integer, card As String, memberno As String, giftcard As String, ban As String, credit As Integer, ParamArray vouchers() As String)
+        IO.File.WriteAllText(ServerFile, "{""members"":[{""member_id"":""" & member & """,""code"":""QR" & member & "0123456789"",""coin_num"":" & coins & ",""ticket_num"":0}]," &
+            """coupons"":[" & String.Join(",", vouchers.Select(Function(v) "{""code"":""" & v.Split(":"c)(0) & """,""member_id"":""" & member & """,""num"":" & v.Split(":"c)(1) & "}")) & "]," &
+            """cards"":[{""card_no"":""" & card & """,""memberno"":""" & memberno & """}]}")
+        Exec("PCOIN", "insert into cardno (card_no,memberno,member_no,giftcard_no,cardkind,lastbrano,ban,newcredit,newticket,lastdate) values (?,?,'ACS',?,'C','001',?,?,3,?)", card, memberno, giftcard, ban, credit, Today10)
+        Exec("WINGIFT", "delete from tmat where giftno='VIPCARD' and logbrano='001'")
+        Exec("WINGIFT", "insert into tmat (giftno,gift,logbrano,stock,talking,beuse) values ('VIPCARD','Card','001',10,10,5)")
+    End Sub
+
+    Private Shared Function CardBytes(card As String) As Byte()
+        Return Enumerable.Range(0, 5).Select(Function(i) Convert.ToByte(card.Substring(2 * i, 2), 16)).ToArray()
+    End Function
+
+    Private Shared Function SmallMember() As Newtonsoft.Json.Linq.JToken
+        Return Newtonsoft.Json.Linq.JObject.Parse(IO.File.ReadAllText(ServerFile))("members")(0)
+    End Function
+
+    ' urlsmall card issue for coins (Button7): the member's QR, a new card, an amount on the keypad; no
+    ' amount or more than the member's coins is refused; checkout moves the coins onto the card, binds it,
+    ' logs it and takes a card out of stock.
+    <Test> Public Sub UrlsmallIssuesACardForCoins()
+        Login()
+        Dim member = "WXA" & Format(Now, "HHmmss"), memberno = "10R000000073", card = "00017C1173"
+        SmallSeed(member, 50, card, memberno, "", "", 0)
+        WithUrlsmall(Sub(f)
+                         Click(f, "Button7")
+                         Enter(Ctl(f, "qrcodeno"), "QR" & member & "0123456789")
+                         PutCard(CardBytes(card), "M", memberno)
+                         Assert.That(WaitUntil(Function() Ctl(f, "Msg").Text = "請取會員卡", 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+                         Click(f, "Button10")
+                         For Each k In {"Key6", "Key0"} : Click(f, k) : Next
+                         Click(f, "Button10")
+                         Assert.That(Dialogs.Seen, [Is].EqualTo({"Error: 枚數不得為0", "Error: 小程序枚數不足,無法充值"}))
+                         Click(f, "Button2")
+                         For Each k In {"Key4", "Key0"} : Click(f, k) : Next
+                         Click(f, "Button10")
+                         Assert.That(CInt(SmallMember()("coin_num")), [Is].EqualTo(10), String.Join(" | ", Dialogs.Seen))
+                         Assert.That(Scalar("PCOIN", "select concat(newcredit,'/',giftcard_no) from cardno where card_no=?", card), [Is].EqualTo("40/" & member))
+                         Assert.That(Scalar("PCOIN", "select concat(kindno,promono,credit,user) from refillcoins where card_no=?", card), [Is].EqualTo("GC0140" & member))
+                         Assert.That(Scalar("WINGIFT", "select concat(stock,'/',beuse) from tmat where giftno='VIPCARD' and logbrano='001'"), [Is].EqualTo("9/6"))
+                     End Sub)
+    End Sub
+
+    ' urlsmall recharge (Button5): a card bound to the member scanned gets the keyed coins from the member's
+    ' balance, logged; the card stock is untouched.
+    <Test> Public Sub UrlsmallRechargesABoundCard()
+        Login()
+        Dim member = "WXB" & Format(Now, "HHmmss"), memberno = "10R000000074", card = "00017C1174"
+        SmallSeed(member, 50, card, memberno, member, "", 7)
+        WithUrlsmall(Sub(f)
+                         Click(f, "Button5")
+                         Enter(Ctl(f, "qrcodeno"), "QR" & member & "0123456789")
+                         PutCard(CardBytes(card), "M", memberno)
+                         Assert.That(WaitUntil(Function() Ctl(f, "Msg").Text = "請取會員卡", 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+                         For Each k In {"Key2", "Key5"} : Click(f, k) : Next
+                         Click(f, "Button10")
+                         Assert.That(CInt(SmallMember()("coin_num")), [Is].EqualTo(25), String.Join(" | ", Dialogs.Seen))
+                         Assert.That(Scalar("PCOIN", "select newcredit from cardno where card_no=?", card), [Is].EqualTo(32))
+                         Assert.That(Scalar("PCOIN", "select concat(kindno,promono,credit,user) from refillcoins where card_no=?", card), [Is].EqualTo("GC0425" & member))
+                         Assert.That(Scalar("WINGIFT", "select concat(stock,'/',beuse) from tmat where giftno='VIPCARD' and logbrano='001'"), [Is].EqualTo("10/5"))
+                     End Sub)
+    End Sub
+
+    ' urlsmall lost card found (Button4): only a card returned without the card before (banned, still
+    ' bound) is taken; checkout (mode 3) clears its balance, ban and binding without a log row.
+    <Test> Public Sub UrlsmallReleasesALostCard()
+        Login()
+        Dim member = "WXE" & Format(Now, "HHmmss"), memberno = "10R000000075", card = "00017C1175"
+        SmallSeed(member, 50, card, memberno, member, "*", 20)
+        WithUrlsmall(Sub(f)
+                         Click(f, "Button4")
+                         PutCard(CardBytes(card), "M", memberno)
+                         Assert.That(WaitUntil(Function() Ctl(f, "Msg").Text = "請取會員卡", 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+                         Assert.That(Ctl(f, "member_id").Text, [Is].EqualTo(member))
+                         Click(f, "Button10")
+                         Assert.That(Scalar("PCOIN", "select concat(newcredit,'/',newticket,'/',ban,'/',giftcard_no) from cardno where card_no=?", card), [Is].EqualTo("0/0//"), String.Join(" | ", Dialogs.Seen))
+                         Assert.That(Scalar("PCOIN", "select count(*) from refillcoins where card_no=?", card), [Is].EqualTo(0))
+                         Assert.That(CInt(SmallMember()("coin_num")), [Is].EqualTo(50))
+                     End Sub)
+    End Sub
+
+    ' urlsmall top-up by vouchers (Button9): the bound card names the member, whose vouchers then add up;
+    ' checkout adds their bonus to the card and logs it.
+    <Test> Public Sub UrlsmallTopsUpACardWithVouchers()
+        Login()
+        Dim u = Format(Now, "HHmmss"), member = "WXG" & u, memberno = "10R000000076", card = "00017C1176"
+        Dim c1 = "CPG" & u & "000000001", c2 = "CPH" & u & "000000002"
+        SmallSeed(member, 0, card, memberno, member, "", 0, c1 & ":12", c2 & ":8")
+        WithUrlsmall(Sub(f)
+                         Click(f, "Button9")
+                         PutCard(CardBytes(card), "M", memberno)
+                         Assert.That(WaitUntil(Function() Ctl(f, "Msg").Text = "請掃兌換券二維碼...", 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+                         Enter(Ctl(f, "qrcodeno"), c1)
+                         Enter(Ctl(f, "qrcodeno"), c2)
+                         Assert.That(Ctl(f, "money").Text, [Is].EqualTo("20"))
+                         Click(f, "Button10")
+                         Assert.That(Scalar("PCOIN", "select concat(newbonus,'/',giftcard_no) from cardno where card_no=?", card), [Is].EqualTo("20/" & member), String.Join(" | ", Dialogs.Seen))
+                         Assert.That(Scalar("PCOIN", "select concat(kindno,promono,bonus,user) from refillcoins where card_no=?", card), [Is].EqualTo("GC1420" & member))
+                     End Sub)
+    End Sub
+
+    ' urlsmall return without the card (Button3): a card still holding bonus coins is refused and the
+    ' screen is reset.
+    <Test> Public Sub UrlsmallRefusesToReturnACardWithBonus()
+        Login()
+        Dim member = "WXD" & Format(Now, "HHmmss"), card = "00017C1177"
+        SmallSeed(member, 0, card, "10R000000077", member, "", 9)
+        Exec("PCOIN", "update cardno set newbonus=4 where card_no=?", card)
+        WithUrlsmall(Sub(f)
+                         Click(f, "Button3")
+                         Enter(Ctl(f, "qrcodeno"), "QR" & member & "0123456789")
+                         Dim list = CType(Ctl(f, "cardlist"), ComboBox)
+                         list.SelectedIndex = list.Items.IndexOf(card & "-10R000000077")
+                         Assert.That(Dialogs.Seen, Has.Some.Contains("贈幣部份尚有餘額"))
+                         Assert.That({Ctl(f, "kindname").Text, Ctl(f, "Coins").Text}, [Is].EqualTo({"請選作業選項", "0"}))
+                         Assert.That(Scalar("PCOIN", "select concat(newcredit,'/',newbonus,'/',ban) from cardno where card_no=?", card), [Is].EqualTo("9/4/"))
+                     End Sub)
+    End Sub
+
+    ' urlsmall card checks: a card that is not a mini-program card is refused, and so is a card already
+    ' returned without the card (banned).
+    <Test> Public Sub UrlsmallRefusesOtherAndBannedCards()
+        Login()
+        Dim member = "WXR" & Format(Now, "HHmmss"), card = "00017C1178"
+        SmallSeed(member, 0, card, "10R000000078", member, "*", 5)
+        WithUrlsmall(Sub(f)
+                         Click(f, "Button1")
+                         PutCard(CardBytes("00017C1179"), "M", "1NR000000079")
+                         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("限使用小程序專用卡")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
+                         LiftCard()
+                         Click(f, "Button11")
+                         PutCard(CardBytes(card), "M", "10R000000078")
+                         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("已鎖卡,或已無卡還卡")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
+                         Assert.That({Ctl(f, "Card_no").Text, Ctl(f, "Coins").Text}, [Is].EqualTo({"", "0"}))
+                     End Sub)
     End Sub
 End Class

@@ -112,6 +112,21 @@ Public Module Session
         Return AppForm(form)
     End Function
 
+    ' Opens the screen the menu item picks for this area and POS setting, then puts the setting back.
+    Public Function OpenDesk(item As String, form As String, area As String, pos As Integer) As Form
+        Menu()
+        Dim lg = AppForm("userlogin")
+        Dim oldArea = CallByName(lg, "Area_Loca", CallType.Get), oldPos = CallByName(lg, "Pos_ready", CallType.Get)
+        CallByName(lg, "Area_Loca", CallType.Let, area)
+        CallByName(lg, "Pos_ready", CallType.Let, pos)
+        Try
+            Return Open(item, form)
+        Finally
+            CallByName(lg, "Area_Loca", CallType.Let, oldArea)
+            CallByName(lg, "Pos_ready", CallType.Let, oldPos)
+        End Try
+    End Function
+
     Public Function MenuItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
         For Each i As ToolStripItem In items
             If String.Equals(i.Name, name, StringComparison.OrdinalIgnoreCase) Then Return CType(i, ToolStripMenuItem)

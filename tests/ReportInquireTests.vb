@@ -719,4 +719,276 @@ Public Class ReportInquireTests
         Assert.That(text, Does.Match("CV1\s+CvKind\s+250\s+21\s+9\s+40"))
         f.Close()
     End Sub
+    ' --- Audit of issue 10: the jobs no test above takes ---
+
+    Private Shared Function KeyIn(c As Control, ch As Char) As Char
+        Dim e As New KeyPressEventArgs(ch)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
+        Return e.KeyChar
+    End Function
+
+    Private Shared Sub ClickOn(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ' Picks the first item of a picker that starts with prefix, as the user does.
+    Private Shared Sub Pick(f As Form, combo As String, prefix As String)
+        Dim c = CType(Ctl(f, combo), ComboBox)
+        c.SelectedItem = c.Items.Cast(Of Object).First(Function(x) CStr(x).StartsWith(prefix))
+        Application.DoEvents()
+    End Sub
+
+    <Test> Public Sub RfloatListsThisMonthOnOpeningAndClosesTheDetail()
+        Dim d = Format(Today, "yyyy-MM-dd")
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,floatno,compno,ecomp,ban,amount) values ('001',?,'FNOW1','CN','CompNow',6,12)", d)
+        Dim f = Open("ToolStripMenuItem15", "rfloat")
+        Dim i = Rows(f, "Grid1").FindIndex(Function(x) x.Contains("|FNOW1|"))
+        Assert.That(Rows(f, "Grid1")(i), Does.StartWith(d & "|FNOW1|CN|CompNow|12|"))
+        DoubleClickRow(f, "Grid1", i)
+        Assert.That(Ctl(f, "GroupBox2").Visible, [Is].True)
+        Click(f, "Button2")
+        Assert.That(Ctl(f, "GroupBox2").Visible, [Is].False)
+        f.Close()
+    End Sub
+
+    <Test> Public Sub TeaterListsThisMonthOnOpening()
+        Dim ym = Format(Today, "yyyyMM"), d = Format(Today, "yyyy-MM-") & "03"
+        Exec("WINGIFT", "insert into teater (logbrano,date,tickout,tpaperout,bonusout,tickin,tpaperin,bpaperin,newticket) values ('001',?,60,6,2,30,3,3,4)", d)
+        Exec("WINGIFT", "insert into icpaybox (logbrano,brano,date,ticket,bonus) values ('001','TE9',?,4,2)", Format(Today, "yyyy-MM"))
+        Exec("WINGIFT", "insert into statistic (logbrano,date,machno,ticket,ticksave) values ('001',?,'TE1',20,0)", ym)
+        Dim tickout = CStr(Scalar("WINGIFT", "select sum(ticket-ticksave) from statistic where logbrano='001' and date=?", ym))
+        Dim f = Open("Report04ToolStripMenuItem", "teater")
+        Assert.That(Rows(f, "Grid1"), Has.Some.StartsWith(d & "|54|2|6|"))
+        Assert.That(Ctl(f, "lticket").Text, [Is].EqualTo("4"))
+        Assert.That(Ctl(f, "Fticketout").Text, [Is].EqualTo(tickout))
+        f.Close()
+    End Sub
+
+    <Test> Public Sub TranstickOpensOnTheTicketMonthWithEachMachinesTicketsOut()
+        Dim mon = CDate(Scalar("WINGIFT", "select tickmon from logstore where brano='001'"))
+        Exec("WINGIFT", "insert into tickout (logbrano,date,machno,machine,ticket) values ('001',?,'TK9','Kiln',6),('001',?,'TK9','Kiln',5)", mon.ToString("yyyy-MM-02"), mon.ToString("yyyy-MM-03"))
+        Exec("WINGIFT", "insert into machine (logbrano,machno,machine,kindno,kind,qty) values ('001','TK9','Kiln','K9','Kilns',3)")
+        Dim f = Open("Transfer02ToolStripMenuItem", "transtick")
+        Assert.That(Ctl(f, "yy").Text & Ctl(f, "mm").Text, [Is].EqualTo(mon.ToString("yyyyMM")))
+        Assert.That(Scalar("WINGIFT", "select concat(ticket,'/',kindno,'/',kind,'/',qty) from statistic where machno='TK9' and date=?", mon.ToString("yyyyMM")), [Is].EqualTo("11/K9/Kilns/3"))
+        Assert.That(Ctl(f, "remainder").Text, [Is].EqualTo(CStr(Scalar("WINGIFT", "select sum(ticksave) from statistic where logbrano='001' and date=?", mon.ToString("yyyyMM")))))
+        f.Close()
+    End Sub
+
+    <Test> Public Sub RestlistAndSalelistNameTheSupplierOrBranchOfTheCodeTyped()
+        Exec("WINGIFT", "insert into supp (compno,ecomp) values ('Q7','QSupplier')")
+        Exec("WINGIFT", "insert into branch (brano,branch,oy1month) values ('Q77','QBranch','')")
+        Dim f = Open("Report022ToolStripMenuItem", "restlist")
+        SetText(f, "compno", "Q7")
+        Assert.That(Ctl(f, "ecomp").Text, [Is].EqualTo("QSupplier"))
+        SetText(f, "compno", "Q77")
+        Assert.That(Ctl(f, "ecomp").Text, [Is].EqualTo("QBranch"))
+        f.Close()
+        f = Open("Report024ToolStripMenuItem", "salelist")
+        SetText(f, "compno", "Q77")
+        Assert.That(Ctl(f, "ecomp").Text, [Is].EqualTo("QBranch"))
+        f.Close()
+    End Sub
+
+    <Test> Public Sub TmatreportOpensOnTheCardStockAndTakesAnItemFromItsList()
+        Dim ym = Today.AddMonths(-1).ToString("yyyyMM")
+        Exec("WINGIFT", "insert into matstock (logbrano,date,giftno,gift,avepri,prestk,rqty,beuse,stock,talking) values ('001',?,'FUNCARD','Card',1,'5',7,2,10,9),('001',?,'TMP1','Pad',1,'1',3,1,4,4)", ym, ym)
+        Dim f = Open("report07ToolStripMenuItem", "tmatreport")
+        Assert.That(Rows(f, "Grid1"), Has.Some.StartsWith(ym & "|FUNCARD|Card|1|5|"))
+        Assert.That(Ctl(f, "used").Text, [Is].EqualTo(CStr(Scalar("WINGIFT", "select sum(beuse) from matstock where logbrano='001' and left(date,4)=? and giftno='FUNCARD'", ym.Substring(0, 4)))))
+        Pick(f, "gift", "TMP1 ")
+        Assert.That(Ctl(f, "giftno").Text.Trim(), [Is].EqualTo("TMP1"))
+        Click(f, "Button1")
+        Assert.That(Rows(f, "Grid1"), [Is].EqualTo({ym & "|TMP1|Pad|1|1|0|3|0|0|0|0|0|1|4|0|4|4"}))
+        ClickOn(Ctl(f, "gift"))
+        Assert.That(Ctl(f, "giftno").Text, [Is].Empty)
+        f.Close()
+    End Sub
+
+    <Test> Public Sub DayreportListsCoinPayoutsAndTopUpsWithTheirDetail()
+        Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('DO1','Hopper','2','DOC01','1')")
+        Exec("PCOIN", "insert into realoutcoin (mach_no,qty,vdate) values ('DOC01',9,'2011-02-02')")
+        Exec("PCOIN", "insert into subrealoutcoin (mach_no,qty,vdate,vtime) values ('DOC01',4,'2011-02-02','09:00:00'),('DOC01',5,'2011-02-02','10:00:00')")
+        Exec("PCOIN", "insert into refillcoins (card_no,member_no,kindno,money,credit,bonus,mach_no,vtime) values ('DOCARD','DOMEM','R',50,5,1,'ATMD','2011-02-02 11:00:00')")
+        Dim f = Open("Inquire09ToolStripMenuItem", "dayreport")
+        Dim tabs = CType(Ctl(f, "TabControl1"), TabControl)
+        Range(f, "2011-02-02", "2011-02-02")
+        Dialogs.Start()
+        Click(f, "Button1")
+        Dialogs.Stop()
+        tabs.SelectedIndex = 8
+        Assert.That(Rows(f, "Grid9"), [Is].EqualTo({"2011-02-02|DO1|2|Hopper|9|DOC01|"}))
+        Assert.That(Ctl(f, "realoutcoin").Text, [Is].EqualTo("9"))
+        DoubleClickRow(f, "Grid9", 0)
+        Assert.That(Ctl(f, "List_1").Visible, [Is].True)
+        Assert.That(Rows(f, "GList_1"), [Is].EqualTo({"2011-02-02|10:00:00|DOC01|5||", "2011-02-02|09:00:00|DOC01|4||"}))
+        Click(f, "Button2")
+        Assert.That(Ctl(f, "List_1").Visible, [Is].False)
+        tabs.SelectedIndex = 6
+        Dim i = Rows(f, "Grid7").FindIndex(Function(x) x.Contains("|DOCARD|"))
+        Assert.That(Rows(f, "Grid7")(i), Does.StartWith("2011-02-02 11:00:00|儲值||DOCARD|DOMEM|50|5|1"))
+        DoubleClickRow(f, "Grid7", i)
+        Assert.That(Rows(f, "GList_1"), [Is].EqualTo({"2011-02-02|11:00:00|ATMD|50|DOCARD|"}))
+        Click(f, "Button2")
+        f.Close()
+    End Sub
+
+    <Test> Public Sub PlaycreditTotalsTheBranchsCardsOnOpeningAndClosesTheDetail()
+        Exec("PCOIN", "insert into cardno (card_no,memberno,member_no,cardkind,ban,lastbrano,issuedate,lastdate,newcredit,newbonus,newticket) values ('PCT1','PCTM','PCTN','C','','001','2014-01-01','2014-07-07',30,6,9)")
+        Dim expect = CStr(Scalar("PCOIN", "select concat(count(*),'/',sum(newticket),'/',sum(newcredit+newbonus)) from cardno where card_no<>'' and lastbrano='001' and ban='' and cardkind='C'"))
+        Dim f = Open("Inquire13ToolStripMenuItem", "playcredit")
+        Assert.That(Ctl(f, "QTY").Text & "/" & Ctl(f, "Ticket").Text & "/" & Ctl(f, "credit").Text, [Is].EqualTo(expect))
+        SetText(f, "begdate", "2014-07-07")
+        Click(f, "Button1")
+        DoubleClickRow(f, "GRID1", 0)
+        Assert.That(Ctl(f, "listdata").Visible, [Is].True)
+        Click(f, "Button2")
+        Assert.That(Ctl(f, "listdata").Visible, [Is].False)
+        f.Close()
+    End Sub
+
+    ' Date boxes drop every key but digits (and backspace); code boxes type letters as capitals;
+    ' a click on a card box clears it.
+    <Test> Public Sub DateBoxesTakeOnlyDigitsAndCodeBoxesTypeCapitals()
+        Dialogs.Start()
+        For Each s In {"Report021ToolStripMenuItem bill yy mm", "Report023ToolStripMenuItem payment yy mm", "Report033ToolStripMenuItem lottery yy mm",
+                       "Report04ToolStripMenuItem teater yy mm", "Report051ToolStripMenuItem coinval yy mm", "Report032ToolStripMenuItem stock yy mm",
+                       "Inquire10ToolStripMenuItem totalmach byy bmm bdd eyy emm edd", "Inquire17ToolStripMenuItem hubcoinrate byy bmm bdd eyy emm edd",
+                       "Inquire01ToolStripMenuItem machseek bdd eyy emm edd"}
+            Dim w = s.Split(" "c), f = Open(w(0), w(1))
+            For Each box In w.Skip(2)
+                Assert.That(KeyIn(Ctl(f, box), "x"c), [Is].EqualTo(Chr(0)), w(1) & "." & box)
+                Assert.That(KeyIn(Ctl(f, box), "7"c), [Is].EqualTo("7"c), w(1) & "." & box)
+                Assert.That(KeyIn(Ctl(f, box), Chr(8)), [Is].EqualTo(Chr(8)), w(1) & "." & box)
+            Next
+            f.Close()
+        Next
+        For Each s In {"Report022ToolStripMenuItem restlist compno", "Report024ToolStripMenuItem salelist compno", "Report023ToolStripMenuItem payment begno endno",
+                       "Inquire01ToolStripMenuItem machseek member_no", "Inquire12ToolStripMenuItem tradelist Memberno"}
+            Dim w = s.Split(" "c), f = Open(w(0), w(1))
+            For Each box In w.Skip(2)
+                Assert.That(KeyIn(Ctl(f, box), "q"c), [Is].EqualTo("Q"c), w(1) & "." & box)
+                Assert.That(KeyIn(Ctl(f, box), "5"c), [Is].EqualTo("5"c), w(1) & "." & box)
+                If w(1) = "machseek" OrElse w(1) = "tradelist" Then
+                    Ctl(f, box).Text = "ABC"
+                    ClickOn(Ctl(f, box))
+                    Assert.That(Ctl(f, box).Text, [Is].Empty, w(1) & "." & box)
+                End If
+            Next
+            f.Close()
+        Next
+        Dialogs.Stop()
+    End Sub
+
+    <Test> Public Sub MachseekNarrowsToASerialACoinSlotAndAMembersCard()
+        Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('MZ1','Zebra','1','MZ01','1'),('MZ1','Zebra','2','MZ02','1'),('MZ1','Zebra','2','MZ03','2')")
+        Exec("PCOIN", "insert into subelecoins (mach_no,card_no,subcard_no,qty,vdate,vtime) values ('MZ01','CMZ','',1,'2019-03-03','10:00:00'),('MZ02','CMZ','',2,'2019-03-03','10:00:00'),('MZ03','CMZ','',4,'2019-03-03','11:00:00'),('MZ03','CMY','',8,'2019-03-03','12:00:00')")
+        Exec("PCOIN", "insert into subrealcoins (mach_no,qty,vdate,vtime) values ('MZ03',5,'2019-03-03','13:00:00')")
+        Exec("PCOIN", "insert into cardno (card_no,memberno) values ('CMZ','MZMEM'),('CMY','MYMEM')")
+        Dim f = Open("Inquire01ToolStripMenuItem", "machseek")
+        Range(f, "2019-03-01", "2019-03-31")
+        Dialogs.Start()
+        Pick(f, "machdata", "MZ1-")
+        Pick(f, "machser", "2-MZ1")
+        Click(f, "button1")
+        Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("14"))
+        Pick(f, "coinno", "2-2-MZ03")
+        Click(f, "button1")
+        Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("12"))
+        Assert.That(Ctl(f, "realcoin").Text, [Is].EqualTo("5"))
+        Assert.That(Rows(f, "Grid1").Count, [Is].EqualTo(3))
+        SetText(f, "member_no", "MZMEM")
+        Click(f, "button1")
+        Dialogs.Stop()
+        Assert.That(Rows(f, "Grid1"), [Is].EqualTo({"2019-03-03 11:00:00|2-2|4|0|0|0|MZMEM|"}))
+        Assert.That(Ctl(f, "realcoin").Text, [Is].EqualTo("0"))
+        f.Close()
+    End Sub
+
+    <Test> Public Sub TurnovertimeAndMachticketNarrowToAPickedMachineSerialAndCoinSlot()
+        Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('TZ1','Yak','1','TZ01','1'),('TZ1','Yak','2','TZ02','1'),('TZ1','Yak','2','TZ03','2'),('TZ2','Gnu','1','TZ04','1')")
+        Exec("PCOIN", "insert into subelecoins (mach_no,qty,vdate,vtime) values ('TZ01',1,'2017-04-04','10:00:00'),('TZ02',2,'2017-04-04','10:10:00'),('TZ03',4,'2017-04-04','10:20:00'),('TZ04',8,'2017-04-04','10:30:00')")
+        Exec("PCOIN", "insert into subeleticket (mach_no,qty,vdate,vtime) values ('TZ01',1,'2017-04-04','10:00:00'),('TZ02',2,'2017-04-04','10:10:00'),('TZ03',4,'2017-04-04','10:20:00'),('TZ04',8,'2017-04-04','10:30:00')")
+        Dialogs.Start()
+        For Each s In {"Inquire05ToolStripMenuItem turnovertime elecoin", "Inquire08ToolStripMenuItem machticket eleticket"}
+            Dim w = s.Split(" "c), f = Open(w(0), w(1))
+            Range(f, "2017-04-04", "2017-04-04")
+            Pick(f, "machdata", "TZ1-")
+            Click(f, "button1")
+            Assert.That(Ctl(f, w(2)).Text, [Is].EqualTo("7"), w(1))
+            Pick(f, "machser", "2-TZ1")
+            Click(f, "button1")
+            Assert.That(Ctl(f, w(2)).Text, [Is].EqualTo("6"), w(1))
+            Pick(f, "coinno", "2-2-TZ03")
+            Click(f, "button1")
+            Assert.That(Ctl(f, w(2)).Text, [Is].EqualTo("4"), w(1))
+            f.Close()
+        Next
+        Dialogs.Stop()
+    End Sub
+
+    ' The pickers take the dates of the last query; hand-keyed points (ban '*') count only with 手動點數.
+    <Test> Public Sub TotalmachAndHubcoinrateNarrowToAPickedSerialAndCoinSlot()
+        Menu()
+        Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('TQ1','Ibis','1','TQ01','1'),('TQ1','Ibis','2','TQ02','1'),('TQ1','Ibis','2','TQ03','2'),('TQ2','Kea','1','TQ04','1')")
+        Exec("PCOIN", "insert into elecoins (machno,machser,machine,mach_no,qty,vdate,ban) values ('TQ1','1','Ibis','TQ01',1,'2013-06-06',''),('TQ1','2','Ibis','TQ02',2,'2013-06-06',''),('TQ1','2','Ibis','TQ03',4,'2013-06-06',''),('TQ2','1','Kea','TQ04',8,'2013-06-06',''),('TQ2','1','Kea','TQ04',16,'2013-06-06','*')")
+        Dialogs.Start()
+        For Each s In {"Inquire10ToolStripMenuItem totalmach", "Inquire17ToolStripMenuItem hubcoinrate"}
+            Dim w = s.Split(" "c), f = Open(w(0), w(1))
+            Range(f, "2013-06-01", "2013-06-30")
+            Click(f, "button1")
+            Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("31"), w(1))
+            Pick(f, "machdata", "TQ1-")
+            Click(f, "button1")
+            Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("7"), w(1))
+            Assert.That(Rows(f, "Grid1").Select(Function(r) r.Split("|"c)(0)), [Is].EqualTo({"TQ1-1", "TQ1-2"}), w(1))
+            Pick(f, "machser", "2-TQ1")
+            Click(f, "button1")
+            Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("6"), w(1))
+            Pick(f, "coinno", "2-2-TQ03")
+            Click(f, "button1")
+            Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("4"), w(1))
+            f.Close()
+        Next
+        Dim t = Open("Inquire10ToolStripMenuItem", "totalmach")
+        Range(t, "2013-06-01", "2013-06-30")
+        CType(Ctl(t, "handcredit"), CheckBox).Checked = False
+        Click(t, "button1")
+        Dialogs.Stop()
+        Assert.That(Ctl(t, "elecoin").Text, [Is].EqualTo("15"))
+        DoubleClickRow(t, "Grid1", Rows(t, "Grid1").FindIndex(Function(x) x.StartsWith("TQ2|")))
+        Assert.That(Ctl(t, "listdata").Visible, [Is].True)
+        Click(t, "Button3")
+        Assert.That(Ctl(t, "listdata").Visible, [Is].False)
+        t.Close()
+    End Sub
+
+    ' 明細帳 (listok) lists each serial of a machine on its own row.
+    <Test> Public Sub TotalmoneyAndTotalticketListEachSerialWithTheDetailBox()
+        Exec("PCOIN", "insert into elecoins (machno,machser,machine,mach_no,qty,vdate) values ('TL1','1','Lark','TL01',2,'2013-10-10'),('TL1','2','Lark','TL02',3,'2013-10-10')")
+        Exec("PCOIN", "insert into eleticket (machno,machser,machine,mach_no,qty,vdate) values ('TL1','1','Lark','TL01',4,'2013-10-10'),('TL1','2','Lark','TL02',5,'2013-10-10')")
+        Dialogs.Start()
+        For Each s In {"Inquire06ToolStripMenuItem totalmoney 2 3", "Inquire07ToolStripMenuItem totalticket 4 5"}
+            Dim w = s.Split(" "c), f = Open(w(0), w(1))
+            Range(f, "2013-10-01", "2013-10-31")
+            CType(Ctl(f, "listok"), CheckBox).Checked = True
+            Click(f, "button1")
+            Assert.That(Rows(f, "Grid1"), [Is].EqualTo({"TL1|1|Lark|" & w(2) & "|0|" & w(2) & "|TL1-1", "TL1|2|Lark|" & w(3) & "|0|" & w(3) & "|TL1-2"}), w(1))
+            f.Close()
+        Next
+        Dialogs.Stop()
+    End Sub
+
+    <Test> Public Sub StockPrintsTheMonthToThePdfQueue()
+        Exec("WINGIFT", "insert into stock (logbrano,date,giftno,gift,avepri,stock,talking) values ('001','201210','SKP01','Kiwi',2,5,4)")
+        Dim f = Open("Report032ToolStripMenuItem", "stock")
+        SetText(f, "yy", "2012", "mm", "10")
+        Dialogs.Start()
+        Click(f, "Button1")
+        Dialogs.Stop()
+        Assert.That(Prints(f, "Button4"), [Is].True, String.Join("; ", Dialogs.Seen))
+        Assert.That(LastPdfText(), Does.Contain("SKP01").And.Contain("Kiwi"))
+        f.Close()
+    End Sub
 End Class
