@@ -395,18 +395,21 @@ Public Class CardTests
         f.Hide()
     End Sub
 
-    ' memberpromo (exchange Button13): a bonus promotion picked by its button, Button2, the member's card
-    ' gets the promotion's tickets (RF_Start writes the purse), pcoin.cardno, HANDCARD and MEMPROMO record it.
-    <Test> Public Sub AwardAPromotionInMemberpromo()
+    ' memberpromo / pospromo (the counter's Button13): a bonus promotion picked by its button, Button2, the member's
+    ' card gets the promotion's tickets (RF_Start writes the purse), pcoin.cardno, HANDCARD and MEMPROMO record it.
+    <TestCase("exchange", 0, "memberpromo")>
+    <TestCase("posexchange", 1, "pospromo")>
+    Public Sub AwardAPromotion(counter As String, pos As Integer, form As String)
         Dim n = Uniq(), member = "TQ" & n, promo = "Promo" & n
         Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
         Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,nvip) values ('B','A',?,?,1,25,1)", "P" & n, promo)
         Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Promo member','1990-01-02')", member)
         Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket) values (?,4,?,'C','N',100)", member, n)
-        Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+        AppForm(form).Close()
+        Dim ex = Desk("Front02ToolStripMenuItem", counter, "T", pos)
         Click(ex, "Button2")
         Click(ex, "Button13")
-        Dim f = AppForm("memberpromo")
+        Dim f = AppForm(form)
         Dialogs.Start()
         CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
         Assert.That(Ctl(f, "promono").Text, [Is].EqualTo("P" & n), String.Join(" | ", Dialogs.Seen))
@@ -417,7 +420,8 @@ Public Class CardTests
         Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=4", n), [Is].EqualTo(125))
         Assert.That(Scalar("WINGIFT", "select concat(fntick,'/',addtick,'/',handkind) from handcard where memberno=?", member), [Is].EqualTo("100/25/P" & n))
         Assert.That(Scalar("PCOIN", "select concat(promono,'/',ticketqty) from mempromo where memberno=?", member), [Is].EqualTo("P" & n & "/25"))
-        f.Hide()
+        f.Close()
+        ex.Hide()
     End Sub
 
     ' A private field of a form.
@@ -740,34 +744,6 @@ Public Class CardTests
         Assert.That(Teater("tickout"), [Is].EqualTo(out0 + 35))
         Click(f, "escbutton")
         f.Close()
-    End Sub
-
-    ' pospromo (posexchange Button13): a promotion picked by its button, Button2, the member's card gets the
-    ' promotion's tickets, pcoin.cardno, HANDCARD and MEMPROMO record it.
-    <Test> Public Sub AwardAPromotionInPospromo()
-        Dim n = Uniq(), member = "TV" & n, promo = "PosPromo" & n
-        Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
-        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,nvip) values ('B','A',?,?,1,25,1)", "V" & n, promo)
-        Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Promo member','1990-01-02')", member)
-        Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket) values (?,4,?,'C','N',100)", member, n)
-        Dialogs.Start()
-        AppForm("pospromo").Close()
-        Dim ex = Desk("Front02ToolStripMenuItem", "posexchange", "T", 1)
-        Click(ex, "Button2")
-        Click(ex, "Button13")
-        Dim f = AppForm("pospromo")
-        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
-        Assert.That(Ctl(f, "promono").Text, [Is].EqualTo("V" & n), String.Join(" | ", Dialogs.Seen))
-        Click(f, "Button2")
-        Place(CardFile, Card("M", member, 4, n, 100))
-        Assert.That(WaitUntil(Function() Tickets(CardFile) = 125, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
-        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成作業"))), [Is].True, String.Join(" | ", Dialogs.Seen))
-        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=4", n), [Is].EqualTo(125))
-        Assert.That(Scalar("WINGIFT", "select concat(fntick,'/',addtick,'/',handkind) from handcard where memberno=?", member), [Is].EqualTo("100/25/V" & n))
-        Assert.That(Scalar("PCOIN", "select concat(promono,'/',ticketqty) from mempromo where memberno=?", member), [Is].EqualTo("V" & n & "/25"))
-        Click(f, "Button1")
-        f.Close()
-        ex.Hide()
     End Sub
 
     ' csocombocard (csoexchange Button14): Button5 zeroes a Funcard, then Button8 merges its tickets into an
