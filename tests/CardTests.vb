@@ -19,21 +19,10 @@ Public Class CardTests
         End Get
     End Property
 
-    ' comports of the alderix.mdb beside the test exe, through the program's own OleDb stand-in.
+    ' comports of the alderix.mdb beside the test exe.
     Shared Sub SetPorts(rfport As String, icreader As Integer, Optional more As String = "")
-        Dim asm = GetType(ALDERIX.userlogin).Assembly
-        Dim conn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"), New Object() {"Data Source=" & Path.Combine(Application.StartupPath, "alderix.mdb")})
-        conn.Open()
-        Dim cmd As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbCommand"), New Object() {"update comports set rfport='" & rfport & "', icreader=" & icreader & more, conn})
-        cmd.ExecuteNonQuery()
-        conn.Close()
+        Mdb("update comports set rfport='" & rfport & "', icreader=" & icreader & more)
     End Sub
-
-    Shared Function Key(name As String) As Byte()
-        Menu()
-        Dim s = Replace(CStr(CallByName(AppForm("userlogin"), name, CallType.Get)), " ", "")
-        Return Enumerable.Range(0, 6).Select(Function(i) Convert.ToByte(s.Substring(2 * i, 2), 16)).ToArray()
-    End Function
 
     Shared Sub Put(img() As Byte, offset As Integer, value As Long, n As Integer)
         For i = 0 To n - 1
@@ -87,13 +76,6 @@ Public Class CardTests
         Return img
     End Function
 
-    Shared Sub Place(file As String, img() As Byte)
-        Directory.CreateDirectory(Path.GetDirectoryName(file))
-        IO.File.WriteAllBytes(file & ".tmp", img)
-        If IO.File.Exists(file) Then IO.File.Delete(file)
-        IO.File.Move(file & ".tmp", file)
-    End Sub
-
     Shared Sub Lift()
         If IO.File.Exists(CardFile) Then IO.File.Delete(CardFile)
         If IO.File.Exists(IcCardFile) Then IO.File.Delete(IcCardFile)
@@ -104,12 +86,6 @@ Public Class CardTests
         Dim img = IO.File.ReadAllBytes(file)
         Return img(393) Or (CInt(img(394)) << 8) Or (CInt(img(395)) << 16)
     End Function
-
-    Shared Sub KeyIn(box As Control, s As String)
-        box.Text = s
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {New KeyPressEventArgs(ChrW(13))})
-        Application.DoEvents()
-    End Sub
 
     Shared Function Uniq() As Integer
         Static n As Integer = CInt(DateTime.Now.Ticks Mod 90000)
@@ -138,14 +114,13 @@ Public Class CardTests
     <Test> Public Sub ExchangeAGiftWithTheCardsTickets()
         Dim n = Uniq(), gift = "GT" & n.ToString("000000"), member = "TM" & n
         Menu()
-        Dim booth = CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))
         Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Card gift',50,'50',10,5)", gift)
-        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Card gift',?,5,5,50,10)", gift, booth)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Card gift',?,5,5,50,10)", gift, Booth())
         Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,500)", n, member)
         Dim f = Open("Front02ToolStripMenuItem", "exchange")
         Dialogs.Start()
         Click(f, "Button2")
-        KeyIn(Ctl(f, "exbarcode"), gift)
+        Enter(Ctl(f, "exbarcode"), gift)
         Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("50"), String.Join(" | ", Dialogs.Seen) & Ctl(f, "InsrtMSG").Visible & Ctl(f, "exbarcode").Text)
         Click(f, "Button4")
         Place(CardFile, Card("M", member, 7, n, 500))
@@ -232,7 +207,7 @@ Public Class CardTests
         Exec("WINGIFT", "insert into paperout (paperno,mark,cardkind,outdate,ban) values (?,'','T',?,'F1')", paper, Now.ToString("yyyy-MM-dd"))
         Dim f = Open("Front03ToolStripMenuItem", "papercard")
         Dialogs.Start()
-        KeyIn(Ctl(f, "paperno"), paper)
+        Enter(Ctl(f, "paperno"), paper)
         Assert.That(Ctl(f, "Paper_total").Text, [Is].EqualTo("80"), String.Join(" | ", Dialogs.Seen))
         Click(f, "Button12")
         Place(CardFile, Card("M", member, 6, n, 100))
@@ -369,12 +344,8 @@ Public Class CardTests
     ' whose account the branch server knows (RF_ComBo): the server sees the card, pcoin and rfhandcard take the tickets.
     <Test> Public Sub MergeAnAccountInCombocard()
         Dim n = Uniq(), src = "TNR" & n.ToString("000000000"), member = "T0R" & n.ToString("000000000"), cardNo = "0002" & n.ToString("X6")
-        Const ServerFile As String = "/tmp/alderix/server/data.json"
         Exec("PCOIN", "insert into cardno (memberno,card_no,lastbrano,storeno,cardno,cardkind,class,newticket,lastdate) values (?,?,'001',2,?,'C','N',100,'2024-01-01')", member, cardNo, n)
-        Dim data = If(IO.File.Exists(ServerFile), JObject.Parse(IO.File.ReadAllText(ServerFile)), New JObject)
-        If data("cards") Is Nothing Then data("cards") = New JArray
-        CType(data("cards"), JArray).Add(New JObject From {{"card_no", cardNo}, {"memberno", member}, {"lastbrano", "001"}})
-        IO.File.WriteAllText(ServerFile, data.ToString())
+        ServerCard(cardNo, member, "001")
         Dim ex = Open("Front02ToolStripMenuItem", "exchange")
         Click(ex, "Button2")
         Click(ex, "Button14")
@@ -389,8 +360,7 @@ Public Class CardTests
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成合併")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(160))
         Assert.That(Scalar("WINGIFT", "select concat(fntick,'/',addtick) from rfhandcard where memberno=?", member), [Is].EqualTo("100/60"))
-        Dim seen = Enumerable.First(CType(JObject.Parse(IO.File.ReadAllText(ServerFile))("cards"), JArray), Function(c As JToken) CStr(c("card_no")) = cardNo)
-        Assert.That(CStr(seen("mach_no")), [Is].EqualTo("Booth" & CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))))
+        Assert.That(ServerSeen(cardNo), [Is].EqualTo("Booth" & Booth()))
         Assert.That(Tickets(CardFile), [Is].EqualTo(5))
         f.Hide()
     End Sub
@@ -459,7 +429,7 @@ Public Class CardTests
 
     ' The amount keyed in, then a member card with 100 tickets: it ends with want tickets and the desk says done.
     Shared Sub EaterMemberCard(f As Form, amount As String, member As String, n As Integer, want As Integer)
-        KeyIn(Ctl(f, "vticket"), amount)
+        Enter(Ctl(f, "vticket"), amount)
         Assert.That(Ctl(f, "InsrtMSG").Text, [Is].EqualTo("請放上會員卡"), String.Join(" | ", Dialogs.Seen))
         Place(CardFile, Card("M", member, 9, n, 100))
         Assert.That(WaitUntil(Function() Tickets(CardFile) = want, 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
@@ -481,15 +451,24 @@ Public Class CardTests
     ' A card the branch card server knows (data.json, read back by the test).
     Const ServerData As String = "/tmp/alderix/server/data.json"
     Shared Sub ServerCard(cardNo As String, member As String, lastBranch As String)
+        ServerAdd("cards", New JObject From {{"card_no", cardNo}, {"memberno", member}, {"lastbrano", lastBranch}})
+    End Sub
+
+    ' Adds a row to a list ("cards", "members") of the server's data.
+    Shared Sub ServerAdd(list As String, row As JObject)
         Dim data = If(IO.File.Exists(ServerData), JObject.Parse(IO.File.ReadAllText(ServerData)), New JObject)
-        If data("cards") Is Nothing Then data("cards") = New JArray
-        CType(data("cards"), JArray).Add(New JObject From {{"card_no", cardNo}, {"memberno", member}, {"lastbrano", lastBranch}})
+        If data(list) Is Nothing Then data(list) = New JArray
+        CType(data(list), JArray).Add(row)
         IO.File.WriteAllText(ServerData, data.ToString())
     End Sub
 
+    ' The row of a list of the server's data whose field has this value, as the server has it now.
+    Shared Function ServerRow(list As String, field As String, value As String) As JToken
+        Return Enumerable.First(CType(JObject.Parse(IO.File.ReadAllText(ServerData))(list), JArray), Function(x As JToken) CStr(x(field)) = value)
+    End Function
+
     Shared Function ServerSeen(cardNo As String) As String
-        Dim c = Enumerable.First(CType(JObject.Parse(IO.File.ReadAllText(ServerData))("cards"), JArray), Function(x As JToken) CStr(x("card_no")) = cardNo)
-        Return CStr(c("mach_no"))
+        Return CStr(ServerRow("cards", "card_no", cardNo)("mach_no"))
     End Function
 
     ' eater F2 on an activated card (member-no copy set, the balance kept in pcoin): the branch server is told
@@ -499,12 +478,12 @@ Public Class CardTests
         Exec("PCOIN", "insert into cardno (memberno,card_no,member_no,lastbrano,storeno,cardno,cardkind,class,newticket,lastdate) values (?,?,?,'001',2,?,'C','N',100,'2024-01-01')", member, cardNo, "AE" & n, n)
         ServerCard(cardNo, member, "001")
         Dim f = EaterStaff("f2button", "S" & n, 500)
-        KeyIn(Ctl(f, "vticket"), "45")
+        Enter(Ctl(f, "vticket"), "45")
         Place(CardFile, ActivatedCard(member, n, 2))
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone"))), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(145))
         Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',fntick,'/',addtick,'/',member_no) from rfhandcard where memberno=?", member), [Is].EqualTo("F2/100/45/AE" & n))
-        Assert.That(ServerSeen(cardNo), [Is].EqualTo("Booth" & CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))))
+        Assert.That(ServerSeen(cardNo), [Is].EqualTo("Booth" & Booth()))
         Assert.That(Tickets(CardFile), [Is].EqualTo(5))
         f.Close()
     End Sub
@@ -538,7 +517,7 @@ Public Class CardTests
         Dim n = Uniq(), member = "TDB" & n, mach = "BD" & n, bonus0 = Teater("bonusout")
         Exec("WINGIFT", "insert into machine (machno,machine,logbrano) values (?,'Deduct Claw','001')", mach)
         Dim f = EaterStaff("f5button", "S" & n, 500, "2")
-        KeyIn(Ctl(f, "machno"), mach)
+        Enter(Ctl(f, "machno"), mach)
         EaterMemberCard(f, "20", member, n, 80)
         Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardkind,'/',cardname,'/',addtick,'/',machno) from handcard where memberno=?", member), [Is].EqualTo("F5/B/PBonus/-20/" & mach))
         Assert.That(Teater("bonusout"), [Is].EqualTo(bonus0 - 20))
@@ -552,7 +531,7 @@ Public Class CardTests
         Exec("WINGIFT", "insert into machine (machno,machine,logbrano) values (?,'Bonus Claw','001')", mach)
         Dim f = EaterStaff("f6button", "S" & n, 500)
         Assert.That(CType(Ctl(f, "machno"), TextBox).ReadOnly, [Is].False)
-        KeyIn(Ctl(f, "machno"), mach)
+        Enter(Ctl(f, "machno"), mach)
         Assert.That(Ctl(f, "machine").Text, [Is].EqualTo("Bonus Claw"))
         EaterMemberCard(f, "15", member, n, 115)
         Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardkind,'/',cardname,'/',addtick,'/',machno,'/',machine) from handcard where memberno=?", member), [Is].EqualTo("F6/B/PBonus/15/" & mach & "/Bonus Claw"))
@@ -580,10 +559,10 @@ Public Class CardTests
         Next
         Exec("WINGIFT", "insert into machine (machno,machine,logbrano) values (?,'Rule Claw','001')", "BR" & n)
         f = EaterStaff("f6button", "S" & n, 20)
-        KeyIn(Ctl(f, "vticket"), "5")
+        Enter(Ctl(f, "vticket"), "5")
         Assert.That(Dialogs.Seen, Has.Some.EqualTo("Error: 無輸入機台代碼"))
-        KeyIn(Ctl(f, "machno"), "BR" & n)
-        KeyIn(Ctl(f, "vticket"), "21")
+        Enter(Ctl(f, "machno"), "BR" & n)
+        Enter(Ctl(f, "vticket"), "21")
         Assert.That(Dialogs.Seen, Has.Some.Contains(Lang("msgticketlimit") & ">20"))
         Assert.That(Ctl(f, "vticket").Text, [Is].Empty)
         Assert.That(Ctl(f, "InsrtMSG").Visible, [Is].False)
@@ -609,7 +588,7 @@ Public Class CardTests
         Click(f, "Button12")
         Assert.That(Dialogs.Seen, Has.Some.Contains("已結束作業").And.Some.Contains(cardNo), String.Join(" | ", Dialogs.Seen))
         Assert.That(Scalar("PCOIN", "select bday from cardno where memberno=? and lastbrano='001'", member), [Is].EqualTo("1991-03-04"))
-        Assert.That(ServerSeen(cardNo), [Is].EqualTo("Booth" & CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))))
+        Assert.That(ServerSeen(cardNo), [Is].EqualTo("Booth" & Booth()))
         Assert.That(Ctl(f, "memberno").Text, [Is].Empty)
         f.Hide()
     End Sub
@@ -622,8 +601,8 @@ Public Class CardTests
         Exec("WINGIFT", "delete from tmat where giftno='PAPER' and logbrano='001'")
         Exec("WINGIFT", "insert into tmat (giftno,gift,logbrano,stock,talking,beuse) values ('PAPER','Voucher','001',50,50,0)")
         Dim f = EaterStaff("f6button", "S" & n, 500)
-        KeyIn(Ctl(f, "machno"), mach)
-        KeyIn(Ctl(f, "vticket"), "12")
+        Enter(Ctl(f, "machno"), mach)
+        Enter(Ctl(f, "vticket"), "12")
         Click(f, "f8button")
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgremovepaper")))), [Is].True, String.Join(" | ", Dialogs.Seen))
         Assert.That(Scalar("WINGIFT", "select concat(ban,'/',cardkind,'/',right(paperno,5)) from paperout where user=?", staff), [Is].EqualTo("F6/B/00012"))
@@ -649,7 +628,7 @@ Public Class CardTests
             Assert.That(WaitUntil(Function() CInt(Priv(f, "IDoK")) = 1 OrElse Dialogs.Seen.Count > 0, 8000), [Is].True)
             Assert.That(Dialogs.Seen, [Is].Empty)
             Lift()
-            KeyIn(Ctl(f, "vticket"), "35")
+            Enter(Ctl(f, "vticket"), "35")
             Place(IcCardFile, Card("M", member, 9, n, 100))
             Assert.That(WaitUntil(Function() Tickets(IcCardFile) = 135, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
             Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone")))), [Is].True, String.Join(" | ", Dialogs.Seen))
@@ -673,11 +652,6 @@ Public Class CardTests
         Application.DoEvents()
     End Sub
 
-    Shared Function Booth() As String
-        Menu()
-        Return CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))
-    End Function
-
     ' The other gift counters (POS, area C, area C with POS): a gift scanned, Button4, the card's tickets pay
     ' for it on the card, in pcoin.cardno and the booth's stock.
     <TestCase("T", 1, "posexchange")>
@@ -691,7 +665,7 @@ Public Class CardTests
         Dialogs.Start()
         Dim f = Desk("Front02ToolStripMenuItem", form, area, pos)
         Click(f, "Button2")
-        KeyIn(Ctl(f, "exbarcode"), gift)
+        Enter(Ctl(f, "exbarcode"), gift)
         Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("50"), String.Join(" | ", Dialogs.Seen))
         Click(f, "Button4")
         Place(CardFile, Card("M", member, 7, n, 500))
@@ -724,21 +698,18 @@ Public Class CardTests
     <TestCase("C", 1, "csoposeater")>
     Public Sub PostTicketsByQrCodeInTheCsoDesks(area As String, pos As Integer, form As String)
         Dim n = Uniq(), id = "MQ" & n, code = "QR" & n, user = "S" & n, out0 = Teater("tickout")
-        Dim data = If(IO.File.Exists(ServerData), JObject.Parse(IO.File.ReadAllText(ServerData)), New JObject)
-        If data("members") Is Nothing Then data("members") = New JArray
-        CType(data("members"), JArray).Add(New JObject From {{"member_id", id}, {"code", code}, {"coin_num", 0}, {"ticket_num", 10}})
-        IO.File.WriteAllText(ServerData, data.ToString())
+        ServerAdd("members", New JObject From {{"member_id", id}, {"code", code}, {"coin_num", 0}, {"ticket_num", 10}})
         Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,500)", user, "Staff" & user)
         Dialogs.Start()
         Dim f = StaffCard(Desk("Front01ToolStripMenuItem", form, area, pos), "f2button", user, {})
-        KeyIn(Ctl(f, "vticket"), "35")
+        Enter(Ctl(f, "vticket"), "35")
         Click(f, "f8button")
         Assert.That(Ctl(f, "Panel3").Visible, [Is].True)
         Dim t = "20260101120000"
         Dim sum = String.Concat(Security.Cryptography.MD5.Create().ComputeHash(Text.Encoding.ASCII.GetBytes(code & t & "YOUR_API_TOKEN")).Select(Function(b) b.ToString("x2")))
-        KeyIn(Ctl(f, "QrCode"), code & "," & t & "," & sum)
+        Enter(Ctl(f, "QrCode"), code & "," & t & "," & sum)
         Assert.That(WaitUntil(Function() Dialogs.Seen.Contains(id & ": 存票完成"), 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
-        Dim m = Enumerable.First(CType(JObject.Parse(IO.File.ReadAllText(ServerData))("members"), JArray), Function(x As JToken) CStr(x("member_id")) = id)
+        Dim m = ServerRow("members", "member_id", id)
         Assert.That(CInt(m("ticket_num")), [Is].EqualTo(45))
         Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardno,'/',fntick,'/',addtick) from handcard where memberno=?", id), [Is].EqualTo("F2/" & id & "/10/35"))
         Assert.That(Teater("tickout"), [Is].EqualTo(out0 + 35))
@@ -785,7 +756,7 @@ Public Class CardTests
         Click(f, "Button2")
         Click(f, "Button3")
         Assert.That(Ctl(f, "exlable").Text, [Is].EqualTo(Ctl(f, "Button3").Text))
-        KeyIn(Ctl(f, "exbarcode"), gift)
+        Enter(Ctl(f, "exbarcode"), gift)
         Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("37"), String.Join(" | ", Dialogs.Seen))
         Click(f, "Button4")
         Click(f, "Button16")
@@ -806,22 +777,22 @@ Public Class CardTests
         Dim f = Open("Front02ToolStripMenuItem", "exchange")
         Dialogs.Start()
         Click(f, "Button2")
-        KeyIn(Ctl(f, "exbarcode"), gift)
+        Enter(Ctl(f, "exbarcode"), gift)
         Dim g = CType(Ctl(f, "Grid1"), DataGridView)
         g.CurrentCell = g.Rows(1).Cells(0)
         g.CurrentCell = g.Rows(0).Cells(0)
         Assert.That(Ctl(f, "GroupBox4").Text, [Is].EqualTo("Qty gift"))
         Click(f, "Button6")
         Assert.That(Ctl(f, "KeyData").Visible, [Is].True)
-        KeyIn(Ctl(f, "KeyData"), "3")
+        Enter(Ctl(f, "KeyData"), "3")
         Assert.That(CStr(g.Rows(0).Cells(3).Value) & "/" & Ctl(f, "exticket").Text, [Is].EqualTo("3/60"))
         g.CurrentCell = g.Rows(0).Cells(3)
         GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, {EventArgs.Empty})
-        KeyIn(Ctl(f, "KeyData"), "2")
+        Enter(Ctl(f, "KeyData"), "2")
         Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("40"))
         Press(f, Keys.F8)
         Assert.That(Ctl(f, "GroupBox6").Visible, [Is].True)
-        KeyIn(Ctl(f, "paperno"), paper)
+        Enter(Ctl(f, "paperno"), paper)
         Assert.That(Scalar("WINGIFT", "select mark from paperout where paperno=?", paper), [Is].EqualTo("*"))
         Click(f, "Button10")
         Assert.That(Scalar("WINGIFT", "select mark from paperout where paperno=?", paper), [Is].EqualTo(""))
@@ -840,7 +811,7 @@ Public Class CardTests
         Exec("WINGIFT", "delete from tmat where giftno='PAPER' and logbrano='001'")
         Exec("WINGIFT", "insert into tmat (giftno,gift,logbrano,stock,talking,beuse) values ('PAPER','Voucher','001',50,50,0)")
         Dim f = EaterStaff("f2button", "S" & n, 500)
-        KeyIn(Ctl(f, "vticket"), "13")
+        Enter(Ctl(f, "vticket"), "13")
         Click(f, "f8button")
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgremovepaper")))), [Is].True, String.Join(" | ", Dialogs.Seen))
         Assert.That(Scalar("WINGIFT", "select concat(ban,'/',cardkind,'/',right(paperno,5)) from paperout where user=?", staff), [Is].EqualTo("F2/T/00013"))
@@ -863,7 +834,7 @@ Public Class CardTests
         Place(CardFile, Card("D", "S" & n, 0, 0, 0))
         Assert.That(WaitUntil(Function() CInt(Priv(f, "IDoK")) = 1, 8000), [Is].True, String.Join(" | ", Dialogs.Seen))
         Lift()
-        KeyIn(Ctl(f, "vticket"), "5")
+        Enter(Ctl(f, "vticket"), "5")
         Assert.That(Ctl(f, "fungroup").Enabled, [Is].False)
         Press(f, Keys.F6)
         Assert.That(Ctl(f, "funhead").Text, [Is].EqualTo(Ctl(f, "f3button").Text))
@@ -882,10 +853,7 @@ Public Class CardTests
     <TestCase("C", 1, "csoposexchange")>
     Public Sub PayADiscountedGiftByQrCodeAtTheCsoCounters(area As String, pos As Integer, form As String)
         Dim n = Uniq(), gift = "GZ" & n.ToString("000000"), id = "MZ" & n, code = "QZ" & n
-        Dim data = If(IO.File.Exists(ServerData), JObject.Parse(IO.File.ReadAllText(ServerData)), New JObject)
-        If data("members") Is Nothing Then data("members") = New JArray
-        CType(data("members"), JArray).Add(New JObject From {{"member_id", id}, {"code", code}, {"coin_num", 0}, {"ticket_num", 100}})
-        IO.File.WriteAllText(ServerData, data.ToString())
+        ServerAdd("members", New JObject From {{"member_id", id}, {"code", code}, {"coin_num", 0}, {"ticket_num", 100}})
         Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Qr gift',30,'30',10,5)", gift)
         Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Qr gift',?,5,5,30,10)", gift, Booth())
         Exec("WINGIFT", "update system set exrate=80")
@@ -894,7 +862,7 @@ Public Class CardTests
             AppForm(form).Close()
             Dim f = Desk("Front02ToolStripMenuItem", form, area, pos)
             Click(f, "Button2")
-            KeyIn(Ctl(f, "exbarcode"), gift)
+            Enter(Ctl(f, "exbarcode"), gift)
             Dim g = CType(Ctl(f, "Grid1"), DataGridView)
             g.CurrentCell = g.Rows(0).Cells(0)
             Click(f, "Button17")
@@ -903,10 +871,10 @@ Public Class CardTests
             Click(f, "Button16")
             Dim t = "20260101120000"
             Dim sum = String.Concat(Security.Cryptography.MD5.Create().ComputeHash(Text.Encoding.ASCII.GetBytes(code & t & "YOUR_API_TOKEN")).Select(Function(b) b.ToString("x2")))
-            KeyIn(Ctl(f, "QrCode"), code & "," & t & "," & sum)
+            Enter(Ctl(f, "QrCode"), code & "," & t & "," & sum)
             Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select count(*) from subpaybox where memberno=?", id)) > 0, 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
             Assert.That(Scalar("WINGIFT", "select extick from subpaybox where memberno=?", id), [Is].EqualTo(24))
-            Dim m = Enumerable.First(CType(JObject.Parse(IO.File.ReadAllText(ServerData))("members"), JArray), Function(x As JToken) CStr(x("member_id")) = id)
+            Dim m = ServerRow("members", "member_id", id)
             Assert.That(CInt(m("ticket_num")), [Is].EqualTo(76))
             Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 4), [Is].True)
             Click(f, "Button2")
@@ -934,7 +902,7 @@ Public Class CardTests
         CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
         Click(f, "Button4")
         Assert.That(Ctl(f, "QRCODE").Visible, [Is].True)
-        KeyIn(Ctl(f, "QRCODE"), LCase(member))
+        Enter(Ctl(f, "QRCODE"), LCase(member))
         Assert.That(WaitUntil(Function() Dialogs.Seen.Contains("結束: 完成兌換"), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(125))
         Assert.That(Scalar("PCOIN", "select concat(promono,'/',ticketqty) from mempromo where memberno=?", member), [Is].EqualTo("Q" & n & "/25"))
@@ -986,7 +954,7 @@ Public Class CardTests
         Assert.That(Ctl(f, "exlable").Text, [Is].EqualTo("兌換贈品"))
         Click(f, "Button3")
         Assert.That(Ctl(f, "exlable").Text, [Is].EqualTo(Ctl(f, "Button3").Text))
-        KeyIn(Ctl(f, "exbarcode"), gift)
+        Enter(Ctl(f, "exbarcode"), gift)
         Click(f, "Button4")
         Place(CardFile, Card("M", member, 7, n, 200))
         Assert.That(WaitUntil(Function() Tickets(CardFile) = 237, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
@@ -1085,7 +1053,7 @@ Public Class CardTests
             Dim f = Open("Front02ToolStripMenuItem", "exchange")
             Dialogs.Start()
             Click(f, "Button2")
-            KeyIn(Ctl(f, "exbarcode"), gift)
+            Enter(Ctl(f, "exbarcode"), gift)
             Click(f, "Button4")
             Place(IcCardFile, Card("M", member, 7, n, 500))
             Assert.That(WaitUntil(Function() Tickets(IcCardFile) = 450, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)

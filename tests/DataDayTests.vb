@@ -15,24 +15,6 @@ Public Class DataDayTests
         Dialogs.Stop()
     End Sub
 
-    Private Shared Function Grid(f As Form, Optional name As String = "Grid1") As DataGridView
-        Return CType(Ctl(f, name), DataGridView)
-    End Function
-
-    Private Shared Function Column(g As DataGridView, col As Integer) As List(Of String)
-        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(col).Value & "")).ToList()
-    End Function
-
-    ' Raises a control's own event (OnDoubleClick, OnKeyPress...) as a user's action does.
-    Private Shared Sub Raise(c As Control, method As String, e As EventArgs)
-        c.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
-        Application.DoEvents()
-    End Sub
-
-    Private Shared Sub Enter(c As Control)
-        Raise(c, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
-    End Sub
-
     ' Fills the begin/end date boxes byy..edd of a date-range screen.
     Private Shared Sub Dates(f As Form, b As String, e As String)
         Ctl(f, "byy").Text = b.Substring(0, 4) : Ctl(f, "bmm").Text = b.Substring(5, 2) : Ctl(f, "bdd").Text = b.Substring(8, 2)
@@ -40,35 +22,11 @@ Public Class DataDayTests
     End Sub
 
     ' Answers the print dialog (the form a CommonDialog shows) with OK, so the job prints to the default printer.
-    Private Shared WithEvents PrintTicker As New Timer With {.Interval = 100}
-
-    Private Shared Sub PrintTicker_Tick(sender As Object, e As EventArgs) Handles PrintTicker.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType().Name = "DialogForm" AndAlso f.Visible Then f.DialogResult = DialogResult.OK
-        Next
-    End Sub
-
-    Private Shared Function PdfCount() As Integer
-        Return If(IO.Directory.Exists("/tmp/alderix/pdf"), IO.Directory.GetFiles("/tmp/alderix/pdf", "*.pdf").Length, 0)
-    End Function
-
-    ' Presses a print button, answers No (no preview) and OK in the print dialog, and gives the text of the PDF printed.
+    ' Prints through the print button (no preview) and gives the text of the PDF printed.
     Private Shared Function Printed(f As Form, button As String) As String
-        Dim pdfs = PdfCount()
-        Dialogs.Start(DialogResult.No)
-        PrintTicker.Start()
-        Try
-            Click(f, button)
-            Assert.That(WaitUntil(Function() PdfCount() > pdfs, 30000), [Is].True, "no PDF printed; " & String.Join(" | ", Dialogs.Seen))
-        Finally
-            PrintTicker.Stop()
-            Dialogs.Start()
-        End Try
+        Assert.That(Prints(f, button, 30000), [Is].True, "no PDF printed; " & String.Join(" | ", Dialogs.Seen))
+        Dialogs.Start()
         Return LastPdfText()
-    End Function
-
-    Private Shared Function Booth() As String
-        Return CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))
     End Function
 
     ' spend: double-click a price cell, type, Enter: spend and tmat take the new price.

@@ -12,18 +12,6 @@ Public Class EventTests
         Return o.GetType().GetField(name, flags).GetValue(o)
     End Function
 
-    ' Raises a control's event as the user's key or mouse would, through its On... method.
-    Private Shared Sub Raise(c As Control, method As String, e As EventArgs)
-        c.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
-        Application.DoEvents()
-    End Sub
-
-    Private Shared Function KeyIn(c As Control, ch As Char) As Char
-        Dim e As New KeyPressEventArgs(ch)
-        Raise(c, "OnKeyPress", e)
-        Return e.KeyChar
-    End Function
-
     ' Prints the screen's document into bitmaps and gives the dark pixels drawn on each page.
     Private Shared Function InkPerPage(f As Form) As List(Of Integer)
         Dim doc = CType(Member(f, "sPrintDoc"), PrintDocument)
@@ -42,10 +30,6 @@ Public Class EventTests
             ink.Add(n)
         Next
         Return ink
-    End Function
-
-    Private Shared Function Grid(f As Form, name As String) As DataGridView
-        Return CType(Ctl(f, name), DataGridView)
     End Function
 
     <Test> Public Sub CoinvalListsTheMonthByKindAndPrintsIt()

@@ -9,25 +9,6 @@ Public Class FrontDeskTests
         Return AppForm("userlogin")
     End Function
 
-    Private Shared Function Field(f As Object, name As String) As Object
-        Return CallByName(f, name, CallType.Get)
-    End Function
-
-    Private Shared Function Grid(f As Form, name As String) As DataGridView
-        Return CType(Ctl(f, name), DataGridView)
-    End Function
-
-    Private Shared Function Column(g As DataGridView, col As Integer) As List(Of String)
-        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(col).Value & "")).ToList()
-    End Function
-
-    ' Types text into a box and presses Enter there, as a scanner does.
-    Private Shared Sub Enter(c As Control, text As String)
-        c.Text = text
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {New KeyPressEventArgs(ChrW(13))})
-        Application.DoEvents()
-    End Sub
-
     Private Shared Function Filled(g As DataGridView, col As Integer) As List(Of String)
         Return Column(g, col).Where(Function(v) v <> "").ToList()
     End Function
@@ -36,8 +17,7 @@ Public Class FrontDeskTests
 
     ' fgift: Load lists this booth's gifts with stock; Button2 finds by code prefix, all stock.
     <Test> Public Sub FgiftListsBoothGiftsAndSearchesByCode()
-        Dim booth = CStr(Field(Login(), "Booth_No"))
-        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,talking,stock) values ('FGT01','Bear','001',?,5,5),('FGT02','Cat','001',?,0,0)", booth, booth)
+        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,talking,stock) values ('FGT01','Bear','001',?,5,5),('FGT02','Cat','001',?,0,0)", Booth(), Booth())
         Dim f = Open("Front082ToolStripMenuItem", "fgift")
         Dim g = Grid(f, "Grid1")
         Assert.That(Column(g, 0), Has.Member("FGT01").And.No.Member("FGT02"))
@@ -229,10 +209,9 @@ Public Class FrontDeskTests
     <TestCase("C", 0, "csoexchange", "C")>
     <TestCase("C", 1, "csoposexchange", "D")>
     Public Sub ExchangePaysGiftsWithPaperVoucher(area As String, pos As Integer, form As String, k As String)
-        Dim booth = CStr(Field(Login(), "Booth_No"))
         Dim gift = "EXG" & k & "0001", other = "EXG" & k & "0002"
         Exec("WINGIFT", "insert into mgift (giftno,gift,natcode,untick,sectick,unpri,logbrano) values (?,'Robot','',30,'30',10,'001'),(?,'Yoyo','',20,'20',5,'001')", gift, other)
-        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,talking,stock,fstock,untick,unpri) values (?,'Robot','001',?,5,5,5,30,10),(?,'Yoyo','001',?,5,5,5,20,5)", gift, booth, other, booth)
+        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,talking,stock,fstock,untick,unpri) values (?,'Robot','001',?,5,5,5,30,10),(?,'Yoyo','001',?,5,5,5,20,5)", gift, Booth(), other, Booth())
         Dim paper = Format(Now, "yyMMdd") & "10000" & Asc(k) Mod 10 & "00040"
         Exec("WINGIFT", "insert into paperout (paperno,outdate,cardkind,mark) values (?,?,'T','')", paper, Today10)
         Dim tickin0 = CInt(If(Scalar("WINGIFT", "select tickin from teater where date=? and logbrano='001'", Today10), 0))
@@ -264,9 +243,8 @@ Public Class FrontDeskTests
     ' Gift counter rules: a shelf barcode finds the gift; no more than the booth holds; a used or misread voucher is refused; no
     ' confirm without vouchers; cancel gives the vouchers back.
     <Test> Public Sub ExchangeRefusesShortStockUsedVouchersAndEmptyPayment()
-        Dim booth = CStr(Field(Login(), "Booth_No"))
         Exec("WINGIFT", "insert into mgift (giftno,gift,natcode,untick,sectick,unpri,logbrano) values ('EXR00001','Top','4710000000099',10,'10',1,'001')")
-        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,talking,stock) values ('EXR00001','Top','001',?,1,1)", booth)
+        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,talking,stock) values ('EXR00001','Top','001',?,1,1)", Booth())
         Dim used = Format(Now, "yyMMdd") & "20000100010", fresh = Format(Now, "yyMMdd") & "20000200010"
         Exec("WINGIFT", "insert into paperout (paperno,outdate,cardkind,mark) values (?,?,'T','*'),(?,?,'T','')", used, Today10, fresh, Today10)
         Dim f = OpenDesk("Front02ToolStripMenuItem", "exchange", "T", 0)
@@ -649,17 +627,8 @@ Public Class FrontDeskTests
 
     ' Sets the RF reader of comports (alderix.mdb) through the program's own OleDb classes.
     Private Shared Sub RfPort(port As String)
-        Dim asm = GetType(ALDERIX.userlogin).Assembly
-        Dim conn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"), CType(Login(), ALDERIX.userlogin).MDB_Str)
-        conn.Open()
-        Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbCommand"), "update comports set rfport='" & port & "'", conn).ExecuteNonQuery()
-        conn.Close()
+        Mdb("update comports set rfport='" & port & "'")
     End Sub
-
-    Private Shared Function KeyOf(name As String) As Byte()
-        Dim s = Replace(CStr(Field(Login(), name)), " ", "")
-        Return Enumerable.Range(0, 6).Select(Function(i) Convert.ToByte(s.Substring(2 * i, 2), 16)).ToArray()
-    End Function
 
     ' Puts a card on the RF reader: the card number in block 1 (sector 0, key NewViPID_STR), the other
     ' sectors keyed VipID_STR; sector 5 = kind, branch, 4 date bytes, member/staff no.; sector 6 = kind
@@ -669,7 +638,7 @@ Public Class FrontDeskTests
         Array.Copy(cardNo, 1, img, 0, 4)
         Array.Copy(cardNo, 0, img, 16, 5)
         For s = 0 To 15
-            Dim k = KeyOf(If(s = 0, "NewViPID_STR", "VipID_STR"))
+            Dim k = Key(If(s = 0, "NewViPID_STR", "VipID_STR"))
             Array.Copy(k, 0, img, s * 64 + 48, 6)
             Array.Copy(New Byte() {&HFF, 7, &H80, &H69}, 0, img, s * 64 + 54, 4)
             Array.Copy(k, 0, img, s * 64 + 58, 6)
@@ -678,10 +647,7 @@ Public Class FrontDeskTests
         Text.Encoding.ASCII.GetBytes(no.PadRight(12)).CopyTo(img, 329)
         img(384) = Asc("C")
         Text.Encoding.ASCII.GetBytes(no.PadRight(12)).CopyTo(img, 416)
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(CardFile))
-        IO.File.WriteAllBytes(CardFile & ".tmp", img)
-        If IO.File.Exists(CardFile) Then IO.File.Delete(CardFile)
-        IO.File.Move(CardFile & ".tmp", CardFile)
+        Place(CardFile, img)
     End Sub
 
     Private Shared Sub LiftCard()

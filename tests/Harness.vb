@@ -31,6 +31,105 @@ Public Module Harness
         Return False
     End Function
 
+    ' A grid of a form.
+    Public Function Grid(f As Form, Optional name As String = "Grid1") As DataGridView
+        Return CType(Ctl(f, name), DataGridView)
+    End Function
+
+    ' The texts of one column of a grid, new row left out.
+    Public Function Column(g As DataGridView, col As Integer) As List(Of String)
+        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(col).Value & "")).ToList()
+    End Function
+
+    ' A field or property of a form (Friend or Public in the program).
+    Public Function Field(f As Object, name As String) As Object
+        Return CallByName(f, name, CallType.Get)
+    End Function
+
+    ' The booth number the login gave this PC.
+    Public Function Booth() As String
+        Session.Menu()
+        Return CStr(Field(AppForm("userlogin"), "Booth_No"))
+    End Function
+
+    ' A card key of the login (the 6 bytes of its hex text).
+    Public Function Key(name As String) As Byte()
+        Session.Menu()
+        Dim s = Replace(CStr(Field(AppForm("userlogin"), name)), " ", "")
+        Return Enumerable.Range(0, 6).Select(Function(i) Convert.ToByte(s.Substring(2 * i, 2), 16)).ToArray()
+    End Function
+
+    ' Sets the texts of controls by name: name, text, name, text ...
+    Public Sub SetText(f As Form, ParamArray pairs() As String)
+        For i = 0 To pairs.Length - 1 Step 2
+            Ctl(f, pairs(i)).Text = pairs(i + 1)
+        Next
+    End Sub
+
+    ' Raises an event of a control through its protected On... method, as the user's action does.
+    Public Sub Raise(c As Control, method As String, e As EventArgs)
+        c.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
+        Application.DoEvents()
+    End Sub
+
+    ' Presses a key in a box; gives the key as the box's KeyPress handlers left it.
+    Public Function KeyIn(c As Control, ch As Char) As Char
+        Dim e As New KeyPressEventArgs(ch)
+        Raise(c, "OnKeyPress", e)
+        Return e.KeyChar
+    End Function
+
+    ' Types text into a box (when given) and presses Enter in it.
+    Public Sub Enter(c As Control, Optional text As String = Nothing)
+        If text IsNot Nothing Then c.Text = text
+        KeyIn(c, ChrW(13))
+    End Sub
+
+    ' Runs one statement on the alderix.mdb beside the test exe, through the program's own OleDb stand-in.
+    Public Sub Mdb(sql As String)
+        Dim asm = GetType(ALDERIX.userlogin).Assembly
+        Dim conn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"), New Object() {"Data Source=" & IO.Path.Combine(Application.StartupPath, "alderix.mdb")})
+        conn.Open()
+        Dim cmd As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbCommand"), New Object() {sql, conn})
+        cmd.ExecuteNonQuery()
+        conn.Close()
+    End Sub
+
+    ' Puts a card image on the stand-in reader of this file (whole, as the reader sees it), or takes it off.
+    Public Sub Place(file As String, img() As Byte)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
+        IO.File.WriteAllBytes(file & ".tmp", img)
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        IO.File.Move(file & ".tmp", file)
+    End Sub
+
+    ' The PDFs the PDF queue has written so far.
+    Public Function PdfCount() As Integer
+        Return If(IO.Directory.Exists("/tmp/alderix/pdf"), IO.Directory.GetFiles("/tmp/alderix/pdf", "*.pdf").Length, 0)
+    End Function
+
+    ' Presses a print button, answers No to the preview question and OK in the print dialog, and gives whether
+    ' a new PDF reached the PDF queue's folder within ms; message boxes after it are answered OK.
+    Public Function Prints(f As Form, button As String, Optional ms As Integer = 20000) As Boolean
+        Dim before = PdfCount()
+        Dialogs.Start(DialogResult.No)
+        PrintAnswer.Start()
+        Try
+            Click(f, button)
+        Finally
+            PrintAnswer.Stop()
+            Dialogs.Answer = DialogResult.OK
+        End Try
+        Return WaitUntil(Function() PdfCount() > before, ms)
+    End Function
+
+    Private WithEvents PrintAnswer As New Timer With {.Interval = 100}
+    Private Sub PrintAnswer_Tick(sender As Object, e As EventArgs) Handles PrintAnswer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "DialogForm" AndAlso f.Visible Then f.DialogResult = DialogResult.OK
+        Next
+    End Sub
+
     ' Runs one statement on an ODBC DSN of the program, with ? parameters.
     Public Function Exec(dsn As String, sql As String, ParamArray values() As Object) As Integer
         Using conn As New OdbcConnection("DSN=" & dsn)

@@ -7,19 +7,11 @@ Public Class KeyinSystemTests
         Return MenuItem(CType(Ctl(Menu(), "mainMenu"), MenuStrip).Items, name)
     End Function
 
-    Private Shared Function Field(f As Object, name As String) As Object
-        Return CallByName(f, name, CallType.Get)
-    End Function
-
     ' A handler of a control the user can't reach (hidden), run as its click would.
     Private Shared Sub Handler(f As Form, name As String)
         f.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, {f, EventArgs.Empty})
         Application.DoEvents()
     End Sub
-
-    Private Shared Function Grid(f As Form, Optional name As String = "Grid1") As DataGridView
-        Return CType(Ctl(f, name), DataGridView)
-    End Function
 
     Private Shared Function Cells(g As DataGridView, col As Integer) As List(Of String)
         Return g.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(If(r.Cells(col).Value, "")).Trim()).ToList()

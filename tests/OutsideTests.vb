@@ -16,17 +16,6 @@ Public Class OutsideTests
         Return Date.Today.ToString("yyyy-MM-dd")
     End Function
 
-    ' Runs one statement on the program's alderix.mdb through the program's own OleDb classes.
-    Private Shared Sub Mdb(sql As String)
-        Session.Menu()
-        Dim asm = GetType(ALDERIX.userlogin).Assembly
-        Dim conn As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbConnection"), CType(AppForm("userlogin"), ALDERIX.userlogin).MDB_Str)
-        conn.Open()
-        Dim cmd As Object = Activator.CreateInstance(asm.GetType("System.Data.OleDb.OleDbCommand"), sql, conn)
-        cmd.ExecuteNonQuery()
-        conn.Close()
-    End Sub
-
     Private Shared Function ServerData() As JObject
         Return JObject.Parse(File.ReadAllText(ServerFile))
     End Function

@@ -96,12 +96,6 @@ Public Class PreviewTests
         Return String.Join(";", CType(Ctl(f, grid), DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value & ""))))
     End Function
 
-    Private Shared Sub SetText(f As Form, ParamArray pairs() As String)
-        For i = 0 To pairs.Length - 1 Step 2
-            Ctl(f, pairs(i)).Text = pairs(i + 1)
-        Next
-    End Sub
-
     Private Shared Sub Listed(f As Form, button As String, code As String, Optional grid As String = "Grid1")
         Click(f, button)
         Check(Rows(f, grid).Contains(code), "seeded row not listed: " & Rows(f, grid))
@@ -109,7 +103,6 @@ Public Class PreviewTests
 
     ' Issue 8: the Data and Day menus' lists.
     <Test> Public Sub DataDayScreensPreviewTheirPrint()
-        Dim booth = CStr(CallByName(AppForm("userlogin"), "Booth_No", CallType.Get))
         Dim month7 = Format(Today, "yyyy-MM-") & "01"
         Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001',?,'1','99990001','PV','Pvsup',8),('001',?,'7','99990002','PB','Pvbr',6)", month7, month7)
         Exec("WINGIFT", "insert into restock (logbrano,ban,floatno,giftno,gift,unpri,qty,vtime) values ('001','1','99990001','PVR01','Rook',2,4,now()),('001','7','99990002','PVB01','Bolt',2,3,now())")
@@ -150,7 +143,7 @@ Public Class PreviewTests
                                                           Listed(f, "Button1", "Pvspring")
                                                           Preview(f, "Button2")
                                                       End Sub)
-        Exec("WINGIFT", "insert into subdaylist (giftno,gift,logbrano,booth,date,time,stock) values ('PVS01','Seal','001',?,'2017-11-20','09:30:00',3)", booth)
+        Exec("WINGIFT", "insert into subdaylist (giftno,gift,logbrano,booth,date,time,stock) values ('PVS01','Seal','001',?,'2017-11-20','09:30:00',3)", Booth())
         Screen("Day051ToolStripMenuItem", "subdaylist", Sub(f)
                                                             SetText(f, "yy", "2017", "mm", "11", "dd", "20")
                                                             Click(f, "Button1")
@@ -166,8 +159,7 @@ Public Class PreviewTests
     ' Issue 9: the front desk's booth stock list and the barcode screen's two sheets.
     <Test> Public Sub FrontDeskScreensPreviewTheirPrint()
         Dim lg = AppForm("userlogin")
-        Dim booth = CStr(CallByName(lg, "Booth_No", CallType.Get))
-        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,talking,stock) values ('PVF01','Finch','001',?,5,5)", booth)
+        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,talking,stock) values ('PVF01','Finch','001',?,5,5)", Booth())
         Screen("Front082ToolStripMenuItem", "fgift", Sub(f)
                                                          Check(Rows(f).Contains("PVF01"), "seeded row not listed")
                                                          Preview(f, "Button1")

@@ -20,12 +20,6 @@ Public Class ReportInquireTests
         Application.DoEvents()
     End Sub
 
-    Private Shared Sub SetText(f As Form, ParamArray pairs() As String)
-        For i = 0 To pairs.Length - 1 Step 2
-            Ctl(f, pairs(i)).Text = pairs(i + 1)
-        Next
-    End Sub
-
     ' Points the Excel stand-in at a fresh folder; Xlsx then waits for the workbook it saves there
     ' and gives its rows as "a|b|c" lines.
     Private Shared ReportDir As String
@@ -44,27 +38,6 @@ Public Class ReportInquireTests
             Environment.SetEnvironmentVariable("ALDERIX_REPORT_DIR", Nothing)
         End Try
     End Function
-
-    ' Prints as the user does without preview: answers No to the preview question, OK in the
-    ' print dialog; true once a new PDF lands in the PDF queue's folder.
-    Private Shared WithEvents PrintTimer As New Timer With {.Interval = 100}
-    Private Shared Function PdfCount() As Integer
-        Return If(IO.Directory.Exists("/tmp/alderix/pdf"), IO.Directory.GetFiles("/tmp/alderix/pdf").Length, 0)
-    End Function
-    Private Shared Function Prints(f As Form, button As String) As Boolean
-        Dim before = PdfCount()
-        PrintTimer.Start()
-        Dialogs.Start(DialogResult.No)
-        Click(f, button)
-        Dialogs.Stop()
-        PrintTimer.Stop()
-        Return WaitUntil(Function() PdfCount() > before, 20000)
-    End Function
-    Private Shared Sub PrintTimer_Tick(sender As Object, e As EventArgs) Handles PrintTimer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType().FullName.EndsWith("DialogForm") Then f.DialogResult = DialogResult.OK
-        Next
-    End Sub
 
     ' --- Take and transfer ---
 
@@ -720,12 +693,6 @@ Public Class ReportInquireTests
         f.Close()
     End Sub
     ' --- Audit of issue 10: the jobs no test above takes ---
-
-    Private Shared Function KeyIn(c As Control, ch As Char) As Char
-        Dim e As New KeyPressEventArgs(ch)
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
-        Return e.KeyChar
-    End Function
 
     Private Shared Sub ClickOn(c As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
