@@ -37,32 +37,10 @@ ERR1:
     ''' </summary>
     Private Sub sPrintDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrintDoc.PrintPage
         Dim font As New Font("新細明體", 7)
-        Dim FONTH As New Font("新細明體", 14)
         Dim G As Graphics = e.Graphics
-        Dim w As Integer = (e.PageBounds.Width - 20) \ Grid1.ColumnCount
         Dim i, c As Integer
-        Count = Page * Lines
-        RowList = 1
-        G.DrawString("(" & Me.Text & ")", FONTH, Brushes.Black, 310, 16 * RowList)
-        RowList = RowList + 2
-        G.DrawString(GLanguage.GLang(userlogin.Area_Loca, "msgprintdate") & " : " & LogDay & " " & LogTime, font, Brushes.Black, 10, 16 * RowList)
-        G.DrawString("報表月份: " & yy.Text & "/" & mm.Text, font, Brushes.Black, 320, 16 * RowList)
-        G.DrawString(GLanguage.GLang(userlogin.Area_Loca, "msgpage") & " : " & Page + 1, font, Brushes.Black, 700, 16 * RowList)
-        RowList = RowList + 2
-        For c = 0 To Grid1.ColumnCount - 1
-            G.DrawString(Grid1.Columns(c).HeaderText, font, Brushes.Black, 10 + c * w, 16 * RowList)
-        Next
-        RowList = RowList + 1
-        For i = Count To Math.Min(Count + Lines, Grid1.Rows.Count) - 1
-            If Not Grid1.Rows(i).IsNewRow Then
-                For c = 0 To Grid1.ColumnCount - 1
-                    G.DrawString("" & Grid1.Rows(i).Cells(c).Value, font, Brushes.Black, 10 + c * w, 16 * RowList)
-                Next
-                RowList = RowList + 1
-            End If
-        Next
-        If Count + Lines < Grid1.Rows.Count Then
-            e.HasMorePages = True
+        RowList = PrintGridPage(e, Me.Text, LogDay & " " & LogTime, yy.Text & "/" & mm.Text, Grid1, Page, Lines, font)
+        If e.HasMorePages Then
             Page = Page + 1
             Exit Sub
         End If
@@ -77,7 +55,6 @@ ERR1:
             Next
             RowList = RowList + 1
         Next
-        e.HasMorePages = False
         Page = 0
     End Sub
 
