@@ -9,6 +9,7 @@ Partial Public Class eater
         AddHandler _cardPolling.OnCardFound, AddressOf cardPolling_OnCardFound
         AddHandler _cardPolling.OnCardRemoved, AddressOf cardPolling_OnCardRemoved
         AddHandler _cardPolling.OnError, AddressOf cardPolling_OnError
+        AddHandler FormClosed, Sub() _cardPolling.StopPolling() ' the poller ends with its screen
     End Sub
 
     ' A card on the RF reader runs the card routine of the current mode, as the IC poller does.

@@ -693,7 +693,8 @@ Public Class CardTests
     End Sub
 
     ' csoeater / csoposeater F9 掃碼 (f8button): the tickets keyed in go to the member's mini-program account
-    ' named by the QR code (id, time, md5 of id+time+token): the server's balance goes up, HANDCARD and tickout record it.
+    ' named by the QR code (id, time, md5 of id+time+token): the server's balance goes up, HANDCARD and tickout record it;
+    ' an F5 deduction the same way takes its tickets off the balance.
     <TestCase("C", 0, "csoeater")>
     <TestCase("C", 1, "csoposeater")>
     Public Sub PostTicketsByQrCodeInTheCsoDesks(area As String, pos As Integer, form As String)
@@ -713,6 +714,12 @@ Public Class CardTests
         Assert.That(CInt(m("ticket_num")), [Is].EqualTo(45))
         Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardno,'/',fntick,'/',addtick) from handcard where memberno=?", id), [Is].EqualTo("F2/" & id & "/10/35"))
         Assert.That(Teater("tickout"), [Is].EqualTo(out0 + 35))
+        StaffCard(f, "f5button", user, {"1"})
+        Enter(Ctl(f, "vticket"), "20")
+        Click(f, "f8button")
+        Enter(Ctl(f, "QrCode"), code & "," & t & "," & sum)
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Contains(id & ": 存票完成"), 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(CInt(ServerRow("members", "member_id", id)("ticket_num")), [Is].EqualTo(25))
         Click(f, "escbutton")
         f.Close()
     End Sub

@@ -1144,12 +1144,13 @@ Public Class FrontDeskTests
                      End Sub)
     End Sub
 
-    ' urlsmall card checks: a card that is not a mini-program card is refused, and so is a card already
-    ' returned without the card (banned).
+    ' urlsmall card checks: a card that is not a mini-program card is refused (once: by the screen open now,
+    ' not by one closed while it waited for a card), and so is a card already returned without the card (banned).
     <Test> Public Sub UrlsmallRefusesOtherAndBannedCards()
         Login()
         Dim member = "WXR" & Format(Now, "HHmmss"), card = "00017C1178"
         SmallSeed(member, 0, card, "10R000000078", member, "*", 5)
+        WithUrlsmall(Sub(f) Click(f, "Button1"))
         WithUrlsmall(Sub(f)
                          Click(f, "Button1")
                          PutCard(CardBytes("00017C1179"), "M", "1NR000000079")
@@ -1159,6 +1160,7 @@ Public Class FrontDeskTests
                          PutCard(CardBytes(card), "M", "10R000000078")
                          Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("已鎖卡,或已無卡還卡")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
                          Assert.That({Ctl(f, "Card_no").Text, Ctl(f, "Coins").Text}, [Is].EqualTo({"", "0"}))
+                         Assert.That(Dialogs.Seen, Has.Count.EqualTo(2), String.Join(" | ", Dialogs.Seen))
                      End Sub)
     End Sub
 End Class

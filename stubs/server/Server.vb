@@ -128,13 +128,14 @@ Module Server
         Return Fail("unknown request: " & verb & " " & path)
     End Function
 
-    ' POST /api/legacy/ticket/{member_id}: F1 F2 F3 PD F5 F6 PB add "value" (F5 sends it negative),
-    ' EX takes "ticket" off (redemption), CB gives it back.
+    ' POST /api/legacy/ticket/{member_id}: F1 F2 F3 PD F6 PB add "value", F5 takes it off (a deduction
+    ' the desks send as a positive count), EX takes "ticket" off (redemption), CB gives it back.
     Function Ticket(m As JObject, req As JObject) As JObject
         Dim d = If(TryCast(req("data"), JObject), New JObject)
         Dim method = S(req, "method"), delta As Long
         Select Case method
-            Case "F1", "F2", "F3", "PD", "F5", "F6", "PB" : delta = N(d, "value")
+            Case "F1", "F2", "F3", "PD", "F6", "PB" : delta = N(d, "value")
+            Case "F5" : delta = -N(d, "value")
             Case "EX" : delta = -N(d, "ticket")
             Case "CB" : delta = N(d, "ticket")
             Case Else : Return Fail("unknown method: " & method)
