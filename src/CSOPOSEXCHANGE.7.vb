@@ -356,7 +356,7 @@ Partial Public Class csoposexchange
                             Send_Display(LCD, Chr(12))
                             LcdData = CStr(Grid1.CurrentRow.Cells(1).Value) '第2行顯示贈品
                             Send_Display(LCD, Chr(27) & "qE" & LcdData & vbCr)
-                            LcdData = "@" & Trim(Str(Math.Round(Val(Grid1.CurrentRow.Cells(2).Value) * Val(Grid1.CurrentRow.Cells(4).Value) / 100))) & "x" & Trim(Str(Grid1.CurrentRow.Cells(3).Value)) & "=" & Trim(Str(Grid1.CurrentRow.Cells(4).Value))
+                            LcdData = "@" & Trim(Str(Math.Round(Val(Grid1.CurrentRow.Cells(2).Value) * Val(Grid1.CurrentRow.Cells(4).Value) / 100))) & "x" & Trim(Str(Grid1.CurrentRow.Cells(3).Value)) & "=" & Trim(Str(Grid1.CurrentRow.Cells(5).Value))
                             Send_Display(LCD, Chr(27) & "qF" & LcdData & vbCr)
                         End If
                         ' The total is rebuilt from every row's column 5, not adjusted by the

@@ -26,6 +26,8 @@ Partial Public Class csoexchange
         Dim JsonDataStr As String
         WorkYear = Trim(Str(Year(Today)))
         WorkMonth = Strings.Right("00" & Trim(Str(Month(Today))), 2)
+        YY = Trim(Str(Year(Today)))
+        MM = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
         WorkDay = Strings.Right("00" & Trim(Str(VB.DateAndTime.Day(Today))), 2)
         ' Redemptions are refused unless Workmon equals the current year and two-digit month
         ' joined by "/". The check runs before the reader is touched.

@@ -65,10 +65,6 @@ Partial Public Class csoexchange
                 AddArgs(Grid1.Rows(Dx).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
                 rs = WinConnCom.ExecuteReader
                 If rs.Read Then
-                    ' Each row adds unit price times quantity; for example, 12.5 × 4 adds 50. The
-                    ' total is posted once to the monthly cost after the loop, and Tcost is not
-                    ' cleared in this method. Rows with no fgift match add nothing.
-                    Tcost = Tcost + rs("unpri") * Val(Grid1.Rows(Dx).Cells(3).Value)
 
 
                     SQL = "select * from daylist where booth =? and giftno=? and logbrano=?"

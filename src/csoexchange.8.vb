@@ -372,7 +372,7 @@ Partial Public Class csoexchange
                         Send_Display(LCD, Chr(12))
                         LcdData = Grid1.CurrentRow.Cells(1).Value
                         Send_Display(LCD, Chr(27) & "qE" & LcdData & Chr(13))
-                        LcdData = "@" & Trim(Str(Math.Round(Val(Grid1.CurrentRow.Cells(2).Value) * Val(Grid1.CurrentRow.Cells(4).Value) / 100))) & "x" & Trim(Str(Grid1.CurrentRow.Cells(3).Value)) & "=" & Trim(Str(Grid1.CurrentRow.Cells(4).Value))
+                        LcdData = "@" & Trim(Str(Math.Round(Val(Grid1.CurrentRow.Cells(2).Value) * Val(Grid1.CurrentRow.Cells(4).Value) / 100))) & "x" & Trim(Str(Grid1.CurrentRow.Cells(3).Value)) & "=" & Trim(Str(Grid1.CurrentRow.Cells(5).Value))
                         Send_Display(LCD, Chr(27) & "qF" & LcdData & Chr(13))
                     End If
                     ' The total is rebuilt from column 5 of every row, unlike the scan path, which

@@ -13,6 +13,8 @@ Partial Public Class csoposexchange
         Dim tmon, tdate As String
         tmon = Trim(Str(Year(Today)))
         tdate = Strings.Right("00" & Trim(Str(Month(Today))), 2)
+        YY = Trim(Str(Year(Today)))
+        MM = Strings.Right("00" & Trim(Str(Month(Today))), 2)
         Dim nowdate = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         ' Runs only when the working month matches the current year and month as "yyyy/mm".
         If Workmon <> tmon + "/" + tdate Then MsgBox(GLang(userlogin.Area_Loca, "msgworkerror"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror")) : Exit Sub

@@ -26,7 +26,6 @@ Partial Public Class csoposexchange
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 rs = WinConnCom.ExecuteReader
                 If rs.Read Then
-                    Tcost = Tcost + (rs("unpri") * Val(Grid1.Rows(i).Cells(3).Value))
 
                     SQL = "select * from daylist where booth ='" & userlogin.Booth_No & "' and giftno='" & Grid1.Rows(i).Cells(0).Value & "' and logbrano='" & userlogin.Branch_NO & "'"
                     WinConnCom = New OdbcCommand(SQL, WinConn)

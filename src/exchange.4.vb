@@ -40,7 +40,6 @@ Partial Public Class exchange
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
                 rs = WinConnCom.ExecuteReader
                 If rs.Read Then
-                    Tcost = Tcost + (rs("unpri") * Val(Grid1.Rows(i).Cells(3).Value))
                     'update daylist table
                     SQL = "select * from daylist where booth ='" & userlogin.Booth_No & "' and giftno='" & _
                          giftNo & "' and logbrano='" & userlogin.Branch_NO & "'"

@@ -19,6 +19,8 @@ Partial Public Class exchange
         card_no.Text = ""
         ChkYY = Trim(Str(Year(Today)))
         ChkMM = Strings.Right("00" & Trim(Str(Month(Today))), 2)
+        YY = Trim(Str(Year(Today)))
+        MM = Strings.Right(("00" & Trim(Str(Month(Today)))), 2)
         ChkDD = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
         ' Workmon must equal the current year and month as "YYYY/MM", or nothing is read. ChkYY
         ' and ChkMM are reused further down as the "YYYY-MM" key of the monthly paybox row.

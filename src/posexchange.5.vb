@@ -22,6 +22,8 @@ Partial Public Class posexchange
         Dim tYear, tmonth, tday As String
         tYear = Trim(Str(Year(Today)))
         tmonth = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
+        YY = Trim(Str(Year(Today)))
+        MM = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
         tday = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
         If Workmon <> (tYear & "/" & tmonth) Then
             MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgworkerror"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))

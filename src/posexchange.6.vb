@@ -66,15 +66,11 @@ Partial Public Class posexchange
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
                 AddSqlArgs(WinConnCom, New Object() {Grid1.Rows(iRows).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No})
                 rs = WinConnCom.ExecuteReader
-                ' The cost total and the daylist changes only apply when the gift exists in fgift
+                ' The daylist changes only apply when the gift exists in fgift
                 ' for this branch and booth. The fgift update below still runs and then matches no
                 ' row.
                 If rs.Read = True Then
 
-
-                    ' Unit cost times quantity. For example, unpri 12.5 and qty 4 add 50 to the
-                    ' monthly cost.
-                    Tcost += rs.Item("unpri") * Val(Grid1.Rows(iRows).Cells(3).Value)
 
                     SQL = "select * from daylist where booth =? and giftno=? and logbrano=?"
                     WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)

@@ -93,6 +93,11 @@ Public Class CardTests
         Return 10000 + n
     End Function
 
+    ' The month's gift cost (totalrate kind A, date yyyy/MM) the counters book.
+    Shared Function MonthCost() As Double
+        Return CDbl(Scalar("WINGIFT", "select coalesce(sum(lottcost),0) from totalrate where kindno='A' and date=?", Today.ToString("yyyy'/'MM")))
+    End Function
+
     <OneTimeSetUp> Public Sub Ports()
         SetPorts(RfReader, 0)
     End Sub
@@ -117,7 +122,7 @@ Public Class CardTests
         Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Card gift',50,'50',10,5)", gift)
         Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Card gift',?,5,5,50,10)", gift, Booth())
         Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,500)", n, member)
-        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        Dim f = Open("Front02ToolStripMenuItem", "exchange"), cost0 = MonthCost()
         Dialogs.Start()
         Click(f, "Button2")
         Enter(Ctl(f, "exbarcode"), gift)
@@ -128,6 +133,7 @@ Public Class CardTests
         WaitUntil(Function() CInt(Scalar("WINGIFT", "select count(*) from subpaybox where memberno=?", member)) > 0)
         Assert.That(Scalar("WINGIFT", "select extick from subpaybox where memberno=?", member), [Is].EqualTo(50))
         Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=7", n), [Is].EqualTo(450))
+        Assert.That(WaitUntil(Function() MonthCost() = cost0 + 10), [Is].True, "cost " & (MonthCost() - cost0))
         Click(f, "Button2")
     End Sub
 
@@ -663,7 +669,7 @@ Public Class CardTests
         Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Card gift',?,5,5,50,10)", gift, Booth())
         Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,500)", n, member)
         Dialogs.Start()
-        Dim f = Desk("Front02ToolStripMenuItem", form, area, pos)
+        Dim f = Desk("Front02ToolStripMenuItem", form, area, pos), cost0 = MonthCost()
         Click(f, "Button2")
         Enter(Ctl(f, "exbarcode"), gift)
         Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("50"), String.Join(" | ", Dialogs.Seen))
@@ -672,6 +678,7 @@ Public Class CardTests
         Assert.That(WaitUntil(Function() Tickets(CardFile) = 450, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 4), [Is].True, String.Join(" | ", Dialogs.Seen))
         Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=7", n), [Is].EqualTo(450))
+        Assert.That(WaitUntil(Function() MonthCost() = cost0 + 10), [Is].True, "cost " & (MonthCost() - cost0))
         Click(f, "Button2")
         f.Hide()
     End Sub
@@ -858,6 +865,10 @@ Public Class CardTests
         Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Qr gift',?,5,5,30,10)", gift, Booth())
         Exec("WINGIFT", "update system set exrate=80")
         Dialogs.Start()
+        ' The pole display (LCD stand-in on COM8) on, as the login sets it when comports.showlcd is 8.
+        Dim lg = AppForm("userlogin"), lcd = "/tmp/alderix/lcd.out", lcd0 = New IO.FileInfo(lcd).Length
+        CallByName(lg, "LCD_COM", CallType.Set, New IO.Ports.SerialPort("COM8", 9600))
+        CallByName(lg, "LCD_Port", CallType.Let, 8)
         Try
             AppForm(form).Close()
             Dim f = Desk("Front02ToolStripMenuItem", form, area, pos)
@@ -867,6 +878,10 @@ Public Class CardTests
             g.CurrentCell = g.Rows(0).Cells(0)
             Click(f, "Button17")
             Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("24"), String.Join(" | ", Dialogs.Seen))
+            ' The quantity keyed again (F2): the display shows unit x quantity = the line's total.
+            Click(f, "Button6")
+            Enter(Ctl(f, "KeyData"), "1")
+            Assert.That(WaitUntil(Function() Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(lcd).Skip(CInt(lcd0)).ToArray()).Contains("@24x1=24" & vbCr)), [Is].True, String.Join(" | ", Dialogs.Seen))
             Click(f, "Button4")
             Click(f, "Button16")
             Dim t = "20260101120000"
@@ -881,6 +896,8 @@ Public Class CardTests
             f.Close()
         Finally
             Exec("WINGIFT", "update system set exrate=100")
+            CallByName(lg, "LCD_Port", CallType.Let, 0)
+            CType(Field(lg, "LCD_COM"), IO.Ports.SerialPort).Close()
         End Try
     End Sub
 
