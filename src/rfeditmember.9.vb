@@ -159,5 +159,16 @@ eerro:
         End If
         Mrs.Close()
         MDBConn.Close()
+        ' City items are the two-character city code followed by the name, as ComboBox1_SelectedIndexChanged reads them.
+        SQL = "select * from citycode order by citycode"
+        PConn = New OdbcConnection(PCOINStr)
+        PConn.Open()
+        pConnCom = New OdbcCommand(SQL, PConn)
+        rs = pConnCom.ExecuteReader
+        Do While rs.Read() = True
+            ComboBox1.Items.Add(rs("citycode") & rs("cityname"))
+        Loop
+        rs.Close()
+        PConn.Close()
     End Sub
 End Class

@@ -321,11 +321,11 @@ Public Class FrontDeskTests
         f.Hide()
     End Sub
 
-    ' rfeditmember: a member is found by phone, ID number or name, and a double-click on the list
-    ' opens the member; an unknown phone is reported.
+    ' rfeditmember: a member is found by phone, ID number or name (with its issue and reissue dates), and a
+    ' double-click on the list opens the member; an unknown phone is reported.
     <Test> Public Sub RfeditmemberFindsMemberByPhoneIdAndName()
         Login()
-        Exec("VIPCARD", "insert into member (memberno,fullname,tel,certificateno,date,birthday,nickname,storeno,cardno) values ('RFM000012345','Lin Test','0911222333','A123456789',?,'1990-01-02','Lin',26104,12345)", Today10)
+        Exec("VIPCARD", "insert into member (memberno,fullname,tel,certificateno,date,birthday,nickname,storeno,cardno,reisuetime) values ('RFM000012345','Lin Test','0911222333','A123456789',?,'1990-01-02','Lin',26104,12345,'2025-03-04')", Today10)
         Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
         Dialogs.Start()
         Click(f, "Button1")
@@ -335,13 +335,17 @@ Public Class FrontDeskTests
         Ctl(f, "ltel").Text = "0911222333"
         Click(f, "Button4")
         Dim g = Grid(f, "Grid1")
+        Dim dates = Function() Column(g, 4).Concat(Column(g, 5))
         Assert.That(Column(g, 0), [Is].EqualTo({"RFM000012345"}))
+        Assert.That(dates(), [Is].EqualTo({Today10, "2025-03-04"}))
         Ctl(f, "id").Text = "A123456789"
         Click(f, "Button6")
         Assert.That(Column(g, 1), [Is].EqualTo({"Lin Test"}))
+        Assert.That(dates(), [Is].EqualTo({Today10, "2025-03-04"}))
         Ctl(f, "fullname").Text = "Lin Test"
         Click(f, "Button5")
         Assert.That(Column(g, 3), [Is].EqualTo({"0911222333"}))
+        Assert.That(dates(), [Is].EqualTo({Today10, "2025-03-04"}))
         GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, {EventArgs.Empty})
         Application.DoEvents()
         Dialogs.Stop()
@@ -513,10 +517,11 @@ Public Class FrontDeskTests
         f.Close()
     End Sub
 
-    ' rfeditmember by account: the members of one account, newest first; an unknown account is reported.
+    ' rfeditmember by account: the members of one account, newest first, with their issue and reissue dates
+    ' (a reissue date left empty by a save shows blank); an unknown account is reported.
     <Test> Public Sub RfeditmemberFindsMembersByAccount()
         Login()
-        Exec("VIPCARD", "insert into member (memberno,fullname,tel,certificateno,date,member_no) values ('RFA000000001','Old Wu','0922','B1','2021-01-01','ACX90001'),('RFA000000002','New Wu','0933','B2','2022-02-02','ACX90001')")
+        Exec("VIPCARD", "insert into member (memberno,fullname,tel,certificateno,date,member_no,reisuetime) values ('RFA000000001','Old Wu','0922','B1','2021-01-01','ACX90001','2021-06-07'),('RFA000000002','New Wu','0933','B2','2022-02-02','ACX90001','')")
         Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
         Dim acct = CType(Ctl(f, "AccountNO"), TextBox)
         Dialogs.Start()
@@ -531,6 +536,7 @@ Public Class FrontDeskTests
         Dialogs.Stop()
         Assert.That(Column(Grid(f, "Grid1"), 0), [Is].EqualTo({"RFA000000002", "RFA000000001"}))
         Assert.That(Column(Grid(f, "Grid1"), 1), [Is].EqualTo({"New Wu", "Old Wu"}))
+        Assert.That(Column(Grid(f, "Grid1"), 4).Concat(Column(Grid(f, "Grid1"), 5)), [Is].EqualTo({"2022-02-02", "2021-01-01", "", "2021-06-07"}))
         Assert.That(acct.ReadOnly, [Is].True)
         acct.ReadOnly = False
         f.Hide()
@@ -935,13 +941,21 @@ Public Class FrontDeskTests
         Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,lastbrano) values (?,?,?,'001')", memberno, storeno, cardno)
     End Sub
 
-    ' rfeditmember save (Button2): the edits go to both member tables (a 2-digit year is a Minguo year);
-    ' a clerk may not change the ID number.
+    ' rfeditmember save (Button2): the edits go to both member tables (a 2-digit year is a Minguo year), with
+    ' the area picked from the city's list (PCOIN citycode, areacode); a clerk may not change the ID number.
     <Test> Public Sub RfeditmemberSavesEditsToBothDatabases()
         Dim lg = Login()
         SeedMember("RFE000000001", 8, 8001, 9)
+        Exec("PCOIN", "insert into citycode (citycode,cityname) values ('01','基隆市'),('02','台北市')")
+        Exec("PCOIN", "insert into areacode (citycode,areacode,cityarea) values ('01','200','仁愛區'),('02','100','中正區'),('02','103','大同區')")
+        AppForm("rfeditmember").Close()
         Dialogs.Start()
         Dim f = OpenMember("RFE000000001")
+        Assert.That(Ctl(f, "ch_date").Text, [Is].EqualTo("2024-01-01"))
+        Dim city = CType(Ctl(f, "ComboBox1"), ComboBox), area = CType(Ctl(f, "ComboBox2"), ComboBox)
+        city.SelectedIndex = city.Items.IndexOf("02台北市")
+        Assert.That(area.Items.Cast(Of String)(), [Is].EqualTo({"100中正區", "103大同區"}))
+        area.SelectedIndex = 0
         Dim kind = Field(lg, "Opertor_Kind")
         CallByName(lg, "Opertor_Kind", CallType.Let, "CLERK")
         Try
@@ -959,7 +973,7 @@ Public Class FrontDeskTests
         End Try
         Assert.That(Dialogs.Seen, Has.Some.Contains("已更新完成"))
         For Each dsn In {"VIPCARD", "PCOIN"}
-            Assert.That(Scalar(dsn, "select concat(fullname,'/',tel,'/',birthday,'/',certificateno) from member where memberno='RFE000000001'"), [Is].EqualTo("New Name/0922/1992-03-05/Z000000001"), dsn)
+            Assert.That(Scalar(dsn, "select concat(fullname,'/',tel,'/',birthday,'/',certificateno,'/',certificate,'/',cityarea) from member where memberno='RFE000000001'"), [Is].EqualTo("New Name/0922/1992-03-05/Z000000001/100/台北市中正區"), dsn)
         Next
         Assert.That(Ctl(f, "memberno").Text, [Is].Empty)
         f.Hide()
