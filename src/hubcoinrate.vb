@@ -467,8 +467,10 @@ MyError:
             End If
             ' SQL1-SQL4 and SQLArgs are always assigned together, either here or in the selection
             ' handlers, so each SQL's "?" count matches SQLArgs. If one is changed, the other must
-            ' change with it. When a machine is selected, this click does not rebuild them; the
-            ' values set by the selection handler are used.
+            ' change with it. When a machine is selected, this click does not rebuild them; it puts
+            ' the dates just computed into the last two SQLArgs, the dates of every SQL1-SQL4.
+            SQLArgs(SQLArgs.Length - 2) = bYYMMDD
+            SQLArgs(SQLArgs.Length - 1) = eYYMMDD
             pConnCom = NewCommand(SQL1, PConn, SQLArgs)
             Pcrs = pConnCom.ExecuteReader
             Do While Pcrs.Read

@@ -162,11 +162,11 @@ Public Class refillreport
 
                 Else
                     If Microsoft.VisualBasic.Mid(Pcrs.Item("tmemberno"), 2, 2) = "0R" Then
-                        Count2Total = Pcrs.Item("tmoney")
-                        SumCount = Pcrs.Item("tTime")
+                        Count2Total = Count2Total + Pcrs.Item("tmoney")
+                        SumCount = SumCount + Pcrs.Item("tTime")
                     Else
-                        Total2Money = Pcrs.Item("tmoney")
-                        Total2 = Pcrs.Item("tTime")
+                        Total2Money = Total2Money + Pcrs.Item("tmoney")
+                        Total2 = Total2 + Pcrs.Item("tTime")
                     End If
                 End If
                 Exit While

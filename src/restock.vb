@@ -284,6 +284,7 @@ Public Class restock
                     giftno.Focus()
                     MISGiftRs.Close()
                     MISConn.Close()
+                    Conn.Close()
                     MsgBox(" 廠商碼不同", , "Error")
                     Exit Sub
                 End If

@@ -59,7 +59,7 @@ Partial Public Class substock
         ' continuing the previous run.
         Page = 0
         Count = 0
-        TotalLines = Grid1.RowCount - 1
+        TotalLines = Grid1.RowCount
         Compnox = ""
         precost = 0
         restcost = 0

@@ -66,7 +66,7 @@ Public Class tmatreport
             ' Values are positional and must follow the 17 designer columns. Shortfall is book
             ' minus counted stock, e.g. 100 - 97 = 3; counted value is average price times count,
             ' e.g. 12.5 × 97 = 1212.5.
-            Grid1.Rows.Add(rs("date"), rs("giftno"), rs("gift"), Math.Round(rs("avepri"), 5), rs("prestk"), Math.Round(rs("precost"), 2), rs("rqty"), rs("restcost"), rs("returnqty"), rs("rtncost"), rs("sale"), rs("salecost"), rs("beuse"), rs("stock"), rs("stock") - rs("talking"), rs("talking"), Math.Round(rs("avepri") * rs("talking"), 2))
+            Grid1.Rows.Add(rs("date"), rs("giftno"), rs("gift"), Math.Round(rs("avepri"), 5), rs("prestk"), Math.Round(rs("precost"), 2), rs("rqty"), rs("restcost"), rs("sale"), rs("salecost"), rs("returnqty"), rs("rtncost"), rs("beuse"), rs("stock"), rs("stock") - rs("talking"), rs("talking"), Math.Round(rs("avepri") * rs("talking"), 2))
         End While
         rs.Close()
         Conn.Close()
@@ -96,7 +96,7 @@ Public Class tmatreport
             System.Windows.Forms.Application.DoEvents()
             tqty.Text = Val(tqty.Text) + rs("rqty")
             used.Text = Val(used.Text) + rs("beuse")
-            Grid1.Rows.Add(rs("date"), rs("giftno"), rs("gift"), Math.Round(rs("avepri"), 5), rs("prestk"), Math.Round(rs("precost"), 2), rs("rqty"), rs("restcost"), rs("returnqty"), rs("rtncost"), rs("sale"), rs("salecost"), rs("beuse"), rs("stock"), rs("stock") - rs("talking"), rs("talking"), Math.Round(rs("avepri") * rs("talking"), 2))
+            Grid1.Rows.Add(rs("date"), rs("giftno"), rs("gift"), Math.Round(rs("avepri"), 5), rs("prestk"), Math.Round(rs("precost"), 2), rs("rqty"), rs("restcost"), rs("sale"), rs("salecost"), rs("returnqty"), rs("rtncost"), rs("beuse"), rs("stock"), rs("stock") - rs("talking"), rs("talking"), Math.Round(rs("avepri") * rs("talking"), 2))
         End While
         rs.Close()
         Conn.Close()

@@ -358,7 +358,7 @@ Public Class DataDayTests
     ' restock: a supplier's slip (number from curr), a line found in ERP pt1 (added to mgift) raises stock; the slip prints.
     <Test> Public Sub RestockReceivesGiftsOnASlip()
         Exec("WINGIFT", "insert into supp (compno,comp,ecomp) values ('RS','Rose','Rose Co')")
-        Exec("PCOIN", "insert into intranet.pt1 (giftno,pt1code,gift,model,unit,compno,cost,point,point2,flag,del) values ('RS000001','4710000000001','Lamb','m1','pc','RS',12,30,60,'Y','N')")
+        Exec("PCOIN", "insert into intranet.pt1 (giftno,pt1code,gift,model,unit,compno,cost,point,point2,flag,del) values ('RS000001','4710000000001','Lamb','m1','pc','RS',12,30,60,'Y','N'),('XX000009','4719999999999','Owl','m2','pc','XX',5,10,20,'Y','N')")
         Dim f = Open("Rest01ToolStripMenuItem", "restock")
         Click(f, "Button1")
         Ctl(f, "compno").Text = "RS"
@@ -378,6 +378,13 @@ Public Class DataDayTests
         Assert.That(Scalar("WINGIFT", "select qty from restock where floatno=? and ban='1'", slip), [Is].EqualTo(4))
         Assert.That(Scalar("WINGIFT", "select amount from rfloat where floatno=? and ban='1'", slip), [Is].EqualTo(48))
         Assert.That(Column(Grid(f, "Grid2"), 0), [Is].EqualTo({"RS000001"}))
+        Click(f, "Button6")
+        Enter(Ctl(f, "giftno"), "4719999999999")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("廠商碼不同"))
+        Click(f, "Button8")
+        Click(f, "Button6")
+        Assert.That(Ctl(f, "GroupBox4").Enabled, [Is].True)
+        Click(f, "Button8")
         Click(f, "Button5")
         Assert.That(Printed(f, "Button11"), Does.Contain("RS000001"))
         f.Close()

@@ -191,13 +191,13 @@ Public Class ReportInquireTests
     End Sub
 
     <Test> Public Sub TmatreportListsAConsumablesMonthsOfAYear()
-        Exec("WINGIFT", "insert into matstock (logbrano,date,giftno,gift,avepri,prestk,talking,stock) values ('001','201801','MAT9','Tape',1.5,'4',6,8),('001','201901','MAT9','Tape',1,'1',1,1)")
+        Exec("WINGIFT", "insert into matstock (logbrano,date,giftno,gift,avepri,prestk,talking,stock,sale,salecost,returnqty,rtncost) values ('001','201801','MAT9','Tape',1.5,'4',6,8,5,50,2,20),('001','201901','MAT9','Tape',1,'1',1,1,0,0,0,0)")
         Dim f = Open("report07ToolStripMenuItem", "tmatreport")
         SetText(f, "yy", "2018", "giftno", "MAT9")
         Click(f, "Button1")
         Dim r = Rows(f, "Grid1")
         Assert.That(r.Count, [Is].EqualTo(1))
-        Assert.That(r(0), Does.StartWith("201801|MAT9|Tape|1.5|4|"))
+        Assert.That(r(0), Does.StartWith("201801|MAT9|Tape|1.5|4|0|0|0|5|50|2|20|"))
         Assert.That(r(0), Does.EndWith("|8|2|6|9"))
         f.Close()
     End Sub
@@ -251,23 +251,23 @@ Public Class ReportInquireTests
     End Sub
 
     <Test> Public Sub RefillreportSplitsTopUpsByMemberKindBothWays()
-        Exec("PCOIN", "insert into cardno (card_no,memberno) values ('RF1','X0R001'),('RF2','XNR002')")
-        Exec("PCOIN", "insert into refillcoins (card_no,kindno,money,vtime) values ('RF1','R',100,'2018-02-10 09:00:00'),('RF2','B',50,'2018-02-10 10:00:00'),('RF2','R',7,'2018-03-10 10:00:00')")
+        Exec("PCOIN", "insert into cardno (card_no,memberno) values ('RF1','X0R001'),('RF2','XNR002'),('RF3','Y0R003')")
+        Exec("PCOIN", "insert into refillcoins (card_no,kindno,money,vtime) values ('RF1','R',100,'2018-02-10 09:00:00'),('RF2','B',50,'2018-02-10 10:00:00'),('RF2','R',7,'2018-03-10 10:00:00'),('RF3','R',40,'2018-02-10 11:00:00')")
         Dim f = Open("Inquire03ToolStripMenuItem", "refillreport")
         CType(Ctl(f, "RB3"), RadioButton).Checked = True
         Range(f, "2018-02-01", "2018-02-28")
         Dialogs.Start()
         Click(f, "Button1")
         Dialogs.Stop()
-        Assert.That(Ctl(f, "memberMON").Text, [Is].EqualTo("100"))
+        Assert.That(Ctl(f, "memberMON").Text, [Is].EqualTo("140"))
         Assert.That(Ctl(f, "funMON").Text, [Is].EqualTo("50"))
-        Assert.That(Ctl(f, "MONEY").Text, [Is].EqualTo("150"))
-        Assert.That(Rows(f, "Grid1"), Has.Some.StartsWith("2018-02-10|100|1|50|1|150|2|66.67"))
+        Assert.That(Ctl(f, "MONEY").Text, [Is].EqualTo("190"))
+        Assert.That(Rows(f, "Grid1"), Has.Some.StartsWith("2018-02-10|140|2|50|1|190|3|73.68"))
         Dialogs.Start()
         Click(f, "Button2")
         Dialogs.Stop()
-        Assert.That(Rows(f, "Grid1"), [Is].EqualTo({"2018-02-10|100|1|50|1|150|2|66.67"}))
-        Assert.That(Ctl(f, "rate").Text, [Is].EqualTo("66.67"))
+        Assert.That(Rows(f, "Grid1"), [Is].EqualTo({"2018-02-10|140|2|50|1|190|3|73.68"}))
+        Assert.That(Ctl(f, "rate").Text, [Is].EqualTo("73.68"))
         f.Close()
     End Sub
 
@@ -522,7 +522,8 @@ Public Class ReportInquireTests
         f.Close()
     End Sub
     <Test> Public Sub HubcoinrateComparesCoinsInWithPaidOutAndExports()
-        Exec("PCOIN", "insert into elecoins (machno,machser,machine,mach_no,qty,lastbonus,vdate) values ('HB1','1','Drop','HBC01',10,0,'2013-08-02')")
+        Exec("PCOIN", "insert into elecoins (machno,machser,machine,mach_no,qty,lastbonus,vdate) values ('HB1','1','Drop','HBC01',10,0,'2013-08-02'),('HB1','1','Drop','HBC01',3,0,'2013-09-05')")
+        Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('HB1','Drop','1','HBC01','1')")
         Exec("PCOIN", "insert into realoutcoin (machno,machser,machine,mach_no,qty,vdate) values ('HB1','1','Drop','HBC01',4,'2013-08-03')")
         Dim f = Open("Inquire17ToolStripMenuItem", "hubcoinrate")
         Range(f, "2013-08-01", "2013-08-31")
@@ -537,6 +538,12 @@ Public Class ReportInquireTests
         Click(f, "Button2")
         Dialogs.Stop()
         Assert.That(Xlsx(), Has.Some.StartsWith("HB1|Drop|10|"))
+        Pick(f, "machdata", "HB1-")
+        Range(f, "2013-09-01", "2013-09-30")
+        Dialogs.Start()
+        Click(f, "button1")
+        Dialogs.Stop()
+        Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("3"))
         f.Close()
     End Sub
 
@@ -584,6 +591,7 @@ Public Class ReportInquireTests
         CType(Ctl(f, "reportprinter"), ComboBox).SelectedItem = "PDF"
         Assert.That(Ctl(f, "useprinter").Text, [Is].EqualTo("PDF"))
         Assert.That(Prints(f, "Button5"), [Is].True, String.Join("; ", Dialogs.Seen))
+        Assert.That(LastPdfText(), Does.Contain("SB02"))
         f.Close()
     End Sub
 
