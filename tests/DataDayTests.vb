@@ -572,6 +572,7 @@ Public Class DataDayTests
         Assert.That(Scalar("WINGIFT", "select talking from vmachine where machno='ADM1' and giftno='ADJ01'"), [Is].EqualTo(2))
         Assert.That(Scalar("WINGIFT", "select talking from fgift where giftno='ADJ01' and booth=?", b), [Is].EqualTo(4))
         Assert.That(Scalar("WINGIFT", "select concat(outlocal,inlocal,inmachno,'/',qty) from adjust where giftno='ADJ01'"), [Is].EqualTo("PMADM1/2"))
+        Assert.That(Scalar("WINGIFT", "select vtime from adjust where giftno='ADJ01'"), Does.Match("^" & Format(Today, "yyyy-MM-dd") & " \d\d:\d\d:\d\d$"))
         f.Close()
     End Sub
 

@@ -95,14 +95,14 @@ Public Class ReportInquireTests
     End Sub
 
     <Test> Public Sub BillTotalsAMonthsVouchersPerSupplierAndPrints()
-        Exec("WINGIFT", "insert into rfloat (logbrano,date,compno,ecomp,ban,amount) values ('001','2019-03-02','S1','Sup1',1,100),('001','2019-03-09','S1','Sup1',2,30),('001','2019-03-05','S2','Sup2',3,7)")
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,compno,ecomp,ban,amount) values ('001','2019-03-02','S1','Sup1',1,100),('001','2019-03-09','S1','Sup1',2,30),('001','2019-03-05','S2','Sup2',3,7),('001','2019-03-07','S2','Sup2','S',4)")
         Dim f = Open("Report021ToolStripMenuItem", "bill")
         SetText(f, "yy", "2019", "mm", "3")
         Click(f, "Button1")
         Dim r = Rows(f, "Grid1")
         Assert.That(r, Has.Some.StartsWith("S1|Sup1|100|30|0|0"))
-        Assert.That(r, Has.Some.StartsWith("S2|Sup2|0|0|7|0"))
-        Assert.That(Ctl(f, "giftrest").Text, [Is].EqualTo("100"))
+        Assert.That(r, Has.Some.StartsWith("S2|Sup2|0|0|7|0|4|0"))
+        Assert.That(Ctl(f, "giftrest").Text & "/" & Ctl(f, "giftsale").Text, [Is].EqualTo("100/4"))
         Assert.That(Prints(f, "Button4"), [Is].True, String.Join("; ", Dialogs.Seen))
         f.Close()
     End Sub
@@ -708,10 +708,11 @@ Public Class ReportInquireTests
 
     <Test> Public Sub RfloatListsThisMonthOnOpeningAndClosesTheDetail()
         Dim d = Format(Today, "yyyy-MM-dd")
-        Exec("WINGIFT", "insert into rfloat (logbrano,date,floatno,compno,ecomp,ban,amount) values ('001',?,'FNOW1','CN','CompNow',6,12)", d)
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,floatno,compno,ecomp,ban,amount) values ('001',?,'FNOW1','CN','CompNow',6,12),('001',?,'FNOW2','CS','CompSale','S',3)", d, d)
         Dim f = Open("ToolStripMenuItem15", "rfloat")
         Dim i = Rows(f, "Grid1").FindIndex(Function(x) x.Contains("|FNOW1|"))
         Assert.That(Rows(f, "Grid1")(i), Does.StartWith(d & "|FNOW1|CN|CompNow|12|"))
+        Assert.That(Rows(f, "Grid1"), Has.Some.Match("^" & d & "\|FNOW2\|CS\|CompSale\|3\|[^|]+\|S$"))
         DoubleClickRow(f, "Grid1", i)
         Assert.That(Ctl(f, "GroupBox2").Visible, [Is].True)
         Click(f, "Button2")

@@ -13,7 +13,7 @@ CREATE TABLE adjust (
   outmach varchar(60) NOT NULL DEFAULT '',
   outmachno varchar(60) NOT NULL DEFAULT '',
   qty int NOT NULL DEFAULT '0',
-  vtime char(8) NOT NULL DEFAULT ''
+  vtime char(19) NOT NULL DEFAULT ''
 ) ENGINE=MyISAM DEFAULT CHARSET=utf8;
 CREATE TABLE atmip (
   atmip varchar(60) NOT NULL DEFAULT '',
@@ -351,7 +351,7 @@ CREATE TABLE rfhandcard (
 ) ENGINE=MyISAM DEFAULT CHARSET=utf8;
 CREATE TABLE rfloat (
   amount double NOT NULL DEFAULT '0',
-  ban int NOT NULL DEFAULT '0',
+  ban char(1) NOT NULL DEFAULT '',
   compno varchar(60) NOT NULL DEFAULT '',
   date char(10) NOT NULL DEFAULT '',
   ecomp varchar(60) NOT NULL DEFAULT '',
