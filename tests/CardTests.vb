@@ -365,14 +365,14 @@ Public Class CardTests
         f.Hide()
     End Sub
 
-    ' memberpromo / pospromo (the counter's Button13): a bonus promotion picked by its button, Button2, the member's
+    ' memberpromo / pospromo (the counter's Button13): a bonus promotion whose period includes today picked by its button, Button2, the member's
     ' card gets the promotion's tickets (RF_Start writes the purse), pcoin.cardno, HANDCARD and MEMPROMO record it.
     <TestCase("exchange", 0, "memberpromo")>
     <TestCase("posexchange", 1, "pospromo")>
     Public Sub AwardAPromotion(counter As String, pos As Integer, form As String)
         Dim n = Uniq(), member = "TQ" & n, promo = "Promo" & n
         Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
-        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,nvip) values ('B','A',?,?,1,25,1)", "P" & n, promo)
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,nvip,peridok,begdate,enddate) values ('B','A',?,?,1,25,1,1,curdate()-interval 1 day,curdate()+interval 1 day)", "P" & n, promo)
         Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Promo member','1990-01-02')", member)
         Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket) values (?,4,?,'C','N',100)", member, n)
         AppForm(form).Close()

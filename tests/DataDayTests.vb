@@ -514,6 +514,7 @@ Public Class DataDayTests
         Dim g2 = Grid(f, "Grid2")
         Assert.That(Column(g2, 2), [Is].EqualTo({"T01000000901", "T01000000902"}))
         Assert.That(Column(g2, 3), [Is].EqualTo({"Amy Lin", ""}))
+        Assert.That(Column(g2, 6), [Is].EqualTo({"1990-01-02", ""}))
         f.Close()
     End Sub
 

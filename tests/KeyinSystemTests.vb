@@ -427,7 +427,7 @@ Public Class KeyinSystemTests
         For Each it In {"A", "B", "C"}
             Exec("WINGIFT", "insert into promoset (ban, itemno, promono) values ('P', ?, 'OLD')", it)
         Next
-        Exec("WINGIFT", "insert into promoset (ban, itemno, promono, promoname) values ('B', 'Z9', 'BZ9', 'Before')")
+        Exec("WINGIFT", "insert into promoset (ban, itemno, promono, promoname, peridok, begdate, enddate) values ('B', 'Z9', 'BZ9', 'Before', 1, '2020-01-01', '2099-12-31')")
         Exec("VIPCARD", "insert into promoset (promono, promoname, pointqty, break, peridok, begdate, enddate, allbranch) values " &
              "(3001, 'Gift3001', 100, 1, '1', '2020-01-01', '2099-12-31', '0'), (5077, 'Sp77', 20, 1, '1', '2020-01-01', '2099-12-31', '0'), " &
              "(5078, 'Sp78', 30, 1, '1', '2020-01-01', '2099-12-31', '1'), (5079, 'Sp79', 40, 1, '1', '2020-01-01', '2099-12-31', '1')")
@@ -450,6 +450,11 @@ Public Class KeyinSystemTests
         Handler(f, "Grid1_Click")
         Click(f, "Button2")
         Assert.That(Ctl(f, "group1").Enabled, [Is].True)
+        Assert.That(Ctl(f, "bdate").Text & "/" & Ctl(f, "edate").Text, [Is].EqualTo("2020-01-01/2099-12-31"))
+        Ctl(f, "promoname").Text = "Period"
+        Click(f, "Button3")
+        Assert.That(Scalar("WINGIFT", "select concat(promoname,'/',peridok,'/',begdate,'/',enddate) from promoset where ban='B' and itemno='Z9'"), [Is].EqualTo("Period/1/2020-01-01/2099-12-31"))
+        Click(f, "Button2")
         Ctl(f, "promoname").Text = "After"
         CType(Ctl(f, "peridok"), CheckBox).Checked = True
         Ctl(f, "bdate").Text = "not a date"
@@ -459,7 +464,7 @@ Public Class KeyinSystemTests
         Click(f, "Button3")
         Dialogs.Stop()
         Assert.That(Scalar("WINGIFT", "select promoname from promoset where ban='B' and itemno='Z9'"), [Is].EqualTo("After"))
-        Assert.That(Scalar("WINGIFT", "select begdate from promoset where ban='B' and itemno='Z9'"), [Is].EqualTo(Format(Today, "yyyy-MM-dd")))
+        Assert.That(Scalar("WINGIFT", "select begdate from promoset where ban='B' and itemno='Z9'"), [Is].EqualTo(Today))
         f.Close()
     End Sub
 

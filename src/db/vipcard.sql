@@ -93,7 +93,7 @@ CREATE TABLE exgcredit (
 CREATE TABLE member (
   address varchar(60) NOT NULL DEFAULT '',
   age varchar(60) NOT NULL DEFAULT '',
-  birthday char(10) NOT NULL DEFAULT '',
+  birthday date NOT NULL DEFAULT '0000-00-00',
   brano varchar(60) NOT NULL DEFAULT '',
   card_no varchar(60) NOT NULL DEFAULT '',
   cardno int NOT NULL DEFAULT '0',
