@@ -543,6 +543,7 @@ Public Class DataDayTests
         Dim f = Open("Day08ToolStripMenuItem", "subtradelist")
         Ctl(f, "Memberno").Text = "T01555"
         Click(f, "Button1")
+        Assert.That(Ctl(f, "issuedate").Text, [Is].EqualTo("2026-01-01"))
         Assert.That(Dialogs.Seen, Has.Some.Contains("查詢完成"))
         Assert.That(Column(Grid(f), 7), [Is].EquivalentTo({"SX1", "SX2"}))
         Assert.That(Column(Grid(f), 3), [Is].EquivalentTo({"15", "12"}))
@@ -720,6 +721,7 @@ Public Class DataDayTests
         Dim f = Open("Day08ToolStripMenuItem", "subtradelist")
         Ctl(f, "Memberno").Text = "T01556"
         Click(f, "Button6")
+        Assert.That(Ctl(f, "issuedate").Text, [Is].EqualTo("2026-01-01"))
         Assert.That(Dialogs.Seen, Has.Some.Contains("查詢完成"))
         Dim g = Grid(f, "Grid2")
         Assert.That(Column(g, 0), [Is].EqualTo({"2026-03-06", "2026-03-05"}))
@@ -797,6 +799,7 @@ Public Class DataDayTests
         Dim f = Open("Day08ToolStripMenuItem", "subtradelist")
         Ctl(f, "Memberno").Text = "T01557"
         Click(f, "Button2")
+        Assert.That(Ctl(f, "issuedate").Text, [Is].EqualTo("2026-01-01"))
         Assert.That(Dialogs.Seen, Has.Some.Contains("查詢完成"))
         Assert.That(Ctl(f, "credit").Text, [Is].EqualTo("40"))
         Assert.That(Column(Grid(f), 7), [Is].EqualTo({"PX2", "PX1"}))
@@ -814,6 +817,7 @@ Public Class DataDayTests
         Dim f = Open("Day08ToolStripMenuItem", "subtradelist")
         Ctl(f, "Memberno").Text = "T01558"
         Click(f, "Button3")
+        Assert.That(Ctl(f, "issuedate").Text, [Is].EqualTo("2026-01-01"))
         Assert.That(Dialogs.Seen, Has.Some.Contains("總存票: 25"))
         Assert.That(Dialogs.Seen, Has.Some.Contains("總兌換: 9"))
         Dim g = Grid(f, "Grid2")
