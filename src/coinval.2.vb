@@ -35,12 +35,22 @@ Partial Public Class coinval
     End Sub
 
     ''' <summary>
-    ''' The month's balance row gives the header figures; statistic, summed per machine kind, gives
-    ''' one grid row per kind (exchange cost = issued tickets x real ticket value + bonus x gift
-    ''' ticket value, as lottery computes it).
+    ''' The month's balance row gives the header figures (t_card, b_card and paybox: the T and B
+    ''' tickets and cost of other branches' cards paid out here, as payable stores them); statistic,
+    ''' summed per machine kind, gives one grid row per kind (exchange cost = issued tickets x real
+    ''' ticket value + bonus x gift ticket value, as lottery computes it), and the kind's totalrate
+    ''' row ("yyyy/MM", as balance.vb writes it) its card columns: tick/bonus this branch's T and B
+    ''' cards paid out here, btick/bbonus those paid out at other branches (icpaybox), card, funcard,
+    ''' vipcard and paper the month's use of custody, FUN and VIP cards and vouchers (matstock).
+    ''' payment is the cost other branches paid out on this branch's cards (icpaybox, "yyyy-MM", as
+    ''' balance.vb sums it). GRID2 gives the month's use and cost of gifts (stock, as balance.vb
+    ''' sums beusecost), lottery tickets and cards/vouchers (Grid1's totals at matstock's average
+    ''' price).
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If Conn.State = ConnectionState.Open Then Exit Sub
+        Dim i As Integer, tr(7) As Double, qty(5) As Double, cost(5) As Double
+        Dim items() As String = {"", "TICKET", "CARD", "FUNCARD", "VIPCARD", "PAPER"}
         yy.Text = Trim(Str(yy.Text))
         mm.Text = Strings.Right("00" & Trim(mm.Text), 2)
         YYMM = yy.Text + mm.Text
@@ -54,6 +64,7 @@ Partial Public Class coinval
         Grid1.Rows.Clear()
         ticketvalue.Text = 0 : TRUEGIFT.Text = 0 : tremoney.Text = 0 : coin_out.Text = 0
         coin_in.Text = 0 : paybox.Text = 0 : erprate.Text = 0 : Label8.Text = 0
+        t_card.Text = 0 : b_card.Text = 0 : payment.Text = 0 : GRID2.Rows.Clear()
         ConnCom = New Odbc.OdbcCommand("select * from balance where date=? and logbrano=?", Conn)
         ConnCom.Parameters.AddWithValue("date", YYMM)
         ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
@@ -62,7 +73,7 @@ Partial Public Class coinval
             ticketvalue.Text = Val("" & rs("truepri")) : TRUEGIFT.Text = Val("" & rs("truegift"))
             tremoney.Text = Val("" & rs("truemoney")) : coin_out.Text = Val("" & rs("coinout"))
             coin_in.Text = Val("" & rs("coinin")) : paybox.Text = Val("" & rs("paybox"))
-            erprate.Text = Val("" & rs("coinval"))
+            erprate.Text = Val("" & rs("coinval")) : t_card.Text = Val("" & rs("tick")) : b_card.Text = Val("" & rs("bonus"))
         End If
         rs.Close()
         ConnCom = New Odbc.OdbcCommand("select kindno, kind, sum(money) as money, sum(giftcost) as giftcost, sum(ticket) as ticket, sum(ticksave) as ticksave, sum(bonus) as bonus from statistic where date=? and logbrano=? group by kindno, kind order by kindno", Conn)
@@ -72,12 +83,50 @@ Partial Public Class coinval
         While rs.Read
             Application.DoEvents()
             Label8.Text = Val(Label8.Text) + 1
-            Grid1.Rows.Add(rs("kindno"), rs("kind"), Val("" & rs("money")), Math.Round((Val("" & rs("ticket")) - Val("" & rs("ticksave"))) * Val(ticketvalue.Text), 2) + Math.Round(Val("" & rs("bonus")) * Val(TRUEGIFT.Text), 2), Math.Round(Val("" & rs("giftcost")), 3, MidpointRounding.AwayFromZero), Val("" & rs("ticket")), Val("" & rs("bonus")))
+            tr = New Double(7) {}
+            ConnCom = New Odbc.OdbcCommand("select tick, bonus, btick, bbonus, card, funcard, vipcard, paper from totalrate where date=? and kindno=? and logbrano=?", Conn)
+            ConnCom.Parameters.AddWithValue("date", yy.Text & "/" & mm.Text)
+            ConnCom.Parameters.AddWithValue("kindno", rs("kindno"))
+            ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
+            rs1 = ConnCom.ExecuteReader()
+            If rs1.Read Then
+                For i = 0 To 7 : tr(i) = Val("" & rs1(i)) : Next
+            End If
+            rs1.Close()
+            Grid1.Rows.Add(rs("kindno"), rs("kind"), Val("" & rs("money")), Math.Round((Val("" & rs("ticket")) - Val("" & rs("ticksave"))) * Val(ticketvalue.Text), 2) + Math.Round(Val("" & rs("bonus")) * Val(TRUEGIFT.Text), 2), Math.Round(Val("" & rs("giftcost")), 3, MidpointRounding.AwayFromZero), Val("" & rs("ticket")), Val("" & rs("bonus")), tr(0), tr(1), tr(2), tr(3), tr(4), tr(5), tr(6), tr(7))
+            qty(1) = qty(1) + Val("" & rs("ticket"))
+            For i = 2 To 5 : qty(i) = qty(i) + tr(i + 2) : Next
         End While
         rs.Close()
+        ConnCom = New Odbc.OdbcCommand("select sum(cost) as cost from icpaybox where date=? and logbrano=? and brano<>?", Conn)
+        ConnCom.Parameters.AddWithValue("date", yy.Text & "-" & mm.Text)
+        ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
+        ConnCom.Parameters.AddWithValue("brano", userlogin.Branch_NO)
+        rs = ConnCom.ExecuteReader()
+        If rs.Read Then payment.Text = Math.Round(Val("" & rs("cost")), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
+        rs.Close()
+        ConnCom = New Odbc.OdbcCommand("select sum(fbeuse+mbeuse+vbeuse) as qty, sum(avepri*(fbeuse+mbeuse+vbeuse)) as cost from stock where date=? and logbrano=?", Conn)
+        ConnCom.Parameters.AddWithValue("date", YYMM)
+        ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
+        rs = ConnCom.ExecuteReader()
+        If rs.Read Then qty(0) = Val("" & rs("qty")) : cost(0) = Val("" & rs("cost"))
+        rs.Close()
+        ConnCom = New Odbc.OdbcCommand("select giftno, avepri from matstock where date=? and logbrano=?", Conn)
+        ConnCom.Parameters.AddWithValue("date", YYMM)
+        ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
+        rs = ConnCom.ExecuteReader()
+        While rs.Read
+            i = Array.IndexOf(items, UCase("" & rs("giftno")))
+            If i > 0 Then cost(i) = qty(i) * Val("" & rs("avepri"))
+        End While
+        rs.Close()
+        For i = 0 To 5 : cost(i) = Math.Round(cost(i), 2) : Next
+        GRID2.Rows.Add("數量", qty(0), qty(1), qty(2), qty(3), qty(4), qty(5), "")
+        GRID2.Rows.Add("成本", cost(0), cost(1), cost(2), cost(3), cost(4), cost(5), Math.Round(cost(0) + cost(1) + cost(2) + cost(3) + cost(4) + cost(5), 2))
         Conn.Close()
         If Grid1.Rows.Count > 0 Then Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
         Grid1.Focus()
+        Button3.Enabled = True
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click

@@ -680,17 +680,30 @@ Public Class ReportInquireTests
     End Sub
 
     <Test> Public Sub CoinvalPrintsTheMonthsEvaluation()
-        Exec("WINGIFT", "insert into balance (date,logbrano,truepri,truegift,truemoney) values ('201512','001',0.5,2,4321)")
+        Exec("WINGIFT", "insert into balance (date,logbrano,truepri,truegift,truemoney,tick,bonus,paybox) values ('201512','001',0.5,2,4321,11,12,13)")
         Exec("WINGIFT", "insert into statistic (date,logbrano,kindno,kind,money,ticket,ticksave,bonus,giftcost) values ('201512','001','CV1','CvKind',250,40,10,3,9)")
+        ' The kind's card columns, what others paid out on our cards, the month's gifts and the materials' prices.
+        Exec("WINGIFT", "insert into totalrate (date,logbrano,kindno,tick,bonus,btick,bbonus,card,funcard,vipcard,paper) values ('2015/12','001','CV1',5,6,7,8,'2','3','4','9')")
+        Exec("WINGIFT", "insert into icpaybox (date,logbrano,brano,cost) values ('2015-12','001','Q09',12),('2015-12','001','001',100)")
+        Exec("WINGIFT", "insert into stock (date,logbrano,giftno,avepri,fbeuse,mbeuse,vbeuse) values ('201512','001','CVG',10,2,1,0)")
+        Exec("WINGIFT", "insert into matstock (date,logbrano,giftno,avepri) values ('201512','001','TICKET',0.1),('201512','001','CARD',5),('201512','001','FUNCARD',10),('201512','001','VIPCARD',20),('201512','001','PAPER',0.5)")
         Dim f = Open("Report051ToolStripMenuItem", "coinval")
         SetText(f, "yy", "2015", "mm", "12")
         Click(f, "Button1")
-        Assert.That(Rows(f, "Grid1"), Has.Exactly(1).StartsWith("CV1|CvKind|250|21|9|40|3|"))
+        Assert.That(Rows(f, "Grid1"), [Is].EqualTo({"CV1|CvKind|250|21|9|40|3|5|6|7|8|2|3|4|9"}))
+        Assert.That(Ctl(f, "t_card").Text & "/" & Ctl(f, "b_card").Text & "/" & Ctl(f, "paybox").Text & "/" & Ctl(f, "payment").Text, [Is].EqualTo("11/12/13/12"))
+        Assert.That(Rows(f, "GRID2"), [Is].EqualTo({"數量|3|40|2|3|4|9|", "成本|30|4|10|30|80|4.5|158.5"}))
+        NewReportDir()
+        Dialogs.Start()
+        Click(f, "Button3")
+        Dialogs.Stop()
+        Assert.That(Xlsx(), Has.Some.EqualTo("CV1|CvKind|250|21|9|40|3|5|6|7|8|2|3|4|9"))
         Assert.That(Prints(f, "Button4"), [Is].True, String.Join("; ", Dialogs.Seen))
         Dim text = LastPdfText()
-        Assert.That(text, Does.Contain("報表月份: 2015/12").And.Contain("4321"))
-        Assert.That(text, Does.Match("CV1\s+CvKind\s+250\s+21\s+9\s+40"))
+        Assert.That(text, Does.Contain("報表月份: 2015/12").And.Contain("4321").And.Match("成本\s+30\s+4\s+10\s+30\s+80\s+4.5"))
+        Assert.That(text, Does.Match("CV1\s+CvKind\s+250\s"))   ' pdftotext puts the short card figures before 21 9 40
         f.Close()
+        Exec("WINGIFT", "delete from matstock where date='201512'")   ' transtick's test expects no TICKET month yet
     End Sub
     ' --- Audit of issue 10: the jobs no test above takes ---
 
