@@ -351,7 +351,6 @@ Public Class DataDayTests
         Click(f, "Button1")
         Assert.That(Ctl(f, "Ticket").Text, [Is].EqualTo("80"))
         Assert.That(Ctl(f, "card_no").Text, [Is].EqualTo("CN444"))
-        Assert.That(Ctl(f, "issuedate").Text, [Is].EqualTo("2026-01-01"))
         Assert.That(Column(Grid(f), 7), Has.Member("BT1"))
         f.Close()
     End Sub

@@ -13,7 +13,7 @@ CREATE TABLE cardno (
   cardno int NOT NULL DEFAULT '0',
   class varchar(60) NOT NULL DEFAULT '',
   giftcard_no varchar(60) NOT NULL DEFAULT '',
-  issuedate date DEFAULT NULL,
+  issuedate char(10) NOT NULL DEFAULT '',
   lastbrano varchar(60) NOT NULL DEFAULT '',
   lastcredit int NOT NULL DEFAULT '0',
   lastdate char(10) NOT NULL DEFAULT '',
