@@ -27,6 +27,8 @@ Partial Public Class exchange
 
 		haha = Trim(Str(Year(Today)))
 		wuk = Strings.Right("00" & Trim(Str(Month(Today))), 2)
+		YY = Trim(Str(Year(Today)))
+		MM = Strings.Right(("00" & Trim(Str(Month(Today)))), 2)
 		dday = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 		' Processing stops before printing or logging unless Workmon equals the current year and
 		' month as "yyyy/MM".

@@ -29,6 +29,8 @@ Partial Public Class posexchange
         Dim thisYear, thisMonth, thisDay As String
         thisYear = Trim(Str(Microsoft.VisualBasic.DateAndTime.Year(Today)))
         thisMonth = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Month(Today))), 2)
+        YY = Trim(Str(Microsoft.VisualBasic.DateAndTime.Year(Today)))
+        MM = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Month(Today))), 2)
         thisDay = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         ' Workmon must match the current "yyyy/MM". Otherwise nothing is printed, recorded or

@@ -756,16 +756,20 @@ Public Class CardTests
         ex.Hide()
     End Sub
 
-    ' exchange Button3 贈出退回 (Yes), a gift scanned, Button4 then Button16: the returned gift goes back to the
-    ' booth's stock and a voucher for its tickets is printed (a CB paperout row, one PAPER form used).
-    <Test> Public Sub ReturnAGiftForAVoucherInExchange()
+    ' exchange / posexchange, freshly opened: Button3 贈出退回 (Yes), a gift scanned, Button4 then Button16: the returned gift goes back to the
+    ' booth's stock, a voucher for its tickets is printed (a CB paperout row, one PAPER form used) and its cost booked on the month's totalrate row.
+    <TestCase(0, "exchange")>
+    <TestCase(1, "posexchange")>
+    Public Sub ReturnAGiftForAVoucherInExchange(pos As Integer, form As String)
         Dim n = Uniq(), gift = "GR" & n.ToString("000000")
         Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Back gift',37,'37',10,5)", gift)
         Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Back gift',?,5,5,37,10)", gift, Booth())
         Exec("WINGIFT", "delete from tmat where giftno='PAPER' and logbrano='001'")
         Exec("WINGIFT", "insert into tmat (giftno,gift,logbrano,stock,talking,beuse) values ('PAPER','Voucher','001',50,50,0)")
         Dim cb0 = CInt(Scalar("WINGIFT", "select count(*) from paperout where ban='CB' and right(paperno,5)='00037'"))
-        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        WaitUntil(Function() False, 1000) ' the voucher number is stamped to the second: none shared with the case before
+        AppForm(form).Close()
+        Dim f = OpenDesk("Front02ToolStripMenuItem", form, "T", pos), cost0 = MonthCost()
         Dialogs.Start(DialogResult.Yes)
         Click(f, "Button2")
         Click(f, "Button3")
@@ -777,6 +781,7 @@ Public Class CardTests
         Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 6), [Is].True, String.Join(" | ", Dialogs.Seen))
         Assert.That(Scalar("WINGIFT", "select count(*) from paperout where ban='CB' and right(paperno,5)='00037'"), [Is].EqualTo(cb0 + 1))
         Assert.That(Scalar("WINGIFT", "select stock from tmat where giftno='PAPER' and logbrano='001'"), [Is].EqualTo(49))
+        Assert.That(MonthCost(), [Is].EqualTo(cost0 + 10), Scalar("WINGIFT", "select group_concat(date) from totalrate where kindno='A'"))
         Click(f, "Button2")
         f.Hide()
     End Sub
