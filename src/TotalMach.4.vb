@@ -38,8 +38,15 @@ Partial Public Class totalmach
         edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
 
 
+        ' A picked machine's SQL1-SQL4 carry the dates of the pick in their text; they take the
+        ' dates just computed, so a changed range is queried.
+        SQL = "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'"
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text
         eYYMMDD = eyy.Text & "-" & emm.Text & "-" & edd.Text
+        SQL1 = Replace(SQL1, SQL, "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'")
+        SQL2 = Replace(SQL2, SQL, "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'")
+        SQL3 = Replace(SQL3, SQL, "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'")
+        SQL4 = Replace(SQL4, SQL, "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'")
 
         bonus.Text = 0
         Amount.Text = 0

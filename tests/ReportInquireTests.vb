@@ -389,7 +389,8 @@ Public Class ReportInquireTests
     End Sub
 
     <Test> Public Sub TotalmachShowsRevenuePerMachineDetailByCardAndExports()
-        Exec("PCOIN", "insert into elecoins (machno,machser,machine,mach_no,qty,lastbonus,vdate) values ('TMH1','1','Crane','TMH01',5,1,'2013-04-02')")
+        Exec("PCOIN", "insert into elecoins (machno,machser,machine,mach_no,qty,lastbonus,vdate) values ('TMH1','1','Crane','TMH01',5,1,'2013-04-02'),('TMH1','1','Crane','TMH01',7,0,'2013-05-02')")
+        Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('TMH1','Crane','1','TMH01','1')")
         Exec("PCOIN", "insert into realcoins (machno,machser,machine,mach_no,qty,vdate) values ('TMH1','1','Crane','TMH01',3,'2013-04-03')")
         Exec("PCOIN", "insert into eleticket (machno,machser,machine,mach_no,qty,vdate) values ('TMH1','1','Crane','TMH01',9,'2013-04-03')")
         Dim f = Open("Inquire10ToolStripMenuItem", "totalmach")
@@ -410,6 +411,12 @@ Public Class ReportInquireTests
         Click(f, "Button2")
         Dialogs.Stop()
         Assert.That(Xlsx(), Has.Some.StartsWith("TMH1|Crane|6|3|"))
+        Pick(f, "machdata", "TMH1-")
+        Range(f, "2013-05-01", "2013-05-31")
+        Dialogs.Start()
+        Click(f, "button1")
+        Dialogs.Stop()
+        Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("7"))
         f.Close()
     End Sub
 
