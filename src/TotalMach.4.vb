@@ -40,13 +40,14 @@ Partial Public Class totalmach
 
         ' A picked machine's SQL1-SQL4 carry the dates of the pick in their text; they take the
         ' dates just computed, so a changed range is queried.
-        SQL = "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'"
+        Dim pickDates As String = "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'"
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text
         eYYMMDD = eyy.Text & "-" & emm.Text & "-" & edd.Text
-        SQL1 = Replace(SQL1, SQL, "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'")
-        SQL2 = Replace(SQL2, SQL, "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'")
-        SQL3 = Replace(SQL3, SQL, "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'")
-        SQL4 = Replace(SQL4, SQL, "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'")
+        Dim newDates As String = "vdate>='" & bYYMMDD & "' and vdate<='" & eYYMMDD & "'"
+        SQL1 = Replace(SQL1, pickDates, newDates)
+        SQL2 = Replace(SQL2, pickDates, newDates)
+        SQL3 = Replace(SQL3, pickDates, newDates)
+        SQL4 = Replace(SQL4, pickDates, newDates)
 
         bonus.Text = 0
         Amount.Text = 0
