@@ -658,14 +658,15 @@ Public Class CardTests
         Application.DoEvents()
     End Sub
 
-    ' The other gift counters (POS, area C, area C with POS): a gift scanned, Button4, the card's tickets pay
-    ' for it on the card, in pcoin.cardno and the booth's stock.
+    ' The other gift counters (POS, area C, area C with POS): a gift scanned, Button4, the member card's tickets
+    ' pay its member price (sectick 40 under untick 50; an AU gift in area T) on the card, in pcoin.cardno, EXGLIST
+    ' and the booth's stock.
     <TestCase("T", 1, "posexchange")>
     <TestCase("C", 0, "csoexchange")>
     <TestCase("C", 1, "csoposexchange")>
     Public Sub ExchangeAGiftWithTheCardsTicketsAtEachCounter(area As String, pos As Integer, form As String)
-        Dim n = Uniq(), gift = "GK" & n.ToString("000000"), member = "TK" & n
-        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Card gift',50,'50',10,5)", gift)
+        Dim n = Uniq(), gift = "AU" & n.ToString("000000"), member = "TK" & n
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Card gift',50,'40',10,5)", gift)
         Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Card gift',?,5,5,50,10)", gift, Booth())
         Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,500)", n, member)
         Dialogs.Start()
@@ -675,9 +676,10 @@ Public Class CardTests
         Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("50"), String.Join(" | ", Dialogs.Seen))
         Click(f, "Button4")
         Place(CardFile, Card("M", member, 7, n, 500))
-        Assert.That(WaitUntil(Function() Tickets(CardFile) = 450, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = 460, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 4), [Is].True, String.Join(" | ", Dialogs.Seen))
-        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=7", n), [Is].EqualTo(450))
+        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=7", n), [Is].EqualTo(460))
+        Assert.That(Scalar("WINGIFT", "select untick from exglist where giftno=?", gift), [Is].EqualTo(40))
         Assert.That(WaitUntil(Function() MonthCost() = cost0 + 10), [Is].True, "cost " & (MonthCost() - cost0))
         Click(f, "Button2")
         f.Hide()
