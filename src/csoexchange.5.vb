@@ -38,13 +38,13 @@ Partial Public Class csoexchange
                         Val(Grid1.Rows(Dx).Cells(3).Value), Cardname, Grid1.Rows(Dx).Cells(8).Value, memberno.Text, member_no.Text, Grid1.Rows(Dx).Cells(4).Value}
 
                     If Not EXCOME And kindclass.Text = "M" Then
-                        ' For kind class "M", a positive cell 5 below cell 2 is used as untick in
-                        ' place of cell 2. For example, if cell 2 is 100 and cell 5 is 80, untick
+                        ' For kind class "M", a positive cell 6 below cell 2 is used as untick in
+                        ' place of cell 2. For example, if cell 2 is 100 and cell 6 is 80, untick
                         ' is recorded as 80.
-                        If Val(Grid1.Rows(Dx).Cells(5).Value) > 0 And Val(Grid1.Rows(Dx).Cells(5).Value) < Val(Grid1.Rows(Dx).Cells(2).Value) Then
+                        If Val(Grid1.Rows(Dx).Cells(6).Value) > 0 And Val(Grid1.Rows(Dx).Cells(6).Value) < Val(Grid1.Rows(Dx).Cells(2).Value) Then
                             SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values (?,?,?,?,?,?,?,?,?,?)"
                             Args = New Object() {LogDay & " " & LogTime, Grid1.Rows(Dx).Cells(0).Value, _
-                              tTransfer(Grid1.Rows(Dx).Cells(1).Value), Val(Grid1.Rows(Dx).Cells(5).Value), _
+                              tTransfer(Grid1.Rows(Dx).Cells(1).Value), Val(Grid1.Rows(Dx).Cells(6).Value), _
                               Val(Grid1.Rows(Dx).Cells(3).Value), Cardname, Grid1.Rows(Dx).Cells(8).Value, memberno.Text, member_no.Text, Grid1.Rows(Dx).Cells(4).Value}
                         Else
                             SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values (?,?,?,?,?,?,?,?,?,?)"
