@@ -373,7 +373,7 @@ Public Class CardTests
 
     ' memberpromo / pospromo (the counter's Button13): a bonus promotion whose period includes today picked by its button, Button2, the member's
     ' card gets the promotion's tickets (RF_Start writes the purse), pcoin.cardno, HANDCARD and MEMPROMO record it;
-    ' RF_Start copies the member's birthday into pcoin.cardno.bday as a date.
+    ' RF_Start copies the member's birthday into pcoin.cardno.bday as text MySQL reads as a date.
     <TestCase("exchange", 0, "memberpromo")>
     <TestCase("posexchange", 1, "pospromo")>
     Public Sub AwardAPromotion(counter As String, pos As Integer, form As String)
@@ -395,7 +395,7 @@ Public Class CardTests
         Assert.That(WaitUntil(Function() Tickets(CardFile) = 125, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成作業"))), [Is].True, String.Join(" | ", Dialogs.Seen))
         Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=4", n), [Is].EqualTo(125))
-        Assert.That(Scalar("PCOIN", "select bday from cardno where cardno=? and storeno=4", n), [Is].EqualTo(New Date(1990, 1, 2)))
+        Assert.That(Scalar("PCOIN", "select date(bday) from cardno where cardno=? and storeno=4", n), [Is].EqualTo(New Date(1990, 1, 2)))
         Assert.That(Scalar("WINGIFT", "select concat(fntick,'/',addtick,'/',handkind) from handcard where memberno=?", member), [Is].EqualTo("100/25/P" & n))
         Assert.That(Scalar("PCOIN", "select concat(promono,'/',ticketqty) from mempromo where memberno=?", member), [Is].EqualTo("P" & n & "/25"))
         f.Close()
@@ -595,7 +595,7 @@ Public Class CardTests
         Exec("PCOIN", "insert into cardno (memberno,card_no,member_no,lastbrano,storeno,cardno,cardkind,class,newticket,newcredit,newbonus,lastdate) values (?,?,?,'001',1,?,'C','N',55,3,2,'2024-02-03')", member, cardNo, acct, n)
         Click(f, "Button12")
         Assert.That(Dialogs.Seen, Has.Some.Contains("已結束作業").And.Some.Contains(cardNo), String.Join(" | ", Dialogs.Seen))
-        Assert.That(Scalar("PCOIN", "select bday from cardno where memberno=? and lastbrano='001'", member), [Is].EqualTo(New Date(1991, 3, 4)))
+        Assert.That(Scalar("PCOIN", "select bday from cardno where memberno=? and lastbrano='001'", member), [Is].EqualTo("1991-03-04"))
         Assert.That(ServerSeen(cardNo), [Is].EqualTo("Booth" & Booth()))
         Assert.That(Ctl(f, "memberno").Text, [Is].Empty)
         f.Hide()

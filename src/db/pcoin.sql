@@ -7,7 +7,7 @@ CREATE TABLE cardno (
   amount double NOT NULL DEFAULT '0',
   avlcredit int NOT NULL DEFAULT '0',
   ban varchar(60) NOT NULL DEFAULT '',
-  bday date DEFAULT NULL,
+  bday char(10) NOT NULL DEFAULT '',
   card_no varchar(60) NOT NULL DEFAULT '',
   cardkind varchar(60) NOT NULL DEFAULT '',
   cardno int NOT NULL DEFAULT '0',

@@ -17,7 +17,7 @@ CREATE TABLE branopromo (
 CREATE TABLE cardno (
   amount double NOT NULL DEFAULT '0',
   ban varchar(60) NOT NULL DEFAULT '',
-  bday date DEFAULT NULL,
+  bday char(10) NOT NULL DEFAULT '',
   brano varchar(60) NOT NULL DEFAULT '',
   card_no varchar(60) NOT NULL DEFAULT '',
   cardkind varchar(60) NOT NULL DEFAULT '',
