@@ -3,7 +3,7 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 root=$PWD
-export MONO_IOMAP=all PATH="$root/stubs/cmd:$PATH"
+export MONO_IOMAP=all PATH="$root/stubs/cmd:$PATH" LANG=zh_TW.UTF-8 FC_LANG=en
 dotnet build src/ALDERIX.vbproj -v q -nologo
 bin="$root/src/bin/Debug/net48"
 bash scripts/services.sh start "$bin"

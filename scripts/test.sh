@@ -5,7 +5,7 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 root=$PWD
-export MONO_IOMAP=all PATH="$root/stubs/cmd:$PATH"
+export MONO_IOMAP=all PATH="$root/stubs/cmd:$PATH" LANG=zh_TW.UTF-8 FC_LANG=en
 dotnet build tests/ALDERIX.Tests.vbproj -v q -nologo
 bin="$root/tests/bin/Debug/net48"
 passed=0 failed=0
