@@ -629,12 +629,12 @@ Public Class ReportInquireTests
         AnswerInput(yymm)
         Click(f, "Button1")
         Assert.That(Dialogs.Seen, Has.Some.Contains("密碼不符"))
-        Assert.That(Scalar("WINGIFT", "select count(*) from matstock where giftno='TICKET'"), [Is].EqualTo(0))
+        Assert.That(Scalar("WINGIFT", "select count(*) from matstock where giftno='TICKET' and date=?", yymm), [Is].EqualTo(0))
         SetText(f, "code", "1234")
         AnswerInput(yymm)
         Click(f, "Button1")
         Dialogs.Stop()
-        Assert.That(Scalar("WINGIFT", "select concat(date,'/',talking) from matstock where giftno='TICKET'"), [Is].EqualTo(yymm & "/80"))
+        Assert.That(Scalar("WINGIFT", "select concat(date,'/',talking) from matstock where giftno='TICKET' and date=?", yymm), [Is].EqualTo(yymm & "/80"))
         Assert.That(Scalar("WINGIFT", "select concat(prestk,'/',talking) from tmat where giftno='TICKET'"), [Is].EqualTo("80/73"))
         Assert.That(Scalar("WINGIFT", "select ticket from statistic where machno='TS1' and date=?", nxt.ToString("yyyyMM")), [Is].EqualTo(7))
         Assert.That(Scalar("WINGIFT", "select ticket from tickout where machno='TS1' and date=?", nxt.ToString("yyyy-MM-01")), [Is].EqualTo(7))
@@ -718,7 +718,6 @@ Public Class ReportInquireTests
         Assert.That(text, Does.Contain("報表月份: 2015/12").And.Contain("4321").And.Match("成本\s+30\s+4\s+10\s+30\s+80\s+4.5"))
         Assert.That(text, Does.Match("CV1\s+CvKind\s+250\s"))   ' pdftotext puts the short card figures before 21 9 40
         f.Close()
-        Exec("WINGIFT", "delete from matstock where date='201512'")   ' transtick's test expects no TICKET month yet
     End Sub
     ' --- Audit of issue 10: the jobs no test above takes ---
 
