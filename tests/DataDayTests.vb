@@ -341,7 +341,7 @@ Public Class DataDayTests
         f.Close()
     End Sub
 
-    ' btradelist: a member's card at this store: balances from PCOIN cardno and its hand entries.
+    ' btradelist: a member's card at this store: issue date and balances from PCOIN cardno, and its hand entries.
     <Test> Public Sub BtradelistShowsAMembersCardAndEntries()
         Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,newticket,issuedate) values ('T01000000444','','CN444',444,1,'001',80,'2026-01-01')")
         Exec("WINGIFT", "insert into handcard (vtime,handname,handkind,cardno,memberno,fntick,addtick) values ('2026-02-02 10:00:00','hand','F2','BT1','T01000000444',1,2)")
@@ -351,6 +351,7 @@ Public Class DataDayTests
         Click(f, "Button1")
         Assert.That(Ctl(f, "Ticket").Text, [Is].EqualTo("80"))
         Assert.That(Ctl(f, "card_no").Text, [Is].EqualTo("CN444"))
+        Assert.That(Ctl(f, "issuedate").Text, [Is].EqualTo("2026-01-01"))
         Assert.That(Column(Grid(f), 7), Has.Member("BT1"))
         f.Close()
     End Sub

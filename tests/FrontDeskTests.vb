@@ -44,7 +44,7 @@ Public Class FrontDeskTests
         f.Close()
     End Sub
 
-    ' seeksmall: the cards bound to a mini-program id at this branch, with their totals; a locked card adds nothing.
+    ' seeksmall: the cards bound to a mini-program id at this branch, with their last use and totals; a locked card adds nothing.
     <Test> Public Sub SeeksmallListsBoundCardsAndTotals()
         Exec("PCOIN", "insert into cardno (giftcard_no,card_no,memberno,lastbrano,lastdate,lasttime,newcredit,newbonus,newticket,ban) values " &
              "('SMQ1','C1','M1','001',?,'10:00:00',100,20,7,''),('SMQ1','C2','M2','001',?,'11:00:00',50,0,3,'*'),('SMQ1','C3','M3','002',?,'12:00:00',9,9,9,'')", Today10, Today10, Today10)
@@ -52,6 +52,7 @@ Public Class FrontDeskTests
         Ctl(f, "memberid").Text = "SMQ1"
         Click(f, "Button1")
         Dim g = Grid(f, "cardlist")
+        Assert.That(Column(g, 0), [Is].EqualTo({Today10 & " 10:00:00", Today10 & " 11:00:00"}))
         Assert.That(Column(g, 2), [Is].EqualTo({"C1", "C2"}))
         Assert.That(Column(g, 5), [Is].EqualTo({"", "鎖卡"}))
         Assert.That(Ctl(f, "credit").Text, [Is].EqualTo("120"))
