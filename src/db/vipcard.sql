@@ -27,7 +27,7 @@ CREATE TABLE cardno (
   issuedate date DEFAULT NULL,
   lastbrano varchar(60) NOT NULL DEFAULT '',
   lastcredit int NOT NULL DEFAULT '0',
-  lastdate char(10) NOT NULL DEFAULT '',
+  lastdate date DEFAULT NULL,
   lastpoint double NOT NULL DEFAULT '0',
   lastticket int NOT NULL DEFAULT '0',
   lasttime char(5) NOT NULL DEFAULT '',
