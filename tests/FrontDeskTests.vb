@@ -162,16 +162,26 @@ Public Class FrontDeskTests
         f.Close()
     End Sub
 
-    ' uploadtrade: new local cards of this store go up to the central VIPCARD and are marked sent.
+    ' uploadtrade: new local cards of this store go up to the central VIPCARD and are marked sent; of the members,
+    ' only one changed since its upload goes to the central server; 重新下載黑名單 stores a banned card's dates as dates.
     <Test> Public Sub UploadtradeSendsNewCardsToCentral()
         Login()
         Exec("PCOIN", "insert into cardno (storeno,cardno,memberno,cardkind,mark,issuedate,lastdate,newticket) values (26104,9101,'UT1','T','',?,?,44)", Today10, Today10)
+        Exec("PCOIN", "insert into cardno (card_no,member_no,memberno,cardkind,lastbrano,issuedate,lastdate,lasttime,uptime) values ('UTC1','UTA1','UTM1','C','001','2024-01-02',?,'09:00',?),('UTC2','UTA2','UTM2','C','001','2024-01-02',?,'11:00',?)", Today10, Today10 & " 10:00:00", Today10, Today10 & " 10:00:00")
+        Exec("VIPCARD", "insert into cardno (storeno,cardno,memberno,cardkind,ban,issuedate,lastdate) values (26104,9102,'UTB','C','*','2024-01-02','2024-03-04')")
+        IO.File.WriteAllText(ServerFile, "{}")
         Dim f = Open("Front10ToolStripMenuItem", "uploadtrade")
+        CType(Ctl(f, "CheckBox1"), CheckBox).Checked = True
+        CType(Ctl(f, "newtrade"), CheckBox).Checked = False
         Dialogs.Start()
         Click(f, "Button3")
         Dialogs.Stop()
         Assert.That(Scalar("VIPCARD", "select newticket from cardno where cardno=9101 and storeno='26104'"), [Is].EqualTo(44))
         Assert.That(Scalar("PCOIN", "select mark from cardno where cardno=9101"), [Is].EqualTo("*"))
+        Assert.That(IO.File.ReadAllText(ServerFile), Does.Contain("UTC2"))
+        Assert.That(IO.File.ReadAllText(ServerFile), Does.Not.Contain("UTC1"))
+        Assert.That(Scalar("PCOIN", "select issuedate from cardno where cardno=9102"), [Is].EqualTo(#1/2/2024#))
+        Assert.That(Scalar("PCOIN", "select lastdate from cardno where cardno=9102"), [Is].EqualTo(#3/4/2024#))
         Assert.That(Dialogs.Seen, Has.None.StartsWith("error"))
         Assert.That(IsOpen("uploadtrade"), [Is].False)
     End Sub
