@@ -711,7 +711,7 @@ Public Class FrontDeskTests
     ' rest wait for the next upload; the other parts still run to the end.
     <Test> Public Sub UploadtradeStopLeavesTheRestOfTheCards()
         Login()
-        Exec("PCOIN", "insert into cardno (storeno,cardno,memberno,cardkind,mark,issuedate) values (26104,9201,'US1','T','',?),(26104,9202,'US2','T','',?),(26104,9203,'US3','T','',?)", Today10, Today10, Today10)
+        Exec("PCOIN", "insert into cardno (storeno,cardno,memberno,cardkind,mark,issuedate,lastdate) values (26104,9201,'US1','T','',?,?),(26104,9202,'US2','T','',?,?),(26104,9203,'US3','T','',?,?)", Today10, Today10, Today10, Today10, Today10, Today10)
         Dim waiting = Function() CInt(Scalar("PCOIN", "select count(*) from cardno where cardkind<>'S' and mark<>'*' and storeno=26104 and memberno<>''"))
         Dim before = waiting()
         Dim f = Open("Front10ToolStripMenuItem", "uploadtrade")
