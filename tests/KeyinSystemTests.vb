@@ -391,6 +391,20 @@ Public Class KeyinSystemTests
         Assert.That(data, Does.Contain("UPM01").And.Contain("UPMB1"))
     End Sub
 
+    ' Loads a backupdata dump, a statement a line ("#" lines are notes), into a scratch database as a
+    ' restore would; a statement the server refuses fails the test. Returns the tables it made.
+    Private Shared Function LoadDump(file As String) As String()
+        ExecDb("pcoin", "create database bkload")
+        Try
+            For Each line In IO.File.ReadAllLines(file).Where(Function(l) l <> "" AndAlso Not l.StartsWith("#"))
+                Assert.DoesNotThrow(Sub() ExecDb("bkload", line), line)
+            Next
+            Return CStr(Scalar("PCOIN", "select group_concat(table_name) from information_schema.tables where table_schema='bkload'")).Split(","c)
+        Finally
+            ExecDb("pcoin", "drop database bkload")
+        End Try
+    End Function
+
     <Test> Public Sub BackupdataDumpsWingiftAndSupervisorDumpsVipcard()
         Exec("WINGIFT", "insert into logstore (brano, branch) values ('BK9', 'Backup9')")
         Dim f = Open("System05ToolStripMenuItem", "backupdata")
@@ -400,11 +414,14 @@ Public Class KeyinSystemTests
         Dim file = IO.Path.Combine(Application.StartupPath, "backup", "001" & Format(Today, "yyyy-MM-dd") & "wingift.sql")
         Dim text = IO.File.ReadAllText(file)
         Assert.That(text, Does.Contain("create table logstore (").And.Contain("'BK9','Backup9'").Or.Contain("Backup9"))
+        Assert.That(LoadDump(file), Has.Member("promoset").And.Member("logstore"))
 
         Assert.That(Ctl(f, "Button3").Visible, [Is].True)
         Click(f, "Button3")
         Dialogs.Stop()
-        Assert.That(IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "backup", "vipcard" & Format(Today, "yyyy-MM-dd") & "wingift.sql")), Does.Contain("create table branch ("))
+        Dim vip = IO.Path.Combine(Application.StartupPath, "backup", "vipcard" & Format(Today, "yyyy-MM-dd") & "wingift.sql")
+        Assert.That(IO.File.ReadAllText(vip), Does.Contain("create table branch ("))
+        Assert.That(LoadDump(vip), Has.Member("cardno").And.Member("member"))
         f.Close()
     End Sub
 
@@ -629,8 +646,10 @@ Public Class KeyinSystemTests
         Click(f, "Button2")
         Dialogs.Stop()
         Assert.That(Dialogs.Seen, Has.Some.Contains("是否要備份會員資料庫").And.Some.Contains("備份完成"))
-        Dim text = IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "backup", "001" & Format(Today, "yyyy-MM-dd") & "pcoin.sql"))
+        Dim file = IO.Path.Combine(Application.StartupPath, "backup", "001" & Format(Today, "yyyy-MM-dd") & "pcoin.sql")
+        Dim text = IO.File.ReadAllText(file)
         Assert.That(text, Does.Contain("create table promono (").And.Contain("insert into promono values ('BK2P','77')").And.Contain("#cardno------  Done"))
+        Assert.That(LoadDump(file), Has.Member("cardno").And.Member("promono"))
         f.Close()
     End Sub
 

@@ -284,13 +284,13 @@ CREATE TABLE paybox (
 ) ENGINE=MyISAM DEFAULT CHARSET=utf8;
 CREATE TABLE promoset (
   ban varchar(60) NOT NULL DEFAULT '',
-  begdate date NOT NULL DEFAULT (curdate()),
+  begdate date NOT NULL DEFAULT '1000-01-01',
   bonus int NOT NULL DEFAULT '0',
   break int NOT NULL DEFAULT '0',
   coinqty int NOT NULL DEFAULT '0',
   credit int NOT NULL DEFAULT '0',
   dayonly int NOT NULL DEFAULT '0',
-  enddate date NOT NULL DEFAULT (curdate()),
+  enddate date NOT NULL DEFAULT '1000-01-01',
   giftqty int NOT NULL DEFAULT '0',
   itemno varchar(60) NOT NULL DEFAULT '',
   money double NOT NULL DEFAULT '0',
