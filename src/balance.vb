@@ -229,7 +229,7 @@ Public Class balance
         openqty = 0
         lostqty = 0
         m_tticket = 0
-        SQL = "select * from ICPAYBOX where date='" & YYMM & "' and logbrano='" & userlogin.Branch_NO & "' order by logbrano,date"
+        SQL = "select * from ICPAYBOX where date='" & yy.Text & "-" & mm.Text & "' and logbrano='" & userlogin.Branch_NO & "' order by logbrano,date"
         ConnCom = New OdbcCommand(SQL, Conn)
         rs2 = ConnCom.ExecuteReader
         Do While rs2.Read() = True
