@@ -239,7 +239,7 @@ Public Class turnovertime
             Pcrs.Close()
             PConn.Close()
             For ButtonsDown = 0 To Grid1.Rows.Count - 1
-                Grid1.Rows(ButtonsDown).Cells(5).Value = (Val(Grid1.Rows(ButtonsDown).Cells(1).Value) + Val(Grid1.Rows(ButtonsDown).Cells(2).Value)) * Val(UNPoint.Text) + Val(Grid1.Rows(ButtonsDown).Cells(4).Value) * Val(UNPrice.Text)
+                Grid1.Rows(ButtonsDown).Cells(5).Value = Val(Grid1.Rows(ButtonsDown).Cells(1).Value) * Val(UNPoint.Text) + Val(Grid1.Rows(ButtonsDown).Cells(2).Value) * Val(UNPrice.Text)
             Next
             MsgBox("查詢完成", , "End")
         End If

@@ -304,6 +304,9 @@ Public Class ReportInquireTests
         Assert.That(r(9), Does.StartWith("09:00 ~ 09:59|0|4"))
         Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("5"))
         Assert.That(Ctl(f, "realcoin").Text, [Is].EqualTo("4"))
+        ' Each hour's subtotal prices points at UNPoint (1) and coins at UNPrice (10), so the hours add up to AMOUNT.
+        Assert.That(r(9), [Is].EqualTo("09:00 ~ 09:59|0|4|0|0|40"))
+        Assert.That(r.Sum(Function(x) Val(x.Split("|"c)(5))), [Is].EqualTo(Val(Ctl(f, "AMOUNT").Text)).And.EqualTo(46))
         NewReportDir()
         Dialogs.Start()
         Click(f, "Button2")
