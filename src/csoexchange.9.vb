@@ -57,7 +57,7 @@ Partial Public Class csoexchange
         ' high byte first, when it has four. Other lengths send nothing, and bDataOut must hold at
         ' least two bytes.
         For j = 1 To Len(LCD_Data)
-            msg = Hex(Asc(Mid$(LCD_Data, j, 1)))
+            msg = Hex(CShort(Asc(Mid$(LCD_Data, j, 1))))
             If userlogin.Win7ok = False Then
             End If
             Select Case Len(msg)

@@ -672,19 +672,41 @@ Public Class CardTests
         Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Card gift',?,5,5,50,10)", gift, Booth())
         Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,500)", n, member)
         Dialogs.Start()
-        Dim f = Desk("Front02ToolStripMenuItem", form, area, pos), cost0 = MonthCost()
-        Click(f, "Button2")
-        Enter(Ctl(f, "exbarcode"), gift)
-        Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("50"), String.Join(" | ", Dialogs.Seen))
-        Click(f, "Button4")
-        Place(CardFile, Card("M", member, 7, n, 500))
-        Assert.That(WaitUntil(Function() Tickets(CardFile) = 460, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
-        Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 4), [Is].True, String.Join(" | ", Dialogs.Seen))
-        Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=7", n), [Is].EqualTo(460))
-        Assert.That(Scalar("WINGIFT", "select untick from exglist where giftno=?", gift), [Is].EqualTo(40))
-        Assert.That(WaitUntil(Function() MonthCost() = cost0 + 10), [Is].True, "cost " & (MonthCost() - cost0))
-        Click(f, "Button2")
-        f.Hide()
+        ' csoexchange: the pole display (LCD stand-in on COM8) on, as in PayADiscountedGiftByQrCodeAtTheCsoCounters.
+        Dim lg = AppForm("userlogin"), lcd = "/tmp/alderix/lcd.out", lcd0 = 0L
+        If form = "csoexchange" Then
+            CallByName(lg, "LCD_COM", CallType.Set, New IO.Ports.SerialPort("COM8", 9600))
+            CallByName(lg, "LCD_Port", CallType.Let, 8)
+            AppForm(form).Close()
+        End If
+        Try
+            Dim f = Desk("Front02ToolStripMenuItem", form, area, pos), cost0 = MonthCost()
+            Click(f, "Button2")
+            Enter(Ctl(f, "exbarcode"), gift)
+            Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("50"), String.Join(" | ", Dialogs.Seen))
+            lcd0 = New IO.FileInfo(lcd).Length
+            Click(f, "Button4")
+            Place(CardFile, Card("M", member, 7, n, 500))
+            Assert.That(WaitUntil(Function() Tickets(CardFile) = 460, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 4), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=7", n), [Is].EqualTo(460))
+            Assert.That(Scalar("WINGIFT", "select untick from exglist where giftno=?", gift), [Is].EqualTo(40))
+            Assert.That(WaitUntil(Function() MonthCost() = cost0 + 10), [Is].True, "cost " & (MonthCost() - cost0))
+            If form = "csoexchange" Then
+                ' The display shows the balance after the exchange under its caption, in Big5.
+                Dim big5 = Text.Encoding.GetEncoding(950).GetBytes(Chr(27) & "qF剩餘票數:" & Space(17) & "460" & vbCr)
+                Dim sent = Function() IO.File.ReadAllBytes(lcd).Skip(CInt(lcd0)).ToArray()
+                Assert.That(WaitUntil(Function() BitConverter.ToString(sent()).Contains(BitConverter.ToString(big5))), [Is].True, BitConverter.ToString(sent()))
+            End If
+            Click(f, "Button2")
+            f.Hide()
+        Finally
+            If form = "csoexchange" Then
+                CallByName(lg, "LCD_Port", CallType.Let, 0)
+                CType(Field(lg, "LCD_COM"), IO.Ports.SerialPort).Close()
+                AppForm(form).Close()
+            End If
+        End Try
     End Sub
 
     ' csoeater / csoposeater F2: after the staff ID card, the tickets keyed in go onto the member card,
