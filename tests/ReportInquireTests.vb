@@ -905,6 +905,7 @@ Public Class ReportInquireTests
     End Sub
 
     <Test> Public Sub TurnovertimeAndMachticketNarrowToAPickedMachineSerialAndCoinSlot()
+        Menu()
         Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('TZ1','Yak','1','TZ01','1'),('TZ1','Yak','2','TZ02','1'),('TZ1','Yak','2','TZ03','2'),('TZ2','Gnu','1','TZ04','1')")
         Exec("PCOIN", "insert into subelecoins (mach_no,qty,vdate,vtime) values ('TZ01',1,'2017-04-04','10:00:00'),('TZ02',2,'2017-04-04','10:10:00'),('TZ03',4,'2017-04-04','10:20:00'),('TZ04',8,'2017-04-04','10:30:00')")
         Exec("PCOIN", "insert into subeleticket (mach_no,qty,vdate,vtime) values ('TZ01',1,'2017-04-04','10:00:00'),('TZ02',2,'2017-04-04','10:10:00'),('TZ03',4,'2017-04-04','10:20:00'),('TZ04',8,'2017-04-04','10:30:00')")
