@@ -660,6 +660,24 @@ Public Class CardTests
         Application.DoEvents()
     End Sub
 
+    ' The pole display (LCD stand-in on COM8) on or off, as the login sets it when comports.showlcd is 8 or 0;
+    ' PoleSent reads what it was sent after its first bytes as Big5 (its ASCII reads the same).
+    Private Const PoleFile As String = "/tmp/alderix/lcd.out"
+
+    Private Sub PoleDisplayOn()
+        CallByName(AppForm("userlogin"), "LCD_COM", CallType.Set, New IO.Ports.SerialPort("COM8", 9600))
+        CallByName(AppForm("userlogin"), "LCD_Port", CallType.Let, 8)
+    End Sub
+
+    Private Sub PoleDisplayOff()
+        CallByName(AppForm("userlogin"), "LCD_Port", CallType.Let, 0)
+        CType(Field(AppForm("userlogin"), "LCD_COM"), IO.Ports.SerialPort).Close()
+    End Sub
+
+    Private Function PoleSent(from As Long) As String
+        Return Text.Encoding.GetEncoding(950).GetString(IO.File.ReadAllBytes(PoleFile).Skip(CInt(from)).ToArray())
+    End Function
+
     ' The other gift counters (POS, area C, area C with POS): a gift scanned, Button4, the member card's tickets
     ' pay its member price (sectick 40 under untick 50; an AU gift in area T) on the card, in pcoin.cardno, EXGLIST
     ' and the booth's stock.
@@ -672,11 +690,9 @@ Public Class CardTests
         Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Card gift',?,5,5,50,10)", gift, Booth())
         Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,500)", n, member)
         Dialogs.Start()
-        ' csoexchange: the pole display (LCD stand-in on COM8) on, as in PayADiscountedGiftByQrCodeAtTheCsoCounters.
-        Dim lg = AppForm("userlogin"), lcd = "/tmp/alderix/lcd.out", lcd0 = 0L
+        Dim lcd0 = 0L
         If form = "csoexchange" Then
-            CallByName(lg, "LCD_COM", CallType.Set, New IO.Ports.SerialPort("COM8", 9600))
-            CallByName(lg, "LCD_Port", CallType.Let, 8)
+            PoleDisplayOn()
             AppForm(form).Close()
         End If
         Try
@@ -684,7 +700,7 @@ Public Class CardTests
             Click(f, "Button2")
             Enter(Ctl(f, "exbarcode"), gift)
             Assert.That(Ctl(f, "exticket").Text, [Is].EqualTo("50"), String.Join(" | ", Dialogs.Seen))
-            lcd0 = New IO.FileInfo(lcd).Length
+            lcd0 = New IO.FileInfo(PoleFile).Length
             Click(f, "Button4")
             Place(CardFile, Card("M", member, 7, n, 500))
             Assert.That(WaitUntil(Function() Tickets(CardFile) = 460, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
@@ -694,16 +710,13 @@ Public Class CardTests
             Assert.That(WaitUntil(Function() MonthCost() = cost0 + 10), [Is].True, "cost " & (MonthCost() - cost0))
             If form = "csoexchange" Then
                 ' The display shows the balance after the exchange under its caption, in Big5.
-                Dim big5 = Text.Encoding.GetEncoding(950).GetBytes(Chr(27) & "qF剩餘票數:" & Space(17) & "460" & vbCr)
-                Dim sent = Function() IO.File.ReadAllBytes(lcd).Skip(CInt(lcd0)).ToArray()
-                Assert.That(WaitUntil(Function() BitConverter.ToString(sent()).Contains(BitConverter.ToString(big5))), [Is].True, BitConverter.ToString(sent()))
+                Assert.That(WaitUntil(Function() PoleSent(lcd0).Contains(Chr(27) & "qF剩餘票數:" & Space(17) & "460" & vbCr)), [Is].True, PoleSent(lcd0))
             End If
             Click(f, "Button2")
             f.Hide()
         Finally
             If form = "csoexchange" Then
-                CallByName(lg, "LCD_Port", CallType.Let, 0)
-                CType(Field(lg, "LCD_COM"), IO.Ports.SerialPort).Close()
+                PoleDisplayOff()
                 AppForm(form).Close()
             End If
         End Try
@@ -903,10 +916,8 @@ Public Class CardTests
         Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Qr gift',?,5,5,30,10)", gift, Booth())
         Exec("WINGIFT", "update system set exrate=80")
         Dialogs.Start()
-        ' The pole display (LCD stand-in on COM8) on, as the login sets it when comports.showlcd is 8.
-        Dim lg = AppForm("userlogin"), lcd = "/tmp/alderix/lcd.out", lcd0 = New IO.FileInfo(lcd).Length
-        CallByName(lg, "LCD_COM", CallType.Set, New IO.Ports.SerialPort("COM8", 9600))
-        CallByName(lg, "LCD_Port", CallType.Let, 8)
+        Dim lcd0 = New IO.FileInfo(PoleFile).Length
+        PoleDisplayOn()
         Try
             AppForm(form).Close()
             Dim f = Desk("Front02ToolStripMenuItem", form, area, pos)
@@ -919,7 +930,7 @@ Public Class CardTests
             ' The quantity keyed again (F2): the display shows unit x quantity = the line's total.
             Click(f, "Button6")
             Enter(Ctl(f, "KeyData"), "1")
-            Assert.That(WaitUntil(Function() Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(lcd).Skip(CInt(lcd0)).ToArray()).Contains("@24x1=24" & vbCr)), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(WaitUntil(Function() PoleSent(lcd0).Contains("@24x1=24" & vbCr)), [Is].True, String.Join(" | ", Dialogs.Seen))
             Click(f, "Button4")
             Click(f, "Button16")
             Dim t = "20260101120000"
@@ -934,8 +945,7 @@ Public Class CardTests
             f.Close()
         Finally
             Exec("WINGIFT", "update system set exrate=100")
-            CallByName(lg, "LCD_Port", CallType.Let, 0)
-            CType(Field(lg, "LCD_COM"), IO.Ports.SerialPort).Close()
+            PoleDisplayOff()
         End Try
     End Sub
 
