@@ -88,7 +88,7 @@ Public Class balance
         ConnCom = New OdbcCommand(SQL, Conn)
         ConnCom.ExecuteNonQuery()
         ListBox1.Items.Add("clean totalrate")
-        SQL = "update totalrate set bonus='0',money='0',ticket='0',lottcost='0',coin='0',prizecost='0',promo='0' where date='" & yy.Text & "/" & mm.Text & "' and logbrano='" & userlogin.Branch_NO & "'"
+        SQL = "update totalrate set bonus='0',money='0',ticket='0',lottcost='0',coin='0',prizecost='0',promo='0',tick='0',btick='0',bbonus='0',bcoin='0' where date='" & yy.Text & "/" & mm.Text & "' and logbrano='" & userlogin.Branch_NO & "'"
         ConnCom = New OdbcCommand(SQL, Conn)
         ConnCom.ExecuteNonQuery()
         ListBox1.Items.Add("update AVprice")

@@ -225,8 +225,8 @@ Public Class KeyinSystemTests
         Exec("WINGIFT", "insert into money (logbrano, machno, machine, date, money) values ('001', 'BAL01', 'Bal', '2013-07-05', 120), ('001', 'BAL01', 'Bal', '2013-07-09', 30)")
         Exec("WINGIFT", "insert into tickout (logbrano, machno, machine, date, ticket) values ('001', 'BAL01', 'Bal', '2013-07-06', 30)")
         Exec("WINGIFT", "insert into kind (kindno, kind) values ('A', 'KindA')")
-        ' A card of this branch paid out at branch 003, saved by paybox with the month as "yyyy-MM".
-        Exec("WINGIFT", "insert into icpaybox (ban, brano, date, logbrano, cost, ticket, bonus, coin) values ('*', '003', '2013-07', '001', 8, 6, 4, 0)")
+        ' Cards paid out here and at branch 003, saved by paybox with the month as "yyyy-MM".
+        Exec("WINGIFT", "insert into icpaybox (ban, brano, date, logbrano, cost, ticket, bonus, coin) values ('*', '003', '2013-07', '001', 8, 6, 4, 0), ('*', '001', '2013-07', '001', 5, 5, 2, 0)")
         Dim f = Open("Keyin04ToolStripMenuItem", "balance")
         Ctl(f, "yy").Text = "2013"
         Ctl(f, "mm").Text = "7"
@@ -237,7 +237,15 @@ Public Class KeyinSystemTests
         Assert.That(Scalar("WINGIFT", "select ticket from statistic where machno='BAL01' and date='201307'"), [Is].EqualTo(30))
         Assert.That(Scalar("WINGIFT", "select kindno from statistic where machno='BAL01' and date='201307'"), [Is].EqualTo("A"))
         Assert.That(Scalar("WINGIFT", "select count(*) from balance where date='201307' and logbrano='001'"), [Is].EqualTo(1))
-        Assert.That(Scalar("WINGIFT", "select concat(btick,'/',bbonus) from totalrate where date='2013/07' and kindno='A' and logbrano='001'"), [Is].EqualTo("6/4"))
+        Assert.That(Scalar("WINGIFT", "select concat(tick,'/',btick,'/',bbonus) from totalrate where date='2013/07' and kindno='A' and logbrano='001'"), [Is].EqualTo("5/6/4"))
+        ' Run again for the same month: the card columns are cleaned first, not added twice.
+        f = Open("Keyin04ToolStripMenuItem", "balance")
+        Ctl(f, "yy").Text = "2013"
+        Ctl(f, "mm").Text = "7"
+        Dialogs.Start()
+        Click(f, "Button1")
+        Dialogs.Stop()
+        Assert.That(Scalar("WINGIFT", "select concat(tick,'/',btick,'/',bbonus) from totalrate where date='2013/07' and kindno='A' and logbrano='001'"), [Is].EqualTo("5/6/4"))
         f.Close()
     End Sub
 
