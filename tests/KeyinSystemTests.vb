@@ -227,26 +227,21 @@ Public Class KeyinSystemTests
         Exec("WINGIFT", "insert into kind (kindno, kind) values ('A', 'KindA')")
         ' Cards paid out here and at branch 003, saved by paybox with the month as "yyyy-MM".
         Exec("WINGIFT", "insert into icpaybox (ban, brano, date, logbrano, cost, ticket, bonus, coin) values ('*', '003', '2013-07', '001', 8, 6, 4, 0), ('*', '001', '2013-07', '001', 5, 5, 2, 0)")
-        Dim f = Open("Keyin04ToolStripMenuItem", "balance")
-        Ctl(f, "yy").Text = "2013"
-        Ctl(f, "mm").Text = "7"
-        Dialogs.Start()
-        Click(f, "Button1")
-        Dialogs.Stop()
-        Assert.That(Scalar("WINGIFT", "select money from statistic where machno='BAL01' and date='201307'"), [Is].EqualTo(150))
-        Assert.That(Scalar("WINGIFT", "select ticket from statistic where machno='BAL01' and date='201307'"), [Is].EqualTo(30))
-        Assert.That(Scalar("WINGIFT", "select kindno from statistic where machno='BAL01' and date='201307'"), [Is].EqualTo("A"))
-        Assert.That(Scalar("WINGIFT", "select count(*) from balance where date='201307' and logbrano='001'"), [Is].EqualTo(1))
-        Assert.That(Scalar("WINGIFT", "select concat(tick,'/',btick,'/',bbonus) from totalrate where date='2013/07' and kindno='A' and logbrano='001'"), [Is].EqualTo("5/6/4"))
-        ' Run again for the same month: the card columns are cleaned first, not added twice.
-        f = Open("Keyin04ToolStripMenuItem", "balance")
-        Ctl(f, "yy").Text = "2013"
-        Ctl(f, "mm").Text = "7"
-        Dialogs.Start()
-        Click(f, "Button1")
-        Dialogs.Stop()
-        Assert.That(Scalar("WINGIFT", "select concat(tick,'/',btick,'/',bbonus) from totalrate where date='2013/07' and kindno='A' and logbrano='001'"), [Is].EqualTo("5/6/4"))
-        f.Close()
+        ' Run twice for the same month: each run cleans the month first, so the second gives the same figures.
+        For run = 1 To 2
+            Dim f = Open("Keyin04ToolStripMenuItem", "balance")
+            Ctl(f, "yy").Text = "2013"
+            Ctl(f, "mm").Text = "7"
+            Dialogs.Start()
+            Click(f, "Button1")
+            Dialogs.Stop()
+            Assert.That(Scalar("WINGIFT", "select money from statistic where machno='BAL01' and date='201307'"), [Is].EqualTo(150))
+            Assert.That(Scalar("WINGIFT", "select ticket from statistic where machno='BAL01' and date='201307'"), [Is].EqualTo(30))
+            Assert.That(Scalar("WINGIFT", "select kindno from statistic where machno='BAL01' and date='201307'"), [Is].EqualTo("A"))
+            Assert.That(Scalar("WINGIFT", "select count(*) from balance where date='201307' and logbrano='001'"), [Is].EqualTo(1))
+            Assert.That(Scalar("WINGIFT", "select concat(tick,'/',btick,'/',bbonus) from totalrate where date='2013/07' and kindno='A' and logbrano='001'"), [Is].EqualTo("5/6/4"), "run " & run)
+            f.Close()
+        Next
     End Sub
 
     <Test> Public Sub KeyincreditAddsAMachineEditsItsPointsAndRefusesADuplicate()
