@@ -23,14 +23,22 @@ Partial Public Class csoexchange
             End If
             WinConn = New Odbc.OdbcConnection(WinGiftStr)
             Call WinConn.Open()
+            Try
             ' Clearing mark and intime makes the ticket redeemable again.
             SQL = "update paperout set mark='',intime='' where paperno=?"
             WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@paperno", Convert.ToString(Grid2.CurrentRow.Cells(0).Value))
             WinConnCom.ExecuteNonQuery()
+            Finally
             WinConn.Close()
+            End Try
             ' Column 2 holds the ticket count that was added when the ticket was scanned.
             Paper_total.Text = Val(Paper_total.Text) - Val(Grid2.CurrentRow.Cells(2).Value)
+            If Grid2.CurrentRow.Tag = "B" Then
+                Bpaperin = Bpaperin - Val(Grid2.CurrentRow.Cells(2).Value)
+            ElseIf Grid2.CurrentRow.Tag = "T" Then
+                Tpaperin = Tpaperin - Val(Grid2.CurrentRow.Cells(2).Value)
+            End If
             Grid2.Rows.RemoveAt(Grid2.CurrentCell.RowIndex)
             GroupBox6.Text = "兌換券兌換(差 " & Val(exticket.Text) - Val(Paper_total.Text) & " 張)"
 
@@ -67,7 +75,7 @@ Partial Public Class csoexchange
                 Dim ticketDate As String = "20" & Mid(paperno.Text, 1, 2) & "-" & Mid(paperno.Text, 3, 2) & "-" & Mid(paperno.Text, 5, 2)
                 Dim ticketTime As String = Mid(paperno.Text, 7, 2) & ":" & Mid(paperno.Text, 9, 2) & ":" & Mid(paperno.Text, 11, 2)
                 Dim ticketCount As Int32 = Val(Mid(paperno.Text, 13, 5))
-                If Not IsDate(ticketDate) Then
+                If Not IsDate(ticketDate) OrElse Not IsDate(ticketDate & " " & ticketTime) Then
                     MsgBox("條碼有誤", vbOKOnly, "Error")
                     paperno.Text = ""
                     paperno.Focus()
@@ -84,6 +92,7 @@ Partial Public Class csoexchange
                     End If
                     WinConn = New Odbc.OdbcConnection(WinGiftStr)
                     Call WinConn.Open()
+                    Try
                     SQL = "Select * from paperout where paperno=?"
                     WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
                     WinConnCom.Parameters.AddWithValue("@paperno", paperno.Text)
@@ -107,6 +116,11 @@ Partial Public Class csoexchange
                             WinConnCom.ExecuteNonQuery()
 
                             Grid2.Rows.Insert(0, paperno.Text, ticketDate, ticketCount)
+                            If rs("cardkind") = "B" Then
+                                Grid2.Rows(0).Tag = "B"
+                            Else
+                                Grid2.Rows(0).Tag = "T"
+                            End If
                             ' The newest entry goes to the top and is selected, so Button10 undoes
                             ' it by default.
                             Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
@@ -169,7 +183,9 @@ Partial Public Class csoexchange
                         End If
                     End If
                     rs.Close()
+                    Finally
                     WinConn.Close()
+                    End Try
                     paperno.Text = ""
                     paperno.Focus()
                 End If
