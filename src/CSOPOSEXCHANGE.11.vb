@@ -18,6 +18,7 @@ Partial Public Class csoposexchange
         ' If the connection is already open, the click ends without writing anything. Otherwise a
         ' fresh connection is built from WinGiftStr and replaces the old one.
         If WinConn.State = ConnectionState.Open Then Exit Sub Else WinConn = New OdbcConnection(WinGiftStr) : WinConn.Open()
+        Try
         Tcost = 0
         ' Grid1 columns used here: 0 is the gift number, 1 the gift name, 2 the ticket value and 3
         ' the quantity redeemed.
@@ -154,7 +155,7 @@ Partial Public Class csoposexchange
             WinConnCom.Parameters.AddWithValue("?", Val(exticket.Text))
             WinConnCom.Parameters.AddWithValue("?", Tcost)
         Else
-            SQL = "update paybox set ticket=ticket+?,cost=cost+? where  brano=? and date=? and logbrano=?"
+            SQL = "update paybox set ticket=ticket+?,cost=cost+? where ban='' and brano=? and date=? and logbrano=?"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("?", Val(exticket.Text))
             WinConnCom.Parameters.AddWithValue("?", Tcost)
@@ -165,6 +166,11 @@ Partial Public Class csoposexchange
         WinConnCom.ExecuteNonQuery()
         rs.Close()
         WinConn.Close()
+        Finally
+            If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            WinConn.Close()
+        End Try
         MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgdone"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgend"))
         ' Resets the screen for the next ticket: grids emptied, totals zeroed, focus back on the
         ' barcode box.
