@@ -186,6 +186,7 @@ Partial Public Class exchange
                     If ICdata = "ERROR" Then
                         Return ICdata
                     End If
+                    ICdata = "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -204,6 +205,7 @@ Partial Public Class exchange
                     If ICdata = "ERROR" Then
                         Return ICdata
                     End If
+                    ICdata = "ERROR"
                 Else
                     icWRJLData = ICdata
                 End If
@@ -222,6 +224,7 @@ Partial Public Class exchange
                     If ICdata = "ERROR" Then
                         Return ICdata
                     End If
+                    ICdata = "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -240,6 +243,7 @@ Partial Public Class exchange
                     If ICdata = "ERROR" Then
                         Return ICdata
                     End If
+                    ICdata = "ERROR"
                 Else
                     icWRJLData = ICdata
                 End If
