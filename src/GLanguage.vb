@@ -18,7 +18,7 @@ Module GLanguage
     End Function
 
     Function GWord(ByVal mWord As String, ByVal bLocal As Integer, ByVal eLocal As Integer) As String
-        Dim ByteArray(256) As Byte
+        Dim ByteArray(Math.Max(256, System.Text.Encoding.Unicode.GetByteCount(mWord))) As Byte
         Dim i As Integer
         For i = 0 To 255
             ByteArray(i) = 0
@@ -41,6 +41,6 @@ Module GLanguage
                 j = j + 1
             End If
         Next
-        Return enc.GetString(ByteArray)
+        Return enc.GetString(ByteArray, 0, j)
     End Function
 End Module
