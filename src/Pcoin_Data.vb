@@ -438,12 +438,13 @@ LABEL2:
 
                     Dim Inbuff(Reader_Port.BytesToRead - 1) As Byte
 
-                    ' L keeps the size of the last chunk read, not of the whole reply. It stays 0
+                    ' L keeps the size of the whole reply read so far. It stays 0
                     ' if nothing arrived.
-                    L = Reader_Port.Read(Inbuff, 0, Reader_Port.BytesToRead)
-                    If L = 0 Then
+                    Dim n As Integer = Reader_Port.Read(Inbuff, 0, Inbuff.Length)
+                    If n = 0 Then
                         Exit For
                     End If
+                    L = L + n
                     For Each a In Inbuff
 
                         Vcht = Vcht + a.ToString + ","
