@@ -61,7 +61,7 @@ Module Security_Fun
             ms.Flush()
             Return Convert.ToBase64String(ms.GetBuffer(), 0, Convert.ToInt32(ms.Length))
         Catch
-            Return SourceStr
+            Throw
         End Try
     End Function
     ''' <summary>
