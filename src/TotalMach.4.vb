@@ -3,6 +3,8 @@ Imports System.Math
 Partial Public Class totalmach
     Inherits System.Windows.Forms.Form
 
+    Private queryRunning As Boolean
+
     Private Sub button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button1.Click
         '我方存量
         '有效張數
@@ -21,9 +23,11 @@ Partial Public Class totalmach
         ' PConn stays open until the four coin and ticket passes finish, and DoEvents lets the
         ' button fire again mid-run, so a second click while it is open returns at once instead of
         ' starting another run.
-        If PConn.State = ConnectionState.Open Then
+        If queryRunning OrElse PConn.State = ConnectionState.Open Then
             Exit Sub
         End If
+        queryRunning = True
+        Try
 
         Dim ss5 As Double, cnt As Integer, i, j As Integer
         ' Str puts a leading space before positive numbers, hence the Trim.
@@ -280,6 +284,13 @@ Partial Public Class totalmach
                                 rs.Close()
                                 Exit For
                             End If
+                        Else
+                            If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") Then
+                                ShowTable(cnt, 3) = Pcrs("credit")
+                                showall = True
+                                rs.Close()
+                                Exit For
+                            End If
                         End If
                         rs.Close()
                     Else
@@ -302,7 +313,7 @@ Partial Public Class totalmach
                         ' Coin_NO keeps whatever the last machcurr lookup in the search loop
                         ' found. It stays empty when there was no row to search or no machcurr
                         ' match.
-                        ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & "-" & Coin_NO
+                        ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & IIf(Coin_NO = "", "", "-" & Coin_NO)
                     Else
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser")
                     End If
@@ -357,6 +368,13 @@ Partial Public Class totalmach
                                 rs.Close()
                                 Exit For
                             End If
+                        Else
+                            If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") Then
+                                ShowTable(cnt, 4) = Pcrs("credit")
+                                showall = True
+                                rs.Close()
+                                Exit For
+                            End If
                         End If
                         rs.Close()
                     Else
@@ -376,7 +394,7 @@ Partial Public Class totalmach
                     ShowTable(i, 0) = Pcrs("machno")
                 Else
                     If machser.Text <> "" Or coinno.Text <> "" Then
-                        ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & "-" & Coin_NO
+                        ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & IIf(Coin_NO = "", "", "-" & Coin_NO)
                     Else
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser")
                     End If
@@ -433,6 +451,13 @@ Partial Public Class totalmach
                                 rs.Close()
                                 Exit For
                             End If
+                        Else
+                            If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") Then
+                                ShowTable(cnt, 5) = Pcrs("credit")
+                                showall = True
+                                rs.Close()
+                                Exit For
+                            End If
                         End If
                         rs.Close()
                     Else
@@ -452,7 +477,7 @@ Partial Public Class totalmach
                     ShowTable(i, 0) = Pcrs("machno")
                 Else
                     If machser.Text <> "" Or coinno.Text <> "" Then
-                        ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & "-" & Coin_NO
+                        ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & IIf(Coin_NO = "", "", "-" & Coin_NO)
                     Else
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser")
                     End If
@@ -613,6 +638,10 @@ Partial Public Class totalmach
         ' The message shows only after every query has run, when all totals and grid rows are
         ' final.
         MsgBox("查詢完成", MsgBoxStyle.OkOnly, "End")
+        Finally
+            queryRunning = False
+            PConn.Close()
+        End Try
 
     End Sub
 End Class
