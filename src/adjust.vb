@@ -18,6 +18,7 @@ Public Class adjust
     Dim RowStyle As New DataGridViewCellStyle
 
     Dim NewRow As Boolean
+    Dim Trans As odbcTransaction
     Dim Result As MsgBoxResult
 
     ''' <summary>
@@ -27,6 +28,7 @@ Public Class adjust
     ''' </summary>
     Private Function SqlCmd(ByVal sqlText As String, ByVal ParamArray values() As Object) As odbcCommand
         Dim cmd As New odbcCommand(sqlText, Conn)
+        cmd.Transaction = Trans
         If values IsNot Nothing Then
             For Each v As Object In values
                 cmd.Parameters.AddWithValue("?", v)
@@ -250,6 +252,8 @@ Public Class adjust
                 Case "P"
                     SQL = "Select * from fgift where giftno=? and logbrano='" & userlogin.Branch_NO & "' and booth=?"
                     pv = New Object() {giftno.Text, outbooth.Text}
+                Case Else
+                    Exit Sub
             End Select
             Conn = New odbcConnection(VNGiftStr)
             Conn.Open()
@@ -344,7 +348,8 @@ Public Class adjust
         ' inserted.
         Conn = New odbcConnection(VNGiftStr)
         Conn.Open()
-
+        Trans = Conn.BeginTransaction()
+        Try
 
         ' The destination is credited before the source is debited. "M" updates or adds a vmachine
         ' row, "P" an fgift row and a daylist row, and "D" only updates mgift.
@@ -461,7 +466,16 @@ Public Class adjust
         SQL = "insert into adjust (logbrano,date,outlocal,outbooth,outmachno,outmach,inlocal,inbooth,inmachno,inmach,giftno,gift,qty,id,vtime) values ('" & userlogin.Branch_NO & "',?,?,?,?,'" & tTransfer(outmach.Text) & "',?,?,?,'" & tTransfer(inmach.Text) & "',?,'" & tTransfer(gift.Text) & "','" & Val(qty.Text) & "','" & tTransfer(id.Text) & "',?)"
         ConnCom = SqlCmd(SQL, edate.Text, outlocal.Text, outbooth.Text, outmachno.Text, inlocal.Text, inbooth.Text, inmachno.Text, giftno.Text, vtime.Text)
         ConnCom.ExecuteNonQuery()
+        Trans.Commit()
         Conn.Close()
+        Catch ex As Exception
+            Trans.Rollback()
+            MsgBox(ex.Message, , GLang(userlogin.Area_Loca, "msgerror"))
+            Exit Sub
+        Finally
+            Trans = Nothing
+            Conn.Close()
+        End Try
         ' Inserted at the top so the newest move shows first, as in the list Load builds.
         Grid1.Rows.Insert(0, edate.Text, outlocal.Text, outbooth.Text, outmachno.Text, outmach.Text, inlocal.Text, inbooth.Text, inmachno.Text, inmach.Text, giftno.Text, gift.Text, Val(qty.Text), id.Text, vtime.Text)
         Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
