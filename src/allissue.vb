@@ -62,6 +62,7 @@ Public Class allissue
             Exit Sub
         End Try
 
+        Try
         ' Resets compno from the first two characters of giftno for this branch. The select below
         ' can then find every gift whose number starts with the supplier code.
         SQL = "update mgift set compno=left(giftno, 2) where left(giftno,2)=? and logbrano=?"
@@ -175,8 +176,13 @@ Public Class allissue
         rs.Close()
         Conn.Close()
         MsgBox(GLang(userlogin.Area_Loca, "msgdone"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgend"))
-        GroupBox1.Enabled = True
-        Button1.Enabled = True
+        Finally
+            If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            Conn.Close()
+            GroupBox1.Enabled = True
+            Button1.Enabled = True
+        End Try
     End Sub
 
     ''' <summary>
