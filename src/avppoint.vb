@@ -65,6 +65,7 @@ Public Class avppoint
         eYYMMDD = eyy.Text & "-" & emm.Text & "-" & edd.Text & " " & "24:00:00"
         Grid1.Rows.Clear()
         pConn = New OdbcConnection(PCOINStr)
+        Try
         pConn.Open()
         SQL = "Select * from system "
         pConnCom = New OdbcCommand(SQL, pConn)
@@ -74,8 +75,10 @@ Public Class avppoint
         If Pcrs.Read Then
             UN_Point = Pcrs("creditvalue")
         End If
-        Pcrs.Close()
-        pConn.Close()
+        Finally
+            If Pcrs IsNot Nothing Then Pcrs.Close()
+            pConn.Close()
+        End Try
     End Sub
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
@@ -103,6 +106,7 @@ Public Class avppoint
         AVEPRICE.Text = UN_Point
         Grid1.Rows.Clear()
         pConn = New OdbcConnection(PCOINStr)
+        Try
         pConn.Open()
         ' ODBC binds each ? by position and ignores the parameter names, so the two values must be
         ' added in this order.
@@ -114,6 +118,7 @@ Public Class avppoint
         Pcrs = pConnCom.ExecuteReader
         While Pcrs.Read
             Application.DoEvents()
+            If Me.IsDisposed Then Exit Sub
             Unpri = UN_Point
             ' A day with zero total points keeps the default from the system table instead of
             ' dividing by zero. For example, 1000 money over 1250 points gives 0.8.
@@ -124,8 +129,10 @@ Public Class avppoint
         End While
         ' If there are no points at all, the overall average keeps the default set above.
         If Val(CREDIT.Text) <> 0 Then AVEPRICE.Text = Math.Round(Val(MONEY.Text) / Val(CREDIT.Text), 2)
-        Pcrs.Close()
-        pConn.Close()
+        Finally
+            If Pcrs IsNot Nothing Then Pcrs.Close()
+            pConn.Close()
+        End Try
 
     End Sub
 End Class
