@@ -84,6 +84,7 @@ Public Class backupdata
             tLine.Items.Clear()
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             SQL = "show tables"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             Winrs = WinConnCom.ExecuteReader()
@@ -100,10 +101,16 @@ Public Class backupdata
                 SQL = "show columns from " & LCase(Winrs.Item("tables_in_wingift"))
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 rs = WinConnCom.ExecuteReader()
+                Dim autoInc = ""
                 Do While rs.Read()
-                    ' Every column gets a quoted default. A NULL default comes out as empty
-                    ' quotes, and the type is copied exactly as SHOW COLUMNS reports it.
-                    buf = buf & rs.Item("field") & " " & rs.Item("type") & " default '" & rs.Item("default") & "',"
+                    ' A column gets a quoted default only when it has one, and keeps NOT NULL. The
+                    ' type is copied exactly as SHOW COLUMNS reports it. An auto_increment column
+                    ' is set by a later statement, once its key exists.
+                    buf = buf & rs.Item("field") & " " & rs.Item("type")
+                    If rs.Item("null") = "NO" Then buf = buf & " not null"
+                    If Not IsDBNull(rs.Item("default")) Then buf = buf & " default '" & rs.Item("default") & "'"
+                    If InStr(LCase(rs.Item("extra")), "auto_increment") > 0 Then autoInc = autoInc & "alter table " & LCase(Winrs.Item("tables_in_wingift")) & " modify " & rs.Item("field") & " " & rs.Item("type") & " not null auto_increment" & vbCrLf
+                    buf = buf & ","
                 Loop
                 rs.Close()
                 ' Removes the trailing comma. A table always has at least one column, so buf is
@@ -120,7 +127,7 @@ Public Class backupdata
                 ' Reading the first index row gives the starting key name and the table name. rs1
                 ' then reads all the rows again from the top and groups them by key_name.
                 If rs.Read() Then
-                    buf = "create index " & rs.Item("key_name") & " on " & rs.Item("table") & " ("
+                    buf = IndexHead(rs, rs.Item("table"))
                     key_name = rs.Item("key_name")
                     SQL = "show index from " & LCase(Winrs.Item("tables_in_wingift"))
                     WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -129,7 +136,7 @@ Public Class backupdata
 
                         ' SHOW INDEX lists the rows of one key together, so a new key_name ends
                         ' the previous statement. For example, PRIMARY(id), ix(a), ix(b) gives
-                        ' "create index PRIMARY on t (id)" and "create index ix on t (a,b)".
+                        ' "alter table t add primary key (id)" and "create index ix on t (a,b)".
                         If rs1.Item("key_name") <> key_name Then
                             buf = Mid(buf, 1, Len(buf) - 1)
                             buf = buf & ")"
@@ -137,7 +144,7 @@ Public Class backupdata
                             key_name = rs1.Item("key_name")
                             ' rs stays on its first row. Every row from SHOW INDEX belongs to the
                             ' same table, so its table name fits every key.
-                            buf = "create index " & rs1.Item("key_name") & " on " & rs.Item("table") & " ("
+                            buf = IndexHead(rs1, rs.Item("table"))
                         End If
                         buf = buf & rs1.Item("column_name") & ","
                     Loop
@@ -149,6 +156,7 @@ Public Class backupdata
                     TableNameAll = TableNameAll & buf & vbCrLf
                 End If
                 rs.Close()
+                TableNameAll = TableNameAll & autoInc
 
                 ' The counter restarts for each table, so each "Dump data" line shows that table's
                 ' row count.
@@ -179,7 +187,12 @@ Public Class backupdata
                 tLine.Items.Add("Dump data ------------   " & Label1.Text)
             Loop
             Winrs.Close()
-            WinConn.Close()
+            Finally
+                If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()
+                If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+                If Winrs IsNot Nothing AndAlso Not Winrs.IsClosed Then Winrs.Close()
+                WinConn.Close()
+            End Try
             ReDim d(Len(TableNameAll) - 1)
             ASCenc.GetBytes(TableNameAll, 0, Len(TableNameAll), d, 0)
             ' The file name is branch number, then date, then "wingift.sql". FileMode.Create
@@ -213,6 +226,7 @@ Public Class backupdata
             tLine.Items.Clear()
             WinConn = New OdbcConnection(PCOINStr)
             WinConn.Open()
+            Try
             SQL = "show tables"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             Winrs = WinConnCom.ExecuteReader()
@@ -227,8 +241,13 @@ Public Class backupdata
                 SQL = "show columns from " & LCase(Winrs.Item("tables_in_pcoin"))
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 rs = WinConnCom.ExecuteReader()
+                Dim autoInc = ""
                 Do While rs.Read()
-                    buf = buf & rs.Item("field") & " " & rs.Item("type") & " default '" & rs.Item("default") & "',"
+                    buf = buf & rs.Item("field") & " " & rs.Item("type")
+                    If rs.Item("null") = "NO" Then buf = buf & " not null"
+                    If Not IsDBNull(rs.Item("default")) Then buf = buf & " default '" & rs.Item("default") & "'"
+                    If InStr(LCase(rs.Item("extra")), "auto_increment") > 0 Then autoInc = autoInc & "alter table " & LCase(Winrs.Item("tables_in_pcoin")) & " modify " & rs.Item("field") & " " & rs.Item("type") & " not null auto_increment" & vbCrLf
+                    buf = buf & ","
                 Loop
                 rs.Close()
                 buf = Mid(buf, 1, Len(buf) - 1)
@@ -239,7 +258,7 @@ Public Class backupdata
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 rs = WinConnCom.ExecuteReader()
                 If rs.Read() Then
-                    buf = "create index " & rs.Item("key_name") & " on " & rs.Item("table") & " ("
+                    buf = IndexHead(rs, rs.Item("table"))
                     key_name = rs.Item("key_name")
                     SQL = "show index from " & LCase(Winrs.Item("tables_in_pcoin"))
                     WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -251,7 +270,7 @@ Public Class backupdata
                             buf = buf & ")"
                             TableNameAll = TableNameAll & buf & vbCrLf
                             key_name = rs1.Item("key_name")
-                            buf = "create index " & rs1.Item("key_name") & " on " & rs.Item("table") & " ("
+                            buf = IndexHead(rs1, rs.Item("table"))
                         End If
                         buf = buf & rs1.Item("column_name") & ","
                     Loop
@@ -261,6 +280,7 @@ Public Class backupdata
                     TableNameAll = TableNameAll & buf & vbCrLf
                 End If
                 rs.Close()
+                TableNameAll = TableNameAll & autoInc
 
                 If True Then
                     Label1.Text = 0
@@ -289,7 +309,12 @@ Public Class backupdata
                 tLine.Items.Add("Dump data ------------   " & Label1.Text)
             Loop
             Winrs.Close()
-            WinConn.Close()
+            Finally
+                If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()
+                If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+                If Winrs IsNot Nothing AndAlso Not Winrs.IsClosed Then Winrs.Close()
+                WinConn.Close()
+            End Try
             ReDim d(Len(TableNameAll) - 1)
             ASCenc.GetBytes(TableNameAll, 0, Len(TableNameAll), d, 0)
             ' Uses the same naming and overwrite rule as the gift backup, ending in "pcoin.sql".
@@ -321,6 +346,7 @@ Public Class backupdata
             ' Connects through the ODBC DSN vipcard instead of a connection string from userlogin.
             WinConn = New OdbcConnection("dsn=vipcard")
             WinConn.Open()
+            Try
             SQL = "show tables"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             Winrs = WinConnCom.ExecuteReader()
@@ -335,8 +361,13 @@ Public Class backupdata
                 SQL = "show columns from " & LCase(Winrs.Item("tables_in_vipcard"))
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 rs = WinConnCom.ExecuteReader()
+                Dim autoInc = ""
                 Do While rs.Read()
-                    buf = buf & rs.Item("field") & " " & rs.Item("type") & " default '" & rs.Item("default") & "',"
+                    buf = buf & rs.Item("field") & " " & rs.Item("type")
+                    If rs.Item("null") = "NO" Then buf = buf & " not null"
+                    If Not IsDBNull(rs.Item("default")) Then buf = buf & " default '" & rs.Item("default") & "'"
+                    If InStr(LCase(rs.Item("extra")), "auto_increment") > 0 Then autoInc = autoInc & "alter table " & LCase(Winrs.Item("tables_in_vipcard")) & " modify " & rs.Item("field") & " " & rs.Item("type") & " not null auto_increment" & vbCrLf
+                    buf = buf & ","
                 Loop
                 rs.Close()
                 buf = Mid(buf, 1, Len(buf) - 1)
@@ -347,7 +378,7 @@ Public Class backupdata
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 rs = WinConnCom.ExecuteReader()
                 If rs.Read() Then
-                    buf = "create index " & rs.Item("key_name") & " on " & rs.Item("table") & " ("
+                    buf = IndexHead(rs, rs.Item("table"))
                     key_name = rs.Item("key_name")
                     SQL = "show index from " & LCase(Winrs.Item("tables_in_vipcard"))
                     WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -359,7 +390,7 @@ Public Class backupdata
                             buf = buf & ")"
                             TableNameAll = TableNameAll & buf & vbCrLf
                             key_name = rs1.Item("key_name")
-                            buf = "create index " & rs1.Item("key_name") & " on " & rs.Item("table") & " ("
+                            buf = IndexHead(rs1, rs.Item("table"))
                         End If
                         buf = buf & rs1.Item("column_name") & ","
                     Loop
@@ -369,13 +400,19 @@ Public Class backupdata
                     TableNameAll = TableNameAll & buf & vbCrLf
                 End If
                 rs.Close()
+                TableNameAll = TableNameAll & autoInc
                 ' This backup writes only tables and indexes, with no rows. Label1 stays 0, so the
                 ' count line always shows 0.
                 TableNameAll = TableNameAll & "#" & LCase(Winrs.Item("tables_in_vipcard")) & "------  Done" & vbCrLf
                 tLine.Items.Add("Dump data ------------   " & Label1.Text)
             Loop
             Winrs.Close()
-            WinConn.Close()
+            Finally
+                If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()
+                If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+                If Winrs IsNot Nothing AndAlso Not Winrs.IsClosed Then Winrs.Close()
+                WinConn.Close()
+            End Try
             ReDim d(Len(TableNameAll) - 1)
             ASCenc.GetBytes(TableNameAll, 0, Len(TableNameAll), d, 0)
             ' The file name starts with "vipcard" instead of the branch number. A second run on
@@ -387,4 +424,10 @@ Public Class backupdata
             MsgBox("備份完成", , "結束")
         End If
     End Sub
+
+    Private Function IndexHead(ByVal r As OdbcDataReader, ByVal tableName As Object) As String
+        If UCase(r.Item("key_name")) = "PRIMARY" Then Return "alter table " & tableName & " add primary key ("
+        If CInt(r.Item("non_unique")) = 0 Then Return "create unique index " & r.Item("key_name") & " on " & tableName & " ("
+        Return "create index " & r.Item("key_name") & " on " & tableName & " ("
+    End Function
 End Class
