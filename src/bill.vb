@@ -55,6 +55,7 @@ Public Class bill
         Try
             Conn = New Odbc.OdbcConnection(VNGiftStr)
             Conn.Open()
+            Conn.Close()
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
@@ -65,7 +66,7 @@ Public Class bill
 
         Dim compno, ecomp As String
 
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         ' Keeps the last two characters after zero-padding: "3" becomes "03", and "123" becomes
         ' "23".
         mm.Text = microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
@@ -77,6 +78,7 @@ Public Class bill
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
 
         giftrest.Text = 0
@@ -98,7 +100,8 @@ Public Class bill
         ' "2024-03%" matches "2024-03-15".
         SQL = "Select ban,compno,ecomp,sum(amount) total from rfloat" _
               & " where date like ? and logbrano=?" _
-              & " group by compno,ban"
+              & " group by compno,ban" _
+              & " order by compno"
         Grid1.Rows.Clear()
         ' This first pass reads only the first row, to seed compno and ecomp. Without the seed,
         ' the first row would differ from "" and the loop would add a blank supplier row before
@@ -389,11 +392,15 @@ Public Class bill
             ' row 0.
             Page = 0
         End If
+        PrintSmall.Dispose()
+        PrintBig.Dispose()
         Exit Sub
 Exception1:
         ' The message shows the row index being printed and TotalLines. Leaving the method with
         ' HasMorePages unset ends the print job.
         MsgBox(Err.Number & Err.Description, , "error" & i & " " & TotalLines)
+        PrintSmall.Dispose()
+        PrintBig.Dispose()
         Exit Sub
     End Sub
 
