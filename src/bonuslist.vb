@@ -260,9 +260,10 @@ Public Class bonuslist
 						' The row is found by vtime alone, so every entry sharing that vtime in
 						' the table gets the new code. The key is CStr of the grid value, so it
 						' has to compare equal to the stored vtime.
+						rs.Close()
 						WinConnCom = New OdbcCommand(SQL, WinConn)
 						WinConnCom.Parameters.AddWithValue("@machno", TextBox1.Text)
-						WinConnCom.Parameters.AddWithValue("@machine", rs("machine"))
+						WinConnCom.Parameters.AddWithValue("@machine", Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(3).Value)
 						WinConnCom.Parameters.AddWithValue("@vtime", CStr(Grid1.CurrentRow.Cells(0).Value))
 						WinConnCom.ExecuteNonQuery()
 						' The grid cell changes only after ExecuteNonQuery returns, so a failed
