@@ -58,6 +58,7 @@ Public Class brestocktick
         Catch myerror As Exception   '連接失敗處理    
             MsgBox("無法連線到資料庫:" & myerror.Message)
             Me.Close()
+            Exit Sub
         End Try
 
         SQL = "Select * from logstore where brano='" & userlogin.Branch_NO & "'"
@@ -268,6 +269,9 @@ Public Class brestocktick
         Dim Line As Integer
 
         If Grid2.Rows.Count = 0 Then
+            Font.Dispose()
+            FontB.Dispose()
+            Font1.Dispose()
             Exit Sub
         End If
 
@@ -333,6 +337,9 @@ Public Class brestocktick
             e.HasMorePages = False
             Page = 0
         End If
+        Font.Dispose()
+        FontB.Dispose()
+        Font1.Dispose()
     End Sub
 
     Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click   '刪除匯入貨品
@@ -348,11 +355,13 @@ Public Class brestocktick
         If Grid2.CurrentRow.Cells(0).Value = "CARD" Or Grid2.CurrentRow.Cells(0).Value = "PAPER" Then
             If Year(rdate.Text) <> Year(Workmon) Or Month(rdate.Text) <> Month(Workmon) Then
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgworkmon") & Year(Workmon) & "/" & Month(Workmon), , GLanguage.GLang(userlogin.Area_Loca, "msgworkerror"))
+                Me.Grid2.Enabled = True
                 Exit Sub
             End If
         Else
             If Year(rdate.Text) <> Year(Tickmon) Or Month(rdate.Text) <> Month(Tickmon) Then
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgworkmon") & Year(Tickmon) & "/" & Month(Tickmon), , GLanguage.GLang(userlogin.Area_Loca, "msgworkerror"))
+                Me.Grid2.Enabled = True
                 Exit Sub
             End If
         End If
@@ -377,12 +386,14 @@ Public Class brestocktick
                     MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgstocklow"), , GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
                     rs.Close()
                     Conn.Close()
+                    Me.Grid2.Enabled = True
                     Exit Sub
                 End If
             Else
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msginputerror"), , GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
                 rs.Close()
                 Conn.Close()
+                Me.Grid2.Enabled = True
                 Exit Sub
             End If
             rs.Close()
@@ -561,12 +572,14 @@ Public Class brestocktick
             LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
             Conn = New OdbcConnection(VNGiftStr)
             Conn.Open()
+            Try
 
             SQL = "select * from tmat where giftno=? and logbrano='" & userlogin.Branch_NO & "'"
 
             ConnCom = New OdbcCommand(SQL, Conn)
             ConnCom.Parameters.AddWithValue("@giftno", giftno.Text)
             rs = ConnCom.ExecuteReader()
+            rs.Close()
 
             SQL = "update tmat set restcost=restcost+'" & Val(qty.Text) * Val(unpri.Text) & "',rqty=rqty+'" & Val(qty.Text) & "',stock=stock+'" & Val(qty.Text) & "',talking=talking+'" & Val(qty.Text) & "'where logbrano='" & userlogin.Branch_NO & "' and giftno=?"
             ConnCom = New OdbcCommand(SQL, Conn)
@@ -593,7 +606,9 @@ Public Class brestocktick
             ConnCom.ExecuteNonQuery()
             Grid1.CurrentRow.Cells(4).Value = FormatNumber(Math.Round(Amount, userlogin.Dig_Qty), userlogin.Dig_Qty)
 
-            Conn.Close()
+            Finally
+                Conn.Close()
+            End Try
             Grid2.Rows.Insert(0, giftno.Text, gift.Text, FormatNumber(Math.Round(Val(unpri.Text), 5), 5), FormatNumber(Val(qty.Text), 0), FormatNumber(Math.Round(Val(unpri.Text) * Val(qty.Text), userlogin.Dig_Qty), userlogin.Dig_Qty), LogDay & " " & LogTime)
             If Grid2.Rows.Count > 0 Then
                 Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
@@ -632,6 +647,7 @@ Public Class brestocktick
         Catch myerror As Exception   '連接失敗處理    
             MsgBox("無法連線到資料庫:" & myerror.Message)
             Me.Close()
+            Exit Sub
         End Try
         SQL = "Select * from rfloat where ban='" & Xban & "' and floatno like ? and compno like ? and logbrano='" & userlogin.Branch_NO & "' order by floatno desc"
         ConnCom = New OdbcCommand(SQL, Conn)
