@@ -108,7 +108,7 @@ Public Class btradelist
         ' right-aligned to nine characters, giving the 12-character form that Button2 requires.
         storeno = Mid(Memberno.Text, 1, 3)
         If Not userlogin.Area_Loca = "C" Then
-            Memberno.Text = storeno & Strings.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4, Strings.Len(Memberno.Text) - 3), 9)
+            Memberno.Text = storeno & Strings.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4), 9)
         End If
 
         ' Old rows and labels are cleared first, so a card that is not found shows blanks and not
@@ -117,6 +117,8 @@ Public Class btradelist
 
         credit.ForeColor = Color.Blue
         Ticket.ForeColor = Color.Blue
+        credit.Text = 0
+        Ticket.Text = 0
         cardserno = ""
         brano.Text = ""
         issuedate.Text = ""
@@ -124,6 +126,7 @@ Public Class btradelist
         member_no.Text = ""
         oldticket.Text = 0
         point.Text = 0
+        Try
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
 
@@ -143,9 +146,9 @@ Public Class btradelist
             If VIPrs("lastbrano") <> userlogin.Branch_NO Then
                 credit.ForeColor = Color.Yellow
                 Ticket.ForeColor = Color.Yellow
+                brano.Text = "已跨店至" & VIPrs("lastbrano")
             End If
 
-            brano.Text = "已跨店至" & VIPrs("lastbrano")
             ' The displayed game points are the sum of newcredit and newbonus.
             credit.Text = VIPrs("newcredit") + VIPrs("newbonus")
             Ticket.Text = VIPrs("newticket")
@@ -338,8 +341,10 @@ Public Class btradelist
         Loop
         VIPrs.Close()
 
-        WinConn.Close()
-        PConn.Close()
+        Finally
+            WinConn.Close()
+            PConn.Close()
+        End Try
 
         ' Each query's ORDER BY sets only the order rows are added. This sort produces the final
         ' newest-first order across all sources.
