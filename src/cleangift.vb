@@ -58,6 +58,7 @@ Public Class cleangift
             Label1.Text = 0
             Label3.Text = 0
             Conn = New OdbcConnection(VNGiftStr)
+            Try
             Conn.Open()
 
             SQL = "select count(*) tqty from  mgift where logbrano=? order by giftno"
@@ -78,7 +79,7 @@ Public Class cleangift
             ConnCom = New OdbcCommand(SQL, Conn)
             ConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
             ConnCom.ExecuteNonQuery()
-            SQL = "delete from VMACHINE where logbrano=? and prestk='0' and beuse='0' and stock='0' and talking='0' and adjin='0' and adjout='0'"
+            SQL = "delete from VMACHINE where logbrano=? and prestk='0' and beuse='0' and stock='0' and talking='0' and adjin='0' and adjout='0' and comeback='0'"
             ConnCom = New OdbcCommand(SQL, Conn)
             ConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
             ConnCom.ExecuteNonQuery()
@@ -166,7 +167,12 @@ Public Class cleangift
                 Label1.Text = Bar1.Value
             End While
             rs.Close()
-            Conn.Close()
+            Finally
+                If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+                If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()
+                If rs3 IsNot Nothing AndAlso Not rs3.IsClosed Then rs3.Close()
+                Conn.Close()
+            End Try
             MsgBox("完成清除", vbOKOnly, "End")
         End If
     End Sub
