@@ -102,6 +102,7 @@ Partial Public Class combocard
                         icWRJLData = Read_DATA
                         Exit Function
                     End If
+                    Read_DATA = "ERROR"
 
                 Else
                     icWRJLData = "OK"
@@ -130,6 +131,7 @@ Partial Public Class combocard
                         icWRJLData = Read_DATA
                         Exit Function
                     End If
+                    Read_DATA = "ERROR"
                 Else
                     icWRJLData = Read_DATA
                 End If
@@ -155,6 +157,7 @@ Partial Public Class combocard
                         icWRJLData = Read_DATA
                         Exit Function
                     End If
+                    Read_DATA = "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -180,6 +183,7 @@ Partial Public Class combocard
                         icWRJLData = Read_DATA
                         Exit Function
                     End If
+                    Read_DATA = "ERROR"
                 Else
                     icWRJLData = Read_DATA
                 End If
@@ -270,7 +274,7 @@ Partial Public Class combocard
         End If
 
         ' The replies stored in res_DATA during the waits and eject are only checked for NULL and
-        ' ERROR. The value returned is still the reply from the model step or its recovery.
+        ' ERROR. The value returned is still the reply from the model step, or ERROR if it failed.
         icWRJLData = Read_DATA
     End Function
 
