@@ -576,6 +576,10 @@ err_trap:
             WinConn.Close()
         End If
 
+        If FunCardCon IsNot Nothing AndAlso FunCardCon.State = ConnectionState.Open Then
+            FunCardCon.Close()
+        End If
+
         Exit Sub
     End Sub
 End Class
