@@ -421,7 +421,7 @@ Partial Public Class combocard
                 pConnCom.Parameters.AddWithValue("@class", level.Text)
                 pConnCom.Parameters.AddWithValue("@storeno", CStr(Val(storeno.Text)))
                 pConnCom.Parameters.AddWithValue("@cardno", CStr(Val(cardno.Text)))
-                pConnCom.Parameters.AddWithValue("@amount", CStr(Val(point.Text) + Val(epoint.Text)))
+                pConnCom.Parameters.AddWithValue("@amount", CStr(Val(total.Text) + Val(etotal.Text)))
                 pConnCom.Parameters.AddWithValue("@lastcredit", CStr(Val(credit.Text) + Val(ecredit.Text)))
                 pConnCom.Parameters.AddWithValue("@lastticket", CStr(Val(newtick.Text)))
                 pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
@@ -439,6 +439,7 @@ Partial Public Class combocard
                 pConnCom.Parameters.AddWithValue("@cardno", CStr(Val(cardno.Text)))
                 pConnCom.Parameters.AddWithValue("@storeno", CStr(Val(storeno.Text)))
             End If
+            Pcrs.Close()
             pConnCom.ExecuteNonQuery()
 
             If Val(Flag.Text) <> 1 And kindclass.Text <> "M" Then
@@ -487,6 +488,9 @@ PROC_ERR:
         End If
         If WinConn.State = ConnectionState.Open Then
             WinConn.Close()
+        End If
+        If FunCardCon IsNot Nothing AndAlso FunCardCon.State = ConnectionState.Open Then
+            FunCardCon.Close()
         End If
         GoTo PROC_EXIT
     End Sub
