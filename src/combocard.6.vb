@@ -218,7 +218,9 @@ Partial Public Class combocard
         Pcrs = pConnCom.ExecuteReader
         ' An unknown card gets a new row with zero balances; a known card has its balances set to
         ' zero.
-        If Not Pcrs.Read Then
+        Dim CardFound As Boolean = Pcrs.Read
+        Pcrs.Close()
+        If Not CardFound Then
             SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,memberno,issuedate) values ('" & LogDay & "','" & Microsoft.VisualBasic.Left(LogTime, 5) & "',?,?,'" & Val(storeno.Text) & "','" & Val(cardno.Text) & "','" & Val(0) & "','" & Val(0) & "','" & Val(0) & "',?,'" & isudate.Text & "')"
             pConnCom = New OdbcCommand(SQL, pConn)
             pConnCom.Parameters.AddWithValue("?", kindno.Text)
