@@ -115,12 +115,14 @@ Partial Public Class combocard
             If Pcrs("ban") = "*" Then
                 Pcrs.Close()
                 pConn.Close()
+                ICreader_DATA(Reader, "2," & Asc("J"))
                 MsgBox(GLang(userlogin.Area_Loca, "msglocked"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
                 Return
             End If
             If Pcrs("cardkind") <> "C" Then
                 Pcrs.Close()
                 pConn.Close()
+                ICreader_DATA(Reader, "2," & Asc("J"))
                 MsgBox("附屬卡無法使用", MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
                 connActive = False
                 Return
@@ -228,7 +230,7 @@ Partial Public Class combocard
                 pConnCom.Parameters.AddWithValue("@class", level.Text)
                 pConnCom.Parameters.AddWithValue("@storeno", CStr(Val(storeno.Text)))
                 pConnCom.Parameters.AddWithValue("@cardno", CStr(Val(cardno.Text)))
-                pConnCom.Parameters.AddWithValue("@amount", CStr(Val(point.Text) + Val(epoint.Text)))
+                pConnCom.Parameters.AddWithValue("@amount", CStr(Val(total.Text) + Val(etotal.Text)))
                 pConnCom.Parameters.AddWithValue("@lastcredit", CStr(Val(credit.Text) + Val(ecredit.Text)))
                 pConnCom.Parameters.AddWithValue("@lastticket", CStr(Val(newtick.Text)))
                 pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
