@@ -148,7 +148,6 @@ Partial Public Class csocombocard
                 isudate.Text = redate.Text
             End If
 
-            point.Text = 0
             total.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 23, 3))
             ' The adjustment is the negative of the ticket balance, so newtick always comes out 0.
             ' For example, 350 tickets give addtick -350 and newtick 0.
@@ -475,8 +474,8 @@ Partial Public Class csocombocard
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("memberno", memberno.Text)
             End If
-            pConnCom.ExecuteNonQuery()
             Pcrs.Close()
+            pConnCom.ExecuteNonQuery()
             pConn.Close()
 
             WinConn.Close()
