@@ -456,8 +456,8 @@ Partial Public Class csocombocard
             ' This inserts a row for the card if the database has none yet; otherwise it updates
             ' the existing row and clears avlcredit.
             If Not Pcrs.Read Then
-                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,memberno,issuedate) values (?,?,?,?,?,?,?,?,?,?,?)"
-                CardNoValues = New Object() {CStr(LogDay), Microsoft.VisualBasic.Left(LogTime, 5), kindno.Text, level.Text, CStr(Val(storeno.Text)), CStr(Val(cardno.Text)), CStr(Val(point.Text) + Val(epoint.Text)), CStr(Val(credit.Text) + Val(ecredit.Text)), CStr(Val(newtick.Text)), memberno.Text, isudate.Text}
+                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastpoint,lastcredit,lastticket,memberno,issuedate) values (?,?,?,?,?,?,?,?,?,?,?,?)"
+                CardNoValues = New Object() {CStr(LogDay), Microsoft.VisualBasic.Left(LogTime, 5), kindno.Text, level.Text, CStr(Val(storeno.Text)), CStr(Val(cardno.Text)), CStr(Val(total.Text) + Val(etotal.Text)), CStr(Val(point.Text) + Val(epoint.Text)), CStr(Val(credit.Text) + Val(ecredit.Text)), CStr(Val(newtick.Text)), memberno.Text, isudate.Text}
             Else
                 SQL = "update CARDNO set lastdate=?,lasttime=?,memberno=?,lastticket=?,lastcredit=?,lastpoint=?,amount=?,avlcredit='0' where cardno=? and storeno=?"
                 CardNoValues = New Object() {CStr(LogDay), Microsoft.VisualBasic.Left(LogTime, 5), memberno.Text, CStr(Val(newtick.Text)), CStr(Val(credit.Text) + Val(ecredit.Text)), CStr(Val(point.Text) + Val(epoint.Text)), CStr(Val(total.Text) + Val(etotal.Text)), CStr(Val(cardno.Text)), CStr(Val(storeno.Text))}
@@ -503,14 +503,15 @@ Partial Public Class csocombocard
         Button5.Enabled = True
         Button8.Enabled = False
         Exit Sub
-' Any runtime error lands here. Polling stops, the error number and text are shown, and the two
-' main connections are closed if open.
+' Any runtime error lands here. Polling stops, the error number and text are shown, and the
+' open connections are closed.
 RF_ERROR:
         _cardPolling.StopPolling()
         InsrtMSG.Visible = False
         MsgBox(Err.Number & Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "error")
         If pConn.State = ConnectionState.Open Then pConn.Close()
         If WinConn.State = ConnectionState.Open Then WinConn.Close()
+        If FunCardCon IsNot Nothing AndAlso FunCardCon.State = ConnectionState.Open Then FunCardCon.Close()
     End Sub
 
 End Class
