@@ -182,7 +182,7 @@ Partial Public Class csocombocard
         pConnCom = New Odbc.OdbcCommand(SQL, pConn)
         Pcrs = pConnCom.ExecuteReader
         If Pcrs.Read = False Then
-            SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,memberno,issuedate) values ('" + LogDay + "','" + Strings.Left(LogTime, 5) + "',?,?,'" & Val(storeno.Text) & "','" & Val(cardno.Text) & "','" & (Val(point.Text) + Val(epoint.Text)) & "','" & (Val(credit.Text) + Val(ecredit.Text)) & "','" & Val(newtick.Text) & "',?,?)"
+            SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,lastpoint,memberno,issuedate) values ('" + LogDay + "','" + Strings.Left(LogTime, 5) + "',?,?,'" & Val(storeno.Text) & "','" & Val(cardno.Text) & "','" & (Val(total.Text) + Val(etotal.Text)) & "','" & (Val(credit.Text) + Val(ecredit.Text)) & "','" & Val(newtick.Text) & "','" & (Val(point.Text) + Val(epoint.Text)) & "',?,?)"
             pConnCom = New Odbc.OdbcCommand(SQL, pConn)
             pConnCom.Parameters.AddWithValue("?", kindno.Text)
             pConnCom.Parameters.AddWithValue("?", level.Text)
