@@ -29,7 +29,7 @@ Partial Public Class csocombocard
         End If
         If rtnx = "ERROR" Then
             rtnx = ICreader_DATA(Reader_Port, "4," & 69 & "," & 82 & "," & 79)
-            icWRJLData = rtnx
+            icWRJLData = "ERROR"
             Exit Function
         End If
         ' The third status character must be "1" to go on. Model "J" then sends two commands and
@@ -89,6 +89,7 @@ Partial Public Class csocombocard
                         icWRJLData = rtnx
                         Exit Function
                     End If
+                    rtnx = "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -108,6 +109,7 @@ Partial Public Class csocombocard
                         icWRJLData = rtnx
                         Exit Function
                     End If
+                    rtnx = "ERROR"
                 Else
                     icWRJLData = rtnx
                 End If
@@ -127,6 +129,7 @@ Partial Public Class csocombocard
                         icWRJLData = rtnx
                         Exit Function
                     End If
+                    rtnx = "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -146,6 +149,7 @@ Partial Public Class csocombocard
                         icWRJLData = rtnx
                         Exit Function
                     End If
+                    rtnx = "ERROR"
                 Else
                     icWRJLData = rtnx
                 End If
