@@ -25,7 +25,7 @@ Partial Public Class csoeater
         end if
         if kCheckData="ERROR"then
            kCheckData = ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("O"))
-            icWRJLData = kCheckData
+            icWRJLData = "ERROR"
             Exit Function
         end if
        
@@ -68,6 +68,7 @@ Partial Public Class csoeater
                 kCheckData = ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("F"))
                 mSgbox ( "卡片讀寫錯誤請先清潔讀卡機.", MsgBoxStyle.OkOnly,"無法讀寫")
                 if kCheckData="ERROR" then icWRJLData = kCheckData:Exit Function
+                kCheckData = "ERROR"
             else
                 icWRJLData = "OK"
             end if
@@ -82,6 +83,7 @@ Partial Public Class csoeater
                 kCheckData = ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("F"))
                 mSgbox ( "卡片讀寫錯誤請先清潔讀卡機.", MsgBoxStyle.OkOnly,"無法讀寫")
                 if kCheckData="ERROR" then icWRJLData = kCheckData:Exit Function
+                kCheckData = "ERROR"
             else
                 icWRJLData = kCheckData 
             end if
@@ -110,6 +112,7 @@ Partial Public Class csoeater
                 kCheckData = ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("F"))
                 mSgbox ( "卡片讀寫錯誤請先清潔讀卡機.", MsgBoxStyle.OkOnly,"無法讀寫")
                 if kCheckData="ERROR" then icWRJLData = kCheckData:Exit Function
+                kCheckData = "ERROR"
             else
                 icWRJLData = kCheckData 
             end if
@@ -182,6 +185,7 @@ Partial Public Class csoeater
             ICreader_DATA(Reader, "2," & Asc("J"))
             ID = Trim(SelData("C", ResData, 12, 12))
             WinConn = New OdbcConnection(WinGiftStr)
+            Try
             WinConn.Open()
             SQL = "select * from userid " & _
                 "where id=? " & _
@@ -207,7 +211,7 @@ Partial Public Class csoeater
                         Msg.Text = "1. 彩票T卡   2. Bonus B 卡    0.取消"
                         Rdata = InputBox("1. 彩票T卡   2. Bonus B 卡    0.取消", "選擇 0,1.2")
                         Do While True
-                        Select Case Rdata
+                        Select Case If(IsNumeric(Rdata), CDbl(Rdata), If(Rdata = "", 0, -1))
                             ' Rdata is a string compared with numbers, so the match is numeric:
                             ' "01" selects case 1, and any other number, such as 3, reprompts.
                             Case 0
@@ -225,9 +229,9 @@ Partial Public Class csoeater
                                 Rdata = InputBox("1. 彩票T卡   2. Bonus B 卡    0.取消", "選擇 0,1.2")
                         End Select
                     Loop
-                    ' Only 0 cancels. Choice 1 has already opened ticket entry, and 2 opens
+                    ' Only 0 or the Cancel button cancels. Choice 1 has already opened ticket entry, and 2 opens
                     ' machine entry.
-                    If Rdata = 0 Then
+                    If Rdata = "" OrElse Rdata = 0 Then
                         IDoK = 0
                         vticket.ReadOnly = True
                         vticket.Text = 0
@@ -262,6 +266,10 @@ Partial Public Class csoeater
             rs.Close()
             WinConn.Close()
             Msg.Text = "ID" & GLang(userlogin.Area_Loca, "msgremove")
+            Finally
+                If rs IsNot Nothing Then rs.Close()
+                WinConn.Close()
+            End Try
         End If
     End Sub
 
