@@ -147,8 +147,8 @@ Partial Public Class csoeater
         point.Text = Val(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 16, 3)))
         redate.Text = Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 20, 4)))
         redate.Text = Mid(redate.Text, 1, 4) & "/" & Mid(redate.Text, 5, 2) & "/" & Mid(redate.Text, 7, 8)
-        If Not IsDate(isudate.Text) Then
-            isudate.Text = redate.Text
+        If Not IsDate(redate.Text) Then
+            redate.Text = LogDay
         End If
         Flag.Text = Pcoin_Data.SelData("C", ResData, 19, 1)  '次數要借用，故不異動
         ' A card issued by another branch than the logged-in one is flagged "1".
@@ -159,20 +159,34 @@ Partial Public Class csoeater
         newtick.Text = Val(ticket.Text) + Val(addtick.Text)
         Cardname = ""
         ' If no branch row matches, sbranch keeps its old text and Cardname stays empty.
-        WinConn = New OdbcConnection(WinGiftStr)
-        WinConn.Open()
-        SQL = "select * from branch where brano=?"
-        WinConnCom = New OdbcCommand(SQL, WinConn)
-        WinConnCom.Parameters.AddWithValue("brano", brano.Text)
-        rs = WinConnCom.ExecuteReader
-        If rs.Read Then
-            sbranch.Text = rs("branch")
-            ' The branch number plus the zero-padded card number, filling 10 characters. Branch 12
-            ' and card 1234 give 1200001234.
-            Cardname = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
-        End If
-        rs.Close()
-        WinConn.Close()
+        Try
+            WinConn = New OdbcConnection(WinGiftStr)
+            WinConn.Open()
+            SQL = "select * from branch where brano=?"
+            WinConnCom = New OdbcCommand(SQL, WinConn)
+            WinConnCom.Parameters.AddWithValue("brano", brano.Text)
+            rs = WinConnCom.ExecuteReader
+            If rs.Read Then
+                sbranch.Text = rs("branch")
+                ' The branch number plus the zero-padded card number, filling 10 characters. Branch 12
+                ' and card 1234 give 1200001234.
+                Cardname = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
+            End If
+        Catch ex As Exception
+            MsgBox("讀卡有誤,請插入會員卡", , "Error")
+            Pcoin_Data.ICreader_DATA(Reader, "2," & Asc("J")) '歸還票卡
+            If RF_ST = True Then
+                _cardPolling.start(cbReader)
+            End If
+            If VIP_ST = True Then
+                PressSTOP = False
+                Pollreader.Enabled = True
+            End If
+            Exit Sub
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            If WinConn IsNot Nothing Then WinConn.Close()
+        End Try
         ' Fields are written in the same order and byte widths as the balance record was read.
         ' Store uses 2 bytes and the date 4; most others use 3. Changing a width shifts every
         ' later field. Type stays "C", the level slot is written as "N", the flag slot as the
