@@ -63,12 +63,14 @@ Partial Public Class csoeater
             ' matches zero rows and the totals are silently lost.
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             SQL = "select * from teater where date=? and logbrano=?"
             sqlArgs = New String() {LogDay, userlogin.Branch_NO}
             WinConnCom = New OdbcCommand(SQL, WinConn)
             AddSqlArgs(WinConnCom, sqlArgs)
             rs = WinConnCom.ExecuteReader()
             If Not rs.Read Then
+                rs.Close()
                 SQL = "insert into teater (date,logbrano) values (?,?);"
                 sqlArgs = New String() {LogDay, userlogin.Branch_NO}
                 WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -191,7 +193,9 @@ Partial Public Class csoeater
                     AddSqlArgs(WinConnCom, sqlArgs)
                     WinConnCom.ExecuteNonQuery()
             End Select
-            WinConn.Close()
+            Finally
+                WinConn.Close()
+            End Try
             If RF_ST Then
                 _cardPolling.StopPolling()
             End If
