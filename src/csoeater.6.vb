@@ -10,7 +10,7 @@ Partial Public Class csoeater
         _cardPolling.StopPolling()
         InsrtMSG.Visible = False
         ResData = RF_Read(ViPIDSTR, 5, 3)
-        If ResData = "ERROR"" Then" Then
+        If ResData = "ERROR" Then
             connActive = False
             MsgBox(GLang(userlogin.Area_Loca, "msgnotid"), vbOKOnly, GLang(userlogin.Area_Loca, "msgerror"))
             Check_IDcard = False
@@ -30,6 +30,7 @@ Partial Public Class csoeater
         End If
         WinConn = New Odbc.OdbcConnection(WinGiftStr)
         WinConn.Open()
+        Try
         SQL = "select * from userid where id=? order by id"
         WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
         ' The user id is the trimmed SelData field at (11,12) of the card data.
@@ -55,7 +56,7 @@ Partial Public Class csoeater
                     ResNM = InputBox("1. 彩票T卡   2. Bonus B 卡    0.取消", "選擇 0,1.2", "")
                     ' The prompt repeats until the answer is 0, 1 or 2.
                     Do While True
-                        Select Case ResNM
+                        Select Case Val(ResNM)
                             Case 0
                                 Exit Do
                             Case 1
@@ -73,7 +74,7 @@ Partial Public Class csoeater
                     Loop
                     ' Choosing 0 cancels: the ID state is reset and the reader and connection are
                     ' closed before leaving.
-                    If ResNM = 0 Then
+                    If Val(ResNM) = 0 Then
                         IDoK = 0
                         vticket.ReadOnly = True
                         vticket.Text = 0
@@ -82,7 +83,7 @@ Partial Public Class csoeater
                         Check_IDcard = False
                         escbutton.PerformClick()
                         Exit Function
-                    ElseIf ResNM = 2 Then
+                    ElseIf Val(ResNM) = 2 Then
                         machno.ReadOnly = False
                         machno.Text = ""
                         machine.Text = ""
@@ -109,6 +110,10 @@ Partial Public Class csoeater
         WinConn.Close()
         Check_IDcard = True
         Msg.Text = "ID" & GLang(userlogin.Area_Loca, "msgremove")
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            WinConn.Close()
+        End Try
     End Function
 
     ''' <summary>
