@@ -11,6 +11,8 @@ Partial Public Class csoeater
     Inherits System.Windows.Forms.Form
 
     Private Sub f1button_Click(sender As System.Object, e As System.EventArgs) Handles f1button.Click
+        ' While a transaction is pending (f8button enabled), no new scan starts.
+        If f8button.Enabled = True Then Exit Sub
         CKID = 0
         IDoK = 0
         fungroup.Enabled = False
@@ -21,8 +23,6 @@ Partial Public Class csoeater
 
         PressSTOP = False
         Pollreader.Enabled = False
-        ' While a transaction is pending (f8button enabled), no new scan starts.
-        If f8button.Enabled = True Then Exit Sub
         Dim xx As Integer
         DIG = 0
         ' Scans the counting machines in turn until one reports tickets or PressSTOP is set.
@@ -102,11 +102,13 @@ Partial Public Class csoeater
             If Val(EaterRead) <> 0 Then
 
                 ' Once a nonzero count is read, "00800" is sent again and again until the
-                ' reply status is "00600". This loop has no other exit, and it runs without
-                ' DoEvents, so the call does not return until that reply arrives.
+                ' reply status is "00600". The loop also ends when the port reports an error
+                ' or PressSTOP is set, and the count is then returned as "0".
                 Do
+                    Application.DoEvents()
                     WatchEat = EatCheck(xx, "00800")
-                Loop While Mid(WatchEat, 2, 5) <> "00600"
+                Loop While Mid(WatchEat, 2, 5) <> "00600" And WatchEat <> "Error" And PressSTOP = False
+                If Mid(WatchEat, 2, 5) <> "00600" Then EaterRead = "0"
             End If
         ElseIf childbuff = "00600" Then
             EaterRead = "0"
@@ -192,6 +194,7 @@ Partial Public Class csoeater
         End If
         If Asc(e.KeyChar) = 13 Then
             WinConn = New Odbc.OdbcConnection(WinGiftStr)
+            Try
             WinConn.Open()
             SQL = "select * from machine where machno=? and logbrano=?"
             WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
@@ -213,6 +216,10 @@ Partial Public Class csoeater
             End If
             rs.Close()
             WinConn.Close()
+            Finally
+                If rs IsNot Nothing Then rs.Close()
+                WinConn.Close()
+            End Try
             ' Once the machine is found, its code is locked and the ticket box is opened for
             ' input.
             machno.ReadOnly = True
@@ -318,9 +325,8 @@ Partial Public Class csoeater
         IDoK = 0
         InsrtMSG.Visible = False
         Panel3.Visible = False
-        ' The F1 scan loop only stops on PressSTOP, and ESC sets that flag only when VIP_ST is
-        ' on.
-        If VIP_ST = True Then PressSTOP = True
+        ' The F1 scan loop only stops on PressSTOP, and ESC sets that flag.
+        PressSTOP = True
         machno.ReadOnly = True
         fungroup.Enabled = True
         f8button.Enabled = False
@@ -493,6 +499,7 @@ Partial Public Class csoeater
             e.Graphics.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", gSmall, Brushes.Black, 0, 195)
             e.Graphics.DrawString("本券不得轉售或偽造，如經發現，依法處理。", gSmall, Brushes.Black, 0, 210)
         End If
+        gSets.Dispose() : gSmall.Dispose() : gMid.Dispose() : g10.Dispose() : g15.Dispose() : g20.Dispose() : g22.Dispose()
 
 
     End Sub
