@@ -99,9 +99,7 @@ Partial Public Class csoeater
                 fungroup.Enabled = False
                 vticket.ReadOnly = True
                 If RF_ST Then
-                    If _cardPolling.isBusy() Then
-                        _cardPolling.StopPolling()
-                    Else
+                    If Not _cardPolling.isBusy() Then
                         _cardPolling.start(cbReader)
                     End If
                 End If
