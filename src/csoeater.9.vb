@@ -198,6 +198,14 @@ Partial Public Class csoeater
             Application.DoEvents()
         Loop
         JSONString = HttpClient.responseText
+        If UCase(Json("status", JSONString)) = "ERROR" Then
+            MsgBox("存票失敗", , "Error")
+            InsrtMSG.Visible = False
+            Panel3.Visible = True
+            QrCode.Text = ""
+            QrCode.Focus()
+            Exit Sub
+        End If
         newtick.Text = Val(vticket.Text) + amount
 
         WinConn = New OdbcConnection(WinGiftStr)
