@@ -230,6 +230,7 @@ Partial Public Class csoexchange
 
                     ResData = Change_ID(ViPIDSTR, newViPIDSTR, 2)
                     If ResData = "ERROR" Then
+                        _cardPolling.StopPolling()
                         MsgBox("轉卡有誤", , "error")
                         Exit Sub
                     End If
@@ -458,6 +459,12 @@ err_Renamecard:
         End If
         If WinConn.State = ConnectionState.Open Then
             WinConn.Close()
+        End If
+        If FunCardRs IsNot Nothing AndAlso Not FunCardRs.IsClosed Then
+            FunCardRs.Close()
+        End If
+        If FunCardCon IsNot Nothing AndAlso FunCardCon.State = ConnectionState.Open Then
+            FunCardCon.Close()
         End If
         Exit Sub
     End Sub
