@@ -32,6 +32,7 @@ Partial Public Class csoexchange
         ' An already open connection ends the redeem, which stops a second click from posting the
         ' same grid twice. WinConn must already hold a connection object here.
         If WinConn.State = ConnectionState.Open Then Exit Sub
+        Try
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
         Tcost = 0
@@ -163,7 +164,7 @@ Partial Public Class csoexchange
             AddSqlValue(Val(exticket.Text))
             AddSqlValue(Tcost)
         Else
-            SQL = "update paybox set ticket=ticket+?,cost=cost+? where  brano=? and date=? and logbrano=?"
+            SQL = "update paybox set ticket=ticket+?,cost=cost+? where ban='' and brano=? and date=? and logbrano=?"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             AddSqlValue(Val(exticket.Text))
             AddSqlValue(Tcost)
@@ -174,6 +175,11 @@ Partial Public Class csoexchange
         WinConnCom.ExecuteNonQuery()
         rs.Close()
         WinConn.Close()
+        Finally
+            If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            WinConn.Close()
+        End Try
         MsgBox(GLang(userlogin.Area_Loca, "msgdone"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgend"))
         ' These resets only happen after every table has been written, so a failed post leaves the
         ' entries on screen.
