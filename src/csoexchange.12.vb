@@ -158,6 +158,10 @@ Partial Public Class csoexchange
 
                             Rec_Data = HttpClient.responseText
                             JSONString = Rec_Data
+                            If UCase(Json("status", JSONString)) = "ERROR" Then
+                                MsgBox(Json("error", JSONString), 0, "Error")
+                                Exit Sub
+                            End If
                         End If
                     Next
                 Else
@@ -185,6 +189,7 @@ Partial Public Class csoexchange
 
                     Rec_Data = HttpClient.responseText
                     JSONString = Rec_Data
+                    If UCase(Json("status", JSONString)) = "ERROR" Then MsgBox(Json("error", JSONString), 0, "Error") : Exit Sub
                 End If
                 DebitOK = False
                 SubCost = Round(Tcost / ToTalPoint * Val(addtick.Text), 2)
@@ -215,6 +220,7 @@ Partial Public Class csoexchange
 
                     Rec_Data = HttpClient.responseText
                     JSONString = Rec_Data
+                    If UCase(Json("status", JSONString)) = "ERROR" Then MsgBox(Json("error", JSONString), 0, "Error") : Exit Sub
 
                     newtick.Text = 0
                     addtick.Text = tickno
@@ -344,9 +350,9 @@ Partial Public Class csoexchange
             WinConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
 
         End If
+        rs.Close()
         WinConnCom.ExecuteNonQuery()
 
-        rs.Close()
         WinConn.Close()
 
         If Not EXCOME Then
