@@ -55,6 +55,8 @@ Partial Public Class csoexchange
             sG.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", vFONT, Brushes.Black, 0, 195)
             sG.DrawString("本券不得轉售或偽造，如經發現，依法處理。", vFONT, Brushes.Black, 0, 210)
         End If
+        sFont.Dispose() : vFONT.Dispose() : vFONT1.Dispose() : vFONT2.Dispose()
+        vFONT3.Dispose() : vFONT4.Dispose() : vFONT5.Dispose()
 
     End Sub
     Private Sub Grid1_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles Grid1.RowsRemoved
