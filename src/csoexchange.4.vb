@@ -336,7 +336,7 @@ Partial Public Class csoexchange
                 pConn.Open()
 
                 ' The row must match the member, the card's serial text and this branch as
-                ' lastbrano. Otherwise the redemption stops without restarting polling.
+                ' lastbrano.
                 SQL = "Select * from cardno where memberno=? and card_no=? and lastbrano=?"
                 pConnCom = New Odbc.OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("memberno", memberno.Text)
@@ -353,6 +353,12 @@ Partial Public Class csoexchange
                     MsgBox("請確認該卡號是否已鎖卡或查無此卡號", MsgBoxStyle.OkOnly, "無此卡號")
                     memberno.Text = ""
 
+                    connActive = False
+                    If RF_ST = True Then _cardPolling.start(cbReader)
+                    If VIP_ST = True Then
+                        PressSTOP = False
+                        Pollreader.Enabled = True
+                    End If
                     Exit Sub
                 End If
 
@@ -410,10 +416,10 @@ Partial Public Class csoexchange
                         connActive = False
                         MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgticketlow"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
                         Msg.Text = GLanguage.GLang(userlogin.Area_Loca, "msgticketlow")
-                        If RF_ST = True Then _cardPolling.StopPolling()
+                        If RF_ST = True Then _cardPolling.start(cbReader)
                         If VIP_ST = True Then
-                            PressSTOP = True
-                            Pollreader.Enabled = False
+                            PressSTOP = False
+                            Pollreader.Enabled = True
                         End If
                         Exit Sub
                     Else
@@ -571,8 +577,8 @@ Partial Public Class csoexchange
             WinConnCom.Parameters.AddWithValue("brano", brano.Text)
             WinConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
         End If
-        WinConnCom.ExecuteNonQuery()
         rs.Close()
+        WinConnCom.ExecuteNonQuery()
         WinConn.Close()
 
         ' DeGift runs after a full debit or a return. A partial debit instead asks for the next
