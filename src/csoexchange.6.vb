@@ -186,6 +186,8 @@ Partial Public Class csoexchange
                     Pcrs.Close()
                     pConn.Close()
                     MsgBox(GLang(userlogin.Area_Loca, "msglocked"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
+                    Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
+                    If RF_ST = True Then _cardPolling.start(cbReader)
                     Pollreader.Enabled = True
                     Exit Sub
                 End If
@@ -194,6 +196,8 @@ Partial Public Class csoexchange
                     pConn.Close()
                     MsgBox("附屬卡無法使用", MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
                     connActive = False
+                    Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
+                    If RF_ST = True Then _cardPolling.start(cbReader)
                     Pollreader.Enabled = True
                     Exit Sub
                 End If
@@ -207,6 +211,7 @@ Partial Public Class csoexchange
                 Result = MsgBox("彩票數不足是否續卡使用？", MsgBoxStyle.YesNo, GLang(userlogin.Area_Loca, "msgticketlow"))
                 If Result = MsgBoxResult.No Then
                     connActive = False
+                    Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                     If RF_ST = True Then _cardPolling.start(cbReader)
                     If VIP_ST = True Then
                         PressSTOP = False
@@ -323,6 +328,7 @@ Partial Public Class csoexchange
             Else
                 SQL = "update paybox set ticket=ticket+'" & Val(addtick.Text) & "',cost=cost+'" & SubCost & "' where  brano=? and date='" & YY & "-" & MM & "' and logbrano=? and ban='*'"
             End If
+            rs.Close()
             WinConnCom = New OdbcCommand(SQL, WinConn)
             ' ODBC binds "?" markers by position, so parameters must be added in the order they
             ' appear: logbrano first for the insert, brano first for the update.
@@ -334,7 +340,6 @@ Partial Public Class csoexchange
                 WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
             End If
             WinConnCom.ExecuteNonQuery()
-            rs.Close()
             WinConn.Close()
             ' DeGift runs only when the redemption is complete or for EXCOME; a split redemption
             ' asks for the next card instead.
