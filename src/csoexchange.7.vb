@@ -124,6 +124,7 @@ Partial Public Class csoexchange
                 If Pcrs.Item("ban") = "*" Then
                     Pcrs.Close()
                     pConn.Close()
+                    ICreader_DATA(Reader, "2," & 74)
                     MsgBox(GLang(userlogin.Area_Loca, "msglocked"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
                     If RF_ST Then _cardPolling.start(cbReader)
                     If VIP_ST Then PressSTOP = False : Pollreader.Enabled = True
@@ -133,6 +134,7 @@ Partial Public Class csoexchange
                     pConn.Close()
                     MsgBox("附屬卡無法使用", MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
                     connActive = False
+                    ICreader_DATA(Reader, "2," & 74)
                     If RF_ST Then _cardPolling.start(cbReader)
                     If VIP_ST Then PressSTOP = False : Pollreader.Enabled = True
                     Exit Sub
