@@ -11,6 +11,7 @@ Partial Public Class csoexchange
         If WinConn.State = ConnectionState.Open Then Exit Sub
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
+        Try
         For i = 0 To Grid2.Rows.Count - 1
             If Trim(Grid2.Rows(i).Cells(0).Value) <> "" Then
                 ' Every non-blank ticket number listed in Grid2 goes back to unused by clearing
@@ -21,7 +22,9 @@ Partial Public Class csoexchange
                 j = WinConnCom.ExecuteNonQuery
             End If
         Next
-        WinConn.Close()
+        Finally
+            WinConn.Close()
+        End Try
         Grid2.Rows.Clear()
         Paper_total.Text = 0
         exbarcode.Text = ""
@@ -87,13 +90,16 @@ L2:
     End Sub
     Private Sub Grid1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.SelectionChanged
         If Grid1.Rows.Count > 0 Then
+            Dim oldImg As Image = ShowGift.Image
             If Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value <> "" Then
                 GroupBox4.Text = Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(1).Value
                 On Error Resume Next
                 ' The photo name is characters 3 to 8 of the prize code, so code "AB123456" loads
                 ' "123456.jpg" from Picpath.
                 If File.Exists(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg") Then
-                    ShowGift.Image = Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg")
+                    Dim fileImg As Image = Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg")
+                    ShowGift.Image = New Bitmap(fileImg)
+                    fileImg.Dispose()
                 Else
                     ShowGift.Image = Nothing
                 End If
@@ -101,6 +107,7 @@ L2:
                 GroupBox4.Text = "品名"
                 ShowGift.Image = Nothing
             End If
+            If oldImg IsNot Nothing AndAlso oldImg IsNot ShowGift.Image Then oldImg.Dispose()
         End If
     End Sub
     Private Sub Button9_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button9.Click
