@@ -91,7 +91,7 @@ Partial Public Class csoposeater
                 point.Text = Val(HexDec(SelData("H", ResData, 16, 3)))
                 redate.Text = Trim(HexDec(SelData("H", ResData, 20, 4)))
                 redate.Text = Mid(redate.Text, 1, 4) & "/" & Mid(redate.Text, 5, 2) & "/" & Mid(redate.Text, 7, 8)
-                If IsDate(isudate.Text) = False Then isudate.Text = redate.Text
+                If IsDate(redate.Text) = False Then redate.Text = LogDay
                 Flag.Text = SelData("C", ResData, 19, 1)
                 ' A card issued by another branch is always flagged "1", whatever flag byte it
                 ' carries.
@@ -100,6 +100,7 @@ Partial Public Class csoposeater
                 newtick.Text = Val(ticket.Text) + Val(addtick.Text)
                 Cardname = ""
                 WinConn = New Odbc.OdbcConnection(WinGiftStr)
+                Try
                 WinConn.Open()
                 ' ODBC binds "?" by position, so the "@brano" name is not used. Parameter order
                 ' must match the placeholders.
@@ -107,6 +108,7 @@ Partial Public Class csoposeater
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
                 WinConnCom.Parameters.AddWithValue("@brano", brano.Text)
                 rs = WinConnCom.ExecuteReader()
+                Try
                 If rs.Read Then
                     sbranch.Text = rs.Item("branch")
                     ' Branch number plus the card number padded so the whole name is 10
@@ -114,8 +116,12 @@ Partial Public Class csoposeater
                     ' "A120001234". If no branch row matches, the name stays empty.
                     Cardname = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
                 End If
+                Finally
                 rs.Close()
+                End Try
+                Finally
                 WinConn.Close()
+                End Try
                 Dim strcho As String
                 ' Field order and widths mirror the offsets read above, from the kind byte at 3
                 ' through the total at 24. The level is always written as "N", the flag byte as
