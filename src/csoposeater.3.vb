@@ -138,7 +138,7 @@ Partial Public Class csoposeater
             Flag.Text = Pcoin_Data.SelData("C", ResData, 18, 1)
             redate.Text = Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4)))
             redate.Text = Mid(redate.Text, 1, 4) & "/" & Mid(redate.Text, 5, 2) & "/" & Mid(redate.Text, 7, 8)
-            If Not IsDate(isudate.Text) Then isudate.Text = redate.Text
+            If Not IsDate(redate.Text) Then redate.Text = isudate.Text
             total.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 23, 3))
             newtick.Text = Val(ticket.Text) + Val(addtick.Text)
             If Val(Flag.Text) <> 1 And kindclass.Text <> "M" Then
