@@ -52,17 +52,19 @@ Partial Public Class csoposeater
             pConn.Close()
             WinConn = New Odbc.OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             ' Every teater update below only adds to the row for today and this branch. If that
             ' row is missing, the updates change nothing, so it is created first.
             SQL = "select * from teater where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "'"
             WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
             rs = WinConnCom.ExecuteReader
-            If Not rs.Read Then
+            Dim teaterFound As Boolean = rs.Read
+            rs.Close()
+            If Not teaterFound Then
                 SQL = "insert into teater (date,logbrano) values ('" & LogDay & "','" & userlogin.Branch_NO & "');"
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
                 WinConnCom.ExecuteNonQuery()
             End If
-            rs.Close()
 
             ' The FUNCARD stock row changes only for a reader-2 card that is not a member card,
             ' has an empty card_no and a Flag other than 1.
@@ -177,7 +179,9 @@ Partial Public Class csoposeater
                     WinConnCom.ExecuteNonQuery()
 
             End Select
+            Finally
             WinConn.Close()
+            End Try
             ' Polling is stopped again after the writes, before the display is updated.
             If RF_ST = True Then _cardPolling.StopPolling()
             ' Each line is left-padded to 20 characters so the number is right-aligned. For
