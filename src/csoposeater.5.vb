@@ -14,7 +14,7 @@ Partial Public Class csoposeater
         _cardPolling.StopPolling()
         InsrtMSG.Visible = False
         ResData = RF_Read(ViPIDSTR, 5, 3)
-        If (ResData = "ERROR"" Then") Then
+        If (ResData = "ERROR") Then
             connActive = False  '停loss
             MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgnotid"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
             Check_IDcard = False
@@ -35,6 +35,7 @@ Partial Public Class csoposeater
 
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
+        Try
         ' ODBC matches parameters by position, not by name. The single value added below fills the
         ' one "?".
         SQL = "select * from userid where id=? order by id"
@@ -59,7 +60,7 @@ Partial Public Class csoposeater
                     card = InputBox("1. 彩票T卡   2. Bonus B 卡    0.取消", "選擇 0,1.2")
                     ' Keeps asking until the answer is 0, 1 or 2.
                     While (True)
-                        Select Case card
+                        Select Case Val(card)
                             Case 0
                                 Exit While
                             Case 1
@@ -77,7 +78,7 @@ Partial Public Class csoposeater
                     End While
                     ' Cancelling closes the reader and the connection before returning, just as
                     ' the lookup-failure branch does.
-                    If card = 0 Then
+                    If Val(card) = 0 Then
                         IDoK = 0
                         vticket.ReadOnly = True
                         vticket.Text = 0
@@ -87,7 +88,7 @@ Partial Public Class csoposeater
                         escbutton.PerformClick()
                         Exit Function
                     End If
-                    If card = 2 Then
+                    If Val(card) = 2 Then
                         machno.ReadOnly = False
                         machno.Text = ""
                         machine.Text = ""
@@ -115,6 +116,10 @@ Partial Public Class csoposeater
         WinConn.Close()
         Check_IDcard = True
         Msg.Text = "ID" + GLanguage.GLang(userlogin.Area_Loca, "msgremove")
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            WinConn.Close()
+        End Try
     End Function
 
     Private Sub vticket_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
