@@ -9,6 +9,11 @@ Partial Public Class csoposeater
     Private Sub f1button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles f1button.Click
         Dim ua As Integer
 
+        ' While F8 is enabled a transaction is pending, so no new function can start.
+        If f8button.Enabled = True Then
+            GoTo 100
+        End If
+
         CKID = 0
         IDoK = 0
         fungroup.Enabled = False
@@ -17,11 +22,6 @@ Partial Public Class csoposeater
         Fun_Key = "F1"
         PressSTOP = False
         Pollreader.Enabled = False
-
-        ' While F8 is enabled a transaction is pending, so no new function can start.
-        If f8button.Enabled = True Then
-            GoTo 100
-        End If
 
         DIG = 0
         ' Scans enabled ports from SETPORT to 4 until one reports tokens. DoEvents lets a click
@@ -120,11 +120,13 @@ Partial Public Class csoposeater
             xinput = Val(Mid(ux, 7, 8))
             If Val(xinput) <> 0 Then
                 ' Once the machine has reported tokens, it is sent 00800 again and again until it
-                ' answers 00600.
+                ' answers 00600, the port fails or PressSTOP is set. Unacknowledged tokens count as zero.
                 ux = EatCheck(xx, "00800")
-                Do While Mid(ux, 2, 5) <> "00600"
+                Do While Mid(ux, 2, 5) <> "00600" And ux <> "Error" And Not PressSTOP
+                    Application.DoEvents()
                     ux = EatCheck(xx, "00800")
                 Loop
+                If Mid(ux, 2, 5) <> "00600" Then xinput = "0"
             End If
 
         Else
@@ -223,6 +225,7 @@ Partial Public Class csoposeater
         If Asc(e.KeyChar) = 13 Then
 
             WinConn = New Odbc.OdbcConnection(WinGiftStr)
+            Try
 
             WinConn.Open()
             ' ODBC binds ? markers by position, so the parameters must be added in this order.
@@ -248,6 +251,9 @@ Partial Public Class csoposeater
             End If
             rs.Close()
             WinConn.Close()
+            Finally
+                WinConn.Close()
+            End Try
             machno.ReadOnly = True
             vticket.ReadOnly = False
             vticket.Text = ""
@@ -341,8 +347,8 @@ Partial Public Class csoposeater
         IDoK = 0
         InsrtMSG.Visible = False
         Panel3.Visible = False
-        ' Only with VIP_ST does ESC set PressSTOP and so end the F1 port scan.
-        If VIP_ST Then
+        ' ESC sets PressSTOP with VIP_ST or while F1 is active, and so ends the F1 port scan.
+        If VIP_ST Or Fun_Key = "F1" Then
             PressSTOP = True
         End If
         machno.ReadOnly = True
@@ -509,6 +515,13 @@ Partial Public Class csoposeater
             mygraphic.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", myfont1, Brushes.Black, 0, 195)
             mygraphic.DrawString("本券不得轉售或偽造，如經發現，依法處理。", myfont1, Brushes.Black, 0, 210)
         End If
+        myfont.Dispose()
+        myfont1.Dispose()
+        myfont7.Dispose()
+        myfont5.Dispose()
+        myfont2.Dispose()
+        myfont3.Dispose()
+        myfont4.Dispose()
     End Sub
 
     Private Sub f8button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles f8button.Click
