@@ -206,6 +206,16 @@ Partial Public Class csoposeater
 
         JSONString = HttpClient.responseText
 
+        If UCase(vgift_lib.Json("status", JSONString)) = "ERROR" Then
+            MsgBox("存票失敗", 0, "Error")
+            InsrtMSG.Visible = False
+            Panel3.Visible = True 'Panel3 set to Visible
+            QrCode.Text = ""
+            QrCode.Focus()
+
+            Exit Sub
+        End If
+
         newtick.Text = Val(vticket.Text) + tickno
 
 
