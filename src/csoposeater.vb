@@ -24,7 +24,7 @@ Partial Public Class csoposeater
         End If
         If CheckData = "ERROR" Then
             CheckData = ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("O"))
-            icWRJLData = CheckData
+            icWRJLData = "ERROR"
             Exit Function
         End If
 
@@ -72,9 +72,8 @@ Partial Public Class csoposeater
                     Exit Function
                 End If
                 If CheckData = "ERROR" Then
-                    ' The value "ERROR" set here is kept only if the last recovery command also
-                    ' answers ERROR. Otherwise the function runs on and returns CheckData from
-                    ' that command instead.
+                    ' The value "ERROR" set here is returned whatever the recovery commands
+                    ' answer.
                     icWRJLData = "ERROR"
                     CheckData = ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("O"))
                     CheckData = ICreader_DATA(Reader_Port, "2," & Asc("J"))
@@ -84,6 +83,7 @@ Partial Public Class csoposeater
                         icWRJLData = CheckData
                         Exit Function
                     End If
+                    Exit Function
                 Else
                     icWRJLData = "OK"
                 End If
@@ -104,6 +104,7 @@ Partial Public Class csoposeater
                         icWRJLData = CheckData
                         Exit Function
                     End If
+                    Exit Function
                 Else
                     icWRJLData = CheckData
                 End If
@@ -148,6 +149,7 @@ Partial Public Class csoposeater
                         icWRJLData = CheckData
                         Exit Function
                     End If
+                    Exit Function
                 Else
                     icWRJLData = CheckData
                 End If
@@ -253,6 +255,7 @@ Partial Public Class csoposeater
         ' match.
         cardid = Trim(SelData("C", ResData, 12, 12))
         WinConn = New OdbcConnection(WinGiftStr)
+        Try
         WinConn.Open()
         SQL = "select * from userid where id=? order by id"
         WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -287,7 +290,7 @@ Partial Public Class csoposeater
                     Do While 1 = 1
                         ' Xre is a String compared with numeric cases, so it is converted to a
                         ' number. For example, " 1" or "1.0" both match case 1.
-                        Select Case Xre
+                        Select Case If(IsNumeric(Xre), CDbl(Xre), -1)
                             Case 0
                                 Exit Do
                             Case 1
@@ -350,6 +353,10 @@ Partial Public Class csoposeater
         WinConn.Close()
 
         Msg.Text = "ID" & GLanguage.GLang(userlogin.Area_Loca, "msgremove")
+        Finally
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            WinConn.Close()
+        End Try
     End Sub
 
 
