@@ -233,12 +233,12 @@ Partial Public Class csoposexchange
             SQL = "update paybox set ticket=ticket+?,cost=cost+? where  brano=? and date=? and logbrano=? and ban='*'"
             payParams = New Object() {CStr(Val(addtick.Text)), CStr(SubCost), brano.Text, YY & "-" & MM, userlogin.Branch_NO & ""}
         End If
+        rs.Close()
         WinConnCom = New OdbcCommand(SQL, WinConn)
         For Each payParam As Object In payParams
             WinConnCom.Parameters.AddWithValue("?", payParam)
         Next
         WinConnCom.ExecuteNonQuery()
-        rs.Close()
         WinConn.Close()
         If EXCOME = False Then
             If DebitOK = False Then
