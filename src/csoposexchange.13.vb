@@ -52,6 +52,13 @@ Partial Public Class csoposexchange
             grGraphics.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", ft, Brushes.Black, 0, 195)
             grGraphics.DrawString("本券不得轉售或偽造，如經發現，依法處理。", ft, Brushes.Black, 0, 210)
         End If
+        ft_bar.Dispose()
+        ft.Dispose()
+        ft1.Dispose()
+        ft2.Dispose()
+        ft3.Dispose()
+        ft4.Dispose()
+        ft5.Dispose()
     End Sub
 
     Private Sub Grid1_RowsRemoved(sender As Object, e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles Grid1.RowsRemoved
