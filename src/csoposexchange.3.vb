@@ -346,6 +346,14 @@ Partial Public Class csoposexchange
                     Me.Msg.Text = "已完成跨店搜尋,查無此卡號......."
                     MsgBox("請確認該卡號是否已鎖卡或查無此卡號", MsgBoxStyle.OkOnly, "無此卡號")
                     memberno.Text = ""
+                    connActive = False
+                    If RF_ST = True Then
+                        Me._cardPolling.start(Me.cbReader)
+                    End If
+                    If VIP_ST = True Then
+                        PressSTOP = False
+                        Pollreader.Enabled = True
+                    End If
                     Exit Sub
                 Else
                     If EXCOME = False Then
@@ -404,11 +412,11 @@ Partial Public Class csoposexchange
                         MsgBox(GLang(userlogin.Area_Loca, "msgticketlow"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
                         Me.Msg.Text = GLang(userlogin.Area_Loca, "msgticketlow")
                         If RF_ST = True Then
-                            Me._cardPolling.StopPolling()
+                            Me._cardPolling.start(Me.cbReader)
                         End If
                         If VIP_ST = True Then
-                            PressSTOP = True
-                            Pollreader.Enabled = False
+                            PressSTOP = False
+                            Pollreader.Enabled = True
                         End If
                         If addtick.Text <> exticket.Text Then
                         End If
@@ -551,12 +559,12 @@ Partial Public Class csoposexchange
             SQL = "update paybox set ticket=ticket+'" & Val(addtick.Text) & "',cost=cost+'" & SubCost & "' where  brano=? and date='" & tmon & "-" & tdate & "' and logbrano=? and ban='*'"
             SqlArgs = {brano.Text, userlogin.Branch_NO}
         End If
+        rs.Close()
         WinConnCom = New OdbcCommand(SQL, WinConn)
         For argNo = 0 To SqlArgs.Length - 1
             WinConnCom.Parameters.AddWithValue("@p" & argNo, SqlArgs(argNo))
         Next
         WinConnCom.ExecuteNonQuery()
-        rs.Close()
         WinConn.Close()
 
         ' A partial debit (DebitOK) restarts polling for the next card instead of finishing. With
