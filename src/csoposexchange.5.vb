@@ -180,6 +180,8 @@ Partial Public Class csoposexchange
                 Pcrs.Close()
                 pConn.Close()
                 MsgBox(GLang(userlogin.Area_Loca, "msglocked"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
+                Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
+                If RF_ST Then _cardPolling.start(cbReader)
                 Pollreader.Enabled = True
                 Exit Sub
             End If
@@ -188,6 +190,8 @@ Partial Public Class csoposexchange
                 Pcrs.Close()
                 pConn.Close()
                 MsgBox("附屬卡無法使用", MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
+                Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
+                If RF_ST Then _cardPolling.start(cbReader)
                 connActive = False
                 Pollreader.Enabled = True
                 Exit Sub
@@ -201,6 +205,7 @@ Partial Public Class csoposexchange
             Result = MsgBox("彩票數不足是否續卡使用？", MsgBoxStyle.YesNo, GLang(userlogin.Area_Loca, "msgticketlow"))
             If Result = MsgBoxResult.No Then
                 connActive = False
+                Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                 If RF_ST Then _cardPolling.start(cbReader)
                 If VIP_ST Then
                     PressSTOP = False
@@ -292,6 +297,7 @@ Partial Public Class csoposexchange
             '***************************************************
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             '**************************************************************(22-10-23)
             SQL = "insert into subpaybox (date,brano,vtime,cardkind,cardno,fntick,extick,excost,ban,memberno) " & "values (?,?,?,'T',?,?,?,?,'*',?)"
             WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -318,14 +324,17 @@ Partial Public Class csoposexchange
                 SQL = "update paybox set ticket=ticket+?,cost=cost+? where  brano=? " & "and date='" & YY & "-" & MM & "' and logbrano=? and ban='*'"
                 payParams.AddRange({CStr(Val(addtick.Text)), CStr(SubCost), brano.Text, userlogin.Branch_NO})
             End If
+            rs.Close()
             WinConnCom = New OdbcCommand(SQL, WinConn)
             For p As Integer = 0 To payParams.Count - 1
                 WinConnCom.Parameters.AddWithValue("@p" & p, payParams(p))
             Next
             WinConnCom.ExecuteNonQuery()
             '*****修改END******************************************************
-            rs.Close()
-            WinConn.Close()
+            Finally
+                If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+                WinConn.Close()
+            End Try
             '/////////////////////////////////////////////////////////////////////////////////////////////
             If EXCOME = False Then
                 If DebitOK = False Then
