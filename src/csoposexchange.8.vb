@@ -94,16 +94,21 @@ L2:
                 ' The picture file is named by characters 3 to 8 of the gift code, so "AB123456"
                 ' loads "123456.jpg".
                 If System.IO.File.Exists(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg") Then
-                    ShowGift.Image = Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg")
+                    SetGiftImage(Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg"))
                 Else
-                    ShowGift.Image = Nothing
+                    SetGiftImage(Nothing)
                 End If
             Else
                 GroupBox4.Text = "品名"
-                ShowGift.Image = Nothing
+                SetGiftImage(Nothing)
             End If
         End If
 
+    End Sub
+    Private Sub SetGiftImage(ByVal img As Image)
+        Dim oldImg As Image = ShowGift.Image
+        ShowGift.Image = img
+        If oldImg IsNot Nothing AndAlso oldImg IsNot img Then oldImg.Dispose()
     End Sub
     Private Sub Button11_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button11.Click
         Dim i As Integer
@@ -113,6 +118,7 @@ L2:
         If WinConn.State = ConnectionState.Open Then Exit Sub
         WinConn = New Odbc.OdbcConnection(WinGiftStr)
         WinConn.Open()
+        Try
         For i = 0 To Grid2.Rows.Count - 1
             If Trim(Grid2.Rows(i).Cells(0).Value) <> "" Then
                 ' Clearing mark and intime lets each scanned voucher be scanned again.
@@ -122,7 +128,9 @@ L2:
                 WinConnCom.ExecuteNonQuery()
             End If
         Next
+        Finally
         WinConn.Close()
+        End Try
         Grid2.Rows.Clear()
         Paper_total.Text = 0
         exbarcode.Text = ""
