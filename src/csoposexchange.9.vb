@@ -22,8 +22,8 @@ Partial Public Class csoposexchange
         Dim CardDays As Double
         Dim CardMoney As Double
         Dim CardPoint As Long
-        Dim Vtime As String = Strings.Right("00" & Hex(Val(Mid(LogDay, 1, 4)) - 1991), 2) & Hex(Val(Mid(LogDay, 6, 2)))
         LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(DateAndTime.Day(Today))), 2)
+        Dim Vtime As String = Strings.Right("00" & Hex(Val(Mid(LogDay, 1, 4)) - 1991), 2) & Hex(Val(Mid(LogDay, 6, 2)))
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2)
         CardData3 = Trim(Str(Year(CDate(LogDay)))) & Strings.Right("00" & Trim(Str(Month(CDate(LogDay)))), 2) & Strings.Right("00" & Trim(Str(DateAndTime.Day(CDate(LogDay)))), 2)
         InsrtMSG.Visible = False
@@ -170,6 +170,7 @@ Partial Public Class csoposexchange
             End If
             ResData = Change_ID(ViPIDSTR, newViPIDSTR, 2)
             If ResData = "ERROR" Then
+                _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
                 Exit Sub
             End If
@@ -343,5 +344,6 @@ ErrRead:
         card_no.Text = "" : memberno.Text = "" : member_no.Text = ""
         If pConn.State = ConnectionState.Open Then pConn.Close()
         If WinConn.State = ConnectionState.Open Then WinConn.Close()
+        If FunCardCon IsNot Nothing AndAlso FunCardCon.State = ConnectionState.Open Then FunCardCon.Close()
     End Sub
 End Class
