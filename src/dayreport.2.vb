@@ -41,6 +41,7 @@ Partial Public Class dayreport
         ' The grid is cleared first so that loading again does not add the rows twice.
         Grid1.Rows.Clear()
         ' Each section opens its own connection and closes it when its reader is done.
+        Try
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
         '銷售狀況
@@ -406,6 +407,11 @@ Partial Public Class dayreport
         End While
         Pcrs.Close()
         pConn.Close()
+        Finally
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            If Pcrs IsNot Nothing AndAlso Not Pcrs.IsClosed Then Pcrs.Close()
+            If pConn IsNot Nothing Then pConn.Close()
+        End Try
         ' Button3 is enabled only if all nine queries finish. An exception earlier leaves it
         ' disabled.
         Button3.Enabled = True
