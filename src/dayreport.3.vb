@@ -43,6 +43,7 @@ Partial Public Class dayreport
         Grid9.Rows.Clear()
         ' Each list opens its own connection and closes it after reading. This leaves pConn closed
         ' between runs, which is the state the guard at the top checks.
+        Try
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
         If bYYMMDD = eYYMMDD Then
@@ -457,6 +458,9 @@ Partial Public Class dayreport
         Loop
         Pcrs.Close()
         pConn.Close()
+        Finally
+            pConn.Close()
+        End Try
         Button3.Enabled = True
         Tabno = 8
     End Sub
