@@ -9,10 +9,9 @@ Partial Public Class dayreport
         Dim objExcel As Object
         Dim objWorkBk As Object
         objExcel = CreateObject("excel.application")
-        objWorkBk = CreateObject("excel.sheet")
         objExcel.Visible = True
         '新增活頁簿
-        objExcel.workbooks.Add()
+        objWorkBk = objExcel.workbooks.Add()
         '新增值=0
         Label8.Text = 0
         ' This marks the new workbook as unchanged. The writes below mark it changed again.
