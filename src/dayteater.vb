@@ -142,7 +142,7 @@ Public Class dayteater
         Else
             ' Str drops leading zeros from the year, and Trim removes the space Str puts before
             ' the number.
-            yy.Text = Trim(Str(yy.Text))
+            yy.Text = Trim(Str(Val(yy.Text)))
             ' The month is padded to two digits, e.g. 5 becomes 05, so YYMM becomes 2024-05.
             mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
             YYMM = yy.Text & "-" & mm.Text
@@ -174,7 +174,7 @@ Public Class dayteater
             VNGiftStr = userlogin.WinGift_Str
             MDBStr = userlogin.MDB_Str
 
-
+            Conn.Close()
             Try
                 Conn = New OdbcConnection(VNGiftStr)
                 Conn.Open()
