@@ -147,6 +147,7 @@ Public Class disexglist
         Else
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             GRID1.Rows.Clear()
 
             ' ODBC binds "?" placeholders by position, not by name, so the two AddWithValue calls
@@ -169,8 +170,10 @@ Public Class disexglist
                 Label5.Text = Val(Label5.Text) + 1
                 Label7.Text = Val(Label7.Text) + (Winrs("qty") * Math.Round((Winrs("untick") * Winrs("exrate") / 100)))
             End While
-            Winrs.Close()
-            WinConn.Close()
+            Finally
+                If Winrs IsNot Nothing Then Winrs.Close()
+                WinConn.Close()
+            End Try
             ' This also runs when no rows match, leaving an empty grid with both totals at 0 that
             ' can still be printed.
             MsgBox("結束", MsgBoxStyle.OkOnly, "End")
@@ -232,6 +235,7 @@ Public Class disexglist
         Dim sPrintFont4 As Font = New Font("新細明體", 10)
         Dim g As Graphics = e.Graphics
         Dim X As Integer
+        Try
 
         ' Leaving here without setting HasMorePages yields a single blank page.
         If GRID1.Rows.Count = 0 Then
@@ -301,5 +305,10 @@ Public Class disexglist
             ' Resetting Page lets a later preview or print start again from the first page.
             Page = 0
         End If
+        Finally
+            sPrintFont3.Dispose()
+            SPrintFont2.Dispose()
+            sPrintFont4.Dispose()
+        End Try
     End Sub
 End Class
