@@ -126,7 +126,6 @@ Partial Public Class eater
                 ticket.Text = HexDec(SelData("H", ResData, 12, 3))
                 level.Text = SelData("C", ResData, 15, 1)
                 point.Text = Val(HexDec(SelData("H", ResData, 16, 3)))
-                point.Text = 0
 
                 redate.Text = Trim(HexDec(SelData("H", ResData, 20, 4)))
                 redate.Text = Mid(redate.Text, 1, 4) & "/" & Mid(redate.Text, 5, 2) & "/" & Mid(redate.Text, 7, 8)
