@@ -116,7 +116,7 @@ Partial Public Class eater
             Flag.Text = Pcoin_Data.SelData("C", ResData, 18, 1)
             redate.Text = Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4)))
             redate.Text = Mid(redate.Text, 1, 4) + "/" + Mid(redate.Text, 5, 2) + "/" + Mid(redate.Text, 7, 8)
-            If IsDate(isudate.Text) = False Then isudate.Text = redate.Text
+            If IsDate(redate.Text) = False Then redate.Text = LogDay
             total.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 23, 3))
             newtick.Text = Val(ticket.Text) + Val(addtick.Text)
             If Val(Flag.Text) <> 1 And kindclass.Text <> "M" Then
