@@ -17,6 +17,8 @@ Partial Public Class eater
 
             '更新到卡等
             pConn = New OdbcConnection(PCOINStr)
+            Dim pArgs As String() = {}
+            Try
             pConn.Open()
 
             '送出點數
@@ -24,21 +26,27 @@ Partial Public Class eater
             pConnCom = New OdbcCommand(SQL, pConn)
             Pcrs = pConnCom.ExecuteReader
             If Not Pcrs.Read Then
-                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,memberno,issuedate) values ('" & LogDay & "','" & Microsoft.VisualBasic.Left(LogTime, 5) & "','" & kindno.Text & "','" & level.Text & "','" & Val(storeno.Text) & "','" & Val(cardno.Text) & "','" & Val(total.Text) & "','" & Val(credit.Text) & "','" & Val(newtick.Text) & "','" & memberno.Text & "','" & isudate.Text & "')"
+                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,memberno,issuedate) values ('" & LogDay & "','" & Microsoft.VisualBasic.Left(LogTime, 5) & "',?,?,'" & Val(storeno.Text) & "','" & Val(cardno.Text) & "','" & Val(total.Text) & "','" & Val(credit.Text) & "','" & Val(newtick.Text) & "',?,?)"
+                pArgs = New String() {kindno.Text, level.Text, memberno.Text, isudate.Text}
 
             Else
                 If SelReader = 2 Then
                     SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket='" & Val(newtick.Text) & "',newcard='' where cardno='" & Val(cardno.Text) & "' and storeno='" & Val(storeno.Text) & "'"
                 Else
-                    SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',newticket='" & Val(newtick.Text) & "',newcard=''  where memberno='" & memberno.Text & "' and card_no='" & card_no.Text & "' and lastbrano='" & userlogin.Branch_NO & "'"
+                    SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',newticket='" & Val(newtick.Text) & "',newcard=''  where memberno=? and card_no=? and lastbrano='" & userlogin.Branch_NO & "'"
+                    pArgs = New String() {memberno.Text, card_no.Text}
                 End If
             End If
 
             Pcrs.Close()
-            pConnCom = New OdbcCommand(SQL, pConn)
+            pConnCom = NewCommand(SQL, pConn, pArgs)
             pConnCom.ExecuteNonQuery()
+            Finally
             pConn.Close()
+            End Try
             WinConn = New OdbcConnection(WinGiftStr)
+            Dim wArgs As String() = {}
+            Try
             WinConn.Open()
 
             SQL = "select * from teater where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "'"
@@ -63,12 +71,12 @@ Partial Public Class eater
                     WinConnCom = New OdbcCommand(SQL, WinConn)
                     WinConnCom.ExecuteNonQuery()
                     If SelReader = 2 Then
-                        SQL = "insert into cardmember (date,vtime,cardkind,cardno,fntick,extick,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & "T" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                        SQL = "insert into cardmember (date,vtime,cardkind,cardno,fntick,extick,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & "T" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & "*" & "',?,?)"
                     Else
-                        SQL = "insert into rfcardmember (date,vtime,cardkind,cardno,fntick,extick,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & "T" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                        SQL = "insert into rfcardmember (date,vtime,cardkind,cardno,fntick,extick,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & "T" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & "*" & "',?,?)"
                     End If
 
-                    WinConnCom = New OdbcCommand(SQL, WinConn)
+                    WinConnCom = NewCommand(SQL, WinConn, memberno.Text, member_no.Text)
                     WinConnCom.ExecuteNonQuery()
                 Case "F2"
 
@@ -77,24 +85,24 @@ Partial Public Class eater
                     WinConnCom = New OdbcCommand(SQL, WinConn)
                     WinConnCom.ExecuteNonQuery()
                     If SelReader = 2 Then
-                        SQL = "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                        SQL = "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "',?,?)"
                     Else
-                        SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                        SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "',?,?)"
 
                     End If
-                    WinConnCom = New OdbcCommand(SQL, WinConn)
+                    WinConnCom = NewCommand(SQL, WinConn, memberno.Text, member_no.Text)
                     WinConnCom.ExecuteNonQuery()
                 Case "F3"
                     SQL = "update teater set reissue=reissue+'" & Val(vticket.Text) & "',newticket=newticket+'" & debticket & "',tickin=tickin+'" & debticket & "'  where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "'"
                     WinConnCom = New OdbcCommand(SQL, WinConn)
                     WinConnCom.ExecuteNonQuery()
                     If SelReader = 2 Then
-                        SQL = "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                        SQL = "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "',?,?)"
                     Else
-                        SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                        SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "',?,?)"
 
                     End If
-                    WinConnCom = New OdbcCommand(SQL, WinConn)
+                    WinConnCom = NewCommand(SQL, WinConn, memberno.Text, member_no.Text)
                     WinConnCom.ExecuteNonQuery()
                 Case "F5"
                     If Cardkind = "T" Then
@@ -102,22 +110,24 @@ Partial Public Class eater
                         WinConnCom = New OdbcCommand(SQL, WinConn)
                         WinConnCom.ExecuteNonQuery()
                         If SelReader = 2 Then
-                            SQL = "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                            SQL = "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "',?,?)"
                         Else
-                            SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                            SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "T" & "','" & "Ticket" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & "" & "','" & "*" & "',?,?)"
                         End If
+                        wArgs = New String() {memberno.Text, member_no.Text}
                     Else
                         SQL = "update teater set bonusout=bonusout+'" & Val(vticket.Text) & "',newticket=newticket+'" & debticket & "',tickin=tickin+'" & debticket & "'  where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "'"
                         WinConnCom = New OdbcCommand(SQL, WinConn)
                         WinConnCom.ExecuteNonQuery()
 
                         If SelReader = 2 Then
-                            SQL = "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "B" & "','" & "PBonus" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & machno.Text & "','" & tTransfer(Me.machine.Text) & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                            SQL = "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "B" & "','" & "PBonus" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "',?,'" & tTransfer(Me.machine.Text) & "','" & "*" & "',?,?)"
                         Else
-                            SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "B" & "','" & "PBonus" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & machno.Text & "','" & tTransfer(Me.machine.Text) & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                            SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "B" & "','" & "PBonus" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "',?,'" & tTransfer(Me.machine.Text) & "','" & "*" & "',?,?)"
                         End If
+                        wArgs = New String() {machno.Text, memberno.Text, member_no.Text}
                     End If
-                    WinConnCom = New OdbcCommand(SQL, WinConn)
+                    WinConnCom = NewCommand(SQL, WinConn, wArgs)
                     WinConnCom.ExecuteNonQuery()
                 Case "F6"
                     SQL = "update teater set bonusout=bonusout+'" & Val(vticket.Text) & "',newticket=newticket+'" & debticket & "',tickin=tickin+'" & debticket & "'  where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "'"
@@ -125,15 +135,17 @@ Partial Public Class eater
                     WinConnCom.ExecuteNonQuery()
 
                     If SelReader = 2 Then
-                        SQL = "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "B" & "','" & "PBonus" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & machno.Text & "','" & tTransfer(Me.machine.Text) & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                        SQL = "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "B" & "','" & "PBonus" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "',?,'" & tTransfer(Me.machine.Text) & "','" & "*" & "',?,?)"
                     Else
-                        SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "B" & "','" & "PBonus" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "','" & machno.Text & "','" & tTransfer(Me.machine.Text) & "','" & "*" & "','" & memberno.Text & "','" & member_no.Text & "')"
+                        SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno,member_no) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & Fun_Key & "','" & funhead.Text & "','" & "B" & "','" & "PBonus" & "','" & Cardname & "','" & Val(ticket.Text) & "','" & Val(addtick.Text) & "','" & User1 & "',?,'" & tTransfer(Me.machine.Text) & "','" & "*" & "',?,?)"
                     End If
-                    WinConnCom = New OdbcCommand(SQL, WinConn)
+                    WinConnCom = NewCommand(SQL, WinConn, machno.Text, memberno.Text, member_no.Text)
                     WinConnCom.ExecuteNonQuery()
             End Select
 
+            Finally
             WinConn.Close()
+            End Try
 
 
             If RF_ST = True Then
@@ -218,5 +230,13 @@ Partial Public Class eater
             End If
         End If
     End Sub
+
+    Private Function NewCommand(ByVal sqlText As String, ByVal conn As OdbcConnection, ByVal ParamArray args() As String) As OdbcCommand
+        Dim cmd As New OdbcCommand(sqlText, conn)
+        For Each arg As String In args
+            cmd.Parameters.AddWithValue("?", arg)
+        Next
+        Return cmd
+    End Function
 
 End Class
