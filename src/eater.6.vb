@@ -23,8 +23,7 @@ Partial Public Class eater
 
             ' SETPORT must be 1 to 4 here, because Eater_NO(XI - 1) maps port 1 to element 0.
             For XI = SETPORT To 4
-                ' DoEvents lets an ESC click run during the scan and set PressSTOP. ESC only sets
-                ' it when VIP_ST is True.
+                ' DoEvents lets an ESC click run during the scan and set PressSTOP.
                 Application.DoEvents()
                 If PressSTOP = True Then
                     vticket.Text = 0
@@ -45,6 +44,7 @@ Partial Public Class eater
                     End Select
                     If DIG > 0 Then
                         eaterno.Text = XI
+                        SETPORT = XI
                         Exit For
                     End If
                 End If
@@ -159,7 +159,7 @@ Partial Public Class eater
                 Pcoin_Data.TimeDelay(300)
                 If Port_COM.BytesToRead <= 0 Then Exit For
                 ReDim Get_Data(Port_COM.BytesToRead - 1)
-                TmpRC_N = Port_COM.Read(Get_Data, 0, Port_COM.BytesToRead)
+                TmpRC_N = Port_COM.Read(Get_Data, 0, Get_Data.Length)
                 If TmpRC_N = 0 Then Exit For
                 For Each bt As Byte In Get_Data 'bt為Byte類型   代表要在陣列中尋找出的每一項
                     TMP_ReadData = TMP_ReadData & Chr(CInt(bt.ToString))
@@ -186,6 +186,7 @@ Partial Public Class eater
             WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@machno", machno.Text)
             WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
+            Try
             rs = WinConnCom.ExecuteReader
             If rs.Read Then
                 machine.Text = rs!machine
@@ -198,6 +199,11 @@ Partial Public Class eater
                 machno.Focus()
                 Exit Sub
             End If
+            Catch
+                If rs IsNot Nothing Then rs.Close()
+                WinConn.Close()
+                Throw
+            End Try
             rs.Close()
             WinConn.Close()
             machno.ReadOnly = True
@@ -295,8 +301,8 @@ Partial Public Class eater
         CKID = 0
         IDoK = 0
         InsrtMSG.Visible = False
-        ' PressSTOP is what ends an F1 scan, so without VIP_ST, ESC leaves a running scan going.
-        If VIP_ST = True Then PressSTOP = True
+        ' PressSTOP is what ends an F1 scan.
+        PressSTOP = True
         machno.ReadOnly = True
         fungroup.Enabled = True
         f8button.Enabled = False
@@ -462,6 +468,13 @@ Partial Public Class eater
             dc.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", vbfont9b, Brushes.Black, 0, 195)
             dc.DrawString("本券不得轉售或偽造，如經發現，依法處理。", vbfont9b, Brushes.Black, 0, 210)
         End If
+        cbarcode.Dispose()
+        vbfont9b.Dispose()
+        vbfont10b.Dispose()
+        vbfont12b.Dispose()
+        vbfont15b.Dispose()
+        vbfont20b.Dispose()
+        vbfont22b.Dispose()
     End Sub
 
 End Class
