@@ -19,7 +19,7 @@ Partial Public Class eater
         If Icread = "ERROR" Then '卡機異常
             Icread = ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("O")) ' "E", R, O
 
-            Return Icread
+            Return "ERROR"
 
         End If
         ' Branches on the third status character. Model J sends two commands and returns "NULL".
@@ -65,6 +65,7 @@ Partial Public Class eater
                     If Icread = "ERROR" Then
                         Return Icread
                     End If
+                    Return "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -84,6 +85,7 @@ Partial Public Class eater
                     If Icread = "ERROR" Then
                         Return Icread
                     End If
+                    Return "ERROR"
                 Else
                     icWRJLData = Icread
                 End If
@@ -103,6 +105,7 @@ Partial Public Class eater
                     If Icread = "ERROR" Then
                         Return Icread
                     End If
+                    Return "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -122,6 +125,7 @@ Partial Public Class eater
                     If Icread = "ERROR" Then
                         Return Icread
                     End If
+                    Return "ERROR"
                 Else
                     icWRJLData = Icread
                 End If
@@ -183,7 +187,7 @@ Partial Public Class eater
         ' handed on to SelData.
         ResData = icWRJLData(Reader, "F", 0, 2 & "," & Asc("F")) '2:卡片更新1,
 
-        If ResData = "ERROR" Then
+        If ResData = "ERROR" Or ResData = "NULL" Then
             MsgBox("讀卡有誤", , "Error")
 
             ' Ejects the card and turns on both the timer and _cardPolling again. Without this,
