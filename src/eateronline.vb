@@ -112,7 +112,7 @@ Public Class eateronline
         ' Any failure below jumps to SQLERROR, which shows the error and closes the open
         ' connections.
         On Error GoTo SQLERROR
-        Dim I, J As Long
+        Dim I, J, K As Long
         Dim VTime As String
         Dim MachineCode, Item As String
         Dim MemID As String
@@ -205,6 +205,7 @@ Public Class eateronline
                 rs.Close()
                 J = J + 1
             Loop
+            K += J
             pConn.Close()
         Loop
 
@@ -272,12 +273,13 @@ Public Class eateronline
                 rs.Close()
                 J = J + 1
             Loop
+            K += J
             pConn.Close()
 
         Loop
 
 
-        MsgBox("下載數:" & J & "   應下載: " & I)
+        MsgBox("下載數:" & K & "   應下載: " & I)
         Exit Sub
 SQLERROR:
         MsgBox(Err.Number & Err.Description, , "error")
@@ -292,6 +294,7 @@ SQLERROR:
         Label6.Text = 0
         Label5.Text = 0
 
+        On Error GoTo SQLERROR
         pConn = New Odbc.OdbcConnection(PCOINStr)
         pConn.Open()
         WinConn = New Odbc.OdbcConnection(WinGiftStr)
@@ -354,6 +357,11 @@ SQLERROR:
         pConn.Close()
         WinConn.Close()
         MsgBox("匯入完成", , "End")
+        Exit Sub
+SQLERROR:
+        MsgBox(Err.Number & Err.Description, , "error")
+        If pConn.State = ConnectionState.Open Then pConn.Close()
+        If WinConn.State = ConnectionState.Open Then WinConn.Close()
 
     End Sub
 
