@@ -57,6 +57,7 @@ Partial Public Class exchange
 
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
+        Try
         ' Tcost is restarted for each exchange and later added to both totalrate and paybox.
         Tcost = 0
 
@@ -154,7 +155,7 @@ Partial Public Class exchange
             SQL = "insert into paybox (logbrano,date,brano,branch,ticket,cost,ban) values (?,'" & YY & "-" & MM & "',?,?,'" & Val(exticket.Text) & "','" & Tcost & "','')"
             payValues = New Object() {userlogin.Branch_NO, userlogin.Branch_NO, vgift_lib.tTransfer(userlogin.Branch_Name)}
         Else
-            SQL = "update paybox set ticket=ticket+'" & Val(exticket.Text) & "',cost=cost+'" & Tcost & "' where  brano=? and date='" & YY & "-" & MM & "' and logbrano=?"
+            SQL = "update paybox set ticket=ticket+'" & Val(exticket.Text) & "',cost=cost+'" & Tcost & "' where ban='' and brano=? and date='" & YY & "-" & MM & "' and logbrano=?"
             payValues = New Object() {userlogin.Branch_NO, userlogin.Branch_NO}
         End If
         WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
@@ -165,7 +166,11 @@ Partial Public Class exchange
 
         ' No transaction wraps these statements, so an exception partway leaves the earlier writes
         ' saved.
-        WinConn.Close()
+        Finally
+            If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            WinConn.Close()
+        End Try
 
         MsgBox(GLang(userlogin.Area_Loca, "msgdone"), , GLang(userlogin.Area_Loca, "msgend"))
 
