@@ -32,22 +32,25 @@ Partial Public Class exchange
         ' WinConn must already exist here; if it is open, KeyOk is left unchanged.
         If WinConn.State = ConnectionState.Open Then Exit Sub
         WinConn = New OdbcConnection(WinGiftStr)
-        WinConn.Open()
-        SQL = "select * from userid where id=? order by id"
-        WinConnCom = New OdbcCommand(SQL, WinConn)
-        ' ODBC binds "?" by position, so the "@id" name plays no part.
-        WinConnCom.Parameters.AddWithValue("@id", Trim(Pcoin_Data.SelData("C", ResData, 11, 12)))
-        Winrs = WinConnCom.ExecuteReader()
-        If Winrs.Read Then
-            LocalUser = Winrs("name")
-            KeyOk = True
-            Msg.Text = "請掃描贈品條碼"
-        Else
-            KeyOk = False
-            Msg.Text = "ID有誤"
-        End If
-        Winrs.Close()
-        WinConn.Close()
+        Try
+            WinConn.Open()
+            SQL = "select * from userid where id=? order by id"
+            WinConnCom = New OdbcCommand(SQL, WinConn)
+            ' ODBC binds "?" by position, so the "@id" name plays no part.
+            WinConnCom.Parameters.AddWithValue("@id", Trim(Pcoin_Data.SelData("C", ResData, 11, 12)))
+            Winrs = WinConnCom.ExecuteReader()
+            If Winrs.Read Then
+                LocalUser = Winrs("name")
+                KeyOk = True
+                Msg.Text = "請掃描贈品條碼"
+            Else
+                KeyOk = False
+                Msg.Text = "ID有誤"
+            End If
+        Finally
+            If Winrs IsNot Nothing Then Winrs.Close()
+            WinConn.Close()
+        End Try
         paperno.Focus()
     End Sub
 End Class
