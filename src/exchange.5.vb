@@ -162,6 +162,8 @@ Partial Public Class exchange
                     Pcrs.Close()
                     pConn.Close()
                     MsgBox(GLang(userlogin.Area_Loca, "msglocked"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
+                    Call ICreader_DATA(Reader, "2," & 74)
+                    If RF_ST = True Then Call _cardPolling.start(cbReader)
                     Pollreader.Enabled = True
                     Exit Sub
                 End If
@@ -170,6 +172,8 @@ Partial Public Class exchange
                     pConn.Close()
                     MsgBox("附屬卡無法使用", MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
                     connActive = False
+                    Call ICreader_DATA(Reader, "2," & 74)
+                    If RF_ST = True Then Call _cardPolling.start(cbReader)
                     Pollreader.Enabled = True
                     Exit Sub
                 End If
@@ -184,6 +188,7 @@ Partial Public Class exchange
                 Result = MsgBox("彩票數不足是否續卡使用？", MsgBoxStyle.YesNo, GLang(userlogin.Area_Loca, "msgticketlow"))
                 If Result = MsgBoxResult.No Then
                     connActive = False
+                    Call ICreader_DATA(Reader, "2," & 74)
                     If RF_ST = True Then Call _cardPolling.start(cbReader)
                     If VIP_ST = True Then
                         PressSTOP = False
@@ -300,12 +305,12 @@ Partial Public Class exchange
                 SQL = "update paybox set ticket=ticket+?,cost=cost+? where  brano=? and date=? and logbrano=? and ban='*'"
                 payArgs = New String() {CStr(Val(addtick.Text)), CStr(SubCost), brano.Text, YY & "-" & MM, userlogin.Branch_NO}
             End If
+            rs.Close()
             WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
             For Each payArg As String In payArgs
                 WinConnCom.Parameters.AddWithValue("?", payArg)
             Next
             WinConnCom.ExecuteNonQuery()
-            rs.Close()
             WinConn.Close()
 
             ' DeGift runs only once the full amount has been covered or tickets were being added.
