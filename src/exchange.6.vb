@@ -140,6 +140,7 @@ Partial Public Class exchange
             If Pcrs("ban") = "*" Then
                 Pcrs.Close()
                 pConn.Close()
+                Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msglocked"), , GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
                 If RF_ST = True Then _cardPolling.start(cbReader)
                 If VIP_ST = True Then
@@ -152,6 +153,7 @@ Partial Public Class exchange
             If Pcrs("cardkind") <> "C" Then
                 Pcrs.Close()
                 pConn.Close()
+                Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                 MsgBox("附屬卡無法使用", , GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
                 connActive = False
                 If RF_ST = True Then _cardPolling.start(cbReader)
