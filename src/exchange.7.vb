@@ -43,6 +43,7 @@ Partial Public Class exchange
             WinConn = New OdbcConnection(WinGiftStr)
 
             WinConn.Open()
+            On Error GoTo ScanFailed
             ' A 13-character code is first mapped through mgift.natcode to a giftno. The box is
             ' then overwritten so the rest of this routine works with the giftno. An unknown code
             ' clears the box and stops here.
@@ -131,9 +132,9 @@ Partial Public Class exchange
                 ' The picture name is characters 3 to 8 of giftno. For example, "AU123456" gives
                 ' "123456.jpg".
                 If File.Exists(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg") Then
-                    ShowGift.Image = Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg")
+                    SetGiftImage(Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg"))
                 Else
-                    ShowGift.Image = Nothing
+                    SetGiftImage(Nothing)
                 End If
 
                 ' The shortfall is the grid total minus the paper tickets taken in. For example,
@@ -158,6 +159,10 @@ Partial Public Class exchange
             ' matched in capitals.
             e.KeyChar = Chr(Asc(e.KeyChar) - 32)
         End If
+        Exit Sub
+ScanFailed:
+        WinConn.Close()
+        Throw Err.GetException()
     End Sub
 
     Private Sub exbarcode_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles exbarcode.Leave
@@ -362,16 +367,22 @@ FinsParaBad:
                 GroupBox4.Text = Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(1).Value
                 On Error Resume Next
                 If File.Exists(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg") Then
-                    ShowGift.Image = Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg")
+                    SetGiftImage(Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg"))
                 Else
-                    ShowGift.Image = Nothing
+                    SetGiftImage(Nothing)
                 End If
             Else
                 ' A row with a blank giftno shows the default caption and no picture.
                 GroupBox4.Text = "品名"
-                ShowGift.Image = Nothing
+                SetGiftImage(Nothing)
             End If
         End If
+    End Sub
+
+    Private Sub SetGiftImage(ByVal img As Image)
+        Dim old As Image = ShowGift.Image
+        ShowGift.Image = img
+        If old IsNot Nothing Then old.Dispose()
     End Sub
 
 
