@@ -239,6 +239,7 @@ Partial Public Class exchange
 
             ResData = CStr(Change_ID(ViPIDSTR, newViPIDSTR, 2))
             If ResData = "ERROR" Then
+                Call _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
                 Exit Sub
             End If
@@ -494,7 +495,6 @@ ErrHandle:
         MsgBox(Err.Number & Err.Description, MsgBoxStyle.OkOnly, "error")
         card_no.Text = ""
         memberno.Text = ""
-        member_no.Text = ""
         If Class_Special = "01" Then
             ' The ring index wraps within 0 to 63. For example, 63 + 1 = 64, and 64 And &H3F = 0.
             Member_Ptr = Member_Ptr + 1
@@ -507,6 +507,7 @@ ErrHandle:
             Member_Data(Member_Ptr, 4) = "6"
 
         End If
+        member_no.Text = ""
 
         If pConn.State = ConnectionState.Open Then pConn.Close()
         If WinConn.State = ConnectionState.Open Then WinConn.Close()
