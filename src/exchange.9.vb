@@ -71,6 +71,7 @@ Partial Public Class exchange
             Timer1.Enabled = False
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             SQL = "Select * from paperout where paperno=?"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@paperno", paperno.Text)
@@ -149,7 +150,9 @@ Partial Public Class exchange
                 End If
             End If
             rs.Close()
-            WinConn.Close()
+            Finally
+                WinConn.Close()
+            End Try
             paperno.Text = ""
             paperno.Focus()
 
