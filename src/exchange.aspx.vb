@@ -140,6 +140,7 @@ fullerr:
 				.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", F22, Brushes.Black, 0, 195)
 				.DrawString("本券不得轉售或偽造，如經發現，依法處理。", F22, Brushes.Black, 0, 210)
 			End If
+			F1.Dispose() : Ftitle.Dispose() : F22.Dispose() : F4.Dispose() : F5.Dispose() : F8.Dispose() : F14.Dispose()
 		End With
 	End Sub
 
