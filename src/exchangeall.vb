@@ -532,12 +532,12 @@ Partial Public Class exchange
             SQL = "update paybox set ticket=ticket+?,cost=cost+? where  brano=? and date=? and logbrano=? and ban='*'"
             SqlArgs = New String() {CStr(Val(addtick.Text)), CStr(SubCost), brano.Text, ChkYY & "-" & ChkMM, userlogin.Branch_NO}
         End If
+        rs.Close()
         WinConnCom = New OdbcCommand(SQL, WinConn)
         For Each SqlArg As String In SqlArgs
             WinConnCom.Parameters.AddWithValue("?", SqlArg)
         Next
         WinConnCom.ExecuteNonQuery()
-        rs.Close()
         WinConn.Close()
         ' DeGift runs after a full redemption or any return. A partial redemption only asks for
         ' the next card.
