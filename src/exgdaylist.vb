@@ -137,6 +137,8 @@ Public Class exgdaylist
         ' inside the range.
         eYYMMDD = eyy.Text + "-" + emm.Text + "-" + edd.Text + " 24:00:00"
         Label5.Text = 0
+        Button1.Enabled = False
+        Try
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
         ' Cleared on every search so rows from an earlier search do not pile up.
@@ -175,6 +177,11 @@ Public Class exgdaylist
             WinConn.Close()
             MsgBox("結束", MsgBoxStyle.OkOnly, "end")
         End If
+        Finally
+            If Winrs IsNot Nothing AndAlso Not Winrs.IsClosed Then Winrs.Close()
+            WinConn.Close()
+            Button1.Enabled = True
+        End Try
     End Sub
 
     Private Sub giftno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles giftno.Click
