@@ -52,6 +52,7 @@ Public Class exgift
         Catch myerror As Exception
             MsgBox("無法連線到資料庫:" & myerror.Message)
             Me.Close()
+            Exit Sub
         End Try
         SQL = "Select * from subdaylist where giftno=? and logbrano=? and booth=? order by time,giftno"
         Grid1.Rows.Clear()
@@ -80,6 +81,7 @@ Public Class exgift
         Catch myerror As Exception
             MsgBox("無法連線到資料庫:" & myerror.Message)
             Me.Close()
+            Exit Sub
         End Try
         Grid1.Rows.Clear()
         SQL = "Select * from fgift where giftno=? and logbrano=? and booth=?"
@@ -89,6 +91,7 @@ Public Class exgift
         ConnCom.Parameters.AddWithValue("@giftno", Me.giftno.Text)
         ConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
         ConnCom.Parameters.AddWithValue("@booth", userlogin.Booth_No)
+        Try
         rs = ConnCom.ExecuteReader()
         ' The gift name changes only when a fgift row is found. Otherwise the box keeps whatever
         ' it last held.
@@ -109,8 +112,10 @@ Public Class exgift
             LogDay = Trim(Str(Year(rs("date")))) & "-" & Strings.Right("00" & Trim(Str(Month(rs("date")))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(rs("date")))), 2)
             Grid1.Rows.Add(LogDay, rs("time"), rs("prestk"), rs("adjin"), rs("adjout"), rs("comeback"), rs("beuse"), rs("stock"), rs("talking"))
         End While
-        rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            Conn.Close()
+        End Try
         ' Rows(0) would throw on an empty grid, so the first cell is selected only when the lookup
         ' returned rows.
         If Grid1.Rows.Count > 0 Then
