@@ -132,12 +132,13 @@ Public Class exglist
         Dim cardkind As String
         Dim Brano As String
         Dim QueryArgs() As String
-        ' The lookup runs only while pConn is not open; every path below that opens it closes it
-        ' before the history query.
-        If pConn.State = ConnectionState.Open Then
+        ' The lookup runs only while neither pConn nor WinConn is open; both are closed when the
+        ' lookup ends.
+        If pConn.State = ConnectionState.Open Or WinConn.State = ConnectionState.Open Then
 
         Else
             If Trim(Memberno.Text) = "" Then Exit Sub
+            Try
             WinConn = New Odbc.OdbcConnection(WinGiftStr)
             WinConn.Open()
             ' Area C skips the card lookup and matches the raw entry against both cardno and
@@ -153,7 +154,7 @@ Public Class exglist
                 ' right-aligned in nine places after the FillChar padding, so "ABC12" becomes
                 ' "ABC" plus nine characters ending in "12"; a longer tail keeps only its last
                 ' nine.
-                Memberno.Text = Brano + Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4, Len(Memberno.Text) - 3), 9)
+                Memberno.Text = Brano + Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4), 9)
                 pConn = New Odbc.OdbcConnection(PCOINStr)
                 pConn.Open()
                 SQL = "Select * from cardno where memberno=?"
@@ -221,6 +222,10 @@ Public Class exglist
             WinConn.Close()
 
             MsgBox("完畢", vbOKOnly, "End")
+            Finally
+                WinConn.Close()
+                pConn.Close()
+            End Try
         End If
 
     End Sub
