@@ -121,12 +121,15 @@ Public Class fgift
         ConnCom.Parameters.AddWithValue("giftno", data1 & "%")
         ConnCom.Parameters.AddWithValue("logbrano", If(userlogin.Branch_NO, ""))
         ConnCom.Parameters.AddWithValue("booth", If(userlogin.Booth_No, ""))
-        rs = ConnCom.ExecuteReader()
-        Do While rs.Read
-            Grid1.Rows.Add(rs("giftno"), rs("gift"), rs("untick"), rs("prestk"), rs("adjin"), rs("adjout"), rs("comeback"), rs("beuse"), rs("stock"), rs("talking"))    '新增一行
-        Loop
-        rs.Close()
-        Conn.Close()
+        Try
+            rs = ConnCom.ExecuteReader()
+            Do While rs.Read
+                Grid1.Rows.Add(rs("giftno"), rs("gift"), rs("untick"), rs("prestk"), rs("adjin"), rs("adjout"), rs("comeback"), rs("beuse"), rs("stock"), rs("talking"))    '新增一行
+            Loop
+            rs.Close()
+        Finally
+            Conn.Close()
+        End Try
         If Grid1.Rows.Count > 0 Then
             Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
         End If
@@ -236,6 +239,8 @@ Public Class fgift
             e.HasMorePages = False
             Page = 0
         End If
+        printFont.Dispose()
+        printFont2.Dispose()
 
     End Sub
 
