@@ -205,6 +205,8 @@ Public Class fissue
                 Untick = rs("untick")
                 Unpri = rs("unpri")
             Else
+                gift.Text = ""
+                reqty.Text = 0
                 rs.Close()
                 Conn.Close()
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgseekerror"), , GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
@@ -261,6 +263,7 @@ Public Class fissue
 
         Conn = New Odbc.OdbcConnection(VNGiftStr)
         Conn.Open()
+        Try
 
         '檢查是否有此筆資料
         SQL = "select * from fgift where booth =? and giftno=? and logbrano=?"
@@ -316,7 +319,9 @@ Public Class fissue
         AddPars(ConnCom, CStr(Val(qty.Text)), CStr(Val(qty.Text)), CStr(Val(qty.Text)), giftno.Text, userlogin.Branch_NO)
         ConnCom.ExecuteNonQuery()
 
-        Conn.Close()
+        Finally
+            Conn.Close()
+        End Try
         ' The new row goes to the top to match the date-descending order of the queries.
         Grid1.Rows.Insert(0, edate.Text, giftno.Text, gift.Text, qty.Text, vtime.Text, id.Text, booth.Text)
         Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
