@@ -58,6 +58,7 @@ Public Class gifttotal
             ' Appending "" turns a Nothing branch number into an empty string so the parameter
             ' still has a value.
             ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO & "")
+            Try
             rs = ConnCom.ExecuteReader
             Do While rs.Read
                 Application.DoEvents()
@@ -98,8 +99,11 @@ Public Class gifttotal
                     Label2.Text = cbtn
                 End If
             Loop
-            rs.Close()
+            Finally
+            If rs1 IsNot Nothing Then rs1.Close()
+            If rs IsNot Nothing Then rs.Close()
             Conn.Close()
+            End Try
             If Grid1.Rows.Count > 0 Then
                 Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
             End If
