@@ -68,6 +68,7 @@ Public Class handcard
         PConn = New OdbcConnection(PCOINStr)
 
         PConn.Open()
+        PConn.Close()
 
         byy.Text = Trim(Str(Year(Today)))
         bmm.Text = VB.Right("00" & Trim(Str(Month(Today))), 2)
@@ -341,6 +342,9 @@ Public Class handcard
         Dim Font12 As New Font("新細明體", 10)
         Dim p As Graphics = e.Graphics
         If Grid1.Rows.Count = 0 Then
+            hFont.Dispose()
+            titleFont.Dispose()
+            Font12.Dispose()
             Exit Sub
         End If
         Count = Page * Lines
@@ -421,9 +425,13 @@ Public Class handcard
             GLanguage.GLang(userlogin.Area_Loca, "msgacount") & "                                               " & _
             GLanguage.GLang(userlogin.Area_Loca, "msgmaker"), hFont, Brushes.Black, 120, 20 * RowList)
             amount = 0
+            kindno = PTdata(0, 4)
             e.HasMorePages = False
             Page = 0
         End If
+        hFont.Dispose()
+        titleFont.Dispose()
+        Font12.Dispose()
 
     End Sub
     Private Sub sPrintPre_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sPrintPre.Load
