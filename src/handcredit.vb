@@ -241,8 +241,8 @@ Public Class handcredit
             Grid1.Enabled = True
             Grid1.Focus()
         Else
-            If Grid1.CurrentCell.ColumnIndex = 3 Or Grid1.CurrentCell.ColumnIndex = 5 Then
-                ' On columns 3 and 5, only digits, backspace (8) and period (46) are kept; all
+            If Grid1.CurrentCell.ColumnIndex = 7 Then
+                ' On column 7, only digits, backspace (8) and period (46) are kept; all
                 ' other keys are dropped.
                 If Asc(e.KeyChar) < 48 Or Asc(e.KeyChar) > 57 Then
                     If Asc(e.KeyChar) = 8 Or Asc(e.KeyChar) = 46 Then
@@ -304,8 +304,8 @@ Public Class handcredit
         Grid1.Focus()
 
         ' amount and kindno carry over between PrintPage calls, so a kind's subtotal continues
-        ' across a page break. They are seeded only in this handler and then advanced by the print
-        ' handler.
+        ' across a page break. They are seeded here and again in sPrintDoc_BeginPrint before each
+        ' rendering, and then advanced by the print handler.
         amount = 0
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(DateAndTime.Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(DateAndTime.Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(DateAndTime.Second(TimeOfDay))), 2)
         LogDay = Trim(Str(DateAndTime.Year(Today()))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(DateAndTime.Month(Today()))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(DateAndTime.Day(Today()))), 2)
@@ -350,6 +350,9 @@ Public Class handcredit
         Dim j As Integer
         ' With no rows nothing is drawn and HasMorePages stays False, which gives one blank page.
         If Grid1.Rows.Count = 0 Then
+            myFont.Dispose()
+            myFontTitle.Dispose()
+            myFont11.Dispose()
             Exit Sub
         End If
         ' This is the first row of the page. With 35 lines, page 0 covers rows 0 to 34 and page 1
@@ -437,6 +440,20 @@ Public Class handcredit
             ' Resetting Page lets the next print or preview start from the first page.
             Page = 0
         End If
+        myFont.Dispose()
+        myFontTitle.Dispose()
+        myFont11.Dispose()
+    End Sub
+
+    Private Sub sPrintDoc_BeginPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles sPrintDoc.BeginPrint
+        amount = 0
+        kindno = ""
+        Page = 0
+        If TotalLines > 0 Then kindno = PTdata(0, 4)
+    End Sub
+
+    Private Sub handcredit_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        PConn.Close()
     End Sub
 
     Private Sub sPrintPre_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sPrintPre.Load
