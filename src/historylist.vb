@@ -184,6 +184,7 @@ Public Class historylist
         Grid1.Rows.Clear()
         WinConn = New Odbc.OdbcConnection(WinGiftStr)
         WinConn.Open()
+        Try
         ' Three characters or fewer clears the filter and lists every card in the range.
         If Len(Memberno.Text) > 3 Then
 
@@ -287,6 +288,10 @@ Public Class historylist
         Loop
         Winrs.Close()
         WinConn.Close()
+        Finally
+            If Winrs IsNot Nothing AndAlso Not Winrs.IsClosed Then Winrs.Close()
+            WinConn.Close()
+        End Try
         If Grid1.Rows.Count <> 0 Then Grid1.Sort(Grid1.Columns.Item(0), ListSortDirection.Descending)
     End Sub
 End Class
