@@ -111,6 +111,7 @@ Public Class issuelist
         Grid1.Rows.Clear()
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
+        Try
         ' Only kinds G and H are read, and rows are grouped per day, kind and promono, so each
         ' grid row is one day's total for one type.
         SQL = "select kindno,promoname,promono,left(vtime,10) tvtime,sum(money) tmoney,count(*) tqty,sum(credit+bonus) total from refillcoins where (kindno='H' or kindno='G') and vtime>=? and vtime<=? group by left(vtime,10),kindno,promono"
@@ -159,7 +160,9 @@ Public Class issuelist
 
 
         End While
-        Pcrs.Close()
-        pConn.Close()
+        Finally
+            If Pcrs IsNot Nothing Then Pcrs.Close()
+            pConn.Close()
+        End Try
     End Sub
 End Class
