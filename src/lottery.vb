@@ -116,8 +116,10 @@ Public Class lottery
                 MsgBox("無法連線到資料庫:" + ex.Message)
 
                 Close()
+                Exit Sub
             End Try
 
+            Try
             SQL = "select * from balance where date=?"
 
             ConnCom = New OdbcCommand(SQL, Conn)
@@ -211,7 +213,10 @@ Public Class lottery
 
             End If
             rs.Close()
-            Conn.Close()
+            Finally
+                If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+                Conn.Close()
+            End Try
             ' Rows(0) exists only when at least one row was added, so the current cell is set only
             ' then.
             If Grid1.Rows.Count > 0 Then
@@ -441,5 +446,7 @@ Public Class lottery
             ' at page 1.
             Page = 0
         End If
+        Font1.Dispose()
+        Font2.Dispose()
     End Sub
 End Class
