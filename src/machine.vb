@@ -128,6 +128,7 @@ Public Class machine
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         Label7.Text = 0
         ' Lists only machines of the logged-in branch.
@@ -197,9 +198,10 @@ Public Class machine
             Me.Close()
             Exit Sub
         End Try
-        SQL = "delete from  machine where machno=?"
+        SQL = "delete from  machine where machno=? and logbrano=?"
         ConnCom = New OdbcCommand(SQL, Conn)
         ConnCom.Parameters.AddWithValue("?", SeekStr)
+        ConnCom.Parameters.AddWithValue("?", userlogin.Branch_NO)
         ConnCom.ExecuteNonQuery()
         Conn.Close()
         If Grid1.Rows.Count > 0 Then
@@ -219,6 +221,7 @@ Public Class machine
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         ' InputBox returns "" on Cancel as well, and both list every machine of the branch.
         If SeekStr = "" Then
@@ -314,7 +317,7 @@ Public Class machine
             ConnCom = New OdbcCommand(SQL, Conn)
             ConnCom.Parameters.AddWithValue("?", machname.Text)
             ConnCom.Parameters.AddWithValue("?", kindno.Text)
-            ConnCom.Parameters.AddWithValue("?", qty.Text)
+            ConnCom.Parameters.AddWithValue("?", CStr(Val(qty.Text)))
             ConnCom.Parameters.AddWithValue("?", kind.Text)
             ConnCom.Parameters.AddWithValue("?", SeekStr)
             ConnCom.ExecuteNonQuery()
@@ -365,12 +368,14 @@ Public Class machine
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         SQL = "Select * from machine where logbrano='" & userlogin.Branch_NO & "' order by machno"
         ConnCom = New OdbcCommand(SQL, Conn)
         rs = ConnCom.ExecuteReader
         ' PTdata holds rows 0 to 100000. A branch with more machines than that raises an index
         ' error here.
+        Array.Clear(PTdata, 0, PTdata.Length)
         TotalLines = 0 : Page = 0 : Count = 0 : Lines = 50 : RowList = 0
         Do While rs.Read
 
@@ -592,6 +597,7 @@ Public Class machine
         Dim KindNo2 As String = ""
         Dim KindName As String = ""
         Dim diviStr As String = ""
+        If Conn.State = ConnectionState.Open Then Exit Sub
         Label7.Text = 0
         Conn = New System.Data.Odbc.OdbcConnection(VNGiftStr)
         Conn.Open()
@@ -630,9 +636,9 @@ Public Class machine
                     ConnCom = New OdbcCommand(SQL, Conn)
                     ConnCom.Parameters.AddWithValue("?", Mid(Trim(MIS2GiftRs.Item("bb1no")), 1, 1))
                     rs1 = ConnCom.ExecuteReader
-                    ' When no KIND row matches the head letter, KindNo2, KindName and diviStr keep
-                    ' the values from the previous inserted machine, or stay empty for the first
-                    ' one.
+                    ' When no KIND row matches the head letter, KindNo2, KindName and diviStr stay
+                    ' empty.
+                    KindNo2 = "" : KindName = "" : diviStr = ""
                     If rs1.Read Then
                         KindNo2 = rs1.Item("kindno")
                         KindName = rs1.Item("kind")
