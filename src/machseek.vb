@@ -208,7 +208,7 @@ Public Class machseek
             Exit Sub
         End If
         ' Any error, including a year box that is not numeric at the Str call, jumps to err1.
-        ' There the connection is closed and no message is shown.
+        ' There the connection is closed and the error is shown in a message box.
         On Error GoTo err1
         byy.Text = Trim(Str(byy.Text))
         ' Right("00" & x, 2) pads a single digit, so "3" becomes "03" and the bounds keep the
@@ -335,7 +335,7 @@ Public Class machseek
                     McoinNO = rs("machser") & "-" & rs("coinno")
                 End If
                 rs.Close()
-                Grid1.Rows.Add(Pcrs("vdate") & "-" & Pcrs("vtime"), McoinNO, 0, 0, Pcrs("qty"), 0, "", "")
+                Grid1.Rows.Add(Pcrs("vdate") & " " & Pcrs("vtime"), McoinNO, 0, 0, Pcrs("qty"), 0, "", "")
             Loop
             Pcrs.Close()
         End If
@@ -386,7 +386,7 @@ Public Class machseek
                     McoinNO = rs("machser") & "-" & rs("coinno")
                 End If
                 rs.Close()
-                Grid1.Rows.Add(Pcrs("vdate") & "-" & Pcrs("vtime"), McoinNO, 0, 0, 0, Pcrs("qty"), "", "")
+                Grid1.Rows.Add(Pcrs("vdate") & " " & Pcrs("vtime"), McoinNO, 0, 0, 0, Pcrs("qty"), "", "")
             Loop
             Pcrs.Close()
         End If
@@ -404,6 +404,7 @@ err1:
         If PConn.State = ConnectionState.Open Then
             PConn.Close()
         End If
+        MsgBox(Err.Description, , "錯誤 " & Err.Number)
     End Sub
 
     Private Sub machser_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles machser.SelectedIndexChanged
@@ -479,6 +480,30 @@ err1:
             End If
             Pcrs.Close()
             PConn.Close()
+        ElseIf Trim(machser.Text) <> "" Then
+            ' The blank coin slot item goes back to every coin slot of the chosen serial.
+            All_Mach = "("
+            All_MachArgs.Clear()
+            PConn = New Odbc.OdbcConnection(PCOINStr)
+            PConn.Open()
+            SQL = "select coinno,mach_no,machser from machcurr where machno=? and machser=? order by machser"
+            pConnCom = New Odbc.OdbcCommand(SQL, PConn)
+            AddParams(pConnCom, Mach_no, Mach_ser)
+            Pcrs = pConnCom.ExecuteReader
+            Do While Pcrs.Read
+                All_Mach = All_Mach & "mach_no=? or "
+                All_MachArgs.Add(Pcrs("mach_no"))
+            Loop
+            Pcrs.Close()
+            PConn.Close()
+            If Len(All_Mach) > 12 Then
+                All_Mach = Mid(All_Mach, 1, Len(All_Mach) - 3) & ") and"
+            Else
+                All_Mach = "machno=? and machser=? and"
+                All_MachArgs.Clear()
+                All_MachArgs.Add(Mach_no)
+                All_MachArgs.Add(Mach_ser)
+            End If
         End If
 
     End Sub
@@ -549,7 +574,6 @@ err1:
         ' Excel is reached by late binding, so any failure here, such as Excel not being
         ' installed, ends in the message box at Err1.
         o = CreateObject("excel.application")
-        Rs = CreateObject("excel.sheet")
         o.Visible = True  '讓使用者可看見
 
         o.workbooks.Add()
