@@ -208,7 +208,7 @@ Public Class machticket
             If Len(All_Mach) > 12 Then
                 All_Mach = Mid(All_Mach, 1, Len(All_Mach) - 3) & ") and"
             Else
-                All_Mach = "machno='" & Replace(Mach_no, "'", "''") & "' and machser='" & Replace(Mach_ser, "'", "''") & "'"
+                All_Mach = "machno='" & Replace(Mach_no, "'", "''") & "' and machser='" & Replace(Mach_ser, "'", "''") & "' and"
             End If
         End If
 
@@ -272,6 +272,8 @@ Public Class machticket
             Exit Sub
         End If
 
+        machdata.Enabled = False : machser.Enabled = False : coinno.Enabled = False
+        Try
         'connect Pcoin database
         PConn = New OdbcConnection(PCOINStr)
         PConn.Open()
@@ -344,7 +346,10 @@ Public Class machticket
         End While
         Pcrs.Close()
 
-        PConn.Close()
+        Finally
+            PConn.Close()
+            machdata.Enabled = True : machser.Enabled = True : coinno.Enabled = True
+        End Try
         ' The overall total is the paper sum plus the electronic sum.
         total.Text = Val(realticket.Text) + Val(eleticket.Text)
         MsgBox("查詢完成", , "End")
