@@ -155,6 +155,7 @@ Public Class memberlist
         Label3.Text = 0
         StConn = New OdbcConnection(FUNCardStr)
         StConn.Open()
+        Try
         ' This total counts card rows only, before any gender, birthday or visit filter. So amount
         ' can be larger than Label4, which counts only rows that also match in member.
         SQL = "Select count(*) total from cardno where ban<>'*' and mid(memberno,2,2)='0R' and (lastticket>='" & Val(Ticket.Text) & "' or newticket>='" & Val(Ticket.Text) & "')"
@@ -225,6 +226,10 @@ Public Class memberlist
         StConn.Close()
         MsgBox("下载完成", , "結束")
         exportdata.Enabled = True
+        Catch ex As Exception
+            StConn.Close()
+            MsgBox(ex.Message, , "Error")
+        End Try
 
     End Sub
 
@@ -298,6 +303,7 @@ Public Class memberlist
         Label4.Text = 0
         StConn = New OdbcConnection(FUNCardStr)
         StConn.Open()
+        Try
 
         If birth.Text = "" Then
             ' Lists every member not in class 'X' without reading cardno. The ticket, point,
@@ -333,6 +339,10 @@ Public Class memberlist
         StConn.Close()
         MsgBox("下载完成", , "結束")
         exportdata.Enabled = True
+        Catch ex As Exception
+            StConn.Close()
+            MsgBox(ex.Message, , "Error")
+        End Try
 
     End Sub
 
@@ -347,11 +357,10 @@ Public Class memberlist
         ' Late-bound automation, so Excel must be installed. Any failure jumps to Err_Handler and
         ' shows Excel's message.
         objApp = CreateObject("excel.application")
-        objBook = CreateObject("excel.sheet")
 
         objApp.Visible = False
 
-        objApp.workbooks.Add()
+        objBook = objApp.workbooks.Add()
 
 
         objApp.ActiveWorkbook.Saved = True
@@ -442,6 +451,7 @@ Public Class memberlist
         Exit Sub
 Err_Handler:
         MsgBox(Err.Description, , "錯誤 " & Err.Number)
+        If objApp IsNot Nothing Then objApp.DisplayAlerts = False : objApp.Quit()
 
 
     End Sub
@@ -524,6 +534,8 @@ Err_Handler:
         Exit Sub
 Err_Handler:
         MsgBox(Err.Description, , "Error Code: " & Err.Number)
+        exportdata.Enabled = True
+        If Writer IsNot Nothing Then Writer.Close()
 
 
     End Sub
@@ -641,6 +653,7 @@ Err_Handler:
         Label3.Text = 0
         StConn = New OdbcConnection(FUNCardStr)
         StConn.Open()
+        Try
         ' Same flow as the ticket search, but cards are picked by accumulated amount instead of
         ' ticket balance.
         SQL = "Select count(*) total from cardno where ban<>'*' and mid(memberno,2,2)='0R' and amount>='" & Val(money.Text) & "'"
@@ -700,6 +713,10 @@ Err_Handler:
         StConn.Close()
         MsgBox("下载完成", , "結束")
         exportdata.Enabled = True
+        Catch ex As Exception
+            StConn.Close()
+            MsgBox(ex.Message, , "Error")
+        End Try
     End Sub
 
     Private Sub memberlist_Resize(sender As Object, e As EventArgs) Handles Me.Resize
