@@ -22,10 +22,10 @@ Partial Public Class memberpromo
             returnData = Mseage
             Return returnData
         ElseIf Mseage = "ERROR" Then
-            ' On a status error the value returned is the reply to this command, not the word
+            ' On a status error this command is sent, and the value returned is the word
             ' "ERROR".
             Mseage = Pcoin_Data.ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("O"))
-            returnData = Mseage
+            returnData = "ERROR"
             Return returnData
         End If
         '有卡片+++++++++++++++++++++++++
@@ -43,9 +43,15 @@ Partial Public Class memberpromo
                 Return returnData
             End If
         End If
-        ' This first poll is not checked for NULL or ERROR. Mid("NULL", 4, 1) is "L", so the loop
-        ' is skipped.
+        ' This first poll is checked for NULL or ERROR before the wait below.
         Mseage = Pcoin_Data.ICreader_DATA(Reader_Port, "2," & Asc("A"))
+        If Mseage = "NULL" Then
+            returnData = Mseage
+            Return returnData
+        ElseIf Mseage = "ERROR" Then
+            returnData = Mseage
+            Return returnData
+        End If
         ' This wait has no timeout. It ends only when sensor 3 clears or a poll returns NULL or
         ' ERROR.
         While Mid(Mseage, 4, 1) = "1" '表示卡是有在SENSOR(3)
@@ -69,7 +75,7 @@ Partial Public Class memberpromo
                     Return returnData
                 ElseIf Mseage = "ERROR" Then
                     ' The error path returns only when the last eject reply is "ERROR". Otherwise
-                    ' it goes on to the sensor wait, and the function ends by returning Mseage.
+                    ' it goes on to the sensor wait, and the function ends by returning the error result.
                     returnData = "ERROR"
                     Mseage = Pcoin_Data.ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("O"))
                     '送卡出來，等待卡片拿出
@@ -198,7 +204,7 @@ Partial Public Class memberpromo
             End While
         End If
         '卡片不吞卡
-        returnData = Mseage
+        If returnData Is Nothing Then returnData = Mseage
         Return returnData
     End Function
 
