@@ -428,7 +428,7 @@ Partial Public Class memberpromo
 
                     If SelReader = 2 Then
 
-                        If CoinQTY.Text > 0 Then
+                        If Val(CoinQTY.Text) > 0 Then
                             SQL = "insert into HANDCARD (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno) " & "values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & promono.Text & "','" & tTransfer(promoname.Text) & "','" & "C" & "','" & "贈幣" & "',?,'" _
                             & Val(0) & "','" & Val(CoinQTY.Text) & "','" & tTransfer(userlogin.User_Name) & "','" & "" & "','" & tTransfer("廣告促銷 - 會員行銷") & "','',?)"
 
@@ -524,9 +524,9 @@ Partial Public Class memberpromo
                     SQL = "insert into MEMPROMO (date,time,memberno,storeno,cardno,promono,promoname,localbranch,vtime,user,mark,ticketqty,coinqty,giftqty,pointqty) " & _
                 "values  ('" & LogDay & "','" & LogTime & "',?,'" & Val(storeno.Text) & "','" & Val(cardno.Text) & "'," _
                 & "'" & promono.Text & "','" & tTransfer(promoname.Text) & "','" & userlogin.Branch_SerNO & "','" & LogDay & " " & LogTime & "','" & tTransfer(userlogin.User_Name) & "','" & "*" _
-                & "','" & TicketQTY.Text & "','" & CoinQTY.Text & "','" & GiftQTY.Text & "','" & PointQTY.Text & "')"
+                & "',?,?,?,?)"
 
-                    pConnCom = ParamCommand(SQL, pConn, memberno.Text)
+                    pConnCom = ParamCommand(SQL, pConn, memberno.Text, TicketQTY.Text, CoinQTY.Text, GiftQTY.Text, PointQTY.Text)
                     pConnCom.ExecuteNonQuery()
 
                     SQL = "insert into MEMPROMO (date,memberno,storeno,cardno,promono,promoname,localbranch,vtime,user,brano,ticketqty,coinqty,giftqty,pointqty) " & _
@@ -740,6 +740,7 @@ Partial Public Class memberpromo
 
                     WinConn.Close()
                     pConn.Close()
+                    RemTimes = RemTimes + 1
                 Case "P"
                     FunCardCon = New OdbcConnection(FunCardStr)
                     FunCardCon.Open()
@@ -951,6 +952,7 @@ Partial Public Class memberpromo
                     WinConn.Close()
                     FunCardCon.Close()
                     pConn.Close()
+                    RemTimes = RemTimes + 1
             End Select
         End If
 
