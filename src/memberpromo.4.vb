@@ -132,7 +132,14 @@ Partial Public Class memberpromo
             MsgBox("活動未選,請先選擇活動", MsgBoxStyle.OkOnly, "活動未選")
             ClearData() : IcCloseReader() : Exit Sub
         Else
-            If (Val(ticket.Text) + Val(TicketQTY.Text)) < 0 Then MsgBox("彩票數不足", MsgBoxStyle.OkOnly, "Error") : Exit Sub
+            If (Val(ticket.Text) + Val(TicketQTY.Text)) < 0 Then
+                MsgBox("彩票數不足", MsgBoxStyle.OkOnly, "Error")
+                Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
+                IcCloseReader()
+                If RF_ST = True Then _cardPolling.start(cbReader)
+                If VIP_ST = True Then PressSTOP = False : Pollreader.Enabled = True
+                Exit Sub
+            End If
             addtick.Text = Val(TicketQTY.Text)
             newtick.Text = Val(ticket.Text) + Val(addtick.Text)
             IState = False
@@ -237,8 +244,9 @@ Partial Public Class memberpromo
                 End If
                 pConnCom.ExecuteNonQuery()
                 If CDbl(CoinQTY.Text) > 0 Then
-                    SQL = "insert into HANDCARD (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno) values ('" & LogDay & "','" & LogDay & " " & LogTime & "','" & promono.Text & "','" & vgift_lib.tTransfer(promoname.Text) & "','" & "C" & "','" & "贈幣" & "','" & Cardname & "','" & Val(0) & "','" & Val(CoinQTY.Text) & "','" & vgift_lib.tTransfer(userlogin.User_Name) & "','" & "" & "','" & vgift_lib.tTransfer("廣告促銷 - 會員行銷") & "','" & "',?)"
+                    SQL = "insert into HANDCARD (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,machno,machine,ban,memberno) values ('" & LogDay & "','" & LogDay & " " & LogTime & "',?,'" & vgift_lib.tTransfer(promoname.Text) & "','" & "C" & "','" & "贈幣" & "','" & Cardname & "','" & Val(0) & "','" & Val(CoinQTY.Text) & "','" & vgift_lib.tTransfer(userlogin.User_Name) & "','" & "" & "','" & vgift_lib.tTransfer("廣告促銷 - 會員行銷") & "','" & "',?)"
                     WinConnCom = New OdbcCommand(SQL, WinConn)
+                    WinConnCom.Parameters.AddWithValue("handkind", promono.Text)
                     WinConnCom.Parameters.AddWithValue("memberno", memberno.Text)
                     WinConnCom.ExecuteNonQuery()
                 End If
@@ -272,9 +280,11 @@ Partial Public Class memberpromo
                     End If
                 End If
                 SQL = "insert into MEMPROMO (date,time,memberno,storeno,cardno,promono,promoname,localbranch,vtime,user,mark,ticketqty,coinqty,giftqty,pointqty) values  ('" & LogDay & "','" & LogTime & "',?,'" & (Val(storeno.Text)) & "','" & (Val(cardno.Text)) & "'," _
-                    & "'" & promono.Text & "','" & vgift_lib.tTransfer(promoname.Text) & "','" & (userlogin.Branch_SerNO) & "','" & LogDay & " " & LogTime & "','" & vgift_lib.tTransfer(userlogin.User_Name) & "','" & "*" & "','" & TicketQTY.Text & "','" & CoinQTY.Text & "','" & GiftQTY.Text & "','" & PointQTY.Text & "')"
+                    & "?,'" & vgift_lib.tTransfer(promoname.Text) & "','" & (userlogin.Branch_SerNO) & "','" & LogDay & " " & LogTime & "','" & vgift_lib.tTransfer(userlogin.User_Name) & "','" & "*" & "','" & TicketQTY.Text & "','" & CoinQTY.Text & "',?,'" & PointQTY.Text & "')"
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("memberno", memberno.Text)
+                pConnCom.Parameters.AddWithValue("promono", promono.Text)
+                pConnCom.Parameters.AddWithValue("giftqty", GiftQTY.Text)
                 pConnCom.ExecuteNonQuery()
                 SQL = "insert into MEMPROMO (date,memberno,storeno,cardno,promono,promoname,localbranch,vtime,user,brano,ticketqty,coinqty,giftqty,pointqty) values  ('" & LogDay & "',?,'" & (Val(storeno.Text)) & "','" & (Val(cardno.Text)) & "'," _
                    & "'" & promono.Text & "','" & vgift_lib.tTransfer(promoname.Text) & "','" & (userlogin.Branch_SerNO) & "','" & LogDay & " " & LogTime & "','" & vgift_lib.tTransfer(userlogin.User_Name) & "','" & (userlogin.Branch_NO) & "','" & TicketQTY.Text & "','" & CoinQTY.Text & "','" & GiftQTY.Text & "','" & PointQTY.Text & "')"
@@ -317,7 +327,7 @@ Partial Public Class memberpromo
                         Pcrs = pConnCom.ExecuteReader
                         If Pcrs.Read Then
                             If IsDBNull(Pcrs("times")) = False Then
-                                RemTimes = Pcrs("times")
+                                RemTimes = Pcrs("times") + 1
                                 If Pcrs("times") >= (Val(times.Text)) Then
                                     Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                                     IcCloseReader()
@@ -461,7 +471,7 @@ Partial Public Class memberpromo
                             FunCardRs = FunCardConCom.ExecuteReader
                             If FunCardRs.Read Then
                                 If IsDBNull(FunCardRs("times")) = False Then
-                                    RemTimes = FunCardRs("times")
+                                    RemTimes = FunCardRs("times") + 1
                                     If FunCardRs("times") >= (Val(times.Text)) Then
                                         Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                                         IcCloseReader()
