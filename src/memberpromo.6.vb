@@ -95,6 +95,7 @@ Partial Public Class memberpromo
 
             WinConn = New Odbc.OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             pConn = New Odbc.OdbcConnection(PCOINStr)
             pConn.Open()
 
@@ -132,8 +133,10 @@ Partial Public Class memberpromo
             pConnCom.Parameters.AddWithValue("pointqty", PointQTY.Text)
             pConnCom.ExecuteNonQuery()
 
-            WinConn.Close()
-            pConn.Close()
+            Finally
+                WinConn.Close()
+                If pConn IsNot Nothing Then pConn.Close()
+            End Try
 
             MsgBox("完成兌換", MsgBoxStyle.OkOnly, "結束")
             Call ClearData()
@@ -286,7 +289,7 @@ Partial Public Class memberpromo
         Call ClearData()
         QRCODE.Visible = False
         InsrtMSG.Visible = False
-        If RF_ST Then
+        If RF_ST AndAlso _cardPolling IsNot Nothing Then
             _cardPolling.StopPolling()
         End If
         ' VIP polling is stopped through PressSTOP on the next Pollreader tick.
