@@ -315,7 +315,7 @@ Partial Public Class memberpromo
                         & Val(Me.newtick.Text) & "',?,?,'" & Val(Me.PointQTY.Text) & "')"
                         pConnCom = BuildCommand(SQL, pConn, Me.kindno.Text, Me.level.Text, Me.memberno.Text, Me.isudate.Text)
                     Else
-                        SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket='" & Val(Me.newtick.Text) & "',lastpoint=lastpoint+'" & Val(Me.PointQTY.Text) _
+                        SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket=lastticket+'" & Val(Me.addtick.Text) & "',lastpoint=lastpoint+'" & Val(Me.PointQTY.Text) _
                         & "' where cardno='" & Val(Me.cardno.Text) & "' and storeno='" & Val(Me.storeno.Text) & "'"
                         pConnCom = New OdbcCommand(SQL, pConn)
                     End If
@@ -494,7 +494,7 @@ Partial Public Class memberpromo
                         & Val(Me.newtick.Text) & "',?,?,'" & Val(Me.PointQTY.Text) & "')"
                         pConnCom = BuildCommand(SQL, pConn, Me.kindno.Text, Me.level.Text, Me.memberno.Text, Me.isudate.Text)
                     Else
-                        SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket='" & Val(Me.newtick.Text) & "',lastpoint=lastpoint+'" & Val(Me.PointQTY.Text) _
+                        SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket=lastticket+'" & Val(Me.addtick.Text) & "',lastpoint=lastpoint+'" & Val(Me.PointQTY.Text) _
                         & "' where cardno='" & Val(Me.cardno.Text) & "' and storeno='" & Val(Me.storeno.Text) & "'"
                         pConnCom = New OdbcCommand(SQL, pConn)
                     End If
@@ -641,7 +641,7 @@ Partial Public Class memberpromo
                         & Val(Me.newtick.Text) & "',?,?,'" & Val(Me.PointQTY.Text) & "')"
                         pConnCom = BuildCommand(SQL, pConn, Me.kindno.Text, Me.level.Text, Me.memberno.Text, Me.isudate.Text)
                     Else
-                        SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket='" & Val(Me.newtick.Text) & "',lastpoint=lastpoint+'" & Val(Me.PointQTY.Text) _
+                        SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket=lastticket+'" & Val(Me.addtick.Text) & "',lastpoint=lastpoint+'" & Val(Me.PointQTY.Text) _
                         & "' where cardno='" & Val(Me.cardno.Text) & "' and storeno='" & Val(Me.storeno.Text) & "'"
                         pConnCom = New OdbcCommand(SQL, pConn)
                     End If
