@@ -255,6 +255,7 @@ Public Class missue
         If Trim(gift.Text) = "" Or Trim(giftno.Text) = "" Then Exit Sub
         If Trim(machine.Text) = "" Then Exit Sub
         Conn = New OdbcConnection(VNGiftStr)
+        Try
         Conn.Open()
         ' If the machine already holds this gift, its adjin, stock and talking rise by qty.
         ' Otherwise a new row is created using mKindno from the machine lookup and Unpri from the
@@ -314,7 +315,12 @@ Public Class missue
         ConnCom.Parameters.AddWithValue("@giftno", giftno.Text)
         ConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
         ConnCom.ExecuteNonQuery()
-        Conn.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
+            Return
+        Finally
+            Conn.Close()
+        End Try
         ' Inserting at row 0 keeps the grid newest-first, matching the query order, without a
         ' reload.
         Grid1.Rows.Insert(0, edate.Text, machno.Text, machine.Text, giftno.Text, gift.Text, qty.Text, vtime.Text, id.Text)
@@ -399,8 +405,10 @@ Public Class missue
             End If
             rs.Close()
             Conn.Close()
-            ' Clearing giftno forces a fresh gift lookup after the machine changes.
+            ' Clearing giftno, gift and reqty forces a fresh gift lookup after the machine changes.
             giftno.Text = ""
+            gift.Text = ""
+            reqty.Text = 0
             giftno.Focus()
         End If
         If Asc(e.KeyChar) >= 97 And Asc(e.KeyChar) <= 122 Then e.KeyChar = Chr(Asc(e.KeyChar) - 32)
