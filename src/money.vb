@@ -142,6 +142,7 @@ Public Class money
         mm = Strings.Right("00" & Trim(Str(Month(CDate(edate.Text)))), 2)
         If Trim(machine.Text) = "" Then Exit Sub
 
+        Try
         Conn = New OdbcConnection(VNGiftStr)
         Conn.Open()
         SQL = "select * from statistic where machno =? and date='" & yy & mm & "' and logbrano='" & userlogin.Branch_NO & "'"
@@ -170,7 +171,9 @@ Public Class money
         ConnCom.Parameters.AddWithValue("@vtime", vtime.Text)
         ConnCom.Parameters.AddWithValue("@id", tTransfer(id.Text))
         ConnCom.ExecuteNonQuery()
+        Finally
         Conn.Close()
+        End Try
         Grid1.Rows.Insert(0, edate.Text, machno.Text, machine.Text, qty.Text, vtime.Text, id.Text)
         Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
         GroupBox1.Enabled = False
@@ -264,6 +267,7 @@ Public Class money
         If Grid1.Rows.Count = 0 Then
             Exit Sub
         End If
+        Call ShowData()
         If Val(qty.Text) <= 0 Then Exit Sub
         If Not IsDate(edate.Text) Then
             MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgdateerror"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
@@ -333,6 +337,7 @@ Public Class money
         Dim lastdate As String
         Dim machine, kindno, kind As String
         Dim unitPrice As Double
+        If Not IsNumeric(EYY.Text) Then Exit Sub
 
         EYY.Text = Trim(Str(EYY.Text))
         EMM.Text = Strings.Right("00" & Trim(EMM.Text), 2)
@@ -439,7 +444,7 @@ Public Class money
                     ConnCom.ExecuteNonQuery()
                     GRID2.Rows.Add(lastdate, bbno & flno, machine, Math.Round(MISGiftRs("tbe1qty") * unitPrice, 2), kindno, kind, "*" & unitPrice)
                 Else
-                    Label3.Text = Val(Label3.Text) + Math.Round(MISGiftRs("tbe1price"), 2, MidpointRounding.AwayFromZero)
+                    Label3.Text = Val(Label3.Text) + Math.Round(MISGiftRs("tbe1price"), 2)
                     SQL = "insert into BMONEY (logbrano,date,machno,money,flno) values ('" & userlogin.Branch_NO & "','" & EYY.Text & EMM.Text & "',?,'" & Math.Round(MISGiftRs("tbe1price"), 2) & "',?)"
                     ConnCom = New OdbcCommand(SQL, Conn)
                     ConnCom.Parameters.AddWithValue("@machno", bbno)
@@ -460,6 +465,8 @@ Public Class money
 ReadEnd:
         MsgBox(Err.Number & Err.Description, MsgBoxStyle.OkOnly, "Error")
         If MISConn.State = ConnectionState.Open Then MISConn.Close()
+        If MISConn1.State = ConnectionState.Open Then MISConn1.Close()
+        If MISConn2.State = ConnectionState.Open Then MISConn2.Close()
         If Conn.State = ConnectionState.Open Then Conn.Close()
     End Sub
 
@@ -517,6 +524,7 @@ ReadEnd:
         If pConn.State = ConnectionState.Open Then
             Exit Sub
         End If
+        If Not IsNumeric(EYY.Text) Then Exit Sub
 
         EYY.Text = Trim(Str(EYY.Text))
         EMM.Text = Strings.Right("00" & Trim(EMM.Text), 2)
@@ -531,6 +539,7 @@ ReadEnd:
         Label3.Text = 0
         GRID2.Rows.Clear()
         Button10.Enabled = False
+        Try
         Conn = New OdbcConnection(VNGiftStr)
         Conn.Open()
         pConn = New OdbcConnection(Pcoinstr)
@@ -579,8 +588,10 @@ ReadEnd:
             GRID2.Rows.Add(lastdate, Pcrs("machno"), Pcrs("machine"), coins, kindno, kind)
         End While
         Pcrs.Close()
+        Finally
         Conn.Close()
         pConn.Close()
+        End Try
         Button10.Enabled = True
     End Sub
 End Class
