@@ -154,6 +154,7 @@ Public Class newmach
         ' Label1 counts the machines listed.
         Label1.Text = 0
         Grid2.Rows.Clear()
+        Try
         SQLConn = New SqlConnection(INtranetStr)
         SQLConn.Open()
         SQL2Conn = New SqlConnection(INtranet2Str)
@@ -229,8 +230,10 @@ Public Class newmach
 
         Loop
         rs.Close()
+        Finally
         SQL2Conn.Close()
         SQLConn.Close()
+        End Try
         ' The count button is usable only once a machine list exists.
         Button1.Enabled = True
         ' Freezing column 3 also freezes every column to its left, so the code, serial and name
@@ -320,7 +323,6 @@ Public Class newmach
             MsgBox("日期有誤", 0, "結束")
             Exit Sub
         End If
-        Grid1.Enabled = False
         Label1.Text = 0
         ' An open connection means a load or a count is under way. DoEvents in both loops lets
         ' this button be pressed again.
@@ -334,6 +336,7 @@ Public Class newmach
         If Grid2.Rows.Count = 0 Then
             Exit Sub
         End If
+        Grid1.Enabled = False
         On Error GoTo bye
         '換算匯率
         PConn = New OdbcConnection(Pcoinstr)
@@ -397,6 +400,8 @@ Public Class newmach
         Exit Sub
 bye:
         MsgBox(Err.Description, 0, "Error Code: " & Err.Number)
+        PConn.Close()
+        Grid1.Enabled = True
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
