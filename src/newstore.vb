@@ -185,6 +185,7 @@ errtrap:
         datalist.Text = 0
         newbranch.Text = 0
         oldbranch.Text = 0
+        On Error GoTo errtrap
         WinConn = New System.Data.Odbc.OdbcConnection(WinGiftStr)
         WinConn.Open()
 
@@ -196,7 +197,10 @@ errtrap:
             ' AddWithValue calls must follow the order of the "?" marks in the SQL.
             WinConnCom.Parameters.AddWithValue("?", Convert.ToString(Grid1.Rows.Item(I).Cells(1).Value))
             rs = WinConnCom.ExecuteReader
-            If rs.Read = True Then
+            Dim found As Boolean = rs.Read
+            ' The lookup reader is closed before the update or insert runs on the same connection.
+            rs.Close()
+            If found = True Then
                 ' An existing store keeps its name and serial. Only the end flag, end date and
                 ' closing month are refreshed, and icpass is set to '1'.
                 SQL = "update BRANCH set icpass='1',dp1over=?,dp1date=?,oy1month=? where brano=?"
@@ -219,13 +223,17 @@ errtrap:
                 WinConnCom.ExecuteNonQuery()
                 newbranch.Text = Val(newbranch.Text) + 1
             End If
-            ' The lookup reader is closed at the end of each row, before the next row's lookup
-            ' runs.
-            rs.Close()
             datalist.Text = Val(datalist.Text) + 1
 
         Next
         WinConn.Close()
+
+        Exit Sub
+errtrap:
+        MsgBox(Err.Number & Err.Description, , "error")
+        If WinConn.State = ConnectionState.Open Then
+            WinConn.Close()
+        End If
 
 
     End Sub
