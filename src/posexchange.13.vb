@@ -153,6 +153,8 @@ ErrTrap:
             End If
 
         End With
+        Font_finame.Dispose() : Fontcn9.Dispose() : Fontcn10.Dispose() : Fontcn12.Dispose()
+        Fontcn15.Dispose() : Fontcn20.Dispose() : Fontcn22.Dispose()
     End Sub
     Private Sub Grid1_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles Grid1.RowsRemoved
 
