@@ -14,14 +14,22 @@ Partial Public Class exchange
             If WinConn.State = ConnectionState.Open Then Exit Sub
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             SQL = "update paperout set mark='',intime='' where paperno=?"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@paperno", Grid2.CurrentRow.Cells(0).Value)
             WinConnCom.ExecuteNonQuery()
-            WinConn.Close()
+            Finally
+                WinConn.Close()
+            End Try
 
             ' Column 2 holds the ticket count inserted at scan time.
             Paper_total.Text = Val(Paper_total.Text) - Val(Grid2.CurrentRow.Cells(2).Value)
+            If Grid2.CurrentRow.Tag = "B" Then
+                Bpaperin = Bpaperin - Val(Grid2.CurrentRow.Cells(2).Value)
+            ElseIf Grid2.CurrentRow.Tag = "T" Then
+                Tpaperin = Tpaperin - Val(Grid2.CurrentRow.Cells(2).Value)
+            End If
             Grid2.Rows.RemoveAt(Grid2.CurrentCell.RowIndex)
             GroupBox6.Text = "兌換券兌換(差 " & Val(exticket.Text) - Val(Paper_total.Text) & " 張)"
             ' A negative difference means more tickets were taken than required, shown in black.
@@ -97,6 +105,7 @@ Partial Public Class exchange
                     ' The newest scan goes on top and becomes the current row, so undo acts on it
                     ' unless staff pick another row.
                     Grid2.Rows.Insert(0, paperno.Text, outdate, paper)
+                    If rs("cardkind") = "B" Then Grid2.Rows(0).Tag = "B" Else Grid2.Rows(0).Tag = "T"
                     Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
                     GroupBox6.Text = "兌換券兌換(差 " & Val(exticket.Text) - Val(Paper_total.Text) & " 張)"
                     If Val(exticket.Text) - Val(Paper_total.Text) < 0 Then GroupBox6.ForeColor = Color.Black Else GroupBox6.ForeColor = Color.Red
