@@ -21,15 +21,23 @@ Partial Public Class csoposexchange
             If WinConn.State = ConnectionState.Open Then Exit Sub
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             SQL = "update paperout set mark='',intime='' where paperno=?"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@paperno", CStr(Grid2.CurrentRow.Cells(0).Value))
             WinConnCom.ExecuteNonQuery()
-            WinConn.Close()
+            Finally
+                WinConn.Close()
+            End Try
             ' Cell 2 holds the count added at scan time, so subtracting it reverses that ticket's
             ' contribution. The update above clears mark and intime so the ticket can be scanned
             ' again.
             Paper_total.Text = Val(Paper_total.Text) - Val(Grid2.CurrentRow.Cells(2).Value)
+            If Grid2.CurrentRow.Tag = "B" Then
+                Bpaperin = Bpaperin - Val(Grid2.CurrentRow.Cells(2).Value)
+            ElseIf Grid2.CurrentRow.Tag = "T" Then
+                Tpaperin = Tpaperin - Val(Grid2.CurrentRow.Cells(2).Value)
+            End If
             Grid2.Rows.RemoveAt(Grid2.CurrentCell.RowIndex)
             GroupBox6.Text = "兌換券兌換(差 " + CStr(Val(exticket.Text) - Val(Paper_total.Text)) + " 張)"
             If Val(exticket.Text) - Val(Paper_total.Text) < 0 Then GroupBox6.ForeColor = Color.Black Else GroupBox6.ForeColor = Color.Red
@@ -68,7 +76,7 @@ Partial Public Class csoposexchange
             hhmmss = Mid(paperno.Text, 7, 2) & ":" & Mid(paperno.Text, 9, 2) & ":" & Mid(paperno.Text, 11, 2)
             number = Val(Mid(paperno.Text, 13, 5))
 
-            If Not IsDate(yymmdd) Then
+            If Not IsDate(yymmdd) OrElse Not IsDate(yymmdd & " " & hhmmss) Then
                 MsgBox("條碼有誤", vbOKOnly, "Error")
                 paperno.Text = ""
                 paperno.Focus()
@@ -88,6 +96,7 @@ Partial Public Class csoposexchange
             End If
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             SQL = "Select * from paperout where paperno=?"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@paperno", paperno.Text)
@@ -110,6 +119,7 @@ Partial Public Class csoposexchange
                     ' The newest scan goes on top and becomes the current cell, so the delete
                     ' button acts on it.
                     Grid2.Rows.Insert(0, New Object() {paperno.Text, yymmdd, number})
+                    If rs.Item("cardkind") = "B" Then Grid2.Rows(0).Tag = "B" Else Grid2.Rows(0).Tag = "T"
                     Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
                     ' The shortfall is exticket minus Paper_total. With 100 required and 80
                     ' scanned it shows 20 in red. Red stays while the result is zero or more, and
@@ -169,7 +179,9 @@ Partial Public Class csoposexchange
                 End If
             End If
             rs.Close()
-            WinConn.Close()
+            Finally
+                WinConn.Close()
+            End Try
 
             paperno.Text = ""
             paperno.Focus()
