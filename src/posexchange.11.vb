@@ -22,13 +22,21 @@ Partial Public Class posexchange
             End If
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
             SQL = "update paperout set mark='',intime='' where paperno=?"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@paperno", Grid2.CurrentRow.Cells(0).Value)
             WinConnCom.ExecuteNonQuery()
-            WinConn.Close()
+            Finally
+                WinConn.Close()
+            End Try
             ' Column 2 holds the ticket quantity, as inserted by the scan handler.
             Paper_total.Text = Val(Paper_total.Text) - Val(Grid2.CurrentRow.Cells(2).Value)
+            If Grid2.CurrentRow.Tag = "B" Then
+                Bpaperin = Bpaperin - Val(Grid2.CurrentRow.Cells(2).Value)
+            ElseIf Grid2.CurrentRow.Tag = "T" Then
+                Tpaperin = Tpaperin - Val(Grid2.CurrentRow.Cells(2).Value)
+            End If
             Grid2.Rows.RemoveAt(Grid2.CurrentCell.RowIndex)
             ' Shortfall is required minus scanned, e.g. 10 required and 7 scanned shows 3. Red
             ' while the shortfall is zero or more, black once it goes below zero.
@@ -71,8 +79,8 @@ Partial Public Class posexchange
             time = Mid(paperno.Text, 7, 2) & ":" & Mid(paperno.Text, 9, 2) & ":" & Mid(paperno.Text, 11, 2)
             ' The last five digits give the quantity, e.g. "00002" gives 2.
             ao = Val(Mid(paperno.Text, 13, 5))
-            ' Only the date part is validated. The time digits are not checked.
-            If IsDate(Day) = False Then
+            ' The date and the time digits are both validated.
+            If IsDate(Day) = False OrElse IsDate(Day & " " & time) = False Then
                 MsgBox("條碼有誤", , "Error")
                 paperno.Text = ""
                 paperno.Focus()
@@ -93,7 +101,7 @@ Partial Public Class posexchange
             ' Opened for this scan only and closed at the end, which clears the busy state.
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
-
+            Try
             SQL = "Select * from paperout where paperno=?"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@paperno", paperno.Text)
@@ -119,6 +127,7 @@ Partial Public Class posexchange
                     ' Newest first. Columns are code, issue date, quantity; the undo button reads
                     ' columns 0 and 2.
                     Grid2.Rows.Insert(0, paperno.Text, Day, ao)
+                    If rs.Item("cardkind") = "B" Then Grid2.Rows(0).Tag = "B" Else Grid2.Rows(0).Tag = "T"
                     Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
 
                     GroupBox6.Text = "兌換券兌換(差 " & Val(exticket.Text) - Val(Paper_total.Text) & " 張)"
@@ -194,7 +203,9 @@ Partial Public Class posexchange
                 End If
             End If
             rs.Close()
-            WinConn.Close()
+            Finally
+                WinConn.Close()
+            End Try
             paperno.Text = ""
             paperno.Focus()
 
