@@ -304,11 +304,14 @@ Open_Error:
 
     Private Sub Grid1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.SelectionChanged
         If Grid1.Rows.Count() > 0 Then
+            Dim oldImg As Image = ShowGift.Image
             If Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value <> "" Then
                 GroupBox4.Text = Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(1).Value
                 On Error Resume Next
                 If File.Exists(Picpath + "\" + Mid$(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) + ".jpg") Then
-                    ShowGift.Image = Image.FromFile(Picpath + "\" + Mid$(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) + ".jpg")
+                    Dim fileImg As Image = Image.FromFile(Picpath + "\" + Mid$(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) + ".jpg")
+                    ShowGift.Image = New Bitmap(fileImg)
+                    fileImg.Dispose()
                 Else
                     ShowGift.Image = Nothing
                 End If
@@ -317,6 +320,7 @@ Open_Error:
                 GroupBox4.Text = "品名"
                 ShowGift.Image = Nothing
             End If
+            If oldImg IsNot Nothing AndAlso oldImg IsNot ShowGift.Image Then oldImg.Dispose()
         End If
     End Sub
 
@@ -332,6 +336,7 @@ Open_Error:
         '取消資料
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
+        Try
         For i As Integer = 0 To Grid2.Rows.Count - 1
             If Trim$(Grid2.Rows(i).Cells(0).Value) <> "" Then
                 SQL = "update paperout set mark='',intime='' where paperno=?"
@@ -340,7 +345,9 @@ Open_Error:
                 WinConnCom.ExecuteNonQuery()
             End If
         Next
-        WinConn.Close()
+        Finally
+            WinConn.Close()
+        End Try
         Grid2.Rows.Clear()
         LocalUser = userlogin.User_Name
         InsrtMSG.Visible = False
