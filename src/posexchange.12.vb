@@ -51,6 +51,7 @@ Partial Public Class posexchange
         If WinConn.State = ConnectionState.Open Then Exit Sub
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
+        Try
         ' Tcost is summed per save as unpri × quantity over every matched gift row. Example: unpri
         ' 15 with quantity 2 adds 30.
         Tcost = 0
@@ -131,14 +132,18 @@ Partial Public Class posexchange
             WinConnCom = New OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@branch", Convert.ToString(userlogin.Branch_Name))
         Else
-            SQL = "update paybox set ticket=ticket+'" & Val(exticket.Text) & "',cost=cost+'" & Tcost & "' where  brano='" & userlogin.Branch_NO & "' and date='" & YY & "-" & MM & "' and logbrano='" & userlogin.Branch_NO & "'"
+            SQL = "update paybox set ticket=ticket+'" & Val(exticket.Text) & "',cost=cost+'" & Tcost & "' where ban='' and brano='" & userlogin.Branch_NO & "' and date='" & YY & "-" & MM & "' and logbrano='" & userlogin.Branch_NO & "'"
             WinConnCom = New OdbcCommand(SQL, WinConn)
         End If
         WinConnCom.ExecuteNonQuery()
         rs.Close()
 
 
-        WinConn.Close()
+        Finally
+            If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            WinConn.Close()
+        End Try
         MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgdone"), , GLanguage.GLang(userlogin.Area_Loca, "msgend"))
 
         Grid1.Rows.Clear()
