@@ -216,6 +216,7 @@ Partial Public Class posexchange
                 End If
                 ResData = Change_ID(ViPIDSTR, newViPIDSTR, 2)
                 If ResData = "ERROR" Then
+                    _cardPolling.StopPolling()
                     MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
                     Exit Sub
                 End If
@@ -433,6 +434,12 @@ Err_nn:
         End If
         If WinConn.State = ConnectionState.Open Then
             WinConn.Close()
+        End If
+        If FunCardRs IsNot Nothing AndAlso Not FunCardRs.IsClosed Then
+            FunCardRs.Close()
+        End If
+        If FunCardCon IsNot Nothing AndAlso FunCardCon.State = ConnectionState.Open Then
+            FunCardCon.Close()
         End If
 
     End Sub
