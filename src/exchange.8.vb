@@ -511,6 +511,8 @@ ErrHandle:
 
         If pConn.State = ConnectionState.Open Then pConn.Close()
         If WinConn.State = ConnectionState.Open Then WinConn.Close()
+        If FunCardRs IsNot Nothing AndAlso Not FunCardRs.IsClosed Then FunCardRs.Close()
+        If FunCardCon IsNot Nothing AndAlso FunCardCon.State = ConnectionState.Open Then FunCardCon.Close()
 
     End Sub
 
