@@ -226,6 +226,14 @@ Public Class FrontDeskTests
         Dim paper = Format(Now, "yyMMdd") & "10000" & Asc(k) Mod 10 & "00040"
         Exec("WINGIFT", "insert into paperout (paperno,outdate,cardkind,mark) values (?,?,'T','')", paper, Today10)
         Dim tickin0 = CInt(If(Scalar("WINGIFT", "select tickin from teater where date=? and logbrano='001'", Today10), 0))
+        ' The month's paybox has the desk's row (ban '') and a QR-code row (ban '*'): only the first takes the exchange.
+        Dim ym = Format(Today, "yyyy-MM")
+        For Each ban In {"", "*"}
+            If CInt(Scalar("WINGIFT", "select count(*) from paybox where ban=? and brano='001' and date=? and logbrano='001'", ban, ym)) = 0 Then
+                Exec("WINGIFT", "insert into paybox (logbrano,date,brano,branch,ticket,cost,ban) values ('001',?,'001','B',0,0,?)", ym, ban)
+            End If
+        Next
+        Dim star0 = Scalar("WINGIFT", "select ticket from paybox where ban='*' and brano='001' and date=? and logbrano='001'", ym)
         Dim f = OpenDesk("Front02ToolStripMenuItem", form, area, pos)
         Dialogs.Start()
         Click(f, "Button2")
@@ -247,6 +255,7 @@ Public Class FrontDeskTests
         Assert.That(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift), [Is].EqualTo(4), String.Join(" | ", Dialogs.Seen))
         Assert.That(Scalar("WINGIFT", "select beuse from daylist where giftno=?", gift), [Is].EqualTo(1))
         Assert.That(Scalar("WINGIFT", "select tickin from teater where date=? and logbrano='001'", Today10), [Is].EqualTo(tickin0 + 30))
+        Assert.That(Scalar("WINGIFT", "select ticket from paybox where ban='*' and brano='001' and date=? and logbrano='001'", ym), [Is].EqualTo(star0))
         Assert.That(Filled(g, 0), [Is].Empty)
         f.Hide()
     End Sub
