@@ -154,9 +154,9 @@ Partial Public Class csoeater
             Flag.Text = Pcoin_Data.SelData("C", ResData, 18, 1)
             redate.Text = Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4)))
             redate.Text = Mid(redate.Text, 1, 4) + "/" + Mid(redate.Text, 5, 2) + "/" + Mid(redate.Text, 7, 8)
-            If Not IsDate(isudate.Text) Then ' new card 
+            If Not IsDate(redate.Text) Then ' new card 
 
-                isudate.Text = redate.Text
+                redate.Text = isudate.Text
             End If
             total.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 23, 3))
 
