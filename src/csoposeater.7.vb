@@ -96,9 +96,7 @@ Partial Public Class csoposeater
                 fungroup.Enabled = False
                 vticket.ReadOnly = True
                 If RF_ST = True Then
-                    If _cardPolling.isBusy() Then
-                        _cardPolling.StopPolling()
-                    Else
+                    If Not _cardPolling.isBusy() Then
                         _cardPolling.start(cbReader)
                     End If
                 End If
