@@ -738,6 +738,40 @@ Public Class CardTests
         f.Close()
     End Sub
 
+    ' csoeater / csoposeater F5: Cancel in the card-kind InputBox cancels like 0: the staff card is let go and the
+    ' desk is back at ESC, with no error and no second prompt (one would be answered 0).
+    <TestCase("C", 0, "csoeater")>
+    <TestCase("C", 1, "csoposeater")>
+    Public Sub CancelTheCardKindInTheCsoDesks(area As String, pos As Integer, form As String)
+        Dim n = Uniq(), user = "S" & n, faults As New List(Of String)
+        Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,500)", user, "Staff" & user)
+        Dim onThread As Threading.ThreadExceptionEventHandler = Sub(o, e) faults.Add(e.Exception.Message)
+        Dim boxes As New List(Of Form), cancel As New Timer With {.Interval = 100}
+        AddHandler cancel.Tick, Sub()
+                                    For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType() Is GetType(Form) AndAlso x.Visible AndAlso Not boxes.Contains(x)).ToList()
+                                        boxes.Add(d)
+                                        If boxes.Count > 1 Then faults.Add("asked again") : d.Controls.OfType(Of TextBox)().First().Text = "0"
+                                        d.DialogResult = If(boxes.Count > 1, DialogResult.OK, DialogResult.Cancel)
+                                    Next
+                                End Sub
+        AddHandler Application.ThreadException, onThread
+        Try
+            Dim f = Desk("Front01ToolStripMenuItem", form, area, pos)
+            Click(f, "escbutton")
+            Click(f, "f5button")
+            cancel.Start()
+            Place(CardFile, Card("D", user, 0, 0, 0))
+            Assert.That(WaitUntil(Function() CStr(Priv(f, "Fun_Key")) = "ESC" Or faults.Count > 0, 8000), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Lift()
+            Assert.That(faults, [Is].Empty)
+            Assert.That(CInt(Priv(f, "IDoK")), [Is].EqualTo(0))
+            f.Close()
+        Finally
+            cancel.Stop()
+            RemoveHandler Application.ThreadException, onThread
+        End Try
+    End Sub
+
     ' csoeater / csoposeater F9 掃碼 (f8button): the tickets keyed in go to the member's mini-program account
     ' named by the QR code (id, time, md5 of id+time+token): the server's balance goes up, HANDCARD and tickout record it;
     ' an F5 deduction the same way takes its tickets off the balance.
