@@ -800,6 +800,7 @@ Public Class CardTests
         Enter(Ctl(f, "QrCode"), code & "," & t & "," & sum)
         Assert.That(WaitUntil(Function() Dialogs.Seen.Contains(id & ": 存票完成"), 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
         Assert.That(CInt(ServerRow("members", "member_id", id)("ticket_num")), [Is].EqualTo(25))
+        Assert.That(Ctl(f, "newtick").Text, [Is].EqualTo("25"))
         Click(f, "escbutton")
         f.Close()
     End Sub
