@@ -20,10 +20,10 @@ Partial Public Class pospromo
         Dim Welcomeback1 As String
         Welcomeback = Pcoin_Data.ICreader_DATA(Reader_Port, "2," & 65)
         If Welcomeback = "NULL" Then Return Welcomeback
-        ' The caller gets the reply to this follow-up command, not the literal "ERROR".
+        ' After this follow-up command the caller gets the literal "ERROR".
         If Welcomeback = "ERROR" Then
             Welcomeback = Pcoin_Data.ICreader_DATA(Reader_Port, "4," & 69 & "," & 82 & "," & 79)
-            Return Welcomeback
+            Return "ERROR"
         End If
         ' The third character of the status reply must be "1" or the card is treated as gone.
         ' Model J sends two commands and returns "NULL" with no alert. Models I, R, D and F alert
@@ -42,6 +42,7 @@ Partial Public Class pospromo
 
         End If
         Welcomeback = Pcoin_Data.ICreader_DATA(Reader_Port, "2," & 65)
+        If Welcomeback = "NULL" Or Welcomeback = "ERROR" Then Return Welcomeback
         ' The fourth character "1" keeps this loop polling. There is no delay or count limit. Only
         ' a "NULL" or "ERROR" reply, or a reply shorter than four characters, ends it early.
         While Mid(Welcomeback, 4, 1) = "1"
@@ -156,8 +157,9 @@ Partial Public Class pospromo
             End While
 
         End If
-        ' Welcomeback holds the last reply from the main command or its recovery steps. The eject
-        ' sequence writes to Welcomeback1, so its replies never change this return value.
-        Return Welcomeback
+        ' The result set in the Select above ("OK", "ERROR" or the reply) is returned; a model with
+        ' no case returns the status reply. The eject sequence writes to Welcomeback1.
+        If icWRJLData Is Nothing Then icWRJLData = Welcomeback
+        Return icWRJLData
     End Function
 End Class
