@@ -706,9 +706,9 @@ Partial Public Class pospromo
                             ' The count is guarded against DBNull before it is compared with
                             ' the limit.
                             If Not IsDBNull(Pcrs("times")) Then
-                                ' RemTimes keeps the count from before this grant. With a
-                                ' limit of 5 and 2 earlier grants, the final message shows 3.
-                                RemTimes = Pcrs("times")
+                                ' RemTimes counts this grant too. With a limit of 5 and 2
+                                ' earlier grants, the final message shows 2.
+                                RemTimes = Pcrs("times") + 1
                                 If Pcrs("times") >= Val(times.Text) Then
 
                                     addtick.Text = 0
@@ -933,7 +933,7 @@ Partial Public Class pospromo
                         FunCardRs = FunCardConCom.ExecuteReader()
                         If FunCardRs.Read Then
                             If Not IsDBNull(FunCardRs("times")) Then
-                                RemTimes = FunCardRs("times")
+                                RemTimes = FunCardRs("times") + 1
                                 If FunCardRs("times") >= Val(times.Text) Then
                                     addtick.Text = 0
                                     newtick.Text = Val(ticket.Text)
