@@ -174,6 +174,15 @@ Partial Public Class pospromo
         End If
         If Val(ticket.Text) + Val(TicketQTY.Text) < 0 Then
             MsgBox("彩票數不足", , "Error")
+            Pcoin_Data.ICreader_DATA(Reader, 2 & "," & Asc("J"))
+            IcCloseReader()
+            If RF_ST = True Then
+                _cardPolling.start(cbReader)
+            End If
+            If VIP_ST = True Then
+                PressSTOP = False
+                Pollreader.Enabled = True
+            End If
             Exit Sub
         End If
         addtick.Text = Val(TicketQTY.Text)
@@ -371,7 +380,7 @@ Partial Public Class pospromo
                         Pcrs = pConnCom.ExecuteReader
                         If Pcrs.Read Then
                             If IsDBNull(Pcrs("times")) = False Then
-                                RemTimes = Pcrs("times")
+                                RemTimes = Pcrs("times") + 1
                                 If Pcrs("times") >= Val(times.Text) Then
                                     Pcoin_Data.ICreader_DATA(Reader, 2 & "," & Asc("J"))
                                     IcCloseReader()                                     '關閉讀卡座
@@ -521,7 +530,7 @@ Partial Public Class pospromo
                         FunCardRs = FunCardConCom.ExecuteReader
                         If FunCardRs.Read Then
                             If IsDBNull(FunCardRs("times")) = False Then
-                                RemTimes = FunCardRs("times")
+                                RemTimes = FunCardRs("times") + 1
                                 If FunCardRs("times") >= Val(times.Text) Then
                                     Pcoin_Data.ICreader_DATA(Reader, 2 & "," & Asc("J"))
                                     IcCloseReader()                                     '關閉讀卡座
