@@ -97,6 +97,7 @@ Partial Public Class pospromo
             End If
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
+            Try
 
             pConn = New OdbcConnection(PCOINStr)
             pConn.Open()
@@ -150,8 +151,10 @@ Partial Public Class pospromo
             pConnCom.Parameters.AddWithValue("@giftqty", GiftQTY.Text)
             pConnCom.Parameters.AddWithValue("@pointqty", PointQTY.Text)
             pConnCom.ExecuteNonQuery()
-            WinConn.Close()
-            pConn.Close()
+            Finally
+                WinConn.Close()
+                If pConn IsNot Nothing Then pConn.Close()
+            End Try
             MsgBox("完成兌換", MsgBoxStyle.OkOnly, "結束")
             ClearData()
         End If
@@ -301,7 +304,7 @@ Partial Public Class pospromo
         ClearData()
         QRCODE.Visible = False
         InsrtMSG.Visible = False
-        If RF_ST = True Then
+        If RF_ST = True AndAlso _cardPolling IsNot Nothing Then
             '中斷偵測卡機程式
             _cardPolling.StopPolling()
         End If
