@@ -234,7 +234,7 @@ Partial Public Class pospromo
                 If Not Pcrs.Read Then
                     SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,memberno,issuedate,lastpoint) values ('" & LogDay & "','" & Microsoft.VisualBasic.Left(LogTime, 5) & "','" & Me.kindno.Text & "','" & Me.level.Text & "','" & Trim(Str(Val(Me.storeno.Text))) & "','" & Trim(Str(Val(Me.cardno.Text))) & "','" & Trim(Str(Val(Me.total.Text))) & "','" & Trim(Str(Val(Me.credit.Text))) & "','" & Trim(Str(Val(Me.newtick.Text))) & "','" & Me.memberno.Text & "','" & Me.isudate.Text & "','" & Trim(Str(Val(Me.PointQTY.Text))) & "')"
                 Else
-                    SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket='" & Trim(Str(Val(Me.newtick.Text))) & "',lastpoint=lastpoint+'" & Trim(Str(Val(Me.PointQTY.Text))) & "' where cardno='" & Trim(Str(Val(Me.cardno.Text))) & "' and storeno='" & Trim(Str(Val(Me.storeno.Text))) & "'"
+                    SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket=lastticket+'" & Trim(Str(Val(Me.addtick.Text))) & "',lastpoint=lastpoint+'" & Trim(Str(Val(Me.PointQTY.Text))) & "' where cardno='" & Trim(Str(Val(Me.cardno.Text))) & "' and storeno='" & Trim(Str(Val(Me.storeno.Text))) & "'"
                 End If
                 Pcrs.Close()
             Else
@@ -333,7 +333,7 @@ Partial Public Class pospromo
                     If Not Pcrs.Read Then
                         SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,memberno,issuedate,lastpoint) values ('" & LogDay & "','" & Microsoft.VisualBasic.Left(LogTime, 5) & "','" & Me.kindno.Text & "','" & Me.level.Text & "','" & Trim(Str(Val(Me.storeno.Text))) & "','" & Trim(Str(Val(Me.cardno.Text))) & "','" & Trim(Str(Val(Me.total.Text))) & "','" & Trim(Str(Val(Me.credit.Text))) & "','" & Trim(Str(Val(Me.newtick.Text))) & "','" & Me.memberno.Text & "','" & Me.isudate.Text & "','" & Trim(Str(Val(Me.PointQTY.Text))) & "')"
                     Else
-                        SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket='" & Trim(Str(Val(Me.newtick.Text))) & "',lastpoint=lastpoint+'" & Trim(Str(Val(Me.PointQTY.Text))) & "' where cardno='" & Trim(Str(Val(Me.cardno.Text))) & "' and storeno='" & Trim(Str(Val(Me.storeno.Text))) & "'"
+                        SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket=lastticket+'" & Trim(Str(Val(Me.addtick.Text))) & "',lastpoint=lastpoint+'" & Trim(Str(Val(Me.PointQTY.Text))) & "' where cardno='" & Trim(Str(Val(Me.cardno.Text))) & "' and storeno='" & Trim(Str(Val(Me.storeno.Text))) & "'"
                     End If
                     Pcrs.Close()
                 Else
@@ -428,7 +428,7 @@ Partial Public Class pospromo
                     If Not Pcrs.Read Then
                         SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,memberno,issuedate,lastpoint) values ('" & LogDay & "','" & Microsoft.VisualBasic.Left(LogTime, 5) & "','" & Me.kindno.Text & "','" & Me.level.Text & "','" & Trim(Str(Val(Me.storeno.Text))) & "','" & Trim(Str(Val(Me.cardno.Text))) & "','" & Trim(Str(Val(Me.total.Text))) & "','" & Trim(Str(Val(Me.credit.Text))) & "','" & Trim(Str(Val(Me.newtick.Text))) & "','" & Me.memberno.Text & "','" & Me.isudate.Text & "','" & Trim(Str(Val(Me.PointQTY.Text))) & "')"
                     Else
-                        SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket='" & Trim(Str(Val(Me.newtick.Text))) & "',lastpoint=lastpoint+'" & Trim(Str(Val(Me.PointQTY.Text))) & "' where cardno='" & Trim(Str(Val(Me.cardno.Text))) & "' and storeno='" & Trim(Str(Val(Me.storeno.Text))) & "'"
+                        SQL = "update cardno set lastdate='" & LogDay & "',lasttime='" & Microsoft.VisualBasic.Left(LogTime, 5) & "',lastticket=lastticket+'" & Trim(Str(Val(Me.addtick.Text))) & "',lastpoint=lastpoint+'" & Trim(Str(Val(Me.PointQTY.Text))) & "' where cardno='" & Trim(Str(Val(Me.cardno.Text))) & "' and storeno='" & Trim(Str(Val(Me.storeno.Text))) & "'"
                     End If
                     Pcrs.Close()
                 Else
