@@ -402,6 +402,32 @@ Public Class CardTests
         ex.Hide()
     End Sub
 
+    ' memberpromo / pospromo: a promotion limited to 3 uses and taken once before is taken again by card; the
+    ' closing message counts this use too and shows 1 use left.
+    <TestCase("exchange", 0, "memberpromo")>
+    <TestCase("posexchange", 1, "pospromo")>
+    Public Sub AwardALimitedPromotionShowsTheUsesLeft(counter As String, pos As Integer, form As String)
+        Dim n = Uniq(), member = "TL" & n, promo = "Limit" & n
+        Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,nvip,times) values ('B','A',?,?,1,25,1,3)", "L" & n, promo)
+        Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Limit member','1990-01-02')", member)
+        Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket) values (?,4,?,'C','N',100)", member, n)
+        Exec("PCOIN", "insert into mempromo (date,memberno,promono) values ('2020-01-01',?,?)", member, "L" & n)
+        AppForm(form).Close()
+        Dim ex = Desk("Front02ToolStripMenuItem", counter, "T", pos)
+        Click(ex, "Button2")
+        Click(ex, "Button13")
+        Dim f = AppForm(form)
+        Dialogs.Start()
+        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Click(f, "Button2")
+        Place(CardFile, Card("M", member, 4, n, 100))
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成作業")), 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Dialogs.Seen, Has.Some.Contains("剩餘次數1"), String.Join(" | ", Dialogs.Seen))
+        f.Close()
+        ex.Hide()
+    End Sub
+
     ' A private field of a form.
     Shared Function Priv(o As Object, name As String) As Object
         Return o.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
@@ -1006,6 +1032,29 @@ Public Class CardTests
         Assert.That(WaitUntil(Function() Dialogs.Seen.Contains("結束: 完成兌換"), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(125))
         Assert.That(Scalar("PCOIN", "select concat(promono,'/',ticketqty) from mempromo where memberno=?", member), [Is].EqualTo("Q" & n & "/25"))
+        Click(f, "Button1")
+        f.Close()
+    End Sub
+
+    ' memberpromo Button4 掃碼 for a member whose card is not activated (no card_no): a promotion of points only
+    ' adds the points to the member's cardno row and keeps the tickets stored there.
+    <Test> Public Sub QrCodePromotionKeepsTheTicketsOfAMemberWithoutAnActivatedCard()
+        Dim n = Uniq(), member = "TQN" & n.ToString("000000000"), promo = "QrPts" & n
+        Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,ticketqty,pointqty,nvip) values ('B','A',?,?,1,0,5,1)", "N" & n, promo)
+        Exec("VIPCARD", "insert into member (memberno,class,certificateno,checkforeign,birthday,date,brano,storeno,cardno,fullname,card_no,member_no) values (?,'M','X1',1,'1990-01-02','2020-01-01','001',1,?,'Qr member','','')", member, n)
+        Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket,lastpoint) values (?,0,?,'C','N',40,0)", member, n)
+        AppForm("memberpromo").Close()
+        Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start()
+        Click(ex, "Button2")
+        Click(ex, "Button13")
+        Dim f = AppForm("memberpromo")
+        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Click(f, "Button4")
+        Enter(Ctl(f, "QRCODE"), member)
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Contains("結束: 完成兌換"), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Scalar("PCOIN", "select concat(lastticket,'/',lastpoint) from cardno where cardno=? and storeno=0", n), [Is].EqualTo("40/5"))
         Click(f, "Button1")
         f.Close()
     End Sub
