@@ -608,6 +608,19 @@ Public Class DataDayTests
         f.Close()
     End Sub
 
+    ' machine Button2: deleting a machine leaves a machine of the same code at another branch.
+    <Test> Public Sub MachineDeleteKeepsTheSameCodeOfAnotherBranch()
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano,flno) values ('H9','Hoop','H','001',''),('H9','Far hoop','H','002','')")
+        Dim f = Open("Data02ToolStripMenuItem", "machine")
+        Dim g = Grid(f)
+        g.CurrentCell = g.Rows(Column(g, 0).IndexOf("H9")).Cells(0)
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button2")
+        Assert.That(Scalar("WINGIFT", "select count(*) from machine where machno='H9' and logbrano='001'"), [Is].EqualTo(0))
+        Assert.That(Scalar("WINGIFT", "select machine from machine where machno='H9' and logbrano='002'"), [Is].EqualTo("Far hoop"))
+        f.Close()
+    End Sub
+
     ' vippromo: Button2 exports the promotion's member list to an xlsx.
     <Test> Public Sub VippromoExportsMembersToExcel()
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "vippromo-" & Guid.NewGuid().ToString("N"))
