@@ -904,6 +904,25 @@ Public Class ReportInquireTests
         f.Close()
     End Sub
 
+    ' machseek: after a coin slot, the blank coin slot item goes back to every coin slot of the picked serial.
+    <Test> Public Sub MachseekBlankCoinSlotGoesBackToTheWholeSerial()
+        Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('MB1','Bison','1','MB01','1'),('MB1','Bison','2','MB02','1'),('MB1','Bison','2','MB03','2')")
+        Exec("PCOIN", "insert into subelecoins (mach_no,card_no,subcard_no,qty,vdate,vtime) values ('MB01','CMB','',1,'2019-04-03','10:00:00'),('MB02','CMB','',2,'2019-04-03','10:00:00'),('MB03','CMB','',4,'2019-04-03','11:00:00')")
+        Dim f = Open("Inquire01ToolStripMenuItem", "machseek")
+        Range(f, "2019-04-01", "2019-04-30")
+        Dialogs.Start()
+        Pick(f, "machdata", "MB1-")
+        Pick(f, "machser", "2-MB1")
+        Pick(f, "coinno", "2-2-MB03")
+        Click(f, "button1")
+        Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("4"))
+        Pick(f, "coinno", "")
+        Click(f, "button1")
+        Dialogs.Stop()
+        Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("6"))
+        f.Close()
+    End Sub
+
     <Test> Public Sub TurnovertimeAndMachticketNarrowToAPickedMachineSerialAndCoinSlot()
         Menu()
         Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('TZ1','Yak','1','TZ01','1'),('TZ1','Yak','2','TZ02','1'),('TZ1','Yak','2','TZ03','2'),('TZ2','Gnu','1','TZ04','1')")
