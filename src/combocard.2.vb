@@ -28,10 +28,9 @@ Partial Public Class combocard
         End If
 
         If Read_DATA = "ERROR" Then
-            ' A failed first status query sends this command, and the function returns that
-            ' command's reply instead of the status.
+            ' A failed first status query sends this command, and the function returns ERROR.
             Read_DATA = ICreader_DATA(Reader_Port, "4," & &H45 & "," & &H52 & "," & &H4F)
-            icWRJLData = Read_DATA
+            icWRJLData = "ERROR"
             Exit Function
         End If
 
