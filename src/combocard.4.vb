@@ -157,9 +157,6 @@ Partial Public Class combocard
                 isudate.Text = redate.Text
             End If
 
-            ' Points are forced to 0 after being read, so on this path the HANDPOINT log below is
-            ' never written.
-            point.Text = 0
             total.Text = HexDec(SelData("H", ResData, 23, 3))
 
             ' The adjustment is the negated ticket count, so the new ticket count is always 0. For
