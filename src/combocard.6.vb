@@ -123,12 +123,14 @@ Partial Public Class combocard
             If Pcrs.Item("ban") = "*" Then
                 Pcrs.Close()
                 pConn.Close()
+                ICreader_DATA(Reader, "2," & 74)
                 MsgBox(GLang(userlogin.Area_Loca, "msglocked"), 0 + 0, GLang(userlogin.Area_Loca, "msgerror"))
                 Exit Sub
             End If
             If Pcrs.Item("cardkind") <> "C" Then
                 Pcrs.Close()
                 pConn.Close()
+                ICreader_DATA(Reader, "2," & 74)
                 MsgBox("附屬卡無法使用", 0 + 0, GLang(userlogin.Area_Loca, "msgerror"))
                 connActive = False
                 Exit Sub
