@@ -107,12 +107,14 @@ Partial Public Class csocombocard
             If Pcrs("ban") = "*" Then
                 Pcrs.Close()
                 pConn.Close()
+                ICreader_DATA(Reader, "2," & 74)
                 MsgBox(GLang(userlogin.Area_Loca, "msglocked"), , GLang(userlogin.Area_Loca, "msgerror"))
                 Exit Sub
             End If
             If Pcrs("cardkind") <> "C" Then
                 Pcrs.Close()
                 pConn.Close()
+                ICreader_DATA(Reader, "2," & 74)
                 MsgBox("附屬卡無法使用", , GLang(userlogin.Area_Loca, "msgerror"))
                 connActive = False 'connActive 是否使用連動
                 Exit Sub
