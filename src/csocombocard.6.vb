@@ -99,12 +99,14 @@ Partial Public Class csocombocard
             If Pcrs("ban") = "*" Then
                 Pcrs.Close()
                 pConn.Close()
+                Call ICreader_DATA(Reader, "2," & 74)
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msglocked"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
                 Exit Sub
             End If
             If Pcrs("cardkind") <> "C" Then
                 Pcrs.Close()
                 pConn.Close()
+                Call ICreader_DATA(Reader, "2," & 74)
                 MsgBox("附屬卡無法使用", MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
                 connActive = False
                 Exit Sub
