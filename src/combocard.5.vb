@@ -413,7 +413,7 @@ Partial Public Class combocard
             pConnCom.Parameters.AddWithValue("@storeno", CStr(Val(storeno.Text)))
             Pcrs = pConnCom.ExecuteReader
             If Not Pcrs.Read Then '第一次
-                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,memberno,issuedate) values (?,?,?,?,?,?,?,?,?,?,?)"
+                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastpoint,lastcredit,lastticket,memberno,issuedate) values (?,?,?,?,?,?,?,?,?,?,?,?)"
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("@lastdate", LogDay)
                 pConnCom.Parameters.AddWithValue("@lasttime", Strings.Left(LogTime, 5))
@@ -422,6 +422,7 @@ Partial Public Class combocard
                 pConnCom.Parameters.AddWithValue("@storeno", CStr(Val(storeno.Text)))
                 pConnCom.Parameters.AddWithValue("@cardno", CStr(Val(cardno.Text)))
                 pConnCom.Parameters.AddWithValue("@amount", CStr(Val(total.Text) + Val(etotal.Text)))
+                pConnCom.Parameters.AddWithValue("@lastpoint", CStr(Val(point.Text) + Val(epoint.Text)))
                 pConnCom.Parameters.AddWithValue("@lastcredit", CStr(Val(credit.Text) + Val(ecredit.Text)))
                 pConnCom.Parameters.AddWithValue("@lastticket", CStr(Val(newtick.Text)))
                 pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
