@@ -222,7 +222,7 @@ Partial Public Class combocard
             ' Inserts a card row when none exists; otherwise it updates the row and also resets
             ' avlcredit to '0'.
             If Pcrs.Read() = False Then
-                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastcredit,lastticket,memberno,issuedate) values (?,?,?,?,?,?,?,?,?,?,?)"
+                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastpoint,lastcredit,lastticket,memberno,issuedate) values (?,?,?,?,?,?,?,?,?,?,?,?)"
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("@lastdate", LogDay)
                 pConnCom.Parameters.AddWithValue("@lasttime", Microsoft.VisualBasic.Left(LogTime, 5))
@@ -231,6 +231,7 @@ Partial Public Class combocard
                 pConnCom.Parameters.AddWithValue("@storeno", CStr(Val(storeno.Text)))
                 pConnCom.Parameters.AddWithValue("@cardno", CStr(Val(cardno.Text)))
                 pConnCom.Parameters.AddWithValue("@amount", CStr(Val(total.Text) + Val(etotal.Text)))
+                pConnCom.Parameters.AddWithValue("@lastpoint", CStr(Val(point.Text) + Val(epoint.Text)))
                 pConnCom.Parameters.AddWithValue("@lastcredit", CStr(Val(credit.Text) + Val(ecredit.Text)))
                 pConnCom.Parameters.AddWithValue("@lastticket", CStr(Val(newtick.Text)))
                 pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
