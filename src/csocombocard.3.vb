@@ -519,6 +519,9 @@ err:
         If WinConn.State = ConnectionState.Open Then
             WinConn.Close()
         End If
+        If FunCardCon.State = ConnectionState.Open Then
+            FunCardCon.Close()
+        End If
 
     End Sub
 
