@@ -205,6 +205,8 @@ Public Class missue
                 Untick = rs("untick")
                 Unpri = rs("unpri")
             Else
+                gift.Text = ""
+                reqty.Text = 0
                 rs.Close()
                 Conn.Close()
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgseekerror"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
