@@ -1270,6 +1270,44 @@ Public Class CardTests
         End Try
     End Sub
 
+    ' combocard with the IC reader on COM3: when the card write of IC_Zero fails and the reader's recovery commands
+    ' answer normally, the reset stops there: no HANDCARD row is written for tickets still on the card.
+    <Test> Public Sub ZeroACardWithTheIcReaderStopsWhenTheWriteFails()
+        Dim n = Uniq(), fun = "TNR" & n.ToString("000000000")
+        AppForm("exchange").Close()
+        AppForm("combocard").Close()
+        SetPorts("NULL", 3)
+        Dim breakWrite As New Timer With {.Interval = 10}
+        Try
+            Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+            Click(ex, "Button2")
+            Click(ex, "Button14")
+            Dim f = AppForm("combocard")
+            ' Once the purse has been read (ticket shown), the card image turns into a directory: the reader still sees
+            ' a card, but its write fails.
+            AddHandler breakWrite.Tick, Sub()
+                                            If Ctl(f, "ticket").Text = "60" AndAlso IO.File.Exists(IcCardFile) Then
+                                                breakWrite.Stop()
+                                                IO.File.Delete(IcCardFile)
+                                                IO.Directory.CreateDirectory(IcCardFile)
+                                            End If
+                                        End Sub
+            Dialogs.Start(DialogResult.Yes)
+            Click(f, "Button5")
+            breakWrite.Start()
+            Place(IcCardFile, Card("M", fun, 8, n, 60))
+            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("卡片讀寫錯誤請先清潔讀卡機")), 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            WaitUntil(Function() Ctl(f, "Msg").Text = "歸零完成請取回卡片", 4000)
+            Assert.That(Scalar("WINGIFT", "select count(*) from handcard where memberno=?", fun), [Is].EqualTo(0))
+            f.Close()
+            ex.Close()
+        Finally
+            breakWrite.Dispose()
+            If IO.Directory.Exists(IcCardFile) Then IO.Directory.Delete(IcCardFile)
+            SetPorts(RfReader, 0)
+        End Try
+    End Sub
+
     ' csoeater / csoposeater F1: the tickets counted by eater 1 are credited to a member card put on the reader
     ' (the purse and pcoin.cardno), and the day's tickout goes up.
     <TestCase("C", 0, "csoeater")>
