@@ -371,6 +371,27 @@ Public Class CardTests
         f.Hide()
     End Sub
 
+    ' combocard: a Funcard zeroed (Button5), then Button8 merges it into a member card of its own purse that pcoin has
+    ' no row for (RF_ComBo): the new cardno row holds the summed tickets and, in amount, the summed spending.
+    <Test> Public Sub MergeIntoANewCardInCombocard()
+        Dim n = Uniq(), src = "TNR" & n.ToString("000000000"), member = "T0R" & n.ToString("000000000")
+        Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+        Click(ex, "Button2")
+        Click(ex, "Button14")
+        Dim f = AppForm("combocard")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button5")
+        Place(CardFile, Card("M", src, 8, n, 60))
+        Assert.That(WaitUntil(Function() Ctl(f, "eticket").Text = "60", 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Lift()
+        Click(f, "Button8")
+        Place(CardFile, Card("M", member, 9, n, 30))
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成合併")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Tickets(CardFile), [Is].EqualTo(90))
+        Assert.That(Scalar("PCOIN", "select concat(lastticket,'/',amount) from cardno where cardno=? and storeno=9", n), [Is].EqualTo("90/2000"))
+        f.Hide()
+    End Sub
+
     ' memberpromo / pospromo (the counter's Button13): a bonus promotion whose period includes today picked by its button, Button2, the member's
     ' card gets the promotion's tickets (RF_Start writes the purse), pcoin.cardno, HANDCARD and MEMPROMO record it;
     ' RF_Start copies the member's birthday into pcoin.cardno.bday as text MySQL reads as a date.
