@@ -1138,6 +1138,21 @@ Public Class DataDayTests
         f.Close()
     End Sub
 
+    ' fissue: after a gift is looked up, an unknown gift number (Enter) leaves no gift to issue, so a save writes nothing under it.
+    <Test> Public Sub FissueSavesNothingForAnUnknownGiftAfterAKnownOne()
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,untick,unpri) values ('FIS03','Wren','001',10,10,40,2)")
+        Dim f = Open("Adjust01ToolStripMenuItem", "fissue")
+        Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Insert))
+        Ctl(f, "giftno").Text = "FIS03" : Enter(Ctl(f, "giftno"))
+        Assert.That(Ctl(f, "gift").Text, [Is].EqualTo("Wren"))
+        Ctl(f, "giftno").Text = "FISNO3" : Enter(Ctl(f, "giftno"))
+        Ctl(f, "edate").Text = Today10
+        Ctl(f, "qty").Text = "2" : Enter(Ctl(f, "qty"))
+        Assert.That(Scalar("WINGIFT", "select count(*) from issue where giftno='FISNO3'"), [Is].EqualTo(0))
+        Assert.That(Scalar("WINGIFT", "select count(*) from fgift where trim(giftno)='FISNO3'"), [Is].EqualTo(0))
+        f.Close()
+    End Sub
+
     ' missue, by keyboard (Insert opens an entry, Enter in qty saves it): a machine of kind F (promotion machines) is not offered;
     ' issuing to a machine that already holds the gift adds to its row.
     <Test> Public Sub MissueAddsToAMachinesGiftAndSkipsKindF()
