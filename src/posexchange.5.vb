@@ -364,6 +364,14 @@ Partial Public Class posexchange
                     Msg.Text = "已完成跨店搜尋,查無此卡號......."
                     MsgBox("請確認該卡號是否已鎖卡或查無此卡號", MsgBoxStyle.OkOnly, "無此卡號")
                     memberno.Text = ""
+                    connActive = False
+                    If RF_ST Then
+                        _cardPolling.start(cbReader)
+                    End If
+                    If VIP_ST Then
+                        PressSTOP = False
+                        Pollreader.Enabled = True
+                    End If
                     Exit Sub
                 End If
                 If EXCOME = False Then
@@ -424,11 +432,11 @@ Partial Public Class posexchange
                         MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgticketlow"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
                         Msg.Text = GLanguage.GLang(userlogin.Area_Loca, "msgticketlow")
                         If RF_ST Then
-                            _cardPolling.StopPolling()
+                            _cardPolling.start(cbReader)
                         End If
                         If VIP_ST Then
-                            PressSTOP = True
-                            Pollreader.Enabled = False
+                            PressSTOP = False
+                            Pollreader.Enabled = True
                         End If
 
                         If addtick.Text <> exticket.Text Then
@@ -562,10 +570,10 @@ Partial Public Class posexchange
 
         End If
 
+        rs.Close()
         WinConnCom = New OdbcCommand(SQL, WinConn)
         AddSqlParams(WinConnCom, sqlArgs)
         WinConnCom.ExecuteNonQuery()
-        rs.Close()
         WinConn.Close()
 
         If EXCOME = False Then
