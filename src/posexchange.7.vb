@@ -223,6 +223,8 @@ Partial Public Class posexchange
                 Pcrs.Close()
                 pConn.Close()
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msglocked"), , GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
+                Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
+                If RF_ST = True Then _cardPolling.start(cbReader)
                 Pollreader.Enabled = True
                 Exit Sub
             End If
@@ -232,6 +234,8 @@ Partial Public Class posexchange
                 pConn.Close()
                 MsgBox("附屬卡無法使用", , GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
                 connActive = False
+                Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
+                If RF_ST = True Then _cardPolling.start(cbReader)
                 Pollreader.Enabled = True
                 Exit Sub
             End If
@@ -246,6 +250,7 @@ Partial Public Class posexchange
             Result = MsgBox("彩票數不足是否續卡使用？", MsgBoxStyle.YesNo, GLanguage.GLang(userlogin.Area_Loca, "msgticketlow"))
             If Result = MsgBoxResult.No Then
                 connActive = False
+                Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                 '再讀取卡片
                 If RF_ST = True Then
                     _cardPolling.start(cbReader)
@@ -388,8 +393,8 @@ Partial Public Class posexchange
             WinConnCom.Parameters.AddWithValue("@brano", brano.Text)
             WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
         End If
-        WinConnCom.ExecuteNonQuery()
         rs.Close()
+        WinConnCom.ExecuteNonQuery()
         WinConn.Close()
 
         ' DeGift runs only when the full amount was covered or under EXCOME. A partial debit waits
