@@ -156,6 +156,7 @@ Partial Public Class csoposexchange
                 Pcrs.Close()
                 pConn.Close()
 
+                ICreader_DATA(Reader, "2," & EziWebFP.EziCommand.ReadyCancel)
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msglocked"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
                 If RF_ST = True Then
                     _cardPolling.start(cbReader)
@@ -173,6 +174,7 @@ Partial Public Class csoposexchange
                 MsgBox("附屬卡無法使用", MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
 
                 connActive = False
+                ICreader_DATA(Reader, "2," & EziWebFP.EziCommand.ReadyCancel)
                 If RF_ST = True Then
                     _cardPolling.start(cbReader)
                 End If
