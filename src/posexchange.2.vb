@@ -225,6 +225,7 @@ Partial Public Class posexchange
                     If buf = "ERROR" Then
                         Return buf
                     End If
+                    buf = "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -245,6 +246,7 @@ Partial Public Class posexchange
                     If buf = "ERROR" Then
                         Return buf
                     End If
+                    buf = "ERROR"
                 Else
                     icWRJLData = buf
                 End If
@@ -264,6 +266,7 @@ Partial Public Class posexchange
                     If buf = "ERROR" Then
                         Return buf
                     End If
+                    buf = "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -284,6 +287,7 @@ Partial Public Class posexchange
                     If buf = "ERROR" Then
                         Return buf
                     End If
+                    buf = "ERROR"
                 Else
                     icWRJLData = buf
                 End If
