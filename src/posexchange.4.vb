@@ -32,6 +32,7 @@ Partial Public Class posexchange
 
             Else
                 WinConn = New Odbc.OdbcConnection(WinGiftStr)
+                Try
                 WinConn.Open()
 
                 SQL = "select * from userid where id=? order by id"
@@ -50,9 +51,10 @@ Partial Public Class posexchange
                     KeyOk = False
                     Msg.Text = "ID有誤"
                 End If
-                Winrs.Close()
-
-                WinConn.Close()
+                Finally
+                    If Winrs IsNot Nothing Then Winrs.Close()
+                    WinConn.Close()
+                End Try
 
                 paperno.Focus()
             End If
