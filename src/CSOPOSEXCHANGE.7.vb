@@ -182,6 +182,7 @@ Partial Public Class csoposexchange
                 Button9.Enabled = False
                 WinConn = New OdbcConnection(WinGiftStr)
                 WinConn.Open()
+                On Error GoTo ScanFailed
                 ' A 13-character code is first mapped through natcode to its giftno, so the booth
                 ' query below always runs on a gift number.
                 If Len(exbarcode.Text) = 13 Then
@@ -255,9 +256,9 @@ Partial Public Class csoposexchange
                     ' The picture file is named after characters 3 to 8 of the gift number, for
                     ' example "AB123456" gives "123456.jpg".
                     If File.Exists(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg") Then  '根據贈品No 读贈品照片
-                        ShowGift.Image = Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg")
+                        SetGiftImage(Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg"))
                     Else
-                        ShowGift.Image = Nothing
+                        SetGiftImage(Nothing)
                     End If
                     '檢查票券計算是否差額
                     GroupBox6.Text = "兌換券兌換(差 " & Val(exticket.Text) - Val(Paper_total.Text) & " 張)"
@@ -281,6 +282,10 @@ Partial Public Class csoposexchange
                 e.KeyChar = Chr(Asc(e.KeyChar) - 32)
             End If
         End If
+        Exit Sub
+ScanFailed:
+        WinConn.Close()
+        Throw Err.GetException()
     End Sub
 
     Private Sub Grid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.DoubleClick
