@@ -25,6 +25,7 @@ Partial Public Class dayreport
         GList_1.Rows.Clear()
         pConn = New Odbc.OdbcConnection(PCOINStr)
         pConn.Open()
+        Try
 
         If bYYMMDD = eYYMMDD Then
             ' DESC applies only to vtime, so dates stay ascending and each day lists its latest
@@ -51,6 +52,9 @@ Partial Public Class dayreport
         End While
         Pcrs.Close()
         pConn.Close()
+        Finally
+            pConn.Close()
+        End Try
 
     End Sub
 
@@ -86,6 +90,7 @@ Partial Public Class dayreport
         GList_1.Rows.Clear()
         pConn = New Odbc.OdbcConnection(PCOINStr)
         pConn.Open()
+        Try
         If mc >= 0 Then
             SQL = "select * from " & tb & " where vdate>=? and vdate<=? and mach_no=?" & If(cc >= 0, " and card_no=?", "") & " order by vdate,vtime DESC"
         Else
@@ -106,6 +111,9 @@ Partial Public Class dayreport
         End While
         Pcrs.Close()
         pConn.Close()
+        Finally
+            pConn.Close()
+        End Try
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
