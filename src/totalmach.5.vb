@@ -24,6 +24,7 @@ Partial Public Class totalmach
         Grid2.Rows.Clear() 'do lan sau no k xoa giu lieu trong grid2
         PConn = New System.Data.Odbc.OdbcConnection(PCOINStr)
         PConn.Open()
+        Try
         ' One row per card. For two plays with lastbonus 5 and qty 10, then lastbonus 0 and qty
         ' 20, credit is 35 and total is 2.
         SQL = "select machno,machser,machine,card_no,sum(lastbonus+qty) credit,count(*) total from elecoins where  machno=?  and vdate>=? and vdate<=? group by machno,machser,card_no"
@@ -55,6 +56,9 @@ Partial Public Class totalmach
 
         ' Closing lets the check at the top accept the next double-click.
         PConn.Close()
+        Finally
+            PConn.Close()
+        End Try
     End Sub
 
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
