@@ -341,6 +341,15 @@ Public Class DataDayTests
         f.Close()
     End Sub
 
+    ' exglist: a one- or two-character number is padded like a longer one and refused as unknown.
+    <Test> Public Sub ExglistRefusesAShortUnknownNumber()
+        Dim f = Open("Day053ToolStripMenuItem", "exglist")
+        Ctl(f, "Memberno").Text = "T0"
+        Click(f, "Button1")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("查無此卡號"))
+        f.Close()
+    End Sub
+
     ' btradelist: a member's card at this store: issue date and balances from PCOIN cardno, and its hand entries.
     <Test> Public Sub BtradelistShowsAMembersCardAndEntries()
         Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,newticket,issuedate) values ('T01000000444','','CN444',444,1,'001',80,'2026-01-01')")
@@ -353,6 +362,21 @@ Public Class DataDayTests
         Assert.That(Ctl(f, "card_no").Text, [Is].EqualTo("CN444"))
         Assert.That(Ctl(f, "issuedate").Text, [Is].EqualTo("2026-01-01"))
         Assert.That(Column(Grid(f), 7), Has.Member("BT1"))
+        f.Close()
+    End Sub
+
+    ' btradelist: a one- or two-character number is padded like a longer one; an unknown card blanks the last card's balances.
+    <Test> Public Sub BtradelistTakesAShortNumberAndBlanksAnUnknownCard()
+        Exec("PCOIN", "insert into cardno (memberno,member_no,card_no,cardno,storeno,lastbrano,newticket,issuedate) values ('T01000000445','','CN445',445,1,'001',70,'2026-01-01')")
+        Dim f = Open("Day04ToolStripMenuItem", "btradelist")
+        Ctl(f, "Memberno").Text = "T01445"
+        Click(f, "Button1")
+        Assert.That(Ctl(f, "Ticket").Text, [Is].EqualTo("70"))
+        Assert.That(Ctl(f, "brano").Text, [Is].Empty)
+        Ctl(f, "Memberno").Text = "T0"
+        Click(f, "Button1")
+        Assert.That(Ctl(f, "Memberno").Text, [Is].EqualTo("T0000000000"))
+        Assert.That(Ctl(f, "Ticket").Text, [Is].EqualTo("0"))
         f.Close()
     End Sub
 

@@ -423,6 +423,24 @@ Public Class ReportInquireTests
         f.Close()
     End Sub
 
+    ' 明細帳 with a serial typed: a machine with no machcurr row keeps one row for its coins and its tickets.
+    <Test> Public Sub TotalmachKeepsOneRowForASerialMissingFromMachcurr()
+        Exec("PCOIN", "insert into elecoins (machno,machser,machine,mach_no,qty,lastbonus,vdate) values ('TMN1','1','Owl','TMN01',5,0,'2015-02-02')")
+        Exec("PCOIN", "insert into realcoins (machno,machser,machine,mach_no,qty,vdate) values ('TMN1','1','Owl','TMN01',3,'2015-02-03')")
+        Exec("PCOIN", "insert into eleticket (machno,machser,machine,mach_no,qty,vdate) values ('TMN1','1','Owl','TMN01',9,'2015-02-03')")
+        Dim f = Open("Inquire10ToolStripMenuItem", "totalmach")
+        Range(f, "2015-02-01", "2015-02-28")
+        CType(Ctl(f, "listok"), CheckBox).Checked = True
+        Ctl(f, "machser").Text = "1"
+        Dialogs.Start()
+        Click(f, "button1")
+        Dialogs.Stop()
+        Dim mine = Rows(f, "Grid1").Where(Function(r) r.StartsWith("TMN1")).ToList()
+        Assert.That(mine.Count, [Is].EqualTo(1), String.Join("; ", mine))
+        Assert.That(mine(0), Does.StartWith("TMN1-1|Owl|5|3|9|"))
+        f.Close()
+    End Sub
+
     <Test> Public Sub HeadreportSumsRevenuePerCardHead()
         Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('HR1','Crane','1','HRD01','1')")
         Exec("PCOIN", "insert into elecoins (machno,machser,machine,mach_no,qty,lastbonus,vdate) values ('HR1','1','Crane','HRD01',7,2,'2013-05-02')")
