@@ -17,12 +17,10 @@ Partial Public Class totalmach
         Dim objExcel, objBook, objSheet
         '開啟Excel
         objExcel = CreateObject("excel.application")
-        '新增一個活頁簿
-        objBook = CreateObject("excel.sheet")
         '顯示Excel程式
         objExcel.Visible = True
         '開新檔案
-        objExcel.workbooks.Add()
+        objBook = objExcel.workbooks.Add()
         '儲存檔案
         objExcel.ActiveWorkbook.Saved = True
         '選取第一個工作表
