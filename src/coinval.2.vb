@@ -138,7 +138,6 @@ Partial Public Class coinval
         Dim ExcelApp As Object
 
         ExcelApp = CreateObject("excel.application", "")
-        ExcelBook = CreateObject("excel.sheet", "")
 
         ExcelApp.Visible = True
 
