@@ -123,7 +123,6 @@ Public Class gifttotal
         Dim Y As Integer, L As Integer
         'Start a new workbook in Excel.
         oExcel = CreateObject("excel.application")
-        oBook = CreateObject("excel.sheet")
         'Add data to cells of the first worksheet in the new workbook.
         oExcel.Visible = True
         oExcel.workbooks.Add()
