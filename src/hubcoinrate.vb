@@ -288,7 +288,6 @@ Public Class hubcoinrate
         Dim excelApp As Object
         Dim excelBook As Object
         excelApp = CreateObject("excel.application")
-        excelBook = CreateObject("excel.sheet")
         excelApp.Visible = True
         excelApp.workbooks.Add()
         excelApp.ActiveWorkbook.Saved = True
