@@ -548,7 +548,6 @@ L0:
         If Grid1.Rows.Count = 0 Then Exit Sub
         On Error GoTo L0
         EXP = CreateObject("excel.application")
-        EXPWB = CreateObject("excel.sheet")
 
         EXP.Visible = True
         EXP.workbooks.Add()
@@ -855,7 +854,6 @@ L0:
 
         On Error GoTo L0
         EXP = CreateObject("excel.application")
-        EXPWB = CreateObject("excel.sheet")
         EXP.Visible = False
         EXP.workbooks.Add()
         EXP.ActiveWorkbook.Saved = True
