@@ -23,7 +23,6 @@ Partial Public Class stock
         Dim row As Integer
         Dim cellCol As Integer
         excel = CreateObject("excel.application")
-        xlSheet = CreateObject("excel.sheet")
         excel.Visible = True
         excel.workbooks.Add()
         Label8.Text = 0
