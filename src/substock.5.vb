@@ -10,7 +10,6 @@ Partial Public Class substock
         On Error GoTo ErrHandler
         Dim xlApp, xlBook, xlSheet
         xlApp = CreateObject("excel.application")  '建立EXCEL物件
-        xlBook = CreateObject("excel.sheet")    '建立工作表物件
         xlApp.Visible = True        '讓 EXCEL 顯示出來
         xlApp.workbooks.add()           '加入活頁
         Label8.Text = 0
