@@ -318,7 +318,6 @@ Public Class totalmoney
 
 
         excel = CreateObject("excel.application")
-        sheet = CreateObject("excel.sheet")
         excel.Visible = True
 
         excel.Workbooks.Add()
