@@ -308,7 +308,6 @@ Public Class totalticket
         ' visible by then.
         On Error GoTo L0
         xls = CreateObject("excel.application")
-        xlssheet = CreateObject("excel.sheet")
         xls.Visible = True
         xls.workbooks.Add
         xls.ActiveWorkbook.Saved = True
