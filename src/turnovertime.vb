@@ -386,7 +386,6 @@ Public Class turnovertime
         Dim App, FSO, MySheet As Object
         Dim myI, myJ As Integer
         App = CreateObject("excel.application")
-        MySheet = CreateObject("excel.sheet")
         With App
             .Visible = True
             .workbooks.Add()
