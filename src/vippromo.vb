@@ -123,7 +123,6 @@ Public Class vippromo
         Dim ExcelBook As Object       ' Excel 應用程式
         Dim myI As Integer, myJ As Integer, myk As Integer
         ExcelBook = CreateObject("excel.application")
-        ExcelSheet = CreateObject("excel.sheet")
         ExcelBook.Visible = True
         ExcelBook.workbooks.Add()
         ExcelBook.ActiveWorkbook.Saved = True
