@@ -610,6 +610,20 @@ Public Class DataDayTests
         f.Close()
     End Sub
 
+    ' adjust: Enter in the gift box before a source is chosen looks nothing up, and the lookup works once one is chosen.
+    <Test> Public Sub AdjustGiftLookupWaitsForASource()
+        Dim b = Booth()
+        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,stock,talking,untick,unpri) values ('ADJ05','Frog','001',?,4,4,10,1)", b)
+        Exec("WINGIFT", "insert into adjust (logbrano,date,outlocal,inlocal,giftno,gift,qty) values ('001',?,'P','D','ADJ06','Toad',1)", Today10)
+        Dim f = Open("Adjust04ToolStripMenuItem", "adjust")
+        Click(f, "Button1")
+        Ctl(f, "giftno").Text = "ADJ05" : Enter(Ctl(f, "giftno"))
+        Ctl(f, "outlocal").Text = "P" : Enter(Ctl(f, "outlocal"))
+        Ctl(f, "giftno").Text = "ADJ05" : Enter(Ctl(f, "giftno"))
+        Assert.That(Ctl(f, "gift").Text & "/" & Ctl(f, "reqty").Text, [Is].EqualTo("Frog/4"))
+        f.Close()
+    End Sub
+
     ' machine: Button8 copies machine kinds/names into vmachine and last month's statistic; Button5 prints the list; Button2 deletes one.
     <Test> Public Sub MachineCopiesNamesIntoStockTablesAndDeletes()
         Dim lastMonth = Format(DateAdd("m", -1, Today), "yyyyMM")
