@@ -107,6 +107,14 @@ Public Class ReportInquireTests
         f.Close()
     End Sub
 
+    <Test> Public Sub BillQueryWithTheYearEmptiedListsNothing()
+        Dim f = Open("Report021ToolStripMenuItem", "bill")
+        SetText(f, "yy", "", "mm", "3")
+        Click(f, "Button1")
+        Assert.That(Rows(f, "Grid1").Last(), Does.StartWith("|合   計|0|0"))
+        f.Close()
+    End Sub
+
     <Test> Public Sub RestlistListsReceivingsInTheDateRangeAndPrints()
         Exec("WINGIFT", "insert into restock (logbrano,date,compno,giftno,gift,unpri,qty,ban) values ('001','2019-04-03','RL','R1','Ball',2.5,4,'1'),('001','2019-04-20','RL','R2','Cup',1,3,'2'),('001','2019-05-01','RL','R3','Out',1,1,'1'),('001','2019-04-04','RL','R4','Sold',1,1,'S')")
         Dim f = Open("Report022ToolStripMenuItem", "restlist")
