@@ -107,6 +107,23 @@ Public Class KeyinSystemTests
         f.Close()
     End Sub
 
+    ' money: the row moved to by the arrow keys after a click is the one deleted.
+    <Test> Public Sub MoneyDeletesTheRowMovedToAfterAClick()
+        Dim day = Format(Today, "yyyy-MM-dd")
+        Exec("WINGIFT", "insert into money (logbrano, machno, machine, date, money, vtime) values ('001', 'MND01', 'Aa', ?, 5, ?), ('001', 'MND02', 'Bb', ?, 6, ?)", day, day & " 10:00:00", day, day & " 11:00:00")
+        Dim f = Open("Keyin01ToolStripMenuItem", "money")
+        Dim g = Grid(f)
+        g.CurrentCell = g.Rows(RowOf(g, 1, "MND01")).Cells(0)
+        Raise(g, "OnClick", EventArgs.Empty)
+        g.CurrentCell = g.Rows(RowOf(g, 1, "MND02")).Cells(0)
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button2")
+        Dialogs.Stop()
+        Assert.That(Scalar("WINGIFT", "select group_concat(machno) from money where machno like 'MND%'"), [Is].EqualTo("MND01"))
+        Assert.That(RowOf(g, 1, "MND01"), [Is].GreaterThanOrEqualTo(0))
+        f.Close()
+    End Sub
+
     <Test> Public Sub MoneyDownloadsErpRevenueAndImportsTheMonth()
         ExecDb("intranet2", "insert into be1 (pl1no, bh1lst, bb1no, fe1no, be1qty, be1price) values ('001', '060401', 'ERP01', 'A', 3, 10), ('001', '060402', 'ERP01', 'A', 2, 10)")
         Exec("WINGIFT", "insert into machine (logbrano, machno, machine, kindno, kind) values ('001', 'ERP01', 'Erp', 'A', 'KindA')")
