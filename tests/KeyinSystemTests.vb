@@ -144,6 +144,16 @@ Public Class KeyinSystemTests
         f.Close()
     End Sub
 
+    <Test> Public Sub MoneyDownloadAndCoinImportSkipABlankYear()
+        Dim f = Open("Keyin01ToolStripMenuItem", "money")
+        Click(f, "Button3")
+        Ctl(f, "EYY").Text = ""
+        Click(f, "Button9")
+        Click(f, "Button11")
+        Assert.That(Cells(Grid(f, "GRID2"), 1), [Is].Empty)
+        f.Close()
+    End Sub
+
     <Test> Public Sub MoneyComputesRevenueFromElectronicCoins()
         Exec("PCOIN", "insert into elecoins (vdate, machno, machser, machine, qty, lastbonus) values ('2016-02-10', 'ELE01', '1', 'Ele', 5, 1), ('2016-02-11', 'ELE01', '1', 'Ele', 4, 0)")
         Dim f = Open("Keyin01ToolStripMenuItem", "money")
