@@ -355,6 +355,21 @@ Public Class KeyinSystemTests
         f.Close()
     End Sub
 
+    ' newmach: a count over a month with no machines leaves the week list usable.
+    <Test> Public Sub NewmachCountWithNoMachinesKeepsTheWeeksUsable()
+        Dim f = Open("Keyin07ToolStripMenuItem", "newmach")
+        Dialogs.Start()
+        Ctl(f, "yy").Text = "2031" : Ctl(f, "mm").Text = "03"
+        Click(f, "Button2")
+        Dim g1 = Grid(f)
+        g1.CurrentCell = g1.Rows(0).Cells(0)
+        Handler(f, "Grid1_Click")
+        Click(f, "Button1")
+        Dialogs.Stop()
+        Assert.That(g1.Enabled, [Is].True)
+        f.Close()
+    End Sub
+
     ' ---- System ----
 
     <Test> Public Sub CleangiftDeletesOnlyIdleGiftsAfterAYes()
