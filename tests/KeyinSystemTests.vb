@@ -394,6 +394,17 @@ Public Class KeyinSystemTests
         f.Close()
     End Sub
 
+    <Test> Public Sub CleangiftKeepsAMachineRowHoldingComebacks()
+        Exec("WINGIFT", "insert into vmachine (logbrano, giftno, machno, comeback) values ('001', 'CLG05', 'V5', 2)")
+        Dim f = Open("System12ToolStripMenuItem1", "cleangift")
+        Dialogs.Start(DialogResult.Yes)
+        Click(f, "Button1")
+        Dialogs.Stop()
+        Assert.That(Dialogs.Seen, Has.Some.Contains("完成清除"))
+        Assert.That(Scalar("WINGIFT", "select count(*) from vmachine where giftno='CLG05'"), [Is].EqualTo(1))
+        f.Close()
+    End Sub
+
     <Test> Public Sub SetatmAddsEditsAndDeletesACashier()
         Dim f = Open("System09ToolStripMenuItem", "setatm")
         Dim g = Grid(f)
