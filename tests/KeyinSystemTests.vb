@@ -485,6 +485,23 @@ Public Class KeyinSystemTests
         f.Close()
     End Sub
 
+    ' backupdata: a table with a primary key, a unique key and an auto_increment column dumps to lines a restore takes.
+    <Test> Public Sub BackupdataDumpOfAKeyedTableLoadsBack()
+        Exec("WINGIFT", "create table bkkey (id int not null auto_increment primary key, code varchar(20) not null default '', unique key code (code))")
+        Try
+            Exec("WINGIFT", "insert into bkkey (code) values ('K1')")
+            Dim f = Open("System05ToolStripMenuItem", "backupdata")
+            Dialogs.Start(DialogResult.Yes)
+            Click(f, "Button1")
+            Dialogs.Stop()
+            Dim file = IO.Path.Combine(Application.StartupPath, "backup", "001" & Format(Today, "yyyy-MM-dd") & "wingift.sql")
+            Assert.That(LoadDump(file), Has.Member("bkkey"))
+            f.Close()
+        Finally
+            Exec("WINGIFT", "drop table bkkey")
+        End Try
+    End Sub
+
     <Test> Public Sub ResetfileRebuildsIndexesForASupervisor()
         Exec("WINGIFT", "create index t_sys_idx on logstore (brano, branch)")
         Dim f = Open("System06ToolStripMenuItem", "resetfile")
