@@ -112,7 +112,6 @@ Partial Public Class eater
             ticket.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 11, 3))
             level.Text = Pcoin_Data.SelData("C", ResData, 14, 1)
             point.Text = Val(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 15, 3)))
-            point.Text = 0
             Flag.Text = Pcoin_Data.SelData("C", ResData, 18, 1)
             redate.Text = Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4)))
             redate.Text = Mid(redate.Text, 1, 4) + "/" + Mid(redate.Text, 5, 2) + "/" + Mid(redate.Text, 7, 8)
