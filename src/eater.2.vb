@@ -129,8 +129,8 @@ Partial Public Class eater
 
                 redate.Text = Trim(HexDec(SelData("H", ResData, 20, 4)))
                 redate.Text = Mid(redate.Text, 1, 4) & "/" & Mid(redate.Text, 5, 2) & "/" & Mid(redate.Text, 7, 8)
-                If Not IsDate(isudate.Text) Then
-                    isudate.Text = redate.Text
+                If Not IsDate(redate.Text) Then
+                    redate.Text = LogDay
                 End If
 
                 total.Text = HexDec(SelData("H", ResData, 24, 3))
