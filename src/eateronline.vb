@@ -98,12 +98,12 @@ Public Class eateronline
         If pConn.State = ConnectionState.Open Then
             Exit Sub
         End If
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         ' Pads month and day to two digits, e.g. "3" becomes "03", so the dates sent read
         ' yyyy-mm-dd.
         bmm.Text = Microsoft.VisualBasic.Right("00" + Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" + Trim(bdd.Text), 2)
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" + Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" + Trim(edd.Text), 2)
         Me.bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text
@@ -372,10 +372,10 @@ SQLERROR:
         If pConn.State = ConnectionState.Open Then
             Exit Sub
         End If
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Microsoft.VisualBasic.Right("00" + Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" + Trim(bdd.Text), 2)
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" + Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" + Trim(edd.Text), 2)
         Me.bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
