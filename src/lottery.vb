@@ -103,7 +103,7 @@ Public Class lottery
 
         Else
 
-            yy.Text = Trim(Str(yy.Text))
+            yy.Text = Trim(Str(Val(yy.Text)))
             ' The month is padded to two digits so YYMM is year text plus "03" rather than "3",
             ' which matches the date keys queried below.
             mm.Text = Strings.Right("00" & Trim(mm.Text), 2)
