@@ -503,6 +503,33 @@ Public Class CardTests
         f.Close()
     End Sub
 
+    ' A card's purse with points (3 bytes at 397), its checksum made again.
+    Shared Function WithPoints(img() As Byte, points As Integer) As Byte()
+        Put(img, 397, points, 3)
+        Dim sum = 2
+        For i = 384 To 407
+            sum += img(i)
+        Next
+        img(408) = CByte(sum Mod 256)
+        Return img
+    End Function
+
+    Shared Function Points(file As String) As Integer
+        Dim img = IO.File.ReadAllBytes(file)
+        Return img(397) Or (CInt(img(398)) << 8) Or (CInt(img(399)) << 16)
+    End Function
+
+    ' eater F2 on the RF reader: the purse written back keeps the card's points.
+    <Test> Public Sub IssueTicketsByHandInEaterKeepsThePoints()
+        Dim n = Uniq(), member = "TK" & n
+        Dim f = EaterStaff("f2button", "S" & n, 500)
+        Enter(Ctl(f, "vticket"), "40")
+        Place(CardFile, WithPoints(Card("M", member, 9, n, 100), 70))
+        Assert.That(WaitUntil(Function() Tickets(CardFile) = 140, 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Points(CardFile), [Is].EqualTo(70))
+        f.Close()
+    End Sub
+
     ' A card the branch card server knows (data.json, read back by the test).
     Const ServerData As String = "/tmp/alderix/server/data.json"
     Shared Sub ServerCard(cardNo As String, member As String, lastBranch As String)
@@ -689,6 +716,31 @@ Public Class CardTests
             Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone")))), [Is].True, String.Join(" | ", Dialogs.Seen))
             Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',fntick,'/',addtick,'/',user) from handcard where memberno=?", member), [Is].EqualTo("F3/100/35/Staff" & user))
             Assert.That(Teater("reissue"), [Is].EqualTo(re0 + 35))
+            WaitUntil(Function() False, 800)
+            f.Close()
+        Finally
+            SetPorts(RfReader, 0)
+        End Try
+    End Sub
+
+    ' The same with a card holding points: the purse written back keeps them.
+    <Test> Public Sub ReissueWithTheIcReaderInEaterKeepsThePoints()
+        Dim n = Uniq(), member = "TL" & n, user = "S" & n
+        Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,500)", user, "Staff" & user)
+        AppForm("eater").Close()
+        SetPorts("NULL", 3)
+        Try
+            Dim f = Open("Front01ToolStripMenuItem", "eater")
+            Dialogs.Start()
+            Click(f, "f3button")
+            Place(IcCardFile, Card("D", user, 0, 0, 0))
+            Assert.That(WaitUntil(Function() CInt(Priv(f, "IDoK")) = 1 OrElse Dialogs.Seen.Count > 0, 8000), [Is].True)
+            Lift()
+            Enter(Ctl(f, "vticket"), "35")
+            Place(IcCardFile, WithPoints(Card("M", member, 9, n, 100), 70))
+            Assert.That(WaitUntil(Function() Tickets(IcCardFile) = 135, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(Points(IcCardFile), [Is].EqualTo(70))
+            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone")))), [Is].True, String.Join(" | ", Dialogs.Seen))
             WaitUntil(Function() False, 800)
             f.Close()
         Finally
