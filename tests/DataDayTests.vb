@@ -221,6 +221,15 @@ Public Class DataDayTests
         Assert.That(CStr(Grid(f).Rows(0).Cells(2).Value), [Is].EqualTo("12"))
         f.Close()
     End Sub
+
+    ' dayteater: an emptied year box reads as year 0 (no rows) instead of throwing.
+    <Test> Public Sub DayteaterTakesAnEmptyYear()
+        Dim f = Open("Front09ToolStripMenuItem", "dayteater")
+        Ctl(f, "yy").Text = "" : Ctl(f, "mm").Text = "4"
+        Click(f, "Button1")
+        Assert.That(Column(Grid(f), 0), [Is].Empty)
+        f.Close()
+    End Sub
     ' fissue: warehouse to booth; more than the warehouse holds is refused, then the issue moves stock.
     <Test> Public Sub FissueIssuesWarehouseGiftsToTheBooth()
         Dim b = Booth()

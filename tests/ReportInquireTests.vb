@@ -185,6 +185,15 @@ Public Class ReportInquireTests
         f.Close()
     End Sub
 
+    ' lottery: an emptied year box reads as year 0 (nothing listed) instead of throwing.
+    <Test> Public Sub LotteryTakesAnEmptyYear()
+        Dim f = Open("Report033ToolStripMenuItem", "lottery")
+        SetText(f, "yy", "", "mm", "10")
+        Click(f, "Button3")
+        Assert.That(Rows(f, "Grid1"), [Is].Empty)
+        f.Close()
+    End Sub
+
     <Test> Public Sub TeaterShowsTheMonthsTicketStatisticsAndPrints()
         Exec("WINGIFT", "insert into teater (logbrano,date,tickout,tpaperout,bonusout,tickin,tpaperin,bpaperin,newticket) values ('001','2019-11-02',100,10,3,50,5,5,7)")
         Dim f = Open("Report04ToolStripMenuItem", "teater")
