@@ -236,6 +236,7 @@ Public Class OutsideTests
             Dialogs.Start()
             Click(f, "Button1")
             Assert.That(Dialogs.Seen, Has.Some.Contains("應下載: 2"))
+            Assert.That(Dialogs.Seen, Has.Some.Contains("下載數:2 "))
             Assert.That(Scalar("PCOIN", "select concat(ticket,'/',machine,'/',cardkind) from eateronline where memberid=?", "E" & u), [Is].EqualTo("40/雲自助裁票/"))
             Assert.That(Scalar("PCOIN", "select concat(ticket,'/',machine,'/',cardkind) from eateronline where memberid=?", "F" & u), [Is].EqualTo("15/彩票機/B"))
         Finally
