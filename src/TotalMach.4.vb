@@ -31,13 +31,13 @@ Partial Public Class totalmach
 
         Dim ss5 As Double, cnt As Integer, i, j As Integer
         ' Str puts a leading space before positive numbers, hence the Trim.
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         ' Pads to two digits, so "3" becomes "03" and "123" becomes "23". Zero padding keeps the
         ' text dates in order when compared with vdate and date.
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
 
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
 

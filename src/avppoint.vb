@@ -90,12 +90,12 @@ Public Class avppoint
             Exit Sub
         End If
 
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         ' Month and day are padded to two digits, so "3" becomes "03" and the bounds keep a fixed
         ' yyyy-mm-dd form.
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " " & "00:00:00"

@@ -72,7 +72,7 @@ Public Class balance
         Dim m_tticket As Long
         datalist.Text = 0
 
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
         YYMM = yy.Text + mm.Text
         If IsDate(yy.Text + "-" + mm.Text + "-01") = False Then

@@ -105,12 +105,12 @@ Public Class bonuslist
 	End Sub
 	Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-		byy.Text = Trim(Str(byy.Text))
+		byy.Text = Trim(Str(Val(byy.Text)))
 		' This pads to two digits: "3" becomes "03". Right keeps only the last two characters.
 		bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
 		bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
 		bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
-		eyy.Text = Trim(Str(eyy.Text))
+		eyy.Text = Trim(Str(Val(eyy.Text)))
 		emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
 		edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
 		eYYMMDD = eyy.Text & "-" & emm.Text & "-" & edd.Text & " 24:00:00"

@@ -99,11 +99,11 @@ Public Class bonusonline
 
         ' Month and day are padded to two digits, e.g. "3" becomes "03". An empty box becomes
         ' "00".
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
 
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
@@ -351,11 +351,11 @@ Err_Han:
         If pConn.State = ConnectionState.Open Then Exit Sub
 
 
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
 
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
@@ -399,11 +399,11 @@ Err_Han:
         Result = MsgBox("是否刪除", MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, GLang(userlogin.Area_Loca, "msgdel"))
         If Result = MsgBoxResult.No Then Exit Sub
 
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
 
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
@@ -452,11 +452,11 @@ Err_Han:
     ''' Recomputes bonusout for the range from the stored records and the F6/B handcard rows.
     ''' </summary>
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
 
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text

@@ -51,7 +51,7 @@ Partial Public Class coinval
         If Conn.State = ConnectionState.Open Then Exit Sub
         Dim i As Integer, tr(7) As Double, qty(5) As Double, cost(5) As Double
         Dim items() As String = {"", "TICKET", "CARD", "FUNCARD", "VIPCARD", "PAPER"}
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         mm.Text = Strings.Right("00" & Trim(mm.Text), 2)
         YYMM = yy.Text + mm.Text
         Try

@@ -12,12 +12,12 @@ Partial Public Class dayreport
         ' Str turns the typed year into a number and back, and Trim drops the sign space Str adds.
         ' A typed "0113" becomes "113". Text that is not a number throws here, before any grid is
         ' touched.
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         ' The value is padded on the left and its last two characters kept. "7" becomes "07", and
         ' "123" becomes "23".
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
         ' The dates are built as yyyy-mm-dd text and passed as-is to every query. When begin and

@@ -124,14 +124,14 @@ Public Class disexglist
     Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Str converts the text to a number first, so a non-numeric year raises an exception here.
         ' Trim removes the leading space that Str adds for positive numbers.
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         ' Right("00" & x, 2) pads to two digits: "5" becomes "05", an empty box becomes "00", and
         ' "123" keeps only "23".
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
 
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
         ' The end bound sits at the end of the day edd, so the inclusive BETWEEN takes in every

@@ -125,12 +125,12 @@ Public Class exgdaylist
         ' Str adds a leading space for positive numbers, which Trim removes, so "2024" stays
         ' "2024". Empty or non-numeric year text raises an error here, before any connection is
         ' opened.
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         ' Left-pads to two digits: "3" becomes "03" and "12" stays "12".
         bmm.Text = Microsoft.VisualBasic.Right("00" + Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" + Trim(bdd.Text), 2)
         bYYMMDD = byy.Text + "-" + bmm.Text + "-" + bdd.Text + " 00:00:00"
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" + Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" + Trim(edd.Text), 2)
         ' The end bound is the end day at hour 24, so records from any time on that day fall

@@ -118,13 +118,13 @@ Public Class handcard
 
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = VB.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = VB.Right("00" & Trim(bdd.Text), 2)
 
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
 
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = VB.Right("00" & Trim(emm.Text), 2)
         edd.Text = VB.Right("00" & Trim(edd.Text), 2)
         eYYMMDD = eyy.Text & "-" & emm.Text & "-" & edd.Text & " 24:00:00"
@@ -258,13 +258,13 @@ Public Class handcard
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = VB.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = VB.Right("00" & Trim(bdd.Text), 2)
 
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
 
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = VB.Right("00" & Trim(emm.Text), 2)
         edd.Text = VB.Right("00" & Trim(edd.Text), 2)
 

@@ -139,10 +139,10 @@ Public Class headreport
         End If
         ' Str converts the text to a number and back, so a non-numeric year throws here. Day and
         ' month are left-padded, so "3" becomes "03" and an empty box becomes "00".
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Strings.Right(("00" & Trim(bmm.Text)), 2)
         bdd.Text = Strings.Right(("00" & Trim(bdd.Text)), 2)
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Strings.Right(("00" & Trim(emm.Text)), 2)
         edd.Text = Strings.Right(("00" & Trim(edd.Text)), 2)
         bYYMMDD = byy.Text + "-" + bmm.Text + "-" + bdd.Text

@@ -359,10 +359,10 @@ MyError:
         If PConn.State = ConnectionState.Open Then
         Else
             '月份轉換
-            byy.Text = Trim(Str(byy.Text))
+            byy.Text = Trim(Str(Val(byy.Text)))
             bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
             bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
-            eyy.Text = Trim(Str(eyy.Text))
+            eyy.Text = Trim(Str(Val(eyy.Text)))
             emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
             edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
             bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text

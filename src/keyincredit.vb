@@ -131,7 +131,7 @@ Public Class keyincredit
         ' Button2 stays disabled until a query succeeds, and any key in byy or bmm disables it
         ' again, so units are only added to the month on screen.
         Button2.Enabled = False
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         ' Pads the month to two digits, so "3" becomes "03". bYYMMDD is then year-month only and
         ' is used as a LIKE prefix.
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
@@ -171,7 +171,7 @@ Public Class keyincredit
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
 

@@ -210,14 +210,14 @@ Public Class machseek
         ' Any error, including a year box that is not numeric at the Str call, jumps to err1.
         ' There the connection is closed and the error is shown in a message box.
         On Error GoTo err1
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         ' Right("00" & x, 2) pads a single digit, so "3" becomes "03" and the bounds keep the
         ' yyyy-MM-dd form, such as "2024-03-05".
         bmm.Text = Microsoft.VisualBasic.Right("00" _
             & Microsoft.VisualBasic.Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" _
             & Microsoft.VisualBasic.Trim(bdd.Text), 2)
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" _
             & Microsoft.VisualBasic.Trim(emm.Text), 2)
 

@@ -251,12 +251,12 @@ Public Class machticket
         End If
 
         ' Str puts a leading space before a positive number, and Trim removes it.
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         ' Padding keeps month and day at two digits, so "3" becomes "03" and an empty box becomes
         ' "00". Both ends of the range are inclusive.
         bmm.Text = Strings.Right("00" + Trim(bmm.Text), 2)
         bdd.Text = Strings.Right("00" + Trim(bdd.Text), 2)
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Strings.Right("00" + Trim(emm.Text), 2)
         edd.Text = Strings.Right("00" + Trim(edd.Text), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text

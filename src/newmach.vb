@@ -83,7 +83,7 @@ Public Class newmach
         Brano = userlogin.Branch_NO
         Label1.Text = Brano
 
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         ' A two-digit month keeps yyyy-mm-01 parseable and the yyyymm text comparison below
         ' correct.
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
@@ -251,7 +251,7 @@ Public Class newmach
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim s, M As Date
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
 
         If IsDate(yy.Text & "-" & mm.Text & "-01") Then
@@ -275,7 +275,7 @@ Public Class newmach
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim s, M As Date
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
         If IsDate(yy.Text & "-" & mm.Text & "-01") Then
             ' Moves one month back, rebuilds the week list and reloads the machines.

@@ -90,7 +90,7 @@ Public Class payable
         Dim oy1over As String = ""
         Dim oy1month As String
         paybox = "" : oy1over = "" : oy1month = ""
-        EYY.Text = Trim(Str(EYY.Text))
+        EYY.Text = Trim(Str(Val(EYY.Text)))
         ' Pads the month to two digits, e.g. "8" -> "08".
         EMM.Text = Microsoft.VisualBasic.Right("00" & Trim(EMM.Text), 2)
         ' A bad year or month exits silently; On Error is set only after this check.
@@ -184,7 +184,7 @@ Errhand:
         Dim Begdate, Enddate As String
         paybox = "" : oy1over = "" : oy1month = ""
         MVal = 0 : MGift = 0 : MCASH = 0 : MQty = 0 : NVal = 0 : NGift = 0 : NQty = 0 : DVal = 0 : DGift = 0 : DQty = 0
-        EYY.Text = Trim(Str(EYY.Text))
+        EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" & Trim(EMM.Text), 2)
         If IsDate(EYY.Text & "-" & EMM.Text & "-01") = False Then
             Exit Sub
@@ -317,7 +317,7 @@ Errhand:
         MISGiftConCom = New SqlCommand(SQL, MISConn)
         MISGiftConCom.Parameters.AddWithValue("@pl1no", userlogin.Branch_NO)
         ' sg5 is keyed by Gregorian "yyyyMM", not ROC year. DGift stays 0 if no row exists.
-        MISGiftConCom.Parameters.AddWithValue("@sg5ym", Trim(Str(EYY.Text)) & EMM.Text)
+        MISGiftConCom.Parameters.AddWithValue("@sg5ym", Trim(Str(Val(EYY.Text))) & EMM.Text)
         MISGiftRs = MISGiftConCom.ExecuteReader
         If MISGiftRs.Read Then
             DGift = Math.Round(MISGiftRs.Item("sg5pi"), 4)
@@ -339,7 +339,7 @@ Errhand:
         WinConnCom.Parameters.AddWithValue("@coinin", MCASH)
         WinConnCom.Parameters.AddWithValue("@coinval", DGift)
         WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
-        WinConnCom.Parameters.AddWithValue("@date", Trim(Str(EYY.Text)) & EMM.Text)
+        WinConnCom.Parameters.AddWithValue("@date", Trim(Str(Val(EYY.Text))) & EMM.Text)
         WinConnCom.ExecuteNonQuery()
         WinConn.Close()
         FunCardCon.Close()
@@ -370,7 +370,7 @@ Errhand:
         Dim oy1over As String = ""
         Dim oy1month As String
         oy1month = ""
-        EYY.Text = Trim(Str(EYY.Text))
+        EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" & Trim(EMM.Text), 2)
         If IsDate(EYY.Text & "-" & EMM.Text & "-01") = False Then
             Exit Sub

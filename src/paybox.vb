@@ -71,7 +71,7 @@ Public Class paybox
         Dim Branch As String = ""
         Dim lastdate As String = ""
         Dim lastmonth As String = ""
-        EYY.Text = Trim(Str(EYY.Text))
+        EYY.Text = Trim(Str(Val(EYY.Text)))
         ' Pads the month to two digits, e.g. "8" becomes "08".
         EMM.Text = Microsoft.VisualBasic.Right("00" & Trim(EMM.Text), 2)
 
@@ -202,7 +202,7 @@ err_Renamed:
         Tebq = 0
         Tebp = 0
         Tebc = 0
-        EYY.Text = Trim(Str(EYY.Text))
+        EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" & Trim(EMM.Text), 2)
         If IsDate(EYY.Text & "-" & EMM.Text & "-01") = False Then Exit Sub
         On Error GoTo err_Renamed

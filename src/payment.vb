@@ -86,7 +86,7 @@ Public Class payment
     ' click do nothing. Conn is closed at the end so the next click proceeds.
     If Conn.State = ConnectionState.Open Then
     Else
-      yy.Text = Trim(Str(yy.Text))
+      yy.Text = Trim(Str(Val(yy.Text)))
       mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
       ' stock.date is matched against year and month with no separator, and restock dates with a
       ' dash and a wildcard. For example, yy "2024" and mm "3" give YYMM "202403" and the pattern

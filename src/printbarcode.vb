@@ -410,7 +410,7 @@ Public Class printbarcode
         Dim wkGiftNo, SQLGRowcount As String
         If Conn.State = ConnectionState.Open Then Exit Sub
         Button10.Enabled = False
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(mm.Text)), 2)
         dd.Text = Microsoft.VisualBasic.Right("00" & Trim(Str(dd.Text)), 2)
         Try

@@ -68,13 +68,13 @@ Public Class refillreport
         ' again, so an open connection means a query is already running and this click is ignored.
         If pConn.State = ConnectionState.Open Then Exit Sub
 
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         ' Right("00" + x, 2) pads "5" to "05", turns an empty box into "00", and keeps only the
         ' last two characters of longer input.
         bmm.Text = Microsoft.VisualBasic.Right("00" + Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" + Trim(bdd.Text), 2)
 
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" + Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" + Trim(edd.Text), 2)
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text & " 00:00:00"
@@ -201,11 +201,11 @@ Public Class refillreport
         Rate2Total = 0
         If pConn.State = ConnectionState.Open Then Exit Sub
 
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Microsoft.VisualBasic.Right("00" + Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" + Trim(bdd.Text), 2)
 
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Right("00" + Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Right("00" + Trim(edd.Text), 2)
 

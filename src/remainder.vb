@@ -136,7 +136,7 @@ Public Class remainder
         End If
         ' Remaining tickets may only be changed when the typed year and month equal the branch's
         ' Tickmon. The note column can be edited for any month.
-        If Tickmon <> Trim(Str(yy.Text)) & "/" & Microsoft.VisualBasic.Right(("00" & Trim(Str(mm.Text))), 2) And Grid1.CurrentCell.ColumnIndex = 6 Then
+        If Tickmon <> Trim(Str(Val(yy.Text))) & "/" & Microsoft.VisualBasic.Right(("00" & Trim(Str(mm.Text))), 2) And Grid1.CurrentCell.ColumnIndex = 6 Then
             MsgBox(GLang(userlogin.Area_Loca, "msgworkerror"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
         Else
             If Not TextBox1.Visible And (Grid1.CurrentCell.ColumnIndex = 6 Or Grid1.CurrentCell.ColumnIndex = 8) And Grid1.CurrentCell.RowIndex >= 0 Then
@@ -223,7 +223,7 @@ Public Class remainder
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         ' A one-digit month is padded, so "3" becomes "03" and YYMM keeps six characters.
         mm.Text = Microsoft.VisualBasic.Right(("00") & Trim(mm.Text), 2)
         YYMM = yy.Text & mm.Text

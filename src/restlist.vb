@@ -107,13 +107,13 @@ Public Class restlist
 
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        byy.Text = Trim(Str(byy.Text))
+        byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Microsoft.VisualBasic.Strings.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Strings.Right("00" & Trim(bdd.Text), 2)
         ' The dates are compared as yyyy-MM-dd strings. Month and day are padded to two digits, so
         ' "3" becomes "03"; without this, a range would compare wrongly against the stored dates.
         bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text
-        eyy.Text = Trim(Str(eyy.Text))
+        eyy.Text = Trim(Str(Val(eyy.Text)))
         emm.Text = Microsoft.VisualBasic.Strings.Right("00" & Trim(emm.Text), 2)
         edd.Text = Microsoft.VisualBasic.Strings.Right("00" & Trim(edd.Text), 2)
         eYYMMDD = eyy.Text & "-" & emm.Text & "-" & edd.Text

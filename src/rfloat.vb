@@ -146,7 +146,7 @@ Public Class rfloat
     ''' Reloads the list for the year and month typed in yy and mm.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         ' Pads the month to two digits for the date pattern: "3" becomes "03", while "123" keeps
         ' only its last two characters, "23".
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)

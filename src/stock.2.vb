@@ -124,7 +124,7 @@ ErrHand:
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim wprecost, wrestcost, wrtncost, wsalecost, wbeuse, wstock, wtalking, beuse As Double
         If Conn.State = ConnectionState.Open Then Exit Sub
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         mm.Text = Microsoft.VisualBasic.Right("00" + Trim(mm.Text), 2)
         YYMM = yy.Text + mm.Text
         Try

@@ -58,7 +58,7 @@ Public Class subdaylist
         If Conn.State = 1 Then
             Exit Sub
         End If
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         ' A one-digit month or day is padded, so "7" becomes "07", to build the yyyy-mm-dd key
         ' matched against the date column.
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
@@ -120,7 +120,7 @@ Public Class subdaylist
         If Conn.State = 1 Then
             Exit Sub
         End If
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
         dd.Text = Microsoft.VisualBasic.Right("00" & Trim(dd.Text), 2)
         YYMMDD = yy.Text & "-" & mm.Text & "-" & dd.Text
@@ -266,7 +266,7 @@ Public Class subdaylist
         If Conn.State = 1 Then
             Exit Sub
         End If
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
         dd.Text = Microsoft.VisualBasic.Right("00" & Trim(dd.Text), 2)
         ticketin.Text = 0

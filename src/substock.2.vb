@@ -13,7 +13,7 @@ Partial Public Class substock
         End If
         Button3.Enabled = False
         ' Str turns the year into a number and back, so "0113" becomes "113".
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         ' Pads the month to two digits, so "3" becomes "03" and YYMM becomes "11303".
         mm.Text = Microsoft.VisualBasic.Right("00" + Trim(mm.Text), 2)
         YYMM = yy.Text + mm.Text

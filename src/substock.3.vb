@@ -20,7 +20,7 @@ Partial Public Class substock
             Me.Close()
             Exit Sub
         End Try
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         ' Pads the month to two digits so the period key has a fixed width, e.g. "7" becomes "07".
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
         YYMM = yy.Text & mm.Text

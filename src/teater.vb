@@ -59,7 +59,7 @@ Public Class teater
 
         ' Str pushes the year through a numeric conversion, so leading zeros drop: "0123" becomes
         ' "123".
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         ' Pads the month to two digits, so "3" becomes "03".
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
 
@@ -188,7 +188,7 @@ Public Class teater
         End If
         ' Same normalisation as in teater_Load. Both date key formats below are built from these
         ' two boxes.
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
         YYMM = yy.Text & "-" & mm.Text
 
@@ -317,7 +317,7 @@ Public Class teater
         If Conn.State = ConnectionState.Open Then
             Exit Sub
         End If
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
         YYMM = yy.Text & "-" & mm.Text
 

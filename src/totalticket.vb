@@ -119,10 +119,10 @@ Public Class totalticket
             ' Months and days are left-padded to two digits, e.g. "3" becomes "03". This keeps the
             ' yyyy-MM-dd strings comparable, so "2024-03-05" rather than "2024-3-5" is compared
             ' against vdate.
-            byy.Text = Trim(Str(byy.Text))
+            byy.Text = Trim(Str(Val(byy.Text)))
             bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
             bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
-            eyy.Text = Trim(Str(eyy.Text))
+            eyy.Text = Trim(Str(Val(eyy.Text)))
             emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
             edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
 
@@ -267,10 +267,10 @@ Public Class totalticket
         If PConn.State = ConnectionState.Open Then
         Else
             Grid1.Columns(3).HeaderText = "彩票出票數"
-            byy.Text = Trim(Str(byy.Text))
+            byy.Text = Trim(Str(Val(byy.Text)))
             bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
             bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
-            eyy.Text = Trim(Str(eyy.Text))
+            eyy.Text = Trim(Str(Val(eyy.Text)))
             emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
             edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
 

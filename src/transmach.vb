@@ -63,7 +63,7 @@ Partial Public Class transmach
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Dim TTotal As Double = 0
         ' Str puts a leading space before a non-negative number, which Trim removes.
-        EYY.Text = Trim(Str(EYY.Text))
+        EYY.Text = Trim(Str(Val(EYY.Text)))
         ' Pads the month to two digits, e.g. "8" becomes "08", so the LIKE pattern "2021-08%"
         ' matches date text that begins with that year and month. An empty box gives "00".
         EMM.Text = Microsoft.VisualBasic.Right("00" + Trim(EMM.Text), 2)
@@ -122,7 +122,7 @@ Partial Public Class transmach
     ''' Pressing a source button twice counts that source twice.
     ''' </summary>
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
-        EYY.Text = Trim(Str(EYY.Text))
+        EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" + Trim(EMM.Text), 2)
         EMM.Text = Microsoft.VisualBasic.Right("00" + Trim(EMM.Text), 2)
         WinConn = New OdbcConnection(WinGiftStr)
@@ -142,7 +142,7 @@ Partial Public Class transmach
     ''' </summary>
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Dim TTotal As Double = 0
-        EYY.Text = Trim(Str(EYY.Text))
+        EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" + Trim(EMM.Text), 2)
         Grid1.Rows.Clear()
         WinConn = New OdbcConnection(WinGiftStr)
@@ -527,7 +527,7 @@ Partial Public Class transmach
     ''' Adds each day's saveticket quantity, summed per machine, to tickout for the chosen month.
     ''' </summary>
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        EYY.Text = Trim(Str(EYY.Text))
+        EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" + Trim(EMM.Text), 2)
         Grid1.Rows.Clear()
         PConn = New OdbcConnection(PCOINStr)
@@ -568,7 +568,7 @@ Partial Public Class transmach
     ''' </summary>
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim TTotal As Double = 0
-        EYY.Text = Trim(Str(EYY.Text))
+        EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" + Trim(EMM.Text), 2)
         Grid1.Rows.Clear()
         WinConn = New OdbcConnection(WinGiftStr)

@@ -141,8 +141,8 @@ Public Class turnovertime
         Else
             ' Month and day are padded to two digits, so "3" becomes "03". This keeps bYYMMDD and
             ' eYYMMDD in yyyy-MM-dd form for comparing with vdate.
-            byy.Text = Trim(Str(byy.Text)) : bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2) : bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
-            eyy.Text = Trim(Str(eyy.Text)) : emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2) : edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
+            byy.Text = Trim(Str(Val(byy.Text))) : bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2) : bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
+            eyy.Text = Trim(Str(Val(eyy.Text))) : emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2) : edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
             bYYMMDD = byy.Text & "-" & bmm.Text & "-" & bdd.Text : eYYMMDD = eyy.Text & "-" & emm.Text & "-" & edd.Text
             elecoin.Text = 0 : elebonus.Text = 0 : total.Text = 0 : realcoin.Text = 0 : eleticket.Text = 0 : realticket.Text = 0 : AMOUNT.Text = 0
             ' The grid is rebuilt with zeros so that hours with no records show 0 and not values

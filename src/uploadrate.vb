@@ -121,7 +121,7 @@ Public Class uploadrate
         TRUEGIFT = 0
         Label8.Text = 0
         ticketvalue.Text = 0
-        yy.Text = Trim(Str(yy.Text))
+        yy.Text = Trim(Str(Val(yy.Text)))
         ' Pads the month to two digits, so "3" becomes "03" and YYMM reads like "202403".
         mm.Text = Microsoft.VisualBasic.Right("00" & Trim(mm.Text), 2)
         YYMM = yy.Text + mm.Text

@@ -95,12 +95,12 @@ Public Class vipturnover
     ' Button1 fire again, and pConn stays open until the end of this branch.
     If pConn.State = ConnectionState.Open Then
     Else
-      byy.Text = Trim(Str(byy.Text))
+      byy.Text = Trim(Str(Val(byy.Text)))
       ' Pads the input to two digits ("3" becomes "03") so the dates compare as text against
       ' vdate.
       bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
       bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)
-      eyy.Text = Trim(Str(eyy.Text))
+      eyy.Text = Trim(Str(Val(eyy.Text)))
       emm.Text = Microsoft.VisualBasic.Right("00" & Trim(emm.Text), 2)
       edd.Text = Microsoft.VisualBasic.Right("00" & Trim(edd.Text), 2)
       bYYMMDD = byy.Text + "-" + bmm.Text + "-" + bdd.Text
