@@ -58,7 +58,7 @@ Partial Public Class eater
                     XX = InputBox("1. 彩票T卡   2. Bonus " & "B 卡    0.取消", "選擇 0,1.2")
                     ' Asks again until the answer is 0, 1 or 2.
                     Do While True
-                        Select Case XX
+                        Select Case Val(XX)
                             Case 0
                                 Exit Do
                             Case 1
@@ -75,7 +75,7 @@ Partial Public Class eater
                     Loop
                     ' Choice 0 closes the reader and connection here, then jumps past the shared
                     ' close so the function returns False.
-                    If XX = 0 Then
+                    If Val(XX) = 0 Then
                         IDoK = 0
                         vticket.ReadOnly = True
                         vticket.Text = 0
@@ -85,7 +85,7 @@ Partial Public Class eater
                         escbutton.PerformClick()
                         GoTo le
                     End If
-                    If XX = 2 Then
+                    If Val(XX) = 2 Then
                         machno.ReadOnly = False
                         machno.Text = ""
                         machine.Text = ""
