@@ -148,7 +148,7 @@ Partial Public Class exchange
             point.Text = Val(HexDec(SelData("H", ResData, 16, 3)))
             redate.Text = Trim(HexDec(SelData("H", ResData, 20, 4)))
             redate.Text = Mid(redate.Text, 1, 4) & "/" & Mid(redate.Text, 5, 2) & "/" & Mid(redate.Text, 7, 8)
-            If IsDate(isudate.Text) = False Then isudate.Text = redate.Text
+            If IsDate(redate.Text) = False Then redate.Text = LogDay
             total.Text = HexDec(SelData("H", ResData, 24, 3))
             pConn = New Odbc.OdbcConnection(PCOINStr)
             pConn.Open()
