@@ -187,7 +187,7 @@ Partial Public Class exchange
             point.Text = 0
             redate.Text = Trim$(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4)))
             redate.Text = Mid(redate.Text, 1, 4) & "/" & Mid(redate.Text, 5, 2) & "/" & Mid(redate.Text, 7, 8)
-            If IsDate(isudate.Text) = False Then isudate.Text = redate.Text
+            If IsDate(redate.Text) = False Then redate.Text = LogDay
             total.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 23, 3))
             pConn = New OdbcConnection(PCOINStr)
             pConn.Open()
