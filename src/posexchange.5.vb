@@ -208,8 +208,8 @@ Partial Public Class posexchange
             point.Text = 0
             redate.Text = Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4)))
             redate.Text = Mid(redate.Text, 1, 4) & "/" & Mid(redate.Text, 5, 2) & "/" & Mid(redate.Text, 7, 8)
-            If Not IsDate(isudate.Text) Then
-                isudate.Text = redate.Text
+            If Not IsDate(redate.Text) Then
+                redate.Text = LogDay
             End If
 
             total.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 23, 3))
