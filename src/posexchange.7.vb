@@ -205,8 +205,8 @@ Partial Public Class posexchange
         point.Text = Val(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 16, 3)))
         redate.Text = Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 20, 4)))
         redate.Text = Mid(redate.Text, 1, 4) & "/" & Mid(redate.Text, 5, 2) & "/" & Mid(redate.Text, 7, 8)
-        If IsDate(isudate.Text) = False Then
-            isudate.Text = redate.Text
+        If IsDate(redate.Text) = False Then
+            redate.Text = LogDay
         End If
 
         total.Text = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 24, 3))
