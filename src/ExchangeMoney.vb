@@ -135,10 +135,10 @@ Partial Public Class exchange
         End If
         ICdata = ICreader_DATA(Reader_Port, "2," & Asc("A"))
         If ICdata = "NULL" Then Return ICdata '無卡片 返回
-        ' An "ERROR" status sends E,R,O and returns the reader's reply to that command.
+        ' An "ERROR" status sends E,R,O and returns "ERROR".
         If ICdata = "ERROR" Then
             ICdata = ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("O"))
-            Return ICdata
+            Return "ERROR"
         End If
 
         ' Position 3 of the status is "1" only when a card is seated. Without one, mode J ejects
