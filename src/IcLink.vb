@@ -83,7 +83,10 @@ Module IcLink
         If Not ReaderReady Then Return "NULL"
         Dim d As String = IcStatus(port)
         If d = "NULL" Then Return d
-        If d = "ERROR" Then Return ICreader_DATA(port, IcERO)
+        If d = "ERROR" Then
+            ICreader_DATA(port, IcERO)
+            Return "ERROR"
+        End If
         Dim rw As Boolean = (model = "I" Or model = "R" Or model = "D" Or model = "F")
         If Mid(d, 3, 1) <> "1" Then
             If model = "J" Then
@@ -109,6 +112,7 @@ Module IcLink
                 d = ICreader_DATA(port, IcERF)
                 MsgBox("卡片讀寫錯誤請先清潔讀卡機.", 0, "無法讀寫")
                 If d = "ERROR" Then Return d
+                d = "ERROR"
             End If
         End If
         Dim c As String = IcWaitBusy(port, False)
