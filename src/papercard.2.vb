@@ -17,13 +17,13 @@ Partial Public Class papercard
         ' failed command.
         If ReaderReady = False Then Return "NULL"
         Str = ICreader_DATA(Reader_Port, "2," & 65)
-        ' "NULL" is returned untouched, while "ERROR" first sends one recovery command and returns
-        ' that command's reply instead.
+        ' "NULL" is returned untouched, while "ERROR" first sends one recovery command and is then
+        ' returned.
         If Str = "NULL" Then
             Return Str
         ElseIf Str = "ERROR" Then
             Str = ICreader_DATA(Reader_Port, "4," & 69 & "," & 82 & "," & 79)
-            Return Str
+            Return "ERROR"
         End If
         ' The third character of the status reply must be "1" to go on. Modes other than J, I, R,
         ' D and F skip this check and carry on.
@@ -60,7 +60,7 @@ Partial Public Class papercard
                     ' After a failed command, a fixed sequence of three commands is sent and the
                     ' user is told to clean the reader. The method returns early only when the
                     ' last of those commands also answers "ERROR"; otherwise it falls through to
-                    ' the wait below.
+                    ' the wait below with Str set to "ERROR".
                     icWRJLData = "ERROR"
                     Str = ICreader_DATA(Reader_Port, "4," & 69 & "," & 82 & "," & 79)
                     Str = ICreader_DATA(Reader_Port, "2," & 74)
@@ -69,6 +69,7 @@ Partial Public Class papercard
                     If Str = "ERROR" Then
                         Return Str
                     End If
+                    Str = "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -85,6 +86,7 @@ Partial Public Class papercard
                     If Str = "ERROR" Then
                         Return Str
                     End If
+                    Str = "ERROR"
                 Else
                     icWRJLData = Str
                 End If
@@ -101,6 +103,7 @@ Partial Public Class papercard
                     If Str = "ERROR" Then
                         Return Str
                     End If
+                    Str = "ERROR"
                 Else
                     icWRJLData = "OK"
                 End If
@@ -117,6 +120,7 @@ Partial Public Class papercard
                     If Str = "ERROR" Then
                         Return Str
                     End If
+                    Str = "ERROR"
                 Else
                     icWRJLData = Str
                 End If
