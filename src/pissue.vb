@@ -192,6 +192,8 @@ Public Class pissue
                 Untick = rs.Item("untick")
                 Unpri = rs.Item("unpri")
             Else
+                gift.Text = ""
+                reqty.Text = 0
                 rs.Close()
                 Conn.Close()
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgseekerror"), , GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
@@ -230,6 +232,7 @@ Public Class pissue
         If Trim$(machine.Text) = "" Or Trim$(giftno.Text) = "" Then Exit Sub
         '-------------------------------------------------------------------------------------------------
         Conn = New OdbcConnection(VNGiftStr)
+        Try
         Conn.Open()
         SQL = "select * from vmachine where machno =? and giftno=? and logbrano=?"
         ConnCom = New OdbcCommand(SQL, Conn)
@@ -285,7 +288,12 @@ Public Class pissue
         ConnCom.Parameters.AddWithValue("@giftno", giftno.Text)
         ConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
         ConnCom.ExecuteNonQuery()
-        Conn.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message, , GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
+            Return
+        Finally
+            Conn.Close()
+        End Try
         ' The new row goes to the top, matching the descending date order of the loaded list.
         Grid1.Rows.Insert(0, edate.Text, machno.Text, machine.Text, giftno.Text, gift.Text, qty.Text, vtime.Text, id.Text)
         Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
@@ -368,8 +376,10 @@ Public Class pissue
             End If
             rs.Close()
             Conn.Close()
-            ' giftno is cleared so a gift is always chosen again after the machine changes.
+            ' giftno, gift and reqty are cleared so a gift is always chosen again after the machine changes.
             giftno.Text = ""
+            gift.Text = ""
+            reqty.Text = 0
             giftno.Focus()
         End If
         If Asc(e.KeyChar) >= 97 And Asc(e.KeyChar) <= 122 Then e.KeyChar = Chr(Asc(e.KeyChar) - 32)
