@@ -165,7 +165,7 @@ Partial Public Class csoeater
                 If Port_COM.BytesToRead <= 0 Then Exit For
                 '寫入欲接收資料的 Buffer，大小為可接收的 BytesToRead
                 Dim RcvBuffer(Port_COM.BytesToRead - 1) As Byte
-                Dim BytesReceived As Integer = Port_COM.Read(RcvBuffer, 0, Port_COM.BytesToRead)
+                Dim BytesReceived As Integer = Port_COM.Read(RcvBuffer, 0, RcvBuffer.Length)
 
                 If BytesReceived = 0 Then Exit For
 
