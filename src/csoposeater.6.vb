@@ -200,7 +200,7 @@ Partial Public Class csoposeater
 
                 If Port_COM.BytesToRead <= 0 Then Exit For
                 buf = New Byte(Port_COM.BytesToRead - 1) {}
-                length = Port_COM.Read(buf, 0, Port_COM.BytesToRead)
+                length = Port_COM.Read(buf, 0, buf.Length)
                 If length = 0 Then Exit For
                 For Each b In buf
                     Buffer = Buffer + Chr(CInt(b.ToString))
