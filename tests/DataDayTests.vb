@@ -1237,6 +1237,23 @@ Public Class DataDayTests
         f.Close()
     End Sub
 
+    ' pissue: after a gift is looked up, an unknown gift number (Enter) leaves no gift to issue, so a save writes nothing under it.
+    <Test> Public Sub PissueSavesNothingForAnUnknownGiftAfterAKnownOne()
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values ('PIU3','Crane','F','001')")
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,untick,unpri) values ('PIS03','Newt','001',8,8,20,2)")
+        Dim f = Open("Adjust03ToolStripMenuItem", "pissue")
+        Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Insert))
+        Ctl(f, "machno").Text = "PIU3" : Enter(Ctl(f, "machno"))
+        Ctl(f, "giftno").Text = "PIS03" : Enter(Ctl(f, "giftno"))
+        Assert.That(Ctl(f, "gift").Text, [Is].EqualTo("Newt"))
+        Ctl(f, "giftno").Text = "PISNO3" : Enter(Ctl(f, "giftno"))
+        Ctl(f, "edate").Text = Today10
+        Ctl(f, "qty").Text = "2" : Enter(Ctl(f, "qty"))
+        Assert.That(Scalar("WINGIFT", "select count(*) from issue where giftno='PISNO3'"), [Is].EqualTo(0))
+        Assert.That(Scalar("WINGIFT", "select count(*) from vmachine where trim(giftno)='PISNO3'"), [Is].EqualTo(0))
+        f.Close()
+    End Sub
+
     ' adjust, by keyboard (Insert opens an entry, Enter in qty saves it): gifts taken back from a machine (M) to the warehouse (D).
     <Test> Public Sub AdjustReturnsGiftsFromAMachineToTheWarehouse()
         Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values ('ADM3','Crane','A','001')")
