@@ -346,12 +346,9 @@ Public Class CardTests
         End Try
     End Sub
 
-    ' combocard: a Funcard zeroed (Button5), then Button8 merges its tickets into an activated member card
-    ' whose account the branch server knows (RF_ComBo): the server sees the card, pcoin and rfhandcard take the tickets.
-    <Test> Public Sub MergeAnAccountInCombocard()
-        Dim n = Uniq(), src = "TNR" & n.ToString("000000000"), member = "T0R" & n.ToString("000000000"), cardNo = "0002" & n.ToString("X6")
-        Exec("PCOIN", "insert into cardno (memberno,card_no,lastbrano,storeno,cardno,cardkind,class,newticket,lastdate) values (?,?,'001',2,?,'C','N',100,'2024-01-01')", member, cardNo, n)
-        ServerCard(cardNo, member, "001")
+    ' combocard, from the exchange counter (Button2, Button14): a Funcard of 60 tickets zeroed (Button5), then Button8
+    ' waits for the card to merge it into.
+    Private Function ZeroAFuncardToMerge(src As String, n As Integer) As Form
         Dim ex = Open("Front02ToolStripMenuItem", "exchange")
         Click(ex, "Button2")
         Click(ex, "Button14")
@@ -362,6 +359,16 @@ Public Class CardTests
         Assert.That(WaitUntil(Function() Ctl(f, "eticket").Text = "60", 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Lift()
         Click(f, "Button8")
+        Return f
+    End Function
+
+    ' combocard: a Funcard zeroed (Button5), then Button8 merges its tickets into an activated member card
+    ' whose account the branch server knows (RF_ComBo): the server sees the card, pcoin and rfhandcard take the tickets.
+    <Test> Public Sub MergeAnAccountInCombocard()
+        Dim n = Uniq(), src = "TNR" & n.ToString("000000000"), member = "T0R" & n.ToString("000000000"), cardNo = "0002" & n.ToString("X6")
+        Exec("PCOIN", "insert into cardno (memberno,card_no,lastbrano,storeno,cardno,cardkind,class,newticket,lastdate) values (?,?,'001',2,?,'C','N',100,'2024-01-01')", member, cardNo, n)
+        ServerCard(cardNo, member, "001")
+        Dim f = ZeroAFuncardToMerge(src, n)
         Place(CardFile, ActivatedCard(member, n, 2))
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成合併")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(160))
@@ -375,16 +382,7 @@ Public Class CardTests
     ' no row for (RF_ComBo): the new cardno row holds the summed tickets and, in amount, the summed spending.
     <Test> Public Sub MergeIntoANewCardInCombocard()
         Dim n = Uniq(), src = "TNR" & n.ToString("000000000"), member = "T0R" & n.ToString("000000000")
-        Dim ex = Open("Front02ToolStripMenuItem", "exchange")
-        Click(ex, "Button2")
-        Click(ex, "Button14")
-        Dim f = AppForm("combocard")
-        Dialogs.Start(DialogResult.Yes)
-        Click(f, "Button5")
-        Place(CardFile, Card("M", src, 8, n, 60))
-        Assert.That(WaitUntil(Function() Ctl(f, "eticket").Text = "60", 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
-        Lift()
-        Click(f, "Button8")
+        Dim f = ZeroAFuncardToMerge(src, n)
         Place(CardFile, Card("M", member, 9, n, 30))
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成合併")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(Tickets(CardFile), [Is].EqualTo(90))
@@ -483,11 +481,12 @@ Public Class CardTests
     End Function
 
     ' The amount keyed in, then a member card with 100 tickets: it ends with want tickets and the desk says done.
-    Shared Sub EaterMemberCard(f As Form, amount As String, member As String, n As Integer, want As Integer)
+    Shared Sub EaterMemberCard(f As Form, amount As String, member As String, n As Integer, want As Integer, Optional cardPoints As Integer = 0)
         Enter(Ctl(f, "vticket"), amount)
         Assert.That(Ctl(f, "InsrtMSG").Text, [Is].EqualTo("請放上會員卡"), String.Join(" | ", Dialogs.Seen))
-        Place(CardFile, Card("M", member, 9, n, 100))
+        Place(CardFile, WithPoints(Card("M", member, 9, n, 100), cardPoints))
         Assert.That(WaitUntil(Function() Tickets(CardFile) = want, 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        Assert.That(Points(CardFile), [Is].EqualTo(cardPoints))
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone")))), [Is].True, String.Join(" | ", Dialogs.Seen))
     End Sub
 
@@ -496,7 +495,7 @@ Public Class CardTests
     <Test> Public Sub IssueTicketsByHandInEater()
         Dim n = Uniq(), member = "TH" & n, out0 = Teater("tickout")
         Dim f = EaterStaff("f2button", "S" & n, 500)
-        EaterMemberCard(f, "40", member, n, 140)
+        EaterMemberCard(f, "40", member, n, 140, 70)
         Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',cardkind,'/',cardname,'/',fntick,'/',addtick,'/',user) from handcard where memberno=?", member), [Is].EqualTo("F2/T/Ticket/100/40/StaffS" & n))
         Assert.That(Teater("tickout"), [Is].EqualTo(out0 + 40))
         Assert.That(Scalar("PCOIN", "select lastticket from cardno where cardno=? and storeno=9", n), [Is].EqualTo(140))
@@ -518,17 +517,6 @@ Public Class CardTests
         Dim img = IO.File.ReadAllBytes(file)
         Return img(397) Or (CInt(img(398)) << 8) Or (CInt(img(399)) << 16)
     End Function
-
-    ' eater F2 on the RF reader: the purse written back keeps the card's points.
-    <Test> Public Sub IssueTicketsByHandInEaterKeepsThePoints()
-        Dim n = Uniq(), member = "TK" & n
-        Dim f = EaterStaff("f2button", "S" & n, 500)
-        Enter(Ctl(f, "vticket"), "40")
-        Place(CardFile, WithPoints(Card("M", member, 9, n, 100), 70))
-        Assert.That(WaitUntil(Function() Tickets(CardFile) = 140, 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
-        Assert.That(Points(CardFile), [Is].EqualTo(70))
-        f.Close()
-    End Sub
 
     ' A card the branch card server knows (data.json, read back by the test).
     Const ServerData As String = "/tmp/alderix/server/data.json"
@@ -711,36 +699,12 @@ Public Class CardTests
             Assert.That(Dialogs.Seen, [Is].Empty)
             Lift()
             Enter(Ctl(f, "vticket"), "35")
-            Place(IcCardFile, Card("M", member, 9, n, 100))
-            Assert.That(WaitUntil(Function() Tickets(IcCardFile) = 135, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
-            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone")))), [Is].True, String.Join(" | ", Dialogs.Seen))
-            Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',fntick,'/',addtick,'/',user) from handcard where memberno=?", member), [Is].EqualTo("F3/100/35/Staff" & user))
-            Assert.That(Teater("reissue"), [Is].EqualTo(re0 + 35))
-            WaitUntil(Function() False, 800)
-            f.Close()
-        Finally
-            SetPorts(RfReader, 0)
-        End Try
-    End Sub
-
-    ' The same with a card holding points: the purse written back keeps them.
-    <Test> Public Sub ReissueWithTheIcReaderInEaterKeepsThePoints()
-        Dim n = Uniq(), member = "TL" & n, user = "S" & n
-        Exec("WINGIFT", "insert into userid (id,name,bonus) values (?,?,500)", user, "Staff" & user)
-        AppForm("eater").Close()
-        SetPorts("NULL", 3)
-        Try
-            Dim f = Open("Front01ToolStripMenuItem", "eater")
-            Dialogs.Start()
-            Click(f, "f3button")
-            Place(IcCardFile, Card("D", user, 0, 0, 0))
-            Assert.That(WaitUntil(Function() CInt(Priv(f, "IDoK")) = 1 OrElse Dialogs.Seen.Count > 0, 8000), [Is].True)
-            Lift()
-            Enter(Ctl(f, "vticket"), "35")
             Place(IcCardFile, WithPoints(Card("M", member, 9, n, 100), 70))
             Assert.That(WaitUntil(Function() Tickets(IcCardFile) = 135, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
             Assert.That(Points(IcCardFile), [Is].EqualTo(70))
             Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone")))), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(Scalar("WINGIFT", "select concat(handkind,'/',fntick,'/',addtick,'/',user) from handcard where memberno=?", member), [Is].EqualTo("F3/100/35/Staff" & user))
+            Assert.That(Teater("reissue"), [Is].EqualTo(re0 + 35))
             WaitUntil(Function() False, 800)
             f.Close()
         Finally

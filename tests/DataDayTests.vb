@@ -1220,37 +1220,23 @@ Public Class DataDayTests
         f.Close()
     End Sub
 
-    ' missue: after a gift is looked up, an unknown gift number (Enter) leaves no gift to issue, so a save writes nothing under it.
-    <Test> Public Sub MissueSavesNothingForAnUnknownGiftAfterAKnownOne()
-        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values ('MIU3','Crane','A','001')")
-        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,untick,unpri) values ('MIS03','Newt','001',8,8,20,2)")
-        Dim f = Open("Adjust02ToolStripMenuItem", "missue")
+    ' missue (machines) / pissue (promotion machines, kind F): after a gift is looked up, an unknown gift number (Enter)
+    ' leaves no gift to issue, so a save writes nothing under it.
+    <TestCase("Adjust02ToolStripMenuItem", "missue", "A", "MI")>
+    <TestCase("Adjust03ToolStripMenuItem", "pissue", "F", "PI")>
+    Public Sub MachineIssueSavesNothingForAnUnknownGiftAfterAKnownOne(item As String, form As String, kind As String, k As String)
+        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values (?,'Crane',?,'001')", k & "U3", kind)
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,untick,unpri) values (?,'Newt','001',8,8,20,2)", k & "S03")
+        Dim f = Open(item, form)
         Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Insert))
-        Ctl(f, "machno").Text = "MIU3" : Enter(Ctl(f, "machno"))
-        Ctl(f, "giftno").Text = "MIS03" : Enter(Ctl(f, "giftno"))
+        Ctl(f, "machno").Text = k & "U3" : Enter(Ctl(f, "machno"))
+        Ctl(f, "giftno").Text = k & "S03" : Enter(Ctl(f, "giftno"))
         Assert.That(Ctl(f, "gift").Text, [Is].EqualTo("Newt"))
-        Ctl(f, "giftno").Text = "MISNO3" : Enter(Ctl(f, "giftno"))
+        Ctl(f, "giftno").Text = k & "SNO3" : Enter(Ctl(f, "giftno"))
         Ctl(f, "edate").Text = Today10
         Ctl(f, "qty").Text = "2" : Enter(Ctl(f, "qty"))
-        Assert.That(Scalar("WINGIFT", "select count(*) from issue where giftno='MISNO3'"), [Is].EqualTo(0))
-        Assert.That(Scalar("WINGIFT", "select count(*) from vmachine where giftno='MISNO3'"), [Is].EqualTo(0))
-        f.Close()
-    End Sub
-
-    ' pissue: after a gift is looked up, an unknown gift number (Enter) leaves no gift to issue, so a save writes nothing under it.
-    <Test> Public Sub PissueSavesNothingForAnUnknownGiftAfterAKnownOne()
-        Exec("WINGIFT", "insert into machine (machno,machine,kindno,logbrano) values ('PIU3','Crane','F','001')")
-        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,untick,unpri) values ('PIS03','Newt','001',8,8,20,2)")
-        Dim f = Open("Adjust03ToolStripMenuItem", "pissue")
-        Raise(f, "OnKeyDown", New KeyEventArgs(Keys.Insert))
-        Ctl(f, "machno").Text = "PIU3" : Enter(Ctl(f, "machno"))
-        Ctl(f, "giftno").Text = "PIS03" : Enter(Ctl(f, "giftno"))
-        Assert.That(Ctl(f, "gift").Text, [Is].EqualTo("Newt"))
-        Ctl(f, "giftno").Text = "PISNO3" : Enter(Ctl(f, "giftno"))
-        Ctl(f, "edate").Text = Today10
-        Ctl(f, "qty").Text = "2" : Enter(Ctl(f, "qty"))
-        Assert.That(Scalar("WINGIFT", "select count(*) from issue where giftno='PISNO3'"), [Is].EqualTo(0))
-        Assert.That(Scalar("WINGIFT", "select count(*) from vmachine where trim(giftno)='PISNO3'"), [Is].EqualTo(0))
+        Assert.That(Scalar("WINGIFT", "select count(*) from issue where giftno=?", k & "SNO3"), [Is].EqualTo(0))
+        Assert.That(Scalar("WINGIFT", "select count(*) from vmachine where trim(giftno)=?", k & "SNO3"), [Is].EqualTo(0))
         f.Close()
     End Sub
 

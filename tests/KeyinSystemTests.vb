@@ -377,6 +377,7 @@ Public Class KeyinSystemTests
         Exec("WINGIFT", "update mgift set stock=5 where giftno='CLG02'")
         Exec("WINGIFT", "insert into fgift (logbrano, giftno, booth) values ('001', 'CLG03', 'B1')")
         Exec("WINGIFT", "insert into vmachine (logbrano, giftno, machno, talking) values ('001', 'CLG01', 'V1', 0), ('001', 'CLG04', 'V2', 3)")
+        Exec("WINGIFT", "insert into vmachine (logbrano, giftno, machno, comeback) values ('001', 'CLG05', 'V5', 2)")
         Dim f = Open("System12ToolStripMenuItem1", "cleangift")
         Dialogs.Start(DialogResult.No)
         Click(f, "Button1")
@@ -391,16 +392,6 @@ Public Class KeyinSystemTests
         Assert.That(Scalar("WINGIFT", "select count(*) from fgift where giftno='CLG03'"), [Is].EqualTo(0))
         Assert.That(Scalar("WINGIFT", "select count(*) from vmachine where giftno='CLG01'"), [Is].EqualTo(0))
         Assert.That(Scalar("WINGIFT", "select count(*) from vmachine where giftno='CLG04'"), [Is].EqualTo(1))
-        f.Close()
-    End Sub
-
-    <Test> Public Sub CleangiftKeepsAMachineRowHoldingComebacks()
-        Exec("WINGIFT", "insert into vmachine (logbrano, giftno, machno, comeback) values ('001', 'CLG05', 'V5', 2)")
-        Dim f = Open("System12ToolStripMenuItem1", "cleangift")
-        Dialogs.Start(DialogResult.Yes)
-        Click(f, "Button1")
-        Dialogs.Stop()
-        Assert.That(Dialogs.Seen, Has.Some.Contains("完成清除"))
         Assert.That(Scalar("WINGIFT", "select count(*) from vmachine where giftno='CLG05'"), [Is].EqualTo(1))
         f.Close()
     End Sub

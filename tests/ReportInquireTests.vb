@@ -933,24 +933,9 @@ Public Class ReportInquireTests
         Assert.That(Rows(f, "Grid1").Count, [Is].EqualTo(3))
         SetText(f, "member_no", "MZMEM")
         Click(f, "button1")
-        Dialogs.Stop()
         Assert.That(Rows(f, "Grid1"), [Is].EqualTo({"2019-03-03 11:00:00|2-2|4|0|0|0|MZMEM|"}))
         Assert.That(Ctl(f, "realcoin").Text, [Is].EqualTo("0"))
-        f.Close()
-    End Sub
-
-    ' machseek: after a coin slot, the blank coin slot item goes back to every coin slot of the picked serial.
-    <Test> Public Sub MachseekBlankCoinSlotGoesBackToTheWholeSerial()
-        Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('MB1','Bison','1','MB01','1'),('MB1','Bison','2','MB02','1'),('MB1','Bison','2','MB03','2')")
-        Exec("PCOIN", "insert into subelecoins (mach_no,card_no,subcard_no,qty,vdate,vtime) values ('MB01','CMB','',1,'2019-04-03','10:00:00'),('MB02','CMB','',2,'2019-04-03','10:00:00'),('MB03','CMB','',4,'2019-04-03','11:00:00')")
-        Dim f = Open("Inquire01ToolStripMenuItem", "machseek")
-        Range(f, "2019-04-01", "2019-04-30")
-        Dialogs.Start()
-        Pick(f, "machdata", "MB1-")
-        Pick(f, "machser", "2-MB1")
-        Pick(f, "coinno", "2-2-MB03")
-        Click(f, "button1")
-        Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("4"))
+        ' The blank coin slot item goes back to every coin slot of the picked serial.
         Pick(f, "coinno", "")
         Click(f, "button1")
         Dialogs.Stop()
