@@ -419,19 +419,9 @@ err1:
             Mach_X = machser.Text
             Mach_N = Mid(machser.Text, 1, Mach_X.IndexOf("-"))
             Mach_ser = Mach_N
-            All_Mach = "("
-            All_MachArgs.Clear()
             PConn = New Odbc.OdbcConnection(PCOINStr)
             PConn.Open()
-            SQL = "select coinno,mach_no,machser from machcurr where machno=? and machser=? order by machser"
-            pConnCom = New Odbc.OdbcCommand(SQL, PConn)
-            AddParams(pConnCom, Mach_no, Mach_ser)
-            Pcrs = pConnCom.ExecuteReader
-            Do While Pcrs.Read
-                All_Mach = All_Mach & "mach_no=? or "
-                All_MachArgs.Add(Pcrs("mach_no"))
-            Loop
-            Pcrs.Close()
+            SerialFilter()
             SQL = "select coinno,mach_no,machser from machcurr where machno=? and machser=? group by coinno"
             pConnCom = New Odbc.OdbcCommand(SQL, PConn)
             AddParams(pConnCom, Mach_no, Mach_ser)
@@ -441,18 +431,33 @@ err1:
             Loop
             Pcrs.Close()
             PConn.Close()
-            ' Same length rule as the machine list: above 12 means at least one coin slot row
-            ' matched machno and machser.
-            If Len(All_Mach) > 12 Then
-                All_Mach = Mid(All_Mach, 1, Len(All_Mach) - 3) & ") and"
-            Else
-                All_Mach = "machno=? and machser=?"
-                All_MachArgs.Clear()
-                ' These two values fill the two markers in the text just set, machno first and
-                ' machser second.
-                All_MachArgs.Add(Mach_no)
-                All_MachArgs.Add(Mach_ser)
-            End If
+        End If
+    End Sub
+
+    ' The filter on every coin slot of the chosen serial (Mach_no, Mach_ser), read on the open PConn.
+    Private Sub SerialFilter()
+        All_Mach = "("
+        All_MachArgs.Clear()
+        SQL = "select coinno,mach_no,machser from machcurr where machno=? and machser=? order by machser"
+        pConnCom = New Odbc.OdbcCommand(SQL, PConn)
+        AddParams(pConnCom, Mach_no, Mach_ser)
+        Pcrs = pConnCom.ExecuteReader
+        Do While Pcrs.Read
+            All_Mach = All_Mach & "mach_no=? or "
+            All_MachArgs.Add(Pcrs("mach_no"))
+        Loop
+        Pcrs.Close()
+        ' Same length rule as the machine list: above 12 means at least one coin slot row
+        ' matched machno and machser.
+        If Len(All_Mach) > 12 Then
+            All_Mach = Mid(All_Mach, 1, Len(All_Mach) - 3) & ") and"
+        Else
+            All_Mach = "machno=? and machser=? and"
+            All_MachArgs.Clear()
+            ' These two values fill the two markers in the text just set, machno first and
+            ' machser second.
+            All_MachArgs.Add(Mach_no)
+            All_MachArgs.Add(Mach_ser)
         End If
     End Sub
 
@@ -482,28 +487,10 @@ err1:
             PConn.Close()
         ElseIf Trim(machser.Text) <> "" Then
             ' The blank coin slot item goes back to every coin slot of the chosen serial.
-            All_Mach = "("
-            All_MachArgs.Clear()
             PConn = New Odbc.OdbcConnection(PCOINStr)
             PConn.Open()
-            SQL = "select coinno,mach_no,machser from machcurr where machno=? and machser=? order by machser"
-            pConnCom = New Odbc.OdbcCommand(SQL, PConn)
-            AddParams(pConnCom, Mach_no, Mach_ser)
-            Pcrs = pConnCom.ExecuteReader
-            Do While Pcrs.Read
-                All_Mach = All_Mach & "mach_no=? or "
-                All_MachArgs.Add(Pcrs("mach_no"))
-            Loop
-            Pcrs.Close()
+            SerialFilter()
             PConn.Close()
-            If Len(All_Mach) > 12 Then
-                All_Mach = Mid(All_Mach, 1, Len(All_Mach) - 3) & ") and"
-            Else
-                All_Mach = "machno=? and machser=? and"
-                All_MachArgs.Clear()
-                All_MachArgs.Add(Mach_no)
-                All_MachArgs.Add(Mach_ser)
-            End If
         End If
 
     End Sub
