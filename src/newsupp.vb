@@ -104,11 +104,11 @@ Public Class newsupp
         While MISGiftRs.Read
             Application.DoEvents()
             datalist.Text = Val(datalist.Text) + 1
-            compno = MISGiftRs.Item("comp")
+            compno = Convert.ToString(MISGiftRs.Item("comp"))
             ' A blank full name falls back to ecomp, so the full-name column shows the short name
             ' instead.
             If Trim(compno) = "" Then
-                compno = MISGiftRs.Item("ecomp")
+                compno = Convert.ToString(MISGiftRs.Item("ecomp"))
             End If
             Grid1.Rows.Add(MISGiftRs.Item("compno"), compno, MISGiftRs.Item("ecomp"), MISGiftRs.Item("jointer"), MISGiftRs.Item("num"), MISGiftRs.Item("tel1"), MISGiftRs.Item("fax"), MISGiftRs.Item("compadd"), MISGiftRs.Item("su1addr"), MISGiftRs.Item("exp"))
 
@@ -133,6 +133,7 @@ err_handle:
         datalist.Text = 0
         WinConn = New Odbc.OdbcConnection(WinGiftStr)
         WinConn.Open()
+        Try
         ' Every supp row is removed first, so the table ends up holding only the rows now in the
         ' grid.
         SQL = "delete from supp"
@@ -154,7 +155,9 @@ err_handle:
 
             datalist.Text = Val(datalist.Text) + 1
         Next
-        WinConn.Close()
+        Finally
+            WinConn.Close()
+        End Try
     End Sub
 
 End Class
