@@ -233,8 +233,8 @@ Partial Public Class papercard
                             PressSTOP = False
                             Pollreader.Enabled = True
                         End If
-                        Msg.Text = GLang(userlogin.Area_Loca, "msgticketlow")
-                        MsgBox(GLang(userlogin.Area_Loca, "msgticketlow"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
+                        Msg.Text = GLang(userlogin.Area_Loca, "msgwrerror")
+                        MsgBox(GLang(userlogin.Area_Loca, "msgwrerror"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
                         Exit Sub
                     End If
                     card_no.Text = Pcoin_Data.SelData("HC", ResData, 18, 5)
@@ -344,7 +344,8 @@ Partial Public Class papercard
                                 End If
                                 newtick.Text = Val(newtick.Text) - newticket
                                 debticket = newticket
-                                addtick.Text = Val(newtick.Text) - Val(ticket.Text)
+                                Paper_total.Text = Val(newtick.Text) - Val(ticket.Text)
+                                addtick.Text = Paper_total.Text
                                 Rfnewcard = True
                             End If
                         End If
