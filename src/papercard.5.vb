@@ -181,7 +181,7 @@ Partial Public Class papercard
             pConnCom.Parameters.AddWithValue("@issuedate", isudate.Text)
         End If
         pConnCom.ExecuteNonQuery()
-        SQL = "select * from TEATER where date='" & LogDay & "' and logbrano='" & userlogin.Booth_No & " ' order by logbrano,date"
+        SQL = "select * from TEATER where date='" & LogDay & "' and logbrano='" & userlogin.Booth_No & "' order by logbrano,date"
         WinConnCom = New OdbcCommand(SQL, WinConn)
         Winrs = WinConnCom.ExecuteReader
         ' Each booth gets one TEATER row per day, created here so that the update below has a row
