@@ -96,6 +96,7 @@ Partial Public Class papercard
                         'insert 資料
                         WinConn = New OdbcConnection(WinGiftStr)
                         WinConn.Open()
+                        Try
                         SQL = "Select * from paperout where paperno=?"
 
                         WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -171,7 +172,9 @@ Partial Public Class papercard
                             End If
                         End If
                         rs.Close()
-                        WinConn.Close()
+                        Finally
+                            WinConn.Close()
+                        End Try
                         ' Clearing the text fires TextChanged, which restarts the timer. The tick
                         ' ignores an empty box.
                         paperno.Text = ""
