@@ -136,9 +136,9 @@ Public Class payable
             End If
             Winrs.Close()
 
-            ' The amount cell is rounded to 0 digits before "#.00", so it always shows .00, and a
+            ' The amount cell is rounded with the configured digits, as in the money total, and a
             ' zero amount shows as ".00".
-            Grid1.Rows.Add(rs.Item("brano"), branch, Format(Math.Round(rs("cost"), 0), "#.00"), "-", "-", "-", rs("coin"), oy1over, oy1month)
+            Grid1.Rows.Add(rs.Item("brano"), branch, Format(Math.Round(rs("cost"), userlogin.Dig_Qty), "#.00"), "-", "-", "-", rs("coin"), oy1over, oy1month)
             ' Only a close month longer than 3 characters counts. A selected yyyyMM later than it
             ' (string order) marks the cell red and adds the amount to mlost.
             If oy1month <> "" Then
@@ -375,12 +375,16 @@ Errhand:
         If IsDate(EYY.Text & "-" & EMM.Text & "-01") = False Then
             Exit Sub
         End If
+        Dim MISTrans As SqlTransaction
+        On Error GoTo Errhand
+        button1.Enabled = False : Button2.Enabled = False : Button3.Enabled = False
         Label5.Text = 0 : mlost.Text = 0
         Dim monthStr As String
         ' ROC year padded to 3 digits plus month, e.g. 2021/08 -> 110 -> "11008".
         monthStr = Microsoft.VisualBasic.Right("000" & Trim(Str(Val(EYY.Text) - 1911)), 3) & EMM.Text
         MISConn = New SqlConnection(userlogin.MIS_Str)
         MISConn.Open()
+        MISTrans = MISConn.BeginTransaction()
         FunCardCon = New OdbcConnection(FunCardStr)
         FunCardCon.Open()
         WinConn = New OdbcConnection(WinGiftStr)
@@ -390,14 +394,14 @@ Errhand:
             ' Existing rows for this branch and month are deleted before the inserts, so pressing
             ' the button again replaces the upload instead of duplicating it.
             SQL = "delete from oy1yn where pl1no=@pl1no and oy1ym=@oy1ym"
-            MISGiftConCom = New SqlCommand(SQL, MISConn)
+            MISGiftConCom = New SqlCommand(SQL, MISConn, MISTrans)
             MISGiftConCom.Parameters.AddWithValue("@pl1no", userlogin.Branch_NO)
             MISGiftConCom.Parameters.AddWithValue("@oy1ym", monthStr)
             MISGiftConCom.ExecuteNonQuery()
             ' Only oy1 rows with an empty masterno or this system's masterno are removed; rows
             ' under other master numbers stay.
             SQL = "delete from oy1 where oy1ym=@oy1ym and oy1no1=@oy1no1 and (masterno='' or masterno=@masterno)"
-            MISGiftConCom = New SqlCommand(SQL, MISConn)
+            MISGiftConCom = New SqlCommand(SQL, MISConn, MISTrans)
             MISGiftConCom.Parameters.AddWithValue("@oy1ym", monthStr)
             MISGiftConCom.Parameters.AddWithValue("@oy1no1", userlogin.Branch_NO)
             MISGiftConCom.Parameters.AddWithValue("@masterno", Masterno)
@@ -405,7 +409,7 @@ Errhand:
         End If
         ' Marks this branch and month as uploaded with flag 'N' and today's date.
         SQL = "insert into oy1yn (oy1ym,pl1no,oy1yn,oy1date) values (@oy1ym,@pl1no,'N',@oy1date)"
-        MISGiftConCom = New SqlCommand(SQL, MISConn)
+        MISGiftConCom = New SqlCommand(SQL, MISConn, MISTrans)
         MISGiftConCom.Parameters.AddWithValue("@oy1ym", monthStr)
         MISGiftConCom.Parameters.AddWithValue("@pl1no", userlogin.Branch_NO)
         MISGiftConCom.Parameters.AddWithValue("@oy1date", Today)
@@ -442,7 +446,7 @@ Errhand:
                     Else
                         SQL = "insert into oy1 (oy1ym,oy1no1,oy1no2,oy1mon,oy1ticket,oy1bonus,masterno) values (@oy1ym,@oy1no1,@oy1no2,@oy1mon,@oy1ticket,@oy1bonus,@masterno)"
                     End If
-                    MISGiftConCom = New SqlCommand(SQL, MISConn)
+                    MISGiftConCom = New SqlCommand(SQL, MISConn, MISTrans)
                     AddOy1Parameters(MISGiftConCom, monthStr)
                     MISGiftConCom.ExecuteNonQuery()
                     Label5.Text = Val(Label5.Text) + Math.Round(rs.Item("cost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
@@ -455,7 +459,7 @@ Errhand:
                         Else
                             SQL = "insert into oy1 (oy1ym,oy1no1,oy1no2,oy1mon,oy1ticket,oy1bonus,masterno) values (@oy1ym,@oy1no1,@oy1no2,@oy1mon,@oy1ticket,@oy1bonus,@masterno)"
                         End If
-                        MISGiftConCom = New SqlCommand(SQL, MISConn)
+                        MISGiftConCom = New SqlCommand(SQL, MISConn, MISTrans)
                         AddOy1Parameters(MISGiftConCom, monthStr)
                         MISGiftConCom.ExecuteNonQuery()
                         Label5.Text = Val(Label5.Text) + Math.Round(rs.Item("cost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
@@ -465,7 +469,7 @@ Errhand:
                         Else
                             SQL = "insert into oy1 (oy1ym,oy1no1,oy1no2,oy1mon,oy1ticket,oy1bonus,masterno) values (@oy1ym,@oy1no1,@oy1no2,@oy1mon,@oy1ticket,@oy1bonus,@masterno)"
                         End If
-                        MISGiftConCom = New SqlCommand(SQL, MISConn)
+                        MISGiftConCom = New SqlCommand(SQL, MISConn, MISTrans)
                         AddOy1Parameters(MISGiftConCom, monthStr)
                         MISGiftConCom.ExecuteNonQuery()
                         Label5.Text = Val(Label5.Text) + Math.Round(rs.Item("cost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
@@ -479,9 +483,31 @@ Errhand:
         End While
         rs.Close()
         FunCardCon.Close()
+        MISTrans.Commit()
         MISConn.Close()
         WinConn.Close()
+        button1.Enabled = True : Button2.Enabled = True : Button3.Enabled = True
         MsgBox("上傳完成", MsgBoxStyle.OkOnly, "End")
+        Exit Sub
+Errhand:
+        MsgBox("" & Err.Number & Err.Description, MsgBoxStyle.OkOnly, "error")
+        button1.Enabled = True : Button2.Enabled = True : Button3.Enabled = True
+        If Winrs IsNot Nothing AndAlso Not Winrs.IsClosed Then
+            Winrs.Close()
+        End If
+        If rs IsNot Nothing AndAlso Not rs.IsClosed Then
+            rs.Close()
+        End If
+        If FunCardCon.State = ConnectionState.Open Then
+            FunCardCon.Close()
+        End If
+        ' Closing MISConn rolls back the uncommitted deletes and inserts.
+        If MISConn.State = ConnectionState.Open Then
+            MISConn.Close()
+        End If
+        If WinConn.State = ConnectionState.Open Then
+            WinConn.Close()
+        End If
     End Sub
     ''' <summary>
     ''' Reads the current row of the form-level reader rs, so it must only be called inside the

@@ -44,12 +44,28 @@ Namespace Global.System.Data.SqlClient
             If Conn IsNot Nothing Then Conn.Close()
         End Sub
 
+        Public Function BeginTransaction() As SqlTransaction
+            Return New SqlTransaction(Conn.BeginTransaction())
+        End Function
+
         Public ReadOnly Property State As ConnectionState
             Get
                 If Conn Is Nothing Then Return ConnectionState.Closed
                 Return Conn.State
             End Get
         End Property
+    End Class
+
+    Public Class SqlTransaction
+        Friend ReadOnly Tx As OdbcTransaction
+
+        Friend Sub New(ByVal transaction As OdbcTransaction)
+            Tx = transaction
+        End Sub
+
+        Public Sub Commit()
+            Tx.Commit()
+        End Sub
     End Class
 
     Public Class SqlParameterCollection
@@ -65,6 +81,7 @@ Namespace Global.System.Data.SqlClient
     Public Class SqlCommand
         Private ReadOnly Text As String
         Private ReadOnly Connection As SqlConnection
+        Private ReadOnly Transaction As SqlTransaction
         Public ReadOnly Property Parameters As New SqlParameterCollection
 
         Public Sub New(ByVal cmdText As String, ByVal connection As SqlConnection)
@@ -72,10 +89,16 @@ Namespace Global.System.Data.SqlClient
             Me.Connection = connection
         End Sub
 
+        Public Sub New(ByVal cmdText As String, ByVal connection As SqlConnection, ByVal transaction As SqlTransaction)
+            Me.New(cmdText, connection)
+            Me.Transaction = transaction
+        End Sub
+
         ' T-SQL to MariaDB: string literals are copied, @name becomes ? (bound in order of use), and a +
         ' beside a string literal or a string parameter becomes ||.
         Private Function Build() As OdbcCommand
             Dim cmd As New OdbcCommand("", Connection.Conn)
+            If Transaction IsNot Nothing Then cmd.Transaction = Transaction.Tx
             Dim toks As New Global.System.Collections.Generic.List(Of String)
             Dim isStr As New Global.System.Collections.Generic.List(Of Boolean)
             Dim i As Integer = 0
