@@ -116,6 +116,7 @@ Public Class payment
       ConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
       ConnCom.Parameters.AddWithValue("@begno", Trim(begno.Text))
       rs = ConnCom.ExecuteReader
+      Try
       While rs.Read
         ' compno was just set to left(giftno,2) and rows come in giftno order, so once one code
         ' passes endno every later one does. The comparison is by string, so begno and endno must
@@ -180,8 +181,11 @@ Public Class payment
           End If
         End If
       End While
-      rs.Close()
-      Conn.Close()
+      Finally
+        If rs1 IsNot Nothing Then rs1.Close()
+        rs.Close()
+        Conn.Close()
+      End Try
       TextBox1.Text = FormatNumber(Math.Round(Val(TextBox1.Text), userlogin.Dig_Qty), userlogin.Dig_Qty)
       If Grid1.Rows.Count > 0 Then Grid1.CurrentCell = Me.Grid1.Rows(0).Cells(0)
       Grid1.Focus()
@@ -314,7 +318,7 @@ L0:
     Dim head As New Font("新細明體", 14)
     Dim g As Graphics = e.Graphics
     ' With no rows nothing is drawn and HasMorePages stays False, which gives a single blank page.
-    If TotalLines = 0 Then Exit Sub
+    If TotalLines = 0 Then font.Dispose() : head.Dispose() : Exit Sub
 
     ' Supplier breaks can end pages early, so CurrentLines may be below Count. The Screen count,
     ' not this loop bound, is what caps a page at Lines rows.
@@ -452,6 +456,7 @@ L0:
       If CurrentLines >= TotalLines Then Exit For
       If Screen = Lines Then
         Screen = 0
+        If PayCompNO <> Mid(PTdata(CurrentLines, 1), 1, 2) Then PayCompNO = Mid(PTdata(CurrentLines, 1), 1, 2) : ShowPayment = True
         Exit For
       End If
 
@@ -504,6 +509,8 @@ L0:
       restcost = 0
       comecost = 0
     End If
+    font.Dispose()
+    head.Dispose()
   End Sub
 
     Private Sub Grid1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles Grid1.CellContentClick
