@@ -139,6 +139,7 @@ Public Class playcredit
 
 
         pConn = New OdbcConnection(PCOINStr)
+        Try
         pConn.Open()
         ' ODBC binds the ? placeholders by position, so parameters must be added in the same
         ' order. The parameter names are ignored. The reader below must use the alias spelling
@@ -157,8 +158,10 @@ Public Class playcredit
             End If
 
         End If
-        rs.Close()
+        Finally
+        If rs IsNot Nothing Then rs.Close()
         pConn.Close()
+        End Try
 
     End Sub
 
@@ -176,6 +179,7 @@ Public Class playcredit
             GRID1.Rows.Clear()
             pqty.Text = 0
             pConn = New OdbcConnection(PCOINStr)
+            Try
             pConn.Open()
             SQL = "Select * from cardno where card_no<>'' and lastbrano=? and ban='' and lastdate=? and cardkind='C'"
             pConnCom = New OdbcCommand(SQL, pConn)
@@ -193,8 +197,10 @@ Public Class playcredit
 
             Loop
 
-            rs.Close()
+            Finally
+            If rs IsNot Nothing Then rs.Close()
             pConn.Close()
+            End Try
 
         End If
 
