@@ -67,8 +67,8 @@ Partial Public Class posexchange
                     Reader.Open()
                 End If
             Catch ex As Exception
-                IC_Port = 0
                 MsgBox("無法打開讀卡機" + "COM" + Trim(Str(IC_Port)), , "Open Error")
+                IC_Port = 0
                 Return 1
             End Try
             ' ReaderReady is set only after a successful open; icWRJLData refuses to talk to the
