@@ -282,5 +282,7 @@ line_error:
         MsgBox(Err.Number & Err.Description, 0, "error")
         If pConn.State = Data.ConnectionState.Open Then pConn.Close()
         If WinConn.State = Data.ConnectionState.Open Then WinConn.Close()
+        If FunCardRs IsNot Nothing AndAlso Not FunCardRs.IsClosed Then FunCardRs.Close()
+        If FunCardCon IsNot Nothing AndAlso FunCardCon.State = Data.ConnectionState.Open Then FunCardCon.Close()
     End Sub
 End Class
