@@ -1135,6 +1135,12 @@ Partial Public Class pospromo
                     FunCardCon.Close()
                     pConn.Close()
                 Case "M"                'Daily Month Play Game - Tick/Coin/Gift per day                  --- Count by Per month.
+                    addtick.Text = 0
+                    newtick.Text = Val(ticket.Text)
+                    WinConn.Close()
+                    pConn.Close()
+                    Msg.Text = "已取消作業"
+                    Exit Sub
 
             End Select
         End If
