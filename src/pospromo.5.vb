@@ -292,7 +292,7 @@ Partial Public Class pospromo
             ' double-byte character gives four digits and is sent as two bytes, high byte first.
             ' Other lengths send nothing. For example, Chr(12) gives "C", which is padded to "0C"
             ' and sent as one byte.
-            Hx = Hex(Asc(Mid(LCD_Data, sI, 1)))
+            Hx = Hex(Asc(Mid(LCD_Data, sI, 1)) And &HFFFF)
             If (userlogin.Win7ok = False) Then
             End If
             Select Case Len(Hx) - 1
