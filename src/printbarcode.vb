@@ -68,6 +68,7 @@ Public Class printbarcode
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         ' The first row of comports gives the label printer port in its barcode field. With no
         ' row, cbPrinter stays Nothing.
@@ -86,6 +87,7 @@ Public Class printbarcode
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         ' ODBC ? markers bind by position, not by the @ names, so the AddWithValue order must
         ' match the ? order.
@@ -340,6 +342,7 @@ Public Class printbarcode
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         SQL = "Select * from mgift where giftno=? and logbrano=? order by giftno"
         ConnCom = New Odbc.OdbcCommand(SQL, Conn)
@@ -381,6 +384,7 @@ Public Class printbarcode
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         SQL = "Select * from mgift where giftno like ? and logbrano=? order by giftno"
         Grid1.RowCount = 0
@@ -419,6 +423,7 @@ Public Class printbarcode
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         compno.Text = Trim(compno.Text)
         If compno.Text = "" Then
@@ -470,7 +475,10 @@ Public Class printbarcode
         Button10.Enabled = False
         If Conn.State = ConnectionState.Open Then Exit Sub
         wkGiftNo = InputBox(GLanguage.GLang(userlogin.Area_Loca, "msgseekbarcode"), GLanguage.GLang(userlogin.Area_Loca, "msgseekbarcode"))
-        If Len(wkGiftNo) < 2 Then Exit Sub
+        If Len(wkGiftNo) < 2 Then
+            Button10.Enabled = True
+            Exit Sub
+        End If
         On Error GoTo L0
         MISConn = New SqlClient.SqlConnection(MISgiftStr)
         MISConn.Open()
@@ -495,6 +503,7 @@ Public Class printbarcode
 L0:
         If MISConn.State = ConnectionState.Open Then MISConn.Close()
         MsgBox(Err.Number & Err.Description, , "error")
+        Button10.Enabled = True
     End Sub
 
     Private Sub GroupBox1_Enter(sender As Object, e As EventArgs) Handles GroupBox1.Enter
@@ -600,6 +609,7 @@ L0:
         Exit Sub
 L0:
         MsgBox(Err.Description, , "錯誤 " & Err.Number)
+        Button10.Enabled = True
     End Sub
 
     Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
@@ -662,6 +672,7 @@ L0:
         GP.openport(cbPrinter)
         GP.beginjob(25, 7, 6, 0, 3, 0)
         For J = 1 To Val(pqty.Text)
+            Application.DoEvents()
             If PressSTOP = True Then Exit For
             GP.sendcommand("^H18" + vbCrLf)
             GP.sendcommand("^S2" & vbCrLf)
@@ -685,7 +696,7 @@ L0:
             End If
             ' BarLen here is the centring offset, same formula as in Button6_Click.
             BarLen = Int((12 - Len(Trim(note2.Text))) / 2)
-            GP.ecTextOutR(30 + BarLen * 12, 155, 30, PrintStr, Trim(Str(note2.Text)) & " 張", 30, 70, 0)
+            GP.ecTextOutR(30 + BarLen * 12, 155, 30, PrintStr, Trim(Str(Val(note2.Text))) & " 張", 30, 70, 0)
             GP.sendcommand(vbCrLf & "E" & vbCrLf)
         Next
         GP.endjob()
@@ -729,8 +740,8 @@ L0:
     Private Sub Button15_Click(sender As Object, e As EventArgs) Handles Button15.Click
         Dim LastFloatNo, SQLFloatno As String
         LastFloatNo = ""
-        Button15.Enabled = False
         If Conn.State = ConnectionState.Open Then Exit Sub
+        Button15.Enabled = False
         Conn = New Odbc.OdbcConnection(VNGiftStr)
         Conn.Open()
         SQL = "select * from curr where logbrano=? and ban='1' and tfloat=? order by logbrano,ban,tfloat;"
@@ -788,6 +799,7 @@ L0:
         Page = 0
         For I = 0 To Grid1.Rows.Count - 1
             PTdata(TotalLines, 0) = Grid1.Rows(I).Cells(2).Value
+            PTdata(TotalLines, 2) = ""
             TotalLines += 1
         Next
         Result = MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgpreprint"), MsgBoxStyle.YesNo, GLanguage.GLang(userlogin.Area_Loca, "msgprint"))
