@@ -103,7 +103,7 @@ Public Class promolist
         PCOINStr = userlogin.PCOIN_Str
         MDBStr = userlogin.MDB_Str
 
-        ' This connection is replaced at the query below before it is closed.
+        ' This connection is closed and replaced at the query below.
         PConn = New Odbc.OdbcConnection(PCOINStr)
         PConn.Open()
 
@@ -125,6 +125,7 @@ Public Class promolist
         ''新增查詢執行段---------------------------------------
 
 
+        PConn.Close()
         PConn = New Odbc.OdbcConnection(PCOINStr)
         PConn.Open()
         ' The values are built from Today here, not typed in, so they are concatenated into the
@@ -282,6 +283,14 @@ Public Class promolist
         Dim G As Graphics = e.Graphics
 
         Count = Page * Lines
+        If Page = 0 Then
+            Amount = 0
+            Tickqty = 0
+            Coinqty = 0
+            Giftqty = 0
+            Poinqty = 0
+            Promono = PTdata(0, 1)
+        End If
 
         RowList = 0 '判斷行數
         Dim idx As Integer
@@ -314,6 +323,8 @@ Public Class promolist
                 RowList = RowList + 1
 
             End If
+            ' A range with no rows prints the header and zero totals only.
+            If idx >= TotalLines Then Exit For
 
 
             If Promono = PTdata(idx, 1) Then '相同
@@ -392,6 +403,7 @@ Public Class promolist
             ' Resets Page so the next print or preview starts again at page 1.
             Page = 0
         End If
+        Print_Font.Dispose()
 
     End Sub
 
