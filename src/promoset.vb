@@ -104,6 +104,7 @@ Public Class promoset
             FLoatNo = Microsoft.VisualBasic.Right(Trim(Str(Year(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
             FunConn = New Odbc.OdbcConnection(FunPlayStr)
             FunConn.Open()
+            Try
             SQL = "select * from promono where promodate='" & FLoatNo & "'"
             FunConnCom = New Odbc.OdbcCommand(SQL, FunConn)
             rs = FunConnCom.ExecuteReader()
@@ -128,19 +129,25 @@ Public Class promoset
             SQL = "insert into promoset (promono,promoname,note,begtime,endtime,promokind,daylim,qty,money,startok,sunok,monok,tueok,wedok,thuok,friok,satok,limqty,honly,memberonly,ticket,points,bonus,credit,promoban) values ('" & promono.Text & "','" & vgift_lib.tTransfer(promoname.Text) & "','" & vgift_lib.tTransfer(note.Text) & "','" & vgift_lib.tTransfer(begtime.Text) & "','" & vgift_lib.tTransfer(endtime.Text) & "','" & PromoX & "','" & nolimOK & "','" & Val(qty.Text) & "','" & Val(money.Text) & "'," & "'" & startFlag & "','" & sunFlag & "','" & monFlag & "','" & tueFlag & "','" & wedFlag & "','" & thuFlag & "','" & friFlag & "','" & satFlag & "','" & Val(limqty.Text) & "','" & nohodayOK & "','" & memonlyOK & "','" & Val(ticket.Text) & "','" & Val(points.Text) & "','" & Val(bonus.Text) & "','" & Val(credit.Text) & "','" & promoban.Text & "')"
             FunConnCom = New Odbc.OdbcCommand(SQL, FunConn)
             FunConnCom.ExecuteNonQuery()
-            FunConn.Close()
+            Finally
+                FunConn.Close()
+            End Try
             ' Inserted at the top to keep the grid's newest-first order without reloading.
             Grid1.Rows.Insert(0, promono.Text, promoname.Text)
+            Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
         Else '更新資料
 
             FunConn = New Odbc.OdbcConnection(FunPlayStr)
             FunConn.Open()
+            Try
             ' The row is keyed by the code in the grid's current row, not by the promono text box.
             SQL = "update promoset set promoname='" & vgift_lib.tTransfer(promoname.Text) & "',note='" & vgift_lib.tTransfer(note.Text) & "',begtime='" & vgift_lib.tTransfer(begtime.Text) & "',endtime='" & vgift_lib.tTransfer(endtime.Text) & "',limqty='" & Val(limqty.Text) & "',honly='" & nohodayOK & "',memberonly='" & memonlyOK & "',ticket='" & Val(ticket.Text) & "',points='" & Val(points.Text) & "'" & ",promokind='" & PromoX & "',daylim='" & nolimOK & "',qty='" & Val(qty.Text) & "',money='" & Val(money.Text) & "',startok='" & startFlag & "',sunok='" & sunFlag & "',monok='" & monFlag & "',tueok='" & tueFlag & "',wedok='" & wedFlag & "',thuok='" & thuFlag & "',friok='" & friFlag & "',satok='" & satFlag & "',bonus='" & Val(bonus.Text) & "',credit='" & Val(credit.Text) & "',promoban='" & promoban.Text & "'" & " where promono=?"
             FunConnCom = New Odbc.OdbcCommand(SQL, FunConn)
             FunConnCom.Parameters.AddWithValue("promono", Convert.ToString(Grid1.CurrentRow.Cells(0).Value))
             FunConnCom.ExecuteNonQuery()
-            FunConn.Close()
+            Finally
+                FunConn.Close()
+            End Try
 
             ' Only the name is shown in the grid, so only that cell needs refreshing.
             Grid1.CurrentRow.Cells(1).Value = promoname.Text
