@@ -177,6 +177,7 @@ Public Class realcounter
             End If
             .DrawString("會計:                     製表:", itemFont, Brushes.Black, 0, Y)
         End With
+        barFont.Dispose() : bF.Dispose() : itemFont.Dispose() : bsFont.Dispose() : titleFont.Dispose() : sfont.Dispose() : s6font.Dispose()
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
@@ -210,13 +211,15 @@ Public Class realcounter
 
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
-        ' Voided rows (ban='*') and rows already closed by a shift (overtime not empty) are left
-        ' out. One summary row is produced per kind and promotion.
-        SQL = "select mach_no,kindno,promono,promoname,sum(money) tmoney,sum(credit) tcredit,sum(bonus) tbonus from refillcoins where mach_no=? and overtime='' and ban<>'*' group by  kindno,promono "
+        ' Voided rows (ban='*'), rows already closed by a shift (overtime not empty) and rows
+        ' logged after this summary time are left out. One summary row is produced per kind and
+        ' promotion.
+        SQL = "select mach_no,kindno,promono,promoname,sum(money) tmoney,sum(credit) tcredit,sum(bonus) tbonus from refillcoins where mach_no=? and overtime='' and ban<>'*' and vtime<=? group by  kindno,promono "
         pConnCom = New OdbcCommand(SQL, pConn)
         ' Concatenating with "" sends an empty string instead of Nothing when no till has been
         ' picked yet.
         pConnCom.Parameters.AddWithValue("@mach_no", "" & BoothNo)
+        pConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
         Pcrs = pConnCom.ExecuteReader
         Do While Pcrs.Read
             Application.DoEvents()
@@ -278,12 +281,14 @@ Public Class realcounter
         End If
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
+        Try
         ' The close time is the LogDay and LogTime taken when the summary was built. The update
-        ' covers every open row of the till, including rows logged after the summary, while the
-        ' report row below takes its figures from the summary labels.
-        SQL = "update refillcoins set overtime='" & LogDay & " " & LogTime & "' where mach_no=? and overtime=''"
+        ' covers only open rows of the till logged up to the summary time, matching the report
+        ' row below, which takes its figures from the summary labels.
+        SQL = "update refillcoins set overtime='" & LogDay & " " & LogTime & "' where mach_no=? and overtime='' and vtime<=?"
         pConnCom = New OdbcCommand(SQL, pConn)
         pConnCom.Parameters.AddWithValue("@mach_no", "" & BoothNo)
+        pConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
         pConnCom.ExecuteNonQuery()
 
         ' The ticket total is always written as 0. Each amount is Val of its label text.
@@ -292,12 +297,19 @@ Public Class realcounter
         pConnCom.Parameters.AddWithValue("@mach_no", "" & BoothNo)
         pConnCom.ExecuteNonQuery()
 
+        Finally
         pConn.Close()
+        End Try
+        Button4.Enabled = False
+        GroupBox2.Visible = False
         MsgBox("完成交易", MsgBoxStyle.OkOnly, "結束")
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         If Grid1.Rows.Count = 0 Then Exit Sub
+        If pConn.State = ConnectionState.Open Then
+            Exit Sub
+        End If
         ' Voiding needs slot 17 of the user's permission levels to be non-zero.
         If userlogin.User_level(17) = 0 Then
             MsgBox("未開此權限", MsgBoxStyle.OkOnly, "取消交易")
@@ -326,6 +338,7 @@ Public Class realcounter
 
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
+        Try
         ' Every refillcoins row with the same till, vtime and member number is marked. The grid
         ' only carries these three keys for the row.
         SQL = "update refillcoins set ban='*' where mach_no=? and vtime=? and member_no=?"
@@ -343,7 +356,9 @@ Public Class realcounter
         pConnCom = New OdbcCommand(SQL, pConn)
         pConnCom.Parameters.AddWithValue("@member_no", "" & Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(7).Value)
         pConnCom.ExecuteNonQuery()
+        Finally
         pConn.Close()
+        End Try
     End Sub
 
     Private Sub Button5_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
@@ -356,13 +371,19 @@ Public Class realcounter
 
     Private Sub atm_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles atm.SelectedIndexChanged
         Dim memberstr As String
+        If pConn.State = ConnectionState.Open Then
+            Exit Sub
+        End If
 
         ' The till number is the text before the first "-", matching the "machno-machine" items
         ' added at load.
         BoothNo = Mid(atm.Text, 1, atm.Text.IndexOf("-"))
         Grid1.Rows.Clear()
+        GroupBox2.Visible = False
+        Button4.Enabled = False
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
+        Try
         SQL = "select * from refillcoins where mach_no=? and overtime='' order by vtime desc"
         pConnCom = New OdbcCommand(SQL, pConn)
         pConnCom.Parameters.AddWithValue("@mach_no", "" & BoothNo)
@@ -414,7 +435,9 @@ Public Class realcounter
             End If
         Loop
         Pcrs.Close()
+        Finally
         pConn.Close()
+        End Try
     End Sub
 
 End Class
