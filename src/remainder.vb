@@ -65,6 +65,7 @@ Public Class remainder
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" + ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         ' Rows with an empty machno are removed for this month and branch before loading, so they
         ' never reach the grid or the totals.
@@ -96,7 +97,7 @@ Public Class remainder
         ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
         rs = ConnCom.ExecuteReader
         Do While rs.Read
-            Grid1.Rows.Add(rs!kindno, rs!machno, rs!machine, rs!qty, rs!money, rs!ticket, rs!ticksave, rs!bonus)
+            Grid1.Rows.Add(rs!kindno, rs!machno, rs!machine, rs!qty, rs!money, rs!ticket, rs!ticksave, rs!bonus, rs!note)
             ticket.Text = Val(ticket.Text) + rs!ticket
             ticksave.Text = Val(ticksave.Text) + rs!ticksave
             ' Tickets used is issued minus remaining, added row by row. For example, a row with
@@ -173,6 +174,7 @@ Public Class remainder
                 Me.Close()
                 Exit Sub
             End Try
+            Try
             Select Case Grid1.CurrentCell.ColumnIndex
                 Case 6
                     SQL = "update statistic set ticksave=? where date=? and  machno=? and logbrano=?"
@@ -210,6 +212,10 @@ Public Class remainder
             End If
             rs.Close()
             Conn.Close()
+            Finally
+                If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+                Conn.Close()
+            End Try
             ' The cell keeps the raw typed text, even though column 6 was saved as its Val value.
             Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(Grid1.CurrentCell.ColumnIndex).Value = TextBox1.Text
             TextBox1.Visible = False
@@ -238,6 +244,7 @@ Public Class remainder
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" + ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         SQL = "delete from statistic where date=? and  logbrano=? and machno=''"
         ConnCom = New OdbcCommand(SQL, Conn)
