@@ -248,6 +248,9 @@ Public Class resetfile
         If WinConn.State = ConnectionState.Open Then
             Exit Sub
         End If
+        If pConn.State = ConnectionState.Open Then
+            Exit Sub
+        End If
 
         Result = MsgBox("是否要RESET資料庫?", vbYesNo, "RESET")
         If Result = vbNo Then Exit Sub
@@ -284,11 +287,11 @@ Public Class resetfile
             ' A table with no indexes returns no rows and adds nothing to the script.
             If rs.Read Then
 
-                ListBox1.Items.Add("drop index " & rs("key_name") & "  on " & LCase(Winrs("tables_in_wingift")))
+                If UCase(rs("key_name")) <> "PRIMARY" Then ListBox1.Items.Add("drop index " & rs("key_name") & "  on " & LCase(Winrs("tables_in_wingift")))
                 T_Name = LCase(Winrs("tables_in_wingift"))
 
                 N_INDEX = rs("key_name")
-                idxcreate = "create index " & rs("key_name") & " on " & LCase(Winrs("tables_in_wingift")) & " ("
+                idxcreate = IdxCreateHead(rs("key_name"), LCase(Winrs("tables_in_wingift")), rs("non_unique"))
 
                 SQL = "show index from " & LCase(Winrs("tables_in_wingift"))
                 WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -308,10 +311,10 @@ Public Class resetfile
                         idxcreate = idxcreate & ")"
                         ListBox1.Items.Add(idxcreate)
 
-                        ListBox1.Items.Add("drop index " & rs1("key_name") & "  on " & LCase(Winrs("tables_in_wingift")))
+                        If UCase(rs1("key_name")) <> "PRIMARY" Then ListBox1.Items.Add("drop index " & rs1("key_name") & "  on " & LCase(Winrs("tables_in_wingift")))
                         N_INDEX = rs1("key_name")
 
-                        idxcreate = "create index " & rs1("key_name") & " on " & rs("table") & " ("
+                        idxcreate = IdxCreateHead(rs1("key_name"), rs("table"), rs1("non_unique"))
 
                     End If
 
@@ -338,6 +341,7 @@ Public Class resetfile
 
         ' Each item is executed exactly as listed. A statement that throws stops the remaining
         ' ones, and the drops already run stay applied.
+        Try
         For i = 0 To ListBox1.Items.Count - 1
 
             Application.DoEvents()
@@ -354,7 +358,9 @@ Public Class resetfile
 
         Winrs.Close()
 
-        WinConn.Close()
+        Finally
+            WinConn.Close()
+        End Try
         MsgBox("RESET完成", vbOKOnly, "結束")
 
     End Sub
@@ -368,6 +374,9 @@ Public Class resetfile
         Dim RecDir As DirectoryInfo = New DirectoryInfo(Application.StartupPath & "\backup")
 
         If WinConn.State = ConnectionState.Open Then
+            Exit Sub
+        End If
+        If pConn.State = ConnectionState.Open Then
             Exit Sub
         End If
 
@@ -405,12 +414,12 @@ Public Class resetfile
 
             If rs.Read Then
 
-                ListBox1.Items.Add("drop index " & rs("key_name") & "  on " & LCase(Pcrs("tables_in_pcoin")))
+                If UCase(rs("key_name")) <> "PRIMARY" Then ListBox1.Items.Add("drop index " & rs("key_name") & "  on " & LCase(Pcrs("tables_in_pcoin")))
                 T_Name = LCase(Pcrs("tables_in_pcoin"))
 
 
                 N_INDEX = rs("key_name")
-                idxcreate = "create index " & rs("key_name") & " on " & LCase(Pcrs("tables_in_pcoin")) & " ("
+                idxcreate = IdxCreateHead(rs("key_name"), LCase(Pcrs("tables_in_pcoin")), rs("non_unique"))
 
                 SQL = "show index from " & LCase(Pcrs("tables_in_pcoin"))
                 pConnCom = New OdbcCommand(SQL, pConn)
@@ -425,10 +434,10 @@ Public Class resetfile
                         idxcreate = idxcreate & ")"
                         ListBox1.Items.Add(idxcreate)
 
-                        ListBox1.Items.Add("drop index " & rs1("key_name") & "  on " & LCase(Pcrs("tables_in_pcoin")))
+                        If UCase(rs1("key_name")) <> "PRIMARY" Then ListBox1.Items.Add("drop index " & rs1("key_name") & "  on " & LCase(Pcrs("tables_in_pcoin")))
                         N_INDEX = rs1("key_name")
 
-                        idxcreate = "create index " & rs1("key_name") & " on " & rs("table") & " ("
+                        idxcreate = IdxCreateHead(rs1("key_name"), rs("table"), rs1("non_unique"))
 
                     End If
 
@@ -454,6 +463,7 @@ Public Class resetfile
 
         ' Items run in list order, and each drop comes before its create. A statement that throws
         ' stops the remaining ones.
+        Try
         For i = 0 To ListBox1.Items.Count - 1
 
             Application.DoEvents()
@@ -468,9 +478,18 @@ Public Class resetfile
         Next i
 
         Pcrs.Close()
-        pConn.Close()
+        Finally
+            pConn.Close()
+        End Try
 
         MsgBox("RESET完成", vbOKOnly, "結束")
 
     End Sub
+
+    Private Function IdxCreateHead(ByVal keyName As String, ByVal tbl As String, ByVal nonUnique As Object) As String
+        ' The primary key is dropped and added back in one statement.
+        If UCase(keyName) = "PRIMARY" Then Return "alter table " & tbl & " drop primary key, add primary key ("
+        If Val(nonUnique.ToString) = 0 Then Return "create unique index " & keyName & " on " & tbl & " ("
+        Return "create index " & keyName & " on " & tbl & " ("
+    End Function
 End Class
