@@ -80,6 +80,7 @@ Public Class restlist
             Me.Close()
             Exit Sub
         End Try
+        Try
         If Len(compno.Text) = 2 Then
             SQL = "select * from supp where compno=? order by compno"
             ConnCom = New OdbcCommand(SQL, Conn)
@@ -101,8 +102,10 @@ Public Class restlist
                 ecomp.Text = ""
             End If
         End If
-        rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            Conn.Close()
+        End Try
     End Sub
 
 
@@ -133,6 +136,7 @@ Public Class restlist
         ConnCom = New OdbcCommand(SQL, Conn)
         ConnCom.Parameters.AddWithValue("@bdate", bYYMMDD)
         ConnCom.Parameters.AddWithValue("@edate", eYYMMDD)
+        Try
         ConnCom.Parameters.AddWithValue("@compno", compno.Text) : rs = ConnCom.ExecuteReader()
         Do While rs.Read()
             Dim cargo As String = ""
@@ -183,8 +187,10 @@ Public Class restlist
         ' 0.13, where to-even rounding would give 0.12.
         resttotal.Text = FormatNumber(Math.Round(Val(resttotal.Text), userlogin.Dig_Qty, MidpointRounding.AwayFromZero), userlogin.Dig_Qty)
         cometotal.Text = FormatNumber(Math.Round(Val(cometotal.Text), userlogin.Dig_Qty, MidpointRounding.AwayFromZero), userlogin.Dig_Qty)
-        rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            Conn.Close()
+        End Try
         Dim i As Integer = 0
 
         If Grid1.Rows.Count > 0 Then
@@ -277,7 +283,7 @@ Public Class restlist
                 G.DrawString("│" & Grid1.Rows(X1).Cells(1).Value, Fnt, Brushes.Black, 90 + yy, 10 * RowList)
                 ' The item name is cut to 11 characters so it stays inside the 160–360 column.
                 G.DrawString("│" & Microsoft.VisualBasic.Left(Grid1.Rows(X1).Cells(2).Value, 11), Fnt, Brushes.Black, 160 + yy, 10 * RowList)
-                G.DrawString("│" & Math.Round(Val(Grid1.Rows(X1).Cells(3).Value), 3), Fnt, Brushes.Black, 360 + yy, 10 * RowList)
+                G.DrawString("│" & Math.Round(CDbl(Grid1.Rows(X1).Cells(3).Value), 3), Fnt, Brushes.Black, 360 + yy, 10 * RowList)
                 G.DrawString("│" & Grid1.Rows(X1).Cells(4).Value, Fnt, Brushes.Black, 430 + yy, 10 * RowList)
                 G.DrawString("│" & Grid1.Rows(X1).Cells(5).Value, Fnt, Brushes.Black, 500 + yy, 10 * RowList)
                 G.DrawString("│" & Grid1.Rows(X1).Cells(6).Value, Fnt, Brushes.Black, 570 + yy, 10 * RowList)
@@ -323,9 +329,11 @@ Public Class restlist
             ' preview starts again at row 0.
             Page = 0
         End If
+        Fnt.Dispose() : tilt.Dispose()
         Exit Sub
 errp:
         MsgBox(Err.Number & Err.Description, 0, "error" & X1 & " " & TotalLines)
+        Fnt.Dispose() : tilt.Dispose()
     End Sub
 
     ''' <summary>
