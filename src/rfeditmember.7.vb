@@ -261,8 +261,8 @@ Err:
             SQL = "update cardno set bday=? where memberno=? and card_no=? and lastbrano=?"
             'update如果執行時後面的 Where指的是目前位置
             pConnCom = New Odbc.OdbcCommand(SQL, PConn)
-            ' For kind "O", Button12 skips the birthday checks, so this writes the value left by
-            ' an earlier click, or "" if none was ever set.
+            ' For kind "O", Button12 skips the birthday checks and clears the value, so this
+            ' writes "".
             pConnCom.Parameters.AddWithValue("bday", If(birthday, ""))
             pConnCom.Parameters.AddWithValue("memberno", memberno.Text)
             pConnCom.Parameters.AddWithValue("card_no", CheckCardno)
@@ -297,7 +297,7 @@ Err:
         citycode.Text = Microsoft.VisualBasic.Left(ComboBox2.Text, 3)
         ' Expects city text to start with a two-character code and area text with a
         ' three-character code; both codes are dropped from the joined name.
-        cityname.Text = Microsoft.VisualBasic.Mid(ComboBox1.Text, 3, Len(ComboBox1.Text) - 2) & Microsoft.VisualBasic.Mid(ComboBox2.Text, 4, Len(ComboBox2.Text) - 3)
+        cityname.Text = Microsoft.VisualBasic.Mid(ComboBox1.Text, 3) & Microsoft.VisualBasic.Mid(ComboBox2.Text, 4)
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
@@ -305,6 +305,7 @@ Err:
         ComboBox2.Items.Clear()
         SQL = "Select * from areacode where citycode=?" & " order by citycode,areacode "
         PConn = New Odbc.OdbcConnection(PCOINStr)
+        On Error GoTo Err
         PConn.Open()
         pConnCom = New Odbc.OdbcCommand(SQL, PConn)
         ' The first two characters of the city entry are its code.
@@ -315,12 +316,22 @@ Err:
         Loop
         rs.Close()
         PConn.Close()
+        Exit Sub
+Err:
+        If rs IsNot Nothing AndAlso Not rs.IsClosed Then
+            rs.Close()
+        End If
+        If PConn.State = ConnectionState.Open Then
+            PConn.Close()
+        End If
+        MsgBox(Err.Number & Err.Description, , "error")
     End Sub
 
     Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
         ' Writes the card record only when the card was last at this branch.
         If lastbrano.Text = userlogin.Branch_NO And storeno.Text <> "" And AccountNO.Text <> "" Then
             PConn = New Odbc.OdbcConnection(PCOINStr)
+            On Error GoTo Err
             PConn.Open()
             SQL = "select * from cardno where memberno=? and lastbrano=?"
             pConnCom = New Odbc.OdbcCommand(SQL, PConn)
@@ -363,6 +374,15 @@ Err:
         Else
             MsgBox("卡片位置非本店無法更新", , "Done")
         End If
+        Exit Sub
+Err:
+        If rs IsNot Nothing AndAlso Not rs.IsClosed Then
+            rs.Close()
+        End If
+        If PConn.State = ConnectionState.Open Then
+            PConn.Close()
+        End If
+        MsgBox(Err.Number & Err.Description, , "error")
     End Sub
 
     Private Sub memberno_TextChanged(sender As Object, e As EventArgs) Handles memberno.TextChanged
@@ -427,6 +447,8 @@ Err:
                 MsgBox(GLang(userlogin.Area_Loca, "msgdateerror"), , GLang(userlogin.Area_Loca, "msgerror"))
                 Exit Sub
             End If
+        Else
+            birthday = Nothing
         End If
         On Error GoTo Err
         seekCard_no()
