@@ -6,18 +6,24 @@ Partial Public Class rfeditmember
 
     ''' <summary>
     ''' ODBC binds "?" placeholders by position, so values must be passed in the same order as the
-    ''' placeholders in the SQL. Each value is concatenated to a string first, so numbers from Val
-    ''' are bound as text.
+    ''' placeholders in the SQL. Each value other than a date or a null is concatenated to a string
+    ''' first, so numbers from Val are bound as text.
     ''' </summary>
     Private Sub AddSqlParams(ByVal cmd As OdbcCommand, ByVal ParamArray values() As Object)
         For Each value As Object In values
-            cmd.Parameters.AddWithValue("?", "" & value)
+            If TypeOf value Is Date OrElse IsDBNull(value) Then
+                cmd.Parameters.AddWithValue("?", value)
+            Else
+                cmd.Parameters.AddWithValue("?", "" & value)
+            End If
         Next
     End Sub
 
 	Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
+		If VIPConn.State = ConnectionState.Open Then Exit Sub
 		VIPConn = New OdbcConnection(VIPCARDStr)
 		VIPConn.Open()
+		Try
 
 		SQL = "select * from cardno where memberno=?"
 		VIPConnCom = New OdbcCommand(SQL, VIPConn)
@@ -37,7 +43,9 @@ Partial Public Class rfeditmember
 
 		End If
 		VIPrs.Close()
+		Finally
 		VIPConn.Close()
+		End Try
 
 		MsgBox("已結束作業", vbOKOnly, " 結束")
 	End Sub
@@ -96,6 +104,7 @@ Partial Public Class rfeditmember
         Grid2.Rows.Clear()
         VIPConn = New OdbcConnection(VIPCARDStr)
         VIPConn.Open()
+        Try
         ' Only vtime sorts descending. date sorts ascending.
         SQL = "select * from mempromo where memberno=? order by date,vtime desc"
         VIPConnCom = New OdbcCommand(SQL, VIPConn)
@@ -107,7 +116,9 @@ Partial Public Class rfeditmember
 
         Loop
         VIPrs.Close()
+        Finally
         VIPConn.Close()
+        End Try
     End Sub
 
     Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
