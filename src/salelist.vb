@@ -78,6 +78,7 @@ Public Class salelist
         Catch es
             MsgBox("無法連線到資料庫:" + es.Message)
             Me.Close()
+            Exit Sub
         End Try
         ' A two-character code is looked up in supp. Any other length is looked up in branch, and
         ' the name goes into ecomp.
@@ -128,6 +129,7 @@ Public Class salelist
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" + ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         ' The ODBC placeholders are positional. The parameters must be added as begin date, end
         ' date and code, in that order, whatever names they carry.
@@ -256,7 +258,7 @@ Public Class salelist
                 ' The item name is cut to 11 characters to fit its column, which runs from x 160
                 ' to 360 before the l1 offset.
                 pg.DrawString("│" & Microsoft.VisualBasic.Left(Grid1.Rows.Item(i).Cells(2).Value, 11), prtFont, Brushes.Black, 160 + l1, 10 * RowList)
-                pg.DrawString("│" & Math.Round(Val(Grid1.Rows.Item(i).Cells(3).Value), 3), prtFont, Brushes.Black, 360 + l1, 10 * RowList)
+                pg.DrawString("│" & Math.Round(CDbl(Grid1.Rows.Item(i).Cells(3).Value), 3), prtFont, Brushes.Black, 360 + l1, 10 * RowList)
                 pg.DrawString("│" & Grid1.Rows.Item(i).Cells(4).Value, prtFont, Brushes.Black, 430 + l1, 10 * RowList)
                 pg.DrawString("│" & Grid1.Rows.Item(i).Cells(5).Value, prtFont, Brushes.Black, 500 + l1, 10 * RowList)
                 pg.DrawString("│" & Grid1.Rows.Item(i).Cells(6).Value, prtFont, Brushes.Black, 570 + l1, 10 * RowList)
@@ -304,11 +306,15 @@ Public Class salelist
             e.HasMorePages = False
             Page = 0
         End If
+        prtFont.Dispose()
+        prtFontB.Dispose()
         Return
 ' Any drawing error shows the failing row index and TotalLines. The page then ends without
 ' HasMorePages set, so the job stops here.
 error1:
         MsgBox(Err.Number & Err.Description, , "error" & da & " " & TotalLines)
+        prtFont.Dispose()
+        prtFontB.Dispose()
     End Sub
 
     ''' <summary>
