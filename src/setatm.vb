@@ -162,8 +162,11 @@ Public Class setatm
                     WinConnCom.Parameters.AddWithValue("@value", Me.exdata.Text)
             End Select
             WinConnCom.Parameters.AddWithValue("@machno", Grid1.CurrentRow.Cells(0).Value)
-            WinConnCom.ExecuteNonQuery()
-            WinConn.Close()
+            Try
+                WinConnCom.ExecuteNonQuery()
+            Finally
+                WinConn.Close()
+            End Try
             Me.exdata.Visible = False
             Grid1.Enabled = True
 
@@ -231,7 +234,7 @@ Public Class setatm
         If Grid1.CurrentRow Is Nothing Then Exit Sub
         ' A machine is deleted only when its stock cell equals zero, so a machine still holding
         ' tokens is kept.
-        If Grid1.CurrentRow.Cells(2).Value <> 0 Then Exit Sub
+        If Val(Convert.ToString(Grid1.CurrentRow.Cells(2).Value, System.Globalization.CultureInfo.InvariantCulture)) <> 0 Then Exit Sub
         Result = MsgBox("是否要刪除?", MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.YesNo, "刪除")
         If Result = MsgBoxResult.No Then Exit Sub
         WinConn = New Odbc.OdbcConnection(WinGiftStr)
