@@ -275,6 +275,7 @@ debugit:
         If  vip3.Checked = True Then vip3F = 1
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
+        Try
         SQL = "update  PROMOSET set promono=?,promoname=?,begdate=?,enddate=?," & _
               "times=?,pointqty=?,ticketqty=?,coinqty=?,giftqty=?," & _
               "peridok=?,noallyear=?,dayonly=?,break=?,nvip=?,vvip=?,svip=? where ban=? and itemno=?"
@@ -285,7 +286,9 @@ debugit:
                   Val(tTime.Text), Val(point.Text), Val(ticket.Text), Val(coin.Text), Val(giftqty.Text), _
                   peridokF, noallyearF, dayonlyF, breakF, vip1F, vip2F, vip3F, ban.Text, itemno.Text)
         WinConnCom.ExecuteNonQuery()
-        WinConn.Close()
+        Finally
+            WinConn.Close()
+        End Try
         group1.Enabled = False
         Grid1.Enabled = True
         GroupBox2.Enabled = True
