@@ -107,6 +107,7 @@ Public Class setsystem
         '1.連接資料庫
         WinConn = New OdbcConnection(WinGiftStr) '20130207 開放外檔
         WinConn.Open()
+        Try
         SQL = "select * from system"
         WinConnCom = New OdbcCommand(SQL, WinConn)
         rs = WinConnCom.ExecuteReader
@@ -144,11 +145,14 @@ Public Class setsystem
             End If
         End If
 
-        rs.Close()
-        WinConn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            WinConn.Close()
+        End Try
         'P-coin from pclub.mdb
         PConn = New OdbcConnection(PCOINStr) '20130207 開放外檔
         PConn.Open()
+        Try
         SQL = "select * from system"
         pConnCom = New OdbcCommand(SQL, PConn)
         rs = pConnCom.ExecuteReader
@@ -177,8 +181,10 @@ Public Class setsystem
             End If
             qrcip.Text = rs.Item("qrcip") '20190124
         End If
-        rs.Close()
-        PConn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            PConn.Close()
+        End Try
 
         ' UCase makes the role check case-insensitive. Set01–Set04 are disabled as whole groups,
         ' while the reader, printer, COM port and checkbox groups stay editable.
@@ -298,16 +304,20 @@ Public Class setsystem
         ' below fails, pclub and WinGift are already updated.
         PConn = New OdbcConnection(PCOINStr) '20130207 開放外檔
         PConn.Open()
+        Try
         ' Val turns the numeric fields into numbers before saving, e.g. "12abc" saves 12 and an
         ' empty box saves 0. Text fields go through SqlStr instead.
         SQL = "update system set branchser='" & Store_Num(brano.Text) & "',brano='" & SqlStr(brano.Text) & "',branch='" & vgift_lib.tTransfer(branch.Text) & "',coinvalue='" & SqlStr(coin.Text) & "',qrcip='" & SqlStr(qrcip.Text) & "',urlsmall='" & SqlStr(smallurl.Text) & "'" & _
         ",creditvalue='" & SqlStr(creditvalue.Text) & "',rate='" & SqlStr(rate.Text) & "',url='" & SqlStr(urllocal.Text) & "',hosturl='" & SqlStr(urlhost.Text) & "',newticket='" & Val(newticket.Text) & "',subcard='" & Val(Subcard.Text) & "',cometimes='" & Val(cometimes.Text) & "',cloudy='" & c_yes & "',elecoinonly='" & coin_ly & "',lcoinout='" & Val(lcoinout.Text) & "'"
         pConnCom = New OdbcCommand(SQL, PConn)
         pConnCom.ExecuteNonQuery()
-        PConn.Close()
+        Finally
+            PConn.Close()
+        End Try
 
         WinConn = New OdbcConnection(WinGiftStr) '20130207 開放外檔
         WinConn.Open()
+        Try
         ' The WinGift update is split into four statements. Each has no WHERE clause, so each
         ' applies to every row.
         SQL = "update system set brano='" & SqlStr(brano.Text) & "',branch='" & vgift_lib.tTransfer(branch.Text) & "',cname='" & vgift_lib.tTransfer(sname.Text) & "'"
@@ -326,7 +336,9 @@ Public Class setsystem
         SQL = "update system set useday='" & Val(useday.Text) & "',exticket='" & Val(loseqty.Text) & "',digqty='" & Val(point.Text) & "',exrate='" & Val(exRate.Text) & "'"
         WinConnCom = New OdbcCommand(SQL, WinConn)
         WinConnCom.ExecuteNonQuery()
-        WinConn.Close()
+        Finally
+            WinConn.Close()
+        End Try
 
         '1.連接資料庫
         Try
@@ -370,6 +382,7 @@ Public Class setsystem
             Exit Sub
         End If
         retCode = SCardListReaders(hContext, sReaderGroup, sReaderList, ReaderCount)
+        SCardReleaseContext(hContext)
         If retCode <> SCARD_S_SUCCESS Then
             readera.Text = "Null"
             MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgreadernf"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
@@ -395,6 +408,7 @@ Public Class setsystem
             Exit Sub
         End If
         retCode = SCardListReaders(hContext, sReaderGroup, sReaderList, ReaderCount)
+        SCardReleaseContext(hContext)
         If retCode <> SCARD_S_SUCCESS Then
             readerb.Text = "Null"
             MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgreadernf"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
