@@ -39,15 +39,18 @@ Public Class spend
             Exit Sub
         End Try
         SQL = "Select * from spend  group by giftno"
-        ConnCom = New OdbcCommand(SQL, Conn)
-        rs = ConnCom.ExecuteReader()
-        While (rs.Read())
-            ' Column order giftno, gift, unit, unpri matches the cell indexes 0 to 3 used when
-            ' saving.
-            Grid1.Rows.Add(New Object() {rs.Item("giftno"), rs.Item("gift"), rs.Item("unit"), rs.Item("unpri")})
-        End While
-        rs.Close()
-        Conn.Close()
+        Try
+            ConnCom = New OdbcCommand(SQL, Conn)
+            rs = ConnCom.ExecuteReader()
+            While (rs.Read())
+                ' Column order giftno, gift, unit, unpri matches the cell indexes 0 to 3 used when
+                ' saving.
+                Grid1.Rows.Add(New Object() {rs.Item("giftno"), rs.Item("gift"), rs.Item("unit"), rs.Item("unpri")})
+            End While
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            Conn.Close()
+        End Try
     End Sub
 
     Private Sub Grid1_DoubleClick(ByVal sender As System.Object, _
@@ -57,6 +60,7 @@ Public Class spend
 
         ' Only the unit (2) and price (3) columns open the editor, and not while an edit is
         ' already open.
+        If Grid1.CurrentCell Is Nothing Then Exit Sub
         If Not TextBox1.Visible And (Grid1.CurrentCell.ColumnIndex = 2 Or Grid1.CurrentCell.ColumnIndex = 3) And Grid1.CurrentCell.RowIndex >= 0 Then
             ' GetCellDisplayRectangle is relative to the grid, and TextBox1 belongs to the form,
             ' so the grid's Left and Top are added to place the box over the cell.
@@ -89,6 +93,7 @@ Public Class spend
                 Exit Sub
             End Try
 
+            Try
             Select Case Grid1.CurrentCell.ColumnIndex
                 Case 1
                     SQL = "update spend set gift=? where giftno=? and logbrano=?"
@@ -125,7 +130,9 @@ Public Class spend
                     ConnCom.Parameters.AddWithValue("?", userlogin.Branch_NO & "")
                     ConnCom.ExecuteNonQuery()
             End Select
+            Finally
             Conn.Close()
+            End Try
             ' The grid shows the typed text, not the converted value sent to the database.
             Grid1.Rows.Item(Grid1.CurrentCell.RowIndex).Cells(Grid1.CurrentCell.ColumnIndex).Value = TextBox1.Text
             TextBox1.Visible = False
