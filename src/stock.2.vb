@@ -1,6 +1,8 @@
 Partial Public Class stock
     Inherits System.Windows.Forms.Form
 
+    Private exporting As Boolean
+
     Private Sub yy_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles yy.KeyPress
         If (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) Or Asc(e.KeyChar) = 8 Then
         Else
@@ -17,6 +19,8 @@ Partial Public Class stock
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' Any COM failure, such as Excel not being installed, jumps to ErrHand. Excel stays open
         ' and partly filled because it was made visible first.
+        If exporting Then Exit Sub
+        exporting = True
         On Error GoTo ErrHand
         Dim xlSheet, excel
         Dim col As Integer
@@ -67,15 +71,21 @@ Partial Public Class stock
             ' This lets Label8 repaint during the slow cell-by-cell COM writes. Other events,
             ' including clicks, can also run mid-export.
             Application.DoEvents()
+            If Me.IsDisposed Then
+                exporting = False
+                Exit Sub
+            End If
             For cellCol = 0 To Grid1.ColumnCount - 1
                 excel.Cells(row + 2, cellCol + 1).Value = Grid1.Rows(row).Cells(cellCol).Value
             Next
             ' This counts exported rows and was reset to 0 above.
             Label8.Text = Val(Label8.Text) + 1
         Next row
+        exporting = False
         MsgBox("轉換完成", , "結束")
         Exit Sub
 ErrHand:
+        exporting = False
         MsgBox(Err.Description, , "錯誤 " & CStr(Err.Number))
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -84,9 +94,10 @@ ErrHand:
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' Str adds a leading space that Trim removes. Right("00" + x, 2) pads to two digits, so
         ' hour 9 becomes "09".
-        LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" _
-                + Microsoft.VisualBasic.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" _
-                + Microsoft.VisualBasic.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
+        Dim printTime As Date = TimeOfDay
+        LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Hour(printTime))), 2) + ":" _
+                + Microsoft.VisualBasic.Right("00" + Trim(Str(Minute(printTime))), 2) + ":" _
+                + Microsoft.VisualBasic.Right("00" + Trim(Str(Second(printTime))), 2)
 
         ' This builds year-month-day, with month and day zero-padded the same way.
         LogDay = Trim(Str(Year(Today))) + "-" _
