@@ -45,6 +45,7 @@ Public Class subcardlist
         Conn = New OdbcConnection(VNGiftStr)
 
         Conn.Open()
+        Try
         Label7.Text = 0
         Label2.Text = 0
         SQL = "Select * from cardno where cardkind='S' order by issuedate desc,master_no desc"
@@ -79,7 +80,11 @@ Public Class subcardlist
         Loop
         rs.Close()
 
-        Conn.Close()
+        Finally
+            If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            Conn.Close()
+        End Try
 
     End Sub
 
@@ -99,19 +104,22 @@ Public Class subcardlist
         Result = MsgBox(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value & Chr(13) & Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(1).Value & Chr(13) & Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(2).Value & Chr(13) & Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(3).Value & Chr(13) & "是否要作廢?", MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "作廢")
         If Result = MsgBoxResult.No Then Exit Sub
 
+        pConn = New OdbcConnection(VNGiftStr)
+        pConn.Open()
+        Try
+            ' The row is matched on both member number and card number, taken from cells 2 and 3.
+            SQL = "update cardno set ban='*' where memberno=? and card_no=?"
+            pConnCom = New OdbcCommand(SQL, pConn)
+            pConnCom.Parameters.AddWithValue("@memberno", "" & Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(2).Value)
+            pConnCom.Parameters.AddWithValue("@card_no", "" & Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(3).Value)
+            pConnCom.ExecuteNonQuery()
+        Finally
+            pConn.Close()
+        End Try
+
         Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(6).Value = "*"
         Grid1.Item(2, Grid1.CurrentCell.RowIndex).Style = DColor
         Grid1.Item(3, Grid1.CurrentCell.RowIndex).Style = DColor
-
-        pConn = New OdbcConnection(VNGiftStr)
-        pConn.Open()
-        ' The row is matched on both member number and card number, taken from cells 2 and 3.
-        SQL = "update cardno set ban='*' where memberno=? and card_no=?"
-        pConnCom = New OdbcCommand(SQL, pConn)
-        pConnCom.Parameters.AddWithValue("@memberno", "" & Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(2).Value)
-        pConnCom.Parameters.AddWithValue("@card_no", "" & Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(3).Value)
-        pConnCom.ExecuteNonQuery()
-        pConn.Close()
 
         Label2.Text = Val(Label2.Text) + 1
         MsgBox("已作廢", vbOKOnly, "作廢")
