@@ -81,6 +81,7 @@ Partial Public Class substock
                 Try
                     PaperSizex.Height = 1200  '單位：1/100英吋
                     PaperSizex.Width = 1800   '單位：1/
+                    sPrintDoc.DefaultPageSettings.PaperSize = PaperSizex
                     sPrintDoc.Print()
                 Catch ex As Exception
                     MsgBox(ex.Message)
