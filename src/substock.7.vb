@@ -69,7 +69,7 @@ Partial Public Class substock
                 G.DrawString("┬", myFont1, Brushes.Black, 1500, 10 * RowList)
                 G.DrawString("┬", myFont1, Brushes.Black, 1570, 10 * RowList)
                 G.DrawString("┬", myFont1, Brushes.Black, 1640, 10 * RowList)
-                G.DrawString("┐", myFont1, Brushes.Black, 1648, 10 * RowList)
+                G.DrawString("┐", myFont1, Brushes.Black, 1710, 10 * RowList)
 
 
                 RowList = RowList + 1
@@ -264,13 +264,13 @@ Partial Public Class substock
                     G.DrawString("┴", myFont1, Brushes.Black, 730, 10 * RowList)
                     G.DrawString("┴", myFont1, Brushes.Black, 800, 10 * RowList)
                     G.DrawString("┴", myFont1, Brushes.Black, 870, 10 * RowList)
-                    G.DrawString("┼", myFont1, Brushes.Black, 940, 10 * RowList)
+                    G.DrawString("┴", myFont1, Brushes.Black, 940, 10 * RowList)
                     G.DrawString("┴", myFont1, Brushes.Black, 1010, 10 * RowList)
                     G.DrawString("┴", myFont1, Brushes.Black, 1080, 10 * RowList)
                     G.DrawString("┴", myFont1, Brushes.Black, 1150, 10 * RowList)
                     G.DrawString("┴", myFont1, Brushes.Black, 1220, 10 * RowList)
                     G.DrawString("┴", myFont1, Brushes.Black, 1290, 10 * RowList)
-                    G.DrawString("┼", myFont1, Brushes.Black, 1360, 10 * RowList)
+                    G.DrawString("┴", myFont1, Brushes.Black, 1360, 10 * RowList)
                     G.DrawString("┴", myFont1, Brushes.Black, 1430, 10 * RowList)
                     G.DrawString("┴", myFont1, Brushes.Black, 1500, 10 * RowList)
                     G.DrawString("┴", myFont1, Brushes.Black, 1570, 10 * RowList)
@@ -365,13 +365,13 @@ Partial Public Class substock
         G.DrawString("┴", myFont1, Brushes.Black, 730, 10 * RowList)
         G.DrawString("┴", myFont1, Brushes.Black, 800, 10 * RowList)
         G.DrawString("┴", myFont1, Brushes.Black, 870, 10 * RowList)
-        G.DrawString("┼", myFont1, Brushes.Black, 940, 10 * RowList)
+        G.DrawString("┴", myFont1, Brushes.Black, 940, 10 * RowList)
         G.DrawString("┴", myFont1, Brushes.Black, 1010, 10 * RowList)
         G.DrawString("┴", myFont1, Brushes.Black, 1080, 10 * RowList)
         G.DrawString("┴", myFont1, Brushes.Black, 1150, 10 * RowList)
         G.DrawString("┴", myFont1, Brushes.Black, 1220, 10 * RowList)
         G.DrawString("┴", myFont1, Brushes.Black, 1290, 10 * RowList)
-        G.DrawString("┼", myFont1, Brushes.Black, 1360, 10 * RowList)
+        G.DrawString("┴", myFont1, Brushes.Black, 1360, 10 * RowList)
         G.DrawString("┴", myFont1, Brushes.Black, 1430, 10 * RowList)
         G.DrawString("┴", myFont1, Brushes.Black, 1500, 10 * RowList)
         G.DrawString("┴", myFont1, Brushes.Black, 1570, 10 * RowList)
@@ -397,5 +397,7 @@ Partial Public Class substock
             Page = 0
             Compnox = Mid(Grid1.Rows(0).Cells(1).Value, 1, 2)
         End If
+        myFont1.Dispose()
+        myFont.Dispose()
     End Sub
 End Class
