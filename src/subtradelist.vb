@@ -117,9 +117,9 @@ Public Class subtradelist
         End If
         HeadNo = Mid(Memberno.Text, 1, 3)
         ' The first 3 characters stay as typed. The rest is right-aligned into 9 characters, so a
-        ' longer tail keeps only its last 9. Input shorter than 3 characters gives Mid a negative
-        ' length, which it rejects with an exception.
-        Memberno.Text = HeadNo & Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4, Len(Memberno.Text) - 3), 9)
+        ' longer tail keeps only its last 9. Input of 3 characters or fewer has an empty tail,
+        ' which becomes all zeros.
+        Memberno.Text = HeadNo & Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4), 9)
         Column1.HeaderText = ("原來票數")
         Column6.HeaderText = ("異動張數")
         Column2.HeaderText = ("剩餘票數")
@@ -160,6 +160,7 @@ Public Class subtradelist
         point.Text = 0
         VIPConn = New Odbc.OdbcConnection(VIPCARDStr)
         VIPConn.Open()
+        Try
         ' Only the first joined row is read. The branch code from the card's store starts the
         ' composed card code.
         SQL = ("select cardno.ban eban,cardno.lastpoint elastpoint,cardno.card_no ecard_no,cardno.cardno ecardno,cardno.member_no emember_no,cardno.issuedate eissuedate,cardno.newcredit enewcredit,cardno.newbonus enewbonus,cardno.lastticket elastticket,cardno.newticket enewticket,cardno.newcredit enewcredit,branch.brano ebrano,cardno.lastbrano elastbrano from cardno,branch  where cardno.storeno=branch.branchser and cardno.memberno=?")
@@ -267,6 +268,12 @@ Public Class subtradelist
         Loop
         VIPrs.Close()
         VIPConn.Close()
+        Finally
+            If VIPrs IsNot Nothing Then
+                VIPrs.Close()
+            End If
+            VIPConn.Close()
+        End Try
         If Grid1.Rows.Count <> 0 Then
             ' The two tables are read one after the other, so only this sort interleaves them,
             ' newest first.
@@ -307,7 +314,7 @@ Public Class subtradelist
         BTicket.Text = 0
 
         HeadNo = Mid(Memberno.Text, 1, 3)
-        Memberno.Text = HeadNo & Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4, Len(Memberno.Text) - 3), 9)
+        Memberno.Text = HeadNo & Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4), 9)
         PConn = New Odbc.OdbcConnection(PCOINStr)
         PConn.Open()
         SQL = ("select * from cardno where memberno=? and card_no<>''" & " order by card_no desc")
@@ -456,7 +463,7 @@ Public Class subtradelist
         End If
 
         HeadNo = Mid(Memberno.Text, 1, 3)
-        Memberno.Text = HeadNo & Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4, Len(Memberno.Text) - 3), 9)
+        Memberno.Text = HeadNo & Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4), 9)
         PConn = New Odbc.OdbcConnection(PCOINStr)
         PConn.Open()
         SQL = ("select * from cardno where memberno=? and card_no<>''" & " order by card_no desc")
@@ -608,7 +615,11 @@ Public Class subtradelist
 
     Private Sub Memberno_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Memberno.Click
         ' Clicking the box clears the input and the card fields so the next lookup starts empty.
-        ' The grids are cleared by the query buttons.
+        ' The grids are cleared by the query buttons. While a query holds a connection, the click
+        ' is ignored.
+        If VIPConn.State = ConnectionState.Open Then
+            Exit Sub
+        End If
         Memberno.Text = ""
         Ticket.Text = 0
         credit.Text = 0
@@ -665,7 +676,7 @@ Public Class subtradelist
         BTicket.Text = 0
 
         HeadNo = Mid(Memberno.Text, 1, 3)
-        Memberno.Text = HeadNo & Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4, Len(Memberno.Text) - 3), 9)
+        Memberno.Text = HeadNo & Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4), 9)
         PConn = New Odbc.OdbcConnection(PCOINStr)
         PConn.Open()
         SQL = ("select * from cardno where memberno=? and card_no<>''" & " order by card_no desc")
