@@ -145,7 +145,7 @@ Public Class tickout
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
-        If Val(qty.Text) = 0 Then
+        If Val(qty.Text) <= 0 Then
             Exit Sub
         End If
         ' reqty holds tmat.talking, loaded when the machine code was confirmed with Enter, so the
@@ -302,6 +302,7 @@ Public Class tickout
                 Exit Sub
             End If
             rs.Close()
+            Conn.Close()
 
             ' The available ticket count comes from the TICKET item in tmat for this branch and is
             ' shown in reqty for the check on save.
@@ -335,6 +336,7 @@ Public Class tickout
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If Conn.State = ConnectionState.Open Then Exit Sub
         If Grid1.Rows.Count = 0 Then Exit Sub
+        ShowData()
         If Val(qty.Text) <= 0 Then
             Exit Sub
         End If
