@@ -157,25 +157,32 @@ Partial Public Class tmenu
             ' are untouched.
             PConn = New OdbcConnection(PCOINStr)
             PConn.Open()
-            SQL = "delete from subelecoins where vdate<?"
-            pConnCom = New OdbcCommand(SQL, PConn)
-            ' ODBC parameters are positional. The "?" is bound by order, and the name "@vdate" is
-            ' not matched against the SQL.
-            pConnCom.Parameters.AddWithValue("@vdate", LogDay)
-            pConnCom.ExecuteNonQuery()
-            SQL = "delete from subrealcoins where vdate<?"
-            pConnCom = New OdbcCommand(SQL, PConn)
-            pConnCom.Parameters.AddWithValue("@vdate", LogDay)
-            pConnCom.ExecuteNonQuery()
-            SQL = "delete from subeleticket where vdate<?"
-            pConnCom = New OdbcCommand(SQL, PConn)
-            pConnCom.Parameters.AddWithValue("@vdate", LogDay)
-            pConnCom.ExecuteNonQuery()
-            SQL = "delete from subrealticket where vdate<?"
-            pConnCom = New OdbcCommand(SQL, PConn)
-            pConnCom.Parameters.AddWithValue("@vdate", LogDay)
-            pConnCom.ExecuteNonQuery()
-            PConn.Close()
+            Try
+                SQL = "delete from subelecoins where vdate<?"
+                pConnCom = New OdbcCommand(SQL, PConn)
+                ' ODBC parameters are positional. The "?" is bound by order, and the name "@vdate" is
+                ' not matched against the SQL.
+                pConnCom.Parameters.AddWithValue("@vdate", LogDay)
+                pConnCom.ExecuteNonQuery()
+                pConnCom.Dispose()
+                SQL = "delete from subrealcoins where vdate<?"
+                pConnCom = New OdbcCommand(SQL, PConn)
+                pConnCom.Parameters.AddWithValue("@vdate", LogDay)
+                pConnCom.ExecuteNonQuery()
+                pConnCom.Dispose()
+                SQL = "delete from subeleticket where vdate<?"
+                pConnCom = New OdbcCommand(SQL, PConn)
+                pConnCom.Parameters.AddWithValue("@vdate", LogDay)
+                pConnCom.ExecuteNonQuery()
+                pConnCom.Dispose()
+                SQL = "delete from subrealticket where vdate<?"
+                pConnCom = New OdbcCommand(SQL, PConn)
+                pConnCom.Parameters.AddWithValue("@vdate", LogDay)
+                pConnCom.ExecuteNonQuery()
+            Finally
+                If pConnCom IsNot Nothing Then pConnCom.Dispose()
+                PConn.Close()
+            End Try
             ' The message box title is the cut-off date converted to text.
             MsgBox("完成", MsgBoxStyle.OkOnly, Today100)
         End If
