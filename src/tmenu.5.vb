@@ -17,6 +17,7 @@ Partial Public Class tmenu
 
         VIPConn = New OdbcConnection(VIPCARDStr)
         VIPConn.Open()
+        Try
 
         PConn = New OdbcConnection(PCOINStr)
         PConn.Open()
@@ -88,9 +89,11 @@ Partial Public Class tmenu
             pConnCom.ExecuteNonQuery()
 
         Loop
-        rs1.Close()
-        PConn.Close()
-        VIPConn.Close()
+        Finally
+            If rs1 IsNot Nothing Then rs1.Close()
+            PConn.Close()
+            VIPConn.Close()
+        End Try
 
         ' This point is reached only if every drop, create and insert above succeeded.
         MsgBox("下載完成.", ,"END")
