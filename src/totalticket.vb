@@ -151,6 +151,7 @@ Public Class totalticket
             Grid1.Rows.Clear()
             PConn = New OdbcConnection(PCOINStr)
             PConn.Open()
+            Try
             If listok.Checked = True Then
                 ' With the box checked, rows are grouped per machine and serial. Otherwise there
                 ' is one row per machine and the serial is blanked at 650.
@@ -241,6 +242,10 @@ Public Class totalticket
             End While
             Pcrs.Close()
             PConn.Close()
+            Finally
+                If Pcrs IsNot Nothing AndAlso Not Pcrs.IsClosed Then Pcrs.Close()
+                PConn.Close()
+            End Try
 
             For I = 0 To totalk - 1
                 If Not ShowTable(I, 0) = "" Then
