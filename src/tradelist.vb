@@ -99,10 +99,10 @@ Public Class tradelist
     ''' number.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' pConn stays open while the pcoin queries run, and Application.DoEvents in the read loops
-        ' can deliver another click during that time. This check drops that click instead of
+        ' pConn and WinConn stay open while the queries run, and Application.DoEvents in the read
+        ' loops can deliver another click during that time. This check drops that click instead of
         ' starting a second query.
-        If pConn.State = ConnectionState.Open Then
+        If pConn.State = ConnectionState.Open OrElse WinConn.State = ConnectionState.Open Then
             Exit Sub
         End If
         Dim pMEMBERNO, pBRATICKET, pBRANO, pPCOINNO, pCARDNO, PBRANO2 As String
@@ -113,12 +113,13 @@ Public Class tradelist
         If Not IsDate(enddate.Text) Then MsgBox("日期有誤", , "Error") : enddate.Text = LogDay : Exit Sub
         GRID1.Rows.Clear()
         ' Keeps the first three characters as the prefix and right-aligns the rest to nine
-        ' characters, so "TNR105" becomes "TNR000000105". The box must hold at least three
-        ' characters, or the Mid length goes negative and throws.
-        pPCOINNO = Mid(Memberno.Text, 1, 3) : Memberno.Text = pPCOINNO & Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4, Len(Memberno.Text) - 3), 9)
+        ' characters, so "TNR105" becomes "TNR000000105". Shorter input is kept as the prefix
+        ' and followed by nine zeros.
+        pPCOINNO = Mid(Memberno.Text, 1, 3) : Memberno.Text = pPCOINNO & Microsoft.VisualBasic.Right(Pcoin_Data.FillChar(9, "0") & Mid(Memberno.Text, 4), 9)
         ' From here LogDay holds the begin date, so a later invalid-date reset restores the last
         ' queried begin date rather than today.
         LogDay = begdate.Text : Dim vbDATE = enddate.Text
+        Try
         WinConn = New OdbcConnection(WinGiftStr) : WinConn.Open()
         pConn = New OdbcConnection(PCOINStr) : pConn.Open()
         ' Only the first row is read, so a member with several cards is shown with the highest
@@ -423,6 +424,9 @@ Public Class tradelist
 
         End If
 
+        Finally
+            pConn.Close() : WinConn.Close()
+        End Try
 
     End Sub
 
