@@ -228,6 +228,14 @@ Public Class transatm
 
         End With
 
+        FR.Dispose()
+        FC10.Dispose()
+        FC12.Dispose()
+        FC13.Dispose()
+        FC14.Dispose()
+        FC16.Dispose()
+        FC18.Dispose()
+
 
     End Sub
 
@@ -459,7 +467,7 @@ Public Class transatm
         pConn.Open()
         SQL = "update refillcoins set ban='*' where mach_no=? and vtime=? and member_no=?"
         pConnCom = New OdbcCommand(SQL, pConn)
-        pConnCom.Parameters.AddWithValue("?", userlogin.Booth_No)
+        pConnCom.Parameters.AddWithValue("?", Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(8).Value)
         pConnCom.Parameters.AddWithValue("?", Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value)
         pConnCom.Parameters.AddWithValue("?", Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(7).Value)
         pConnCom.ExecuteNonQuery()
@@ -498,6 +506,10 @@ Public Class transatm
         ' BoothNo is the text before the first "-" of an item built as machno-machine, so
         ' "A01-Lobby" gives "A01". Text with no "-" gives Mid a length of -1, which throws.
         BoothNo = Mid(atm.Text, 1, atm.Text.IndexOf("-"))
+        ' A summary belongs to one machine, so a new selection needs a new summary and slip
+        ' before the shift can be closed.
+        GroupBox2.Visible = False
+        Button4.Enabled = False
         Grid1.Rows.Clear()
         Grid3.Rows.Clear()
         amount.Text = 0
