@@ -68,6 +68,7 @@ Partial Public Class transmach
         ' matches date text that begins with that year and month. An empty box gives "00".
         EMM.Text = Microsoft.VisualBasic.Right("00" + Trim(EMM.Text), 2)
         Grid1.Rows.Clear()
+        Panel2.Enabled = False
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
 
@@ -113,6 +114,7 @@ Partial Public Class transmach
         Pcrs.Close()
 
         WinConn.Close()
+        Panel2.Enabled = True
         MsgBox("done")
     End Sub
 
@@ -254,7 +256,7 @@ Partial Public Class transmach
         ' This posting has to run before the machine-number backfill further down. The backfill
         ' fills machno, and after that these rows no longer match machno='' and would never be
         ' added to bonusout.
-        SQL = "select vdate,sum(qty) total from eleticket where machno='' and mach_no<>''  group by vdate"
+        SQL = "select vdate,sum(qty) total from eleticket where machno='' and mach_no<>'' and mach_no in (select mach_no from machcurr)  group by vdate"
         pConnCom = New OdbcCommand(SQL, PConn)
         Pcrs = pConnCom.ExecuteReader
         While Pcrs.Read
@@ -346,9 +348,9 @@ Partial Public Class transmach
             pConnCom.Parameters.AddWithValue("@mach", Pcrs("mach_no"))
             rs = pConnCom.ExecuteReader
             If rs.Read Then
-                ' This matches every row with this mach_no, so rows that already hold a machno are
-                ' also overwritten with the current machcurr values.
-                SQL = "update elecoins set machno=?,machser=?,machine=? where mach_no=?"
+                ' This matches only rows with this mach_no that have no machno yet, so rows that
+                ' already hold a machno keep their values.
+                SQL = "update elecoins set machno=?,machser=?,machine=? where mach_no=? and machno=''"
                 pConnCom = New OdbcCommand(SQL, PConn)
                 pConnCom.Parameters.AddWithValue("@machno", rs("machno"))
                 pConnCom.Parameters.AddWithValue("@machser", rs("machser"))
@@ -372,7 +374,7 @@ Partial Public Class transmach
             pConnCom.Parameters.AddWithValue("@mach", Pcrs("mach_no"))
             rs = pConnCom.ExecuteReader
             If rs.Read Then
-                SQL = "update eleticket set machno=?,machser=?,machine=? where mach_no=?"
+                SQL = "update eleticket set machno=?,machser=?,machine=? where mach_no=? and machno=''"
                 pConnCom = New OdbcCommand(SQL, PConn)
                 pConnCom.Parameters.AddWithValue("@machno", rs("machno"))
                 pConnCom.Parameters.AddWithValue("@machser", rs("machser"))
@@ -396,7 +398,7 @@ Partial Public Class transmach
             pConnCom.Parameters.AddWithValue("@mach", Pcrs("mach_no"))
             rs = pConnCom.ExecuteReader
             If rs.Read Then
-                SQL = "update realcoins set machno=?,machser=?,machine=? where mach_no=?"
+                SQL = "update realcoins set machno=?,machser=?,machine=? where mach_no=? and machno=''"
                 pConnCom = New OdbcCommand(SQL, PConn)
                 pConnCom.Parameters.AddWithValue("@machno", rs("machno"))
                 pConnCom.Parameters.AddWithValue("@machser", rs("machser"))
@@ -420,7 +422,7 @@ Partial Public Class transmach
             pConnCom.Parameters.AddWithValue("@mach", Pcrs("mach_no"))
             rs = pConnCom.ExecuteReader
             If rs.Read Then
-                SQL = "update realticket set machno=?,machser=?,machine=? where mach_no=?"
+                SQL = "update realticket set machno=?,machser=?,machine=? where mach_no=? and machno=''"
                 pConnCom = New OdbcCommand(SQL, PConn)
                 pConnCom.Parameters.AddWithValue("@machno", rs("machno"))
                 pConnCom.Parameters.AddWithValue("@machser", rs("machser"))
@@ -444,7 +446,7 @@ Partial Public Class transmach
             pConnCom.Parameters.AddWithValue("@mach", Pcrs("mach_no"))
             rs = pConnCom.ExecuteReader
             If rs.Read Then
-                SQL = "update savecoins set machno=?,machser=?,machine=? where mach_no=?"
+                SQL = "update savecoins set machno=?,machser=?,machine=? where mach_no=? and machno=''"
                 pConnCom = New OdbcCommand(SQL, PConn)
                 pConnCom.Parameters.AddWithValue("@machno", rs("machno"))
                 pConnCom.Parameters.AddWithValue("@machser", rs("machser"))
@@ -468,7 +470,7 @@ Partial Public Class transmach
             pConnCom.Parameters.AddWithValue("@mach", Pcrs("mach_no"))
             rs = pConnCom.ExecuteReader
             If rs.Read Then
-                SQL = "update saveticket set machno=?,machser=?,machine=? where mach_no=?"
+                SQL = "update saveticket set machno=?,machser=?,machine=? where mach_no=? and machno=''"
                 pConnCom = New OdbcCommand(SQL, PConn)
                 pConnCom.Parameters.AddWithValue("@machno", rs("machno"))
                 pConnCom.Parameters.AddWithValue("@machser", rs("machser"))
@@ -503,7 +505,7 @@ Partial Public Class transmach
             pConnCom.Parameters.AddWithValue("@mach", Pcrs("mach_no"))
             rs = pConnCom.ExecuteReader
             If rs.Read Then
-                SQL = "update realoutcoin set machno=?,machser=?,machine=? where mach_no=?"
+                SQL = "update realoutcoin set machno=?,machser=?,machine=? where mach_no=? and machno=''"
                 pConnCom = New OdbcCommand(SQL, PConn)
                 pConnCom.Parameters.AddWithValue("@machno", rs("machno"))
                 pConnCom.Parameters.AddWithValue("@machser", rs("machser"))
