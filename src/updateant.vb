@@ -137,15 +137,15 @@ Public Class updateant
         While (rs.Read() And PressSTOP = 0)
             Label1.Text = Val(Label1.Text) + 1
             Application.DoEvents()
-            ' Values are concatenated without escaping. storeno, cardno, amount, newcredit,
+            ' Text values are escaped. storeno, cardno, amount, newcredit,
             ' newbonus, newticket, avlcredit and lastpoint are written unquoted as JSON numbers,
             ' and mark is always sent empty.
-            Txt_Str = "{" & Chr(34) & "method" & Chr(34) & ":" & Chr(34) & "central.insert" & Chr(34) & "," & Chr(34) & "data" & Chr(34) & ":" & "{" & Chr(34) & "issuedate" & Chr(34) & ":" & Chr(34) & rs.Item("issuedate") & "T00:00:00" & Chr(34) & "," & _
-                Chr(34) & "lastdate" & Chr(34) & ":" & Chr(34) & rs.Item("lastdate") & "T00:00:00" & Chr(34) & "," & Chr(34) & "memberno" & Chr(34) & ":" & Chr(34) & rs.Item("memberno") & Chr(34) & "," & Chr(34) & "ban" & Chr(34) & ":" & Chr(34) & rs.Item("ban") & Chr(34) & "," & _
-                Chr(34) & "lasttime" & Chr(34) & ":" & Chr(34) & rs.Item("lasttime") & Chr(34) & "," & Chr(34) & "cardkind" & Chr(34) & ":" & Chr(34) & rs.Item("cardkind") & Chr(34) & "," & Chr(34) & "class" & Chr(34) & ":" & Chr(34) & rs.Item("class") & Chr(34) & "," & Chr(34) & "storeno" & Chr(34) & ":" & rs.Item("storeno") & "," & Chr(34) & "cardno" & Chr(34) & ":" & rs.Item("cardno") & "," & _
+            Txt_Str = "{" & Chr(34) & "method" & Chr(34) & ":" & Chr(34) & "central.insert" & Chr(34) & "," & Chr(34) & "data" & Chr(34) & ":" & "{" & Chr(34) & "issuedate" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("issuedate")) & "T00:00:00" & Chr(34) & "," & _
+                Chr(34) & "lastdate" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("lastdate")) & "T00:00:00" & Chr(34) & "," & Chr(34) & "memberno" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("memberno")) & Chr(34) & "," & Chr(34) & "ban" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("ban")) & Chr(34) & "," & _
+                Chr(34) & "lasttime" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("lasttime")) & Chr(34) & "," & Chr(34) & "cardkind" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("cardkind")) & Chr(34) & "," & Chr(34) & "class" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("class")) & Chr(34) & "," & Chr(34) & "storeno" & Chr(34) & ":" & rs.Item("storeno") & "," & Chr(34) & "cardno" & Chr(34) & ":" & rs.Item("cardno") & "," & _
                 Chr(34) & "amount" & Chr(34) & ":" & rs.Item("amount") & "," & Chr(34) & "newcredit" & Chr(34) & ":" & rs.Item("newcredit") & "," & Chr(34) & "newbonus" & Chr(34) & ":" & rs.Item("newbonus") & "," & Chr(34) & "newticket" & Chr(34) & ":" & rs.Item("newticket") & "," & Chr(34) & "bday" & Chr(34) & _
-                ":" & Chr(34) & rs.Item("bday") & Chr(34) & "," & Chr(34) & "avlcredit" & Chr(34) & ":" & rs.Item("avlcredit") & "," & Chr(34) & "mark" & Chr(34) & ":" & Chr(34) & "" & Chr(34) & "," & Chr(34) & "lastpoint" & Chr(34) & ":" & rs.Item("lastpoint") & "," & Chr(34) & "card_no" & Chr(34) & ":" & Chr(34) & rs.Item("card_no") & Chr(34) & _
-                "," & Chr(34) & "member_no" & Chr(34) & ":" & Chr(34) & rs.Item("member_no") & Chr(34) & "," & Chr(34) & "giftcard_no" & Chr(34) & ":" & Chr(34) & rs.Item("giftcard_no") & Chr(34) & "," & Chr(34) & "brano" & Chr(34) & ":" & Chr(34) & userlogin.Branch_NO & Chr(34) & "," & Chr(34) & "lastbrano" & Chr(34) & ":" & Chr(34) & userlogin.Branch_NO & Chr(34) & "}" & "}"
+                ":" & Chr(34) & JStr(rs.Item("bday")) & Chr(34) & "," & Chr(34) & "avlcredit" & Chr(34) & ":" & rs.Item("avlcredit") & "," & Chr(34) & "mark" & Chr(34) & ":" & Chr(34) & "" & Chr(34) & "," & Chr(34) & "lastpoint" & Chr(34) & ":" & rs.Item("lastpoint") & "," & Chr(34) & "card_no" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("card_no")) & Chr(34) & _
+                "," & Chr(34) & "member_no" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("member_no")) & Chr(34) & "," & Chr(34) & "giftcard_no" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("giftcard_no")) & Chr(34) & "," & Chr(34) & "brano" & Chr(34) & ":" & Chr(34) & userlogin.Branch_NO & Chr(34) & "," & Chr(34) & "lastbrano" & Chr(34) & ":" & Chr(34) & userlogin.Branch_NO & Chr(34) & "}" & "}"
             HttpClient = CreateObject("MSXML2.ServerXMLHTTP") ' 建立物件
             HttpClient.SetTimeOuts(10000, 10000, 10000, 10000) '做timeout設定
             HttpClient.Open("POST", HostURL, False) '用POST方式開啟網頁
@@ -194,4 +194,9 @@ dbErr:
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         PressSTOP = 1
     End Sub
+
+    Private Function JStr(ByVal v As Object) As String
+        If IsDBNull(v) OrElse v Is Nothing Then Return ""
+        Return CStr(v).Replace("\", "\\").Replace(Chr(34), "\" & Chr(34)).Replace(vbCr, "\r").Replace(vbLf, "\n").Replace(vbTab, "\t")
+    End Function
 End Class
