@@ -121,7 +121,7 @@ Public Class uploadtrade
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.ExecuteNonQuery()
             Else
-                SQL = "insert into MEMBER (date,class,memberno,nickname,birthday,tel,address,certificate,certificateno,fullname,sex,age,note,storeno,cardno,email,checkforeign,brano,card_no,member_no,checkgift,msg) values ('" & Prs("date") & "','" & Prs("class") & "','" & Prs("memberno") & "','" & tTransfer(Prs("nickname")) & "','" & Prs("birthday") & "','" & Prs("tel") & "','" & tTransfer(Prs("address")) & "','" & tTransfer(Prs("certificate")) & "','" & tTransfer(Prs("certificateno")) & "','" & tTransfer(Prs("fullname")) & "','" & Prs("sex") & "','" & Prs("age") & "','" & tTransfer(Prs("note")) & "','" & Prs("storeno") & "','" & Prs("cardno") & "','" & tTransfer(Prs("email")) & "','" & Prs("checkforeign") & "','" & userlogin.Branch_NO & "','" & Prs("card_no") & "','" & Prs("member_no") & "','" & Prs("checkgift") & "','" & Prs("msg") & "')"
+                SQL = "insert into MEMBER (date,class,memberno,nickname,birthday,tel,address,certificate,certificateno,fullname,sex,age,note,storeno,cardno,email,checkforeign,brano,card_no,member_no,checkgift,msg) values ('" & Prs("date") & "','" & Prs("class") & "','" & Prs("memberno") & "','" & tTransfer(Prs("nickname")) & "','" & Prs("birthday") & "','" & tTransfer(Prs("tel")) & "','" & tTransfer(Prs("address")) & "','" & tTransfer(Prs("certificate")) & "','" & tTransfer(Prs("certificateno")) & "','" & tTransfer(Prs("fullname")) & "','" & Prs("sex") & "','" & Prs("age") & "','" & tTransfer(Prs("note")) & "','" & Prs("storeno") & "','" & Prs("cardno") & "','" & tTransfer(Prs("email")) & "','" & Prs("checkforeign") & "','" & userlogin.Branch_NO & "','" & Prs("card_no") & "','" & Prs("member_no") & "','" & Prs("checkgift") & "','" & tTransfer(Prs("msg")) & "')"
                 VIPConnCom = New OdbcCommand(SQL, VIPConn)
                 VIPConnCom.ExecuteNonQuery()
                 SQL = "update member set mark='*' where memberno='" & Prs("memberno") & "'"
@@ -596,6 +596,7 @@ Public Class uploadtrade
             Rec_Data = HttpClient.responseText
             JSONString = Rec_Data
             response_data.Text = JSONString
+            pConn.Close()
             pConn = New OdbcConnection(PCOINStr)
             pConn.Open()
             If Json("brano", JSONString) = userlogin.Branch_NO Then
