@@ -349,10 +349,10 @@ Partial Public Class urlsmall
         End If
         Winrs.Close()
 
-        ' Xused is set to 0 only for an unused card of this store whose member number has "NR" at
+        ' Xused is set to 0 only for an unused card of this store whose member number has "0R" at
         ' characters 2 and 3 and whose amount, credit plus bonus, and tickets are all zero.
         ' Otherwise Xused keeps its previous value.
-        If rs("used") = 0 And Storeno_IC = userlogin.Branch_SerNO And Mid(memberno.Text, 2, 2) = "NR" And rs("amount") = 0 And rs("newcredit") + rs("newbonus") = 0 And rs("newticket") = 0 Then Xused = 0
+        If rs("used") = 0 And Storeno_IC = userlogin.Branch_SerNO And Mid(memberno.Text, 2, 2) = "0R" And rs("amount") = 0 And rs("newcredit") + rs("newbonus") = 0 And rs("newticket") = 0 Then Xused = 0
         rs.Close()
         pConn.Close()
         WinConn.Close()
