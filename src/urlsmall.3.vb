@@ -169,6 +169,10 @@ Partial Public Class urlsmall
 
         Exit Sub
 Err_Handle:
+        If xKindno = "D" Then
+            If rs IsNot Nothing Then rs.Close()
+            If pConn IsNot Nothing Then pConn.Close()
+        End If
         MsgBox(Err.Description & Chr(13) & Chr(10) & JSONString, MsgBoxStyle.OkOnly, "Error Code: " & Err.Number)
 
 
