@@ -16,7 +16,7 @@ Partial Public Class urlsmall
         End If
 
         If xKindno = "A" Or xKindno = "B" Or xKindno = "G" Then
-            If money.Text = 0 Then
+            If Val(money.Text) = 0 Then
                 MsgBox("枚數不得為0", MsgBoxStyle.OkOnly, "Error")
                 Exit Sub
             End If
@@ -282,6 +282,8 @@ Partial Public Class urlsmall
         Button6.PerformClick()
         Exit Sub
 errTrap:
+        If WinConn IsNot Nothing Then WinConn.Close()
+        If pConn IsNot Nothing Then pConn.Close()
         MsgBox(Err.Description & vbCrLf & JSONString, MsgBoxStyle.OkOnly, "Error Code: " & Err.Number)
     End Sub
 
