@@ -14,6 +14,7 @@ Partial Public Class urlsmall
         cardlist.Visible = False
         If cardlist.Text = "" Then Exit Sub
         pConn = New System.Data.Odbc.OdbcConnection(PCOINStr)
+        Try
         pConn.Open()
         SQL = "Select * from cardno where card_no='" & Card_no.Text & "' and lastbrano='" & userlogin.Branch_NO & "'"
         ' ODBC binds parameters by position to each "?", so the name given below has no effect on
@@ -33,8 +34,10 @@ Partial Public Class urlsmall
             points.Text = rs.Item("lastpoint")
             bday.Text = rs.Item("bday")
         End If
-        rs.Close()
-        pConn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            pConn.Close()
+        End Try
         ' Val yields 0 for empty or non-numeric text, so only a parsed non-zero bonus blocks the
         ' return.
         If Val(Bonus.Text) <> 0 Then
