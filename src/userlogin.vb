@@ -245,8 +245,8 @@ Public Class userlogin
                 vbHead = New Font("Times New Roman", 7, FontStyle.Bold)
             Case Is = "E"
                 CI = New System.Globalization.CultureInfo("en-US")
-                vbFP = New System.Drawing.Font("Aril", 12, FontStyle.Bold)
-                vbHead = New System.Drawing.Font("Aril", 12, FontStyle.Bold)
+                vbFP = New System.Drawing.Font("Arial", 12, FontStyle.Bold)
+                vbHead = New System.Drawing.Font("Arial", 12, FontStyle.Bold)
             Case Else
                 CI = New System.Globalization.CultureInfo("zh-TW")
                 vbFP = New Font("新細明體", 12, FontStyle.Bold)
@@ -1002,6 +1002,7 @@ Public Class userlogin
             area_code.Text = Area_Loca
             Branch_NO = Winrs("brano")
             WinBranch_No = Winrs("brano")
+            Dig_Qty = Winrs("digqty")
             brano.Text = Branch_NO
             Branch_Name = Winrs("branch")
             branch.Text = Branch_Name
@@ -1030,6 +1031,7 @@ Public Class userlogin
             UN_Rate = Pcrs("rate")
             Branch_Url = Pcrs("url")
             Host_URL = Pcrs("hosturl")
+            URL_Small = Pcrs("urlsmall")
 
         End If
         Pcrs.Close()
