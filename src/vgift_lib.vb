@@ -143,6 +143,7 @@ Module vgift_lib
             End With
 
             .Start()
+            .BeginErrorReadLine()
             runCmd = .StandardOutput.ReadToEnd
             .Close()
         End With
@@ -156,8 +157,8 @@ Module vgift_lib
                 r = 31
             Case 1
                 r = 28
-                ' February has 29 days whenever the year is divisible by 4.
-                If DateAndTime.Year(b) Mod 4 = 0 Then r = 29
+                ' February has 29 days in a leap year.
+                If Date.IsLeapYear(DateAndTime.Year(b)) Then r = 29
             Case 3, 5, 8, 10
                 r = 30
         End Select
