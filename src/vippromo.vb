@@ -38,6 +38,7 @@ Public Class vippromo
         PCOINStr = My.Forms.userlogin.PCOIN_Str
         MDBStr = My.Forms.userlogin.MDB_Str
         PConn = New OdbcConnection(PCOINStr)
+        Try
         PConn.Open()
         ' Gives one row per promotion code: count(*) is the number of visit records, and the sums
         ' are the rewards handed out.
@@ -49,7 +50,9 @@ Public Class vippromo
             Grid1.Rows.Add(rs("promono"), rs("promoname"), rs("tTime"), rs("tticketqty"), rs("tpointqty"), rs("tcoinqty"), rs("tgiftqty"))
         Loop
         rs.Close()
-        PConn.Close()
+        Finally
+            PConn.Close()
+        End Try
         If Grid1.Rows.Count <> 0 Then
             Grid1.Sort(Me.Grid1.Columns(0), System.ComponentModel.ListSortDirection.Descending)
         End If
@@ -70,6 +73,9 @@ Public Class vippromo
         If PConn.State = ConnectionState.Open Then
             Exit Sub
         End If
+        If Grid1.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
         ' Export stays disabled until the participant list has been fully read, so it never copies
         ' a half-filled grid.
         Button2.Enabled = False
@@ -78,6 +84,7 @@ Public Class vippromo
         ' Member details come through a second connection because the PConn reader stays open for
         ' the whole loop.
         VIPConn = New OdbcConnection(VIPCARDStr)
+        Try
         VIPConn.Open()
         PConn = New OdbcConnection(PCOINStr)
         PConn.Open()
@@ -108,6 +115,10 @@ Public Class vippromo
         VIPConn.Close()
         Pcrs.Close()
         PConn.Close()
+        Finally
+            VIPConn.Close()
+            PConn.Close()
+        End Try
         Button2.Enabled = True
     End Sub
 
