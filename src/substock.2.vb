@@ -47,6 +47,7 @@ Partial Public Class substock
         ' as in the SQL.
         ConnCom.Parameters.AddWithValue("date", YYMM)
         ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
+        Try
         rs = ConnCom.ExecuteReader
         While (rs.Read)
             System.Windows.Forms.Application.DoEvents()
@@ -85,8 +86,10 @@ Partial Public Class substock
                 atalking = atalking + Math.Round(rs("avepri") * rs("talking"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
             End If
         End While
-        rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            Conn.Close()
+        End Try
         ' An empty grid has no Rows(0).
         If Grid1.Rows.Count > 0 Then
             Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
