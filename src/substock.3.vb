@@ -58,12 +58,8 @@ Partial Public Class substock
         ' ODBC binds parameters by position, not name, so they must be added in the order the ?
         ' markers appear; the % makes the barcode a prefix match.
         If Trim(seek) <> "" Then ConnCom.Parameters.AddWithValue("@giftno", seek & "%")
-        rs = ConnCom.ExecuteReader                          '執行SQL輸出
         Grid1.Rows.Clear()
-        ConnCom = New OdbcCommand(SQL, Conn)    '指令物件=new SQL物件(欲SQL的資料,使用的DB)
-        ConnCom.Parameters.AddWithValue("@date", YYMM)
-        ConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
-        If Trim(seek) <> "" Then ConnCom.Parameters.AddWithValue("@giftno", seek & "%")
+        Try
         rs = ConnCom.ExecuteReader                          '執行SQL輸出
         While rs.Read
             ' Keeps the form responsive on long result sets; the totals below are refreshed after
@@ -104,8 +100,10 @@ Partial Public Class substock
                 nstktalk = nstktalk + Math.Round(rs("avepri") * rs("talking"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
             End If
         End While
-        rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            Conn.Close()
+        End Try
         ' Rows(0) would fail on an empty result, so the first cell is only selected when rows
         ' exist.
         If Grid1.Rows.Count > 0 Then
