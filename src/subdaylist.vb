@@ -69,6 +69,7 @@ Public Class subdaylist
 
         Conn = New OdbcConnection(VNGiftStr)
         Conn.Open()
+        Try
         Grid1.Rows.Clear()
         vtime.Items.Clear()
         vtime.Text = ""
@@ -88,8 +89,10 @@ Public Class subdaylist
             ' time.
             vtime.Text = rs("time")
         End While
-        rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            Conn.Close()
+        End Try
 
         Show_data()
     End Sub
@@ -126,6 +129,7 @@ Public Class subdaylist
         YYMMDD = yy.Text & "-" & mm.Text & "-" & dd.Text
         Conn = New OdbcConnection(VNGiftStr)
         Conn.Open()
+        Try
         SQL = "Select * from subdaylist where date=? and logbrano=? and booth=? and time=? order by time,giftno"
         ConnCom = New OdbcCommand(SQL, Conn)
         ConnCom.Parameters.AddWithValue("@date", YYMMDD)
@@ -153,8 +157,10 @@ Public Class subdaylist
 
             TotalLines = TotalLines + 1
         End While
-        rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            Conn.Close()
+        End Try
         ' "No" sends the report straight to the printer after the dialog, and "Yes" shows the
         ' preview.
         Result = MsgBox(GLang(userlogin.Area_Loca, "msgpreprint"), MsgBoxStyle.YesNo, GLang(userlogin.Area_Loca, "msgprint"))
@@ -219,6 +225,7 @@ Public Class subdaylist
                 g.DrawString("========", PrFont, Brushes.Black, 700, 20 * RowList)
                 RowList = RowList + 1
             End If
+            If xx >= TotalLines Then Exit For
             g.DrawString(PTdata(xx, 0), PrFont, Brushes.Black, 0, 20 * RowList)
             g.DrawString(PTdata(xx, 1), PrFont, Brushes.Black, 100, 20 * RowList)
             ' Values are right-aligned by hand: each character short of 11 moves the text 6 units
@@ -250,6 +257,7 @@ Public Class subdaylist
             ' first rows.
             Page = 0
         End If
+        PrFont.Dispose()
     End Sub
 
     Private Sub dd_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dd.TextChanged
@@ -283,6 +291,7 @@ Public Class subdaylist
         End Try
         Grid1.Rows.Clear()
 
+        Try
         SQL = "Select * from subdaylist where date=? and logbrano=? and booth=? and time=? order by time,giftno"
         ConnCom = New OdbcCommand(SQL, Conn)
         ConnCom.Parameters.AddWithValue("@date", YYMMDD)
@@ -297,8 +306,10 @@ Public Class subdaylist
             cometick.Text = Val(cometick.Text) + rs("comeback") * rs("untick")
             Grid1.Rows.Add(rs("giftno"), rs("gift"), rs("time"), rs("prestk"), rs("adjin"), rs("adjout"), rs("comeback"), rs("beuse"), rs("stock"), rs("talking"))
         End While
-        rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            Conn.Close()
+        End Try
         ' A current cell is set only when there is at least one row.
         If Grid1.Rows.Count > 0 Then Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
         Grid1.Focus()
