@@ -147,6 +147,8 @@ Public Class teater
             bonusout.Text = Val(bonusout.Text) + rs("bonusout") + rs("bpaperout")
             ticketin.Text = Val(ticketin.Text) + rs("tickin") + rs("cometick") - rs("bpaperin")
             bonusin.Text = Val(bonusin.Text) + rs("bonusin") + rs("bpaperin")
+            detick.Text = Val(detick.Text) + rs("detick")
+            TDtickout.Text = Val(ticketout.Text) + Val(detick.Text)
             Ttickout = Ttickout + rs("tickout") - rs("tpaperout")
             Tbonusout = Tbonusout + rs("bonusout")
             Ttpaperout = Ttpaperout + rs("tpaperout")
@@ -201,6 +203,7 @@ Public Class teater
             Me.Close()
             Exit Sub
         End Try
+        Try
         ''
         bticket.Text = 0 : bbonus.Text = 0
         lticket.Text = 0 : lbonus.Text = 0
@@ -245,7 +248,7 @@ Public Class teater
         End If
         rs.Close()
 
-        ' detick and TDtickout are summed only in this routine.
+        ' detick and TDtickout are summed in the daily loop below.
         TDtickout.Text = 0
         detick.Text = 0
         ''
@@ -289,8 +292,10 @@ Public Class teater
 
         End While
         Grid1.Rows.Add("總 合", Ttickout, Tbonusout, Ttpaperout, Tbpaperout, Treissue, Tdetick, Ttickin, Tbonusin, Tcometick, Ttpaperin, Tbpaperin, Tshorttick, Tnewticket)
-        rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            Conn.Close()
+        End Try
         If Grid1.Rows.Count > 0 Then Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
         Grid1.Focus()
     End Sub
