@@ -111,16 +111,20 @@ Public Class DataDayTests
     ' subdaylist: Button1 lists the count times of a day; picking one lists that count's gifts; Button2 prints it.
     <Test> Public Sub SubdaylistListsACountOfTheDay()
         Dim b = Booth()
-        Exec("WINGIFT", "insert into subdaylist (giftno,gift,logbrano,booth,date,time,stock) values ('SDL01','Fox','001',?,'2026-11-20','09:30:00',3),('SDL02','Elk','001',?,'2026-11-20','18:00:00',4)", b, b)
+        Exec("WINGIFT", "insert into subdaylist (giftno,gift,logbrano,booth,date,time,stock) values ('SDL01','Fox','001',?,'2026-11-20','09:30:00',3),('SDL03','Emu','001',?,'2026-11-20','09:30:00',1),('SDL02','Elk','001',?,'2026-11-20','18:00:00',4)", b, b, b)
         Dim f = Open("Day051ToolStripMenuItem", "subdaylist")
         Ctl(f, "yy").Text = "2026" : Ctl(f, "mm").Text = "11" : Ctl(f, "dd").Text = "20"
         Click(f, "Button1")
         Dim vtime = CType(Ctl(f, "vtime"), ComboBox)
         Assert.That(vtime.Items.Cast(Of Object).Select(Function(i) CStr(i)).ToList(), [Is].EqualTo({"09:30:00", "18:00:00"}))
+        vtime.SelectedItem = vtime.Items(0)
+        Application.DoEvents()
+        Assert.That(Printed(f, "Button2"), Does.Contain("SDL03"))
         vtime.SelectedItem = vtime.Items(1)
         Application.DoEvents()
         Assert.That(Column(Grid(f), 0), [Is].EqualTo({"SDL02"}))
-        Assert.That(Printed(f, "Button2"), Does.Contain("SDL02").And.Contain("Elk"))
+        ' The earlier, longer count's rows are not printed again.
+        Assert.That(Printed(f, "Button2"), Does.Contain("SDL02").And.Contain("Elk").And.Not.Contain("SDL03"))
         f.Close()
     End Sub
 
@@ -589,6 +593,10 @@ Public Class DataDayTests
         Assert.That(Dialogs.Seen, Has.Some.Contains("查詢完成"))
         Assert.That(Column(Grid(f), 7), [Is].EquivalentTo({"SX1", "SX2"}))
         Assert.That(Column(Grid(f), 3), [Is].EquivalentTo({"15", "12"}))
+        ' A two-character card number is padded with zeros, not thrown out.
+        Ctl(f, "Memberno").Text = "T0"
+        Click(f, "Button1")
+        Assert.That(Ctl(f, "Memberno").Text, [Is].EqualTo("T0000000000"))
         f.Close()
     End Sub
 

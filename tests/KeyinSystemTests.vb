@@ -186,6 +186,7 @@ Public Class KeyinSystemTests
 
     <Test> Public Sub TickoutRefillsAMachineChecksStockAndMonthAndDeletes()
         Exec("WINGIFT", "insert into machine (logbrano, machno, machine) values ('001', 'TCK01', 'Pusher')")
+        Exec("WINGIFT", "insert into tickout (logbrano, machno, machine, date, ticket, vtime) values ('001', 'TCK02', 'Other', ?, 7, '2000-01-01 00:00:00')", Format(Today, "yyyy-MM-dd"))
         SeedTickets(100)
         Dim f = Open("Keyin02ToolStripMenuItem", "tickout")
         Click(f, "Button1")
@@ -195,6 +196,8 @@ Public Class KeyinSystemTests
         Dialogs.Start()
         Ctl(f, "edate").Text = Format(Today, "yyyy-MM-dd")
         Ctl(f, "qty").Text = "101"
+        Click(f, "Button6")
+        Ctl(f, "qty").Text = "-5"
         Click(f, "Button6")
         Ctl(f, "edate").Text = Format(Today.AddMonths(-1), "yyyy-MM-dd")
         Ctl(f, "qty").Text = "40"
@@ -208,6 +211,11 @@ Public Class KeyinSystemTests
         Assert.That(Scalar("WINGIFT", "select ticket from statistic where machno='TCK01' and date=?", ThisMonth), [Is].EqualTo(40))
         Assert.That(Scalar("WINGIFT", "select talking from tmat where giftno='TICKET' and logbrano='001'"), [Is].EqualTo(60))
 
+        ' The fields show the other refill (clicked), then the arrow keys move back to the new one.
+        Dim g = Grid(f)
+        g.CurrentCell = g.Rows(RowOf(g, 1, "TCK02")).Cells(0)
+        Raise(g, "OnClick", EventArgs.Empty)
+        g.CurrentCell = g.Rows(0).Cells(0)
         Dialogs.Start(DialogResult.Yes)
         Click(f, "Button2")
         Dialogs.Stop()

@@ -787,7 +787,7 @@ Public Class ReportInquireTests
 
     <Test> Public Sub TeaterListsThisMonthOnOpening()
         Dim ym = Format(Today, "yyyyMM"), d = Format(Today, "yyyy-MM-") & "03"
-        Exec("WINGIFT", "insert into teater (logbrano,date,tickout,tpaperout,bonusout,tickin,tpaperin,bpaperin,newticket) values ('001',?,60,6,2,30,3,3,4)", d)
+        Exec("WINGIFT", "insert into teater (logbrano,date,tickout,tpaperout,bonusout,tickin,tpaperin,bpaperin,newticket,detick) values ('001',?,60,6,2,30,3,3,4,5)", d)
         Exec("WINGIFT", "insert into icpaybox (logbrano,brano,date,ticket,bonus) values ('001','TE9',?,4,2)", Format(Today, "yyyy-MM"))
         Exec("WINGIFT", "insert into statistic (logbrano,date,machno,ticket,ticksave) values ('001',?,'TE1',20,0)", ym)
         Dim tickout = CStr(Scalar("WINGIFT", "select sum(ticket-ticksave) from statistic where logbrano='001' and date=?", ym))
@@ -795,6 +795,7 @@ Public Class ReportInquireTests
         Assert.That(Rows(f, "Grid1"), Has.Some.StartsWith(d & "|54|2|6|"))
         Assert.That(Ctl(f, "lticket").Text, [Is].EqualTo("4"))
         Assert.That(Ctl(f, "Fticketout").Text, [Is].EqualTo(tickout))
+        Assert.That(Ctl(f, "detick").Text, [Is].EqualTo(CStr(Scalar("WINGIFT", "select sum(detick) from teater where logbrano='001' and date like ?", Format(Today, "yyyy-MM") & "%"))))
         f.Close()
     End Sub
 
