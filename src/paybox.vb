@@ -28,6 +28,7 @@ Public Class paybox
     Dim LogTime, LogDay As String
     Dim RowList As Integer
     Dim GrideEditOK As Boolean
+    Dim LoadBusy As Boolean
     Dim RM As System.Resources.ResourceManager
     Dim CI As System.Globalization.CultureInfo
     Dim RowStyle As DataGridViewCellStyle = New DataGridViewCellStyle()
@@ -71,6 +72,7 @@ Public Class paybox
         Dim Branch As String = ""
         Dim lastdate As String = ""
         Dim lastmonth As String = ""
+        If LoadBusy Then Exit Sub
         EYY.Text = Trim(Str(Val(EYY.Text)))
         ' Pads the month to two digits, e.g. "8" becomes "08".
         EMM.Text = Microsoft.VisualBasic.Right("00" & Trim(EMM.Text), 2)
@@ -79,6 +81,7 @@ Public Class paybox
         ' before anything is cleared or opened.
         If IsDate(EYY.Text & "-" & EMM.Text & "-01") = False Then Exit Sub
         On Error GoTo err_Renamed
+        LoadBusy = True
         Label1.Text = button1.Text
         ' Totals are kept as label text and re-read with Val on every row, so they must start from
         ' 0.
@@ -172,6 +175,7 @@ Public Class paybox
 
         WinConn.Close()
         FunCardCon.Close()
+        LoadBusy = False
 
         ' Sorts column 0 as text, so a starred row such as "A01*" lands just after "A01".
         If Grid1.Rows.Count <> 0 Then Grid1.Sort(Grid1.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
@@ -188,6 +192,7 @@ err_Renamed:
         If FunCardCon.State = ConnectionState.Open Then
             FunCardCon.Close()
         End If
+        LoadBusy = False
     End Sub
 
     ''' <summary>
@@ -202,10 +207,12 @@ err_Renamed:
         Tebq = 0
         Tebp = 0
         Tebc = 0
+        If LoadBusy Then Exit Sub
         EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" & Trim(EMM.Text), 2)
         If IsDate(EYY.Text & "-" & EMM.Text & "-01") = False Then Exit Sub
         On Error GoTo err_Renamed
+        LoadBusy = True
         Label1.Text = Button2.Text
         Me.money.Text = 0
         Me.ticket.Text = 0
@@ -265,7 +272,7 @@ err_Renamed:
                 If Len(lastmonth) > 3 Then
                     If EYY.Text & EMM.Text > lastmonth Then
                         Grid1.Item(2, Grid1.Rows.Count - 1).Style = bColor
-                        Me.mlost.Text = Val(mlost.Text) + Math.Round(rs("cost"), 0, MidpointRounding.AwayFromZero)
+                        Me.mlost.Text = Val(mlost.Text) + Math.Round(rs("cost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
                     End If
                 End If
             End If
@@ -306,7 +313,7 @@ err_Renamed:
                 lastmonth = rs("oy1month")
             End If
             rs.Close()
-            Me.money.Text = Val(money.Text) + Math.Round(Winrs("cost"), 0, MidpointRounding.AwayFromZero)
+            Me.money.Text = Val(money.Text) + Math.Round(Winrs("cost"), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
             Me.ticket.Text = Val(ticket.Text) + Winrs("ticket")
             Me.bonus.Text = Val(bonus.Text) + Winrs("bonus")
             Me.total.Text = Val(total.Text) + Winrs("ticket") + Winrs("bonus")
@@ -320,6 +327,7 @@ err_Renamed:
 
         WinConn.Close()
         FunCardCon.Close()
+        LoadBusy = False
 
         If Grid1.Rows.Count <> 0 Then Grid1.Sort(Grid1.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
         If Grid1.Rows.Count > 0 Then Grid1.CurrentCell = Grid1.Rows.Item(0).Cells(0)
@@ -333,6 +341,7 @@ err_Renamed:
         If FunCardCon.State = ConnectionState.Open Then
             FunCardCon.Close()
         End If
+        LoadBusy = False
 
     End Sub
 
