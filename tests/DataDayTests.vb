@@ -937,6 +937,15 @@ Public Class DataDayTests
         End Try
     End Sub
 
+    ' spend: a double-click on an empty list opens no editor.
+    <Test> Public Sub SpendIgnoresADoubleClickOnAnEmptyList()
+        Exec("WINGIFT", "delete from spend")
+        Dim f = Open("Data13ToolStripMenuItem", "spend")
+        Raise(Grid(f), "OnDoubleClick", EventArgs.Empty)
+        Assert.That(Ctl(f, "TextBox1").Visible, [Is].False)
+        f.Close()
+    End Sub
+
     ' spend: double-click a unit cell, type, Enter: spend takes the unit for every branch, tmat for this branch only.
     <Test> Public Sub SpendEditsUnitOfAConsumable()
         Exec("WINGIFT", "insert into spend (giftno,gift,unit,unpri,logbrano) values ('SP02','Glue','tube',3,'001'),('SP02','Glue','tube',3,'002')")

@@ -408,7 +408,7 @@ Public Class KeyinSystemTests
         Dim f = Open("System09ToolStripMenuItem", "setatm")
         Dim g = Grid(f)
         Click(f, "Button3")
-        Ctl(f, "machno").Text = "ATM91" : Ctl(f, "machine").Text = "Cash" : Ctl(f, "ip").Text = "127.0.0.1"
+        Ctl(f, "machno").Text = "ATM91" : Ctl(f, "machine").Text = "Cash" : Ctl(f, "ip").Text = "127.0.0.1" : Ctl(f, "stock").Text = ""
         Dialogs.Start(DialogResult.Yes)
         Click(f, "Button4")
         Assert.That(Scalar("WINGIFT", "select atmip from atmip where machno='ATM91'"), [Is].EqualTo("127.0.0.1"))

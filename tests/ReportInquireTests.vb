@@ -116,7 +116,7 @@ Public Class ReportInquireTests
     End Sub
 
     <Test> Public Sub RestlistListsReceivingsInTheDateRangeAndPrints()
-        Exec("WINGIFT", "insert into restock (logbrano,date,compno,giftno,gift,unpri,qty,ban) values ('001','2019-04-03','RL','R1','Ball',2.5,4,'1'),('001','2019-04-20','RL','R2','Cup',1,3,'2'),('001','2019-05-01','RL','R3','Out',1,1,'1'),('001','2019-04-04','RL','R4','Sold',1,1,'S')")
+        Exec("WINGIFT", "insert into restock (logbrano,date,compno,giftno,gift,unpri,qty,ban) values ('001','2019-04-03','RL','R1','Ball',2.5,4,'1'),('001','2019-04-20','RL','R2','Cup',1,3,'2'),('001','2019-05-01','RL','R3','Out',1,1,'1'),('001','2019-04-04','RL','R4','Sold',1,1,'S'),('001','2019-05-06','RL','R5','Bike',1234,1,'1')")
         Dim f = Open("Report022ToolStripMenuItem", "restlist")
         SetText(f, "compno", "RL", "byy", "2019", "bmm", "4", "bdd", "1", "eyy", "2019", "emm", "4", "edd", "30")
         Click(f, "Button1")
@@ -126,11 +126,15 @@ Public Class ReportInquireTests
         Assert.That(Ctl(f, "resttotal").Text, [Is].EqualTo("10"))
         Assert.That(Ctl(f, "cometotal").Text, [Is].EqualTo("3"))
         Assert.That(Prints(f, "Button4"), [Is].True, String.Join("; ", Dialogs.Seen))
+        SetText(f, "bmm", "5", "emm", "5")
+        Click(f, "Button1")
+        Assert.That(Prints(f, "Button4"), [Is].True, String.Join("; ", Dialogs.Seen))
+        Assert.That(LastPdfText(), Does.Contain("1234"), "the unit price printed whole")
         f.Close()
     End Sub
 
     <Test> Public Sub SalelistListsSalesInTheDateRangeAndPrints()
-        Exec("WINGIFT", "insert into restock (logbrano,date,compno,giftno,gift,unpri,qty,ban) values ('001','2019-06-03','SL','S1','Pen',3,2,'S'),('001','2019-06-04','SL','S2','In',1,1,'1')")
+        Exec("WINGIFT", "insert into restock (logbrano,date,compno,giftno,gift,unpri,qty,ban) values ('001','2019-06-03','SL','S1','Pen',3,2,'S'),('001','2019-06-04','SL','S2','In',1,1,'1'),('001','2019-07-05','SL','S3','Bike',1234,1,'S')")
         Dim f = Open("Report024ToolStripMenuItem", "salelist")
         SetText(f, "compno", "SL", "byy", "2019", "bmm", "6", "bdd", "1", "eyy", "2019", "emm", "6", "edd", "30")
         Click(f, "Button1")
@@ -138,6 +142,10 @@ Public Class ReportInquireTests
         Assert.That(r.Count, [Is].EqualTo(1))
         Assert.That(r(0), Does.StartWith("2019-06-03|S1|Pen|3.00000|2|6"))
         Assert.That(Prints(f, "Button4"), [Is].True, String.Join("; ", Dialogs.Seen))
+        SetText(f, "bmm", "7", "emm", "7")
+        Click(f, "Button1")
+        Assert.That(Prints(f, "Button4"), [Is].True, String.Join("; ", Dialogs.Seen))
+        Assert.That(LastPdfText(), Does.Contain("1234"), "the unit price printed whole")
         f.Close()
     End Sub
 
