@@ -223,6 +223,7 @@ Public Class rfloat
         If Trim(Grid1.CurrentRow.Cells(0).Value) = "" Then Exit Sub
         Conn = New OdbcConnection(VNGiftStr)
         Conn.Open()
+        Try
         ' Item lines are matched on branch, type code and voucher number together, newest vtime
         ' first.
         SQL = "select * from restock where logbrano=? and ban=? and floatno=? order by vtime desc"
@@ -236,8 +237,10 @@ Public Class rfloat
             ' qty rounded to Dig_Qty, e.g. 2.5 x 3 = 7.5.
             Grid2.Rows.Add(rs("giftno"), rs("gift"), FormatNumber(Math.Round(rs("unpri"), 2), 2), FormatNumber(rs("qty"), 0), FormatNumber(Math.Round((rs("unpri") * rs("qty")), userlogin.Dig_Qty), userlogin.Dig_Qty), (rs("vtime")))
         Loop
-        rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            Conn.Close()
+        End Try
         If Grid2.Rows.Count > 0 Then Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
         rs.Close()
         Conn.Close()
