@@ -612,19 +612,22 @@ Public Class FrontDeskTests
     <Test> Public Sub RfeditmemberReuploadsAccountFromBranch()
         Login()
         Exec("VIPCARD", "insert into branch (brano,branchser,branchip) values ('0X8','SX8','127.0.0.1')")
-        Exec("PCOIN", "insert into cardno (memberno,lastbrano,storeno,cardno,card_no,member_no,newticket,cardkind,class,lastdate) values ('RFU000000001','0X8',26104,888,'0001AB88','ACU1',17,'C','N','2024-01-02')")
+        Exec("PCOIN", "insert into cardno (memberno,lastbrano,storeno,cardno,card_no,member_no,newticket,cardkind,class,lastdate) values ('RFU000000001','0X8',26104,888,'0001AB88','ACU1',17,'C','N','2024-01-02'),('RFU000000002','0X8',26104,889,'0001AB89','ACU2',18,'C','N','2024-01-13')")
         Dim f = Open("Front051ToolStripMenuItem", "rfeditmember")
         Dialogs.Start()
         Click(f, "Button1")
         Ctl(f, "vstoreno").Text = "SX8"
-        For Each m In {"RFU000000009", "RFU000000001"}
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        For Each m In {"RFU000000009", "RFU000000001", "RFU000000002"}
+            If m.EndsWith("2") Then Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US") ' a PC showing US dates
             Ctl(f, "memberno").Text = m
             CType(Ctl(f, "Button18"), Button).Enabled = True
             Click(f, "Button18")
         Next
+        Threading.Thread.CurrentThread.CurrentCulture = culture
         Dialogs.Stop()
         Assert.That(Dialogs.Seen, Has.Some.Contains("查無帳戶資料").And.Some.Contains("帳戶完成上傳"), String.Join(" | ", Dialogs.Seen))
-        Assert.That(Scalar("VIPCARD", "select group_concat(concat(brano,'/',newticket,'/',card_no,'/',lastdate)) from cardno where memberno like 'RFU%'"), [Is].EqualTo("0X8/17/0001AB88/2024-01-02"))
+        Assert.That(Scalar("VIPCARD", "select group_concat(concat(brano,'/',newticket,'/',card_no,'/',lastdate) order by memberno) from cardno where memberno like 'RFU%'"), [Is].EqualTo("0X8/17/0001AB88/2024-01-02,0X8/18/0001AB89/2024-01-13"))
         f.Hide()
     End Sub
 

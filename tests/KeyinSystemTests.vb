@@ -648,8 +648,8 @@ Public Class KeyinSystemTests
 
     <Test> Public Sub LoginBranchServerSwitchRewritesConnectionsAndRereadsSystem()
         Menu()
-        Exec("WINGIFT", "update system set branch='Server001'")
-        Exec("PCOIN", "update system set hosturl='http://127.0.0.1:8088/switched'")
+        Exec("WINGIFT", "update system set branch='Server001',digqty=2")
+        Exec("PCOIN", "update system set hosturl='http://127.0.0.1:8088/switched',urlsmall='http://127.0.0.1:8088/small2'")
         Dim login = AppForm("userlogin")
         Try
             Handler(login, "Button2_Click")
@@ -661,13 +661,16 @@ Public Class KeyinSystemTests
             Assert.That(CStr(Field(login, "PCOIN_Str")), Does.Contain("Database=pcoin").And.Contain("SERVER=127.0.0.1;"))
             Assert.That(Field(login, "Branch_Name"), [Is].EqualTo("Server001"))
             Assert.That(Field(login, "Host_URL"), [Is].EqualTo("http://127.0.0.1:8088/switched"))
+            Assert.That({Field(login, "URL_Small"), Field(login, "Dig_Qty")}, [Is].EqualTo({"http://127.0.0.1:8088/small2", 2}))
         Finally
-            Exec("WINGIFT", "update system set branch='Test'")
-            Exec("PCOIN", "update system set hosturl='http://127.0.0.1:8088/central'")
+            Exec("WINGIFT", "update system set branch='Test',digqty=0")
+            Exec("PCOIN", "update system set hosturl='http://127.0.0.1:8088/central',urlsmall='http://127.0.0.1:8088/small'")
             CallByName(login, "WinGift_Str", CallType.Let, "DSN=WINGIFT")
             CallByName(login, "PCOIN_Str", CallType.Let, "DSN=PCOIN")
             CallByName(login, "Branch_Name", CallType.Let, "Test")
             CallByName(login, "Host_URL", CallType.Let, "http://127.0.0.1:8088/central")
+            CallByName(login, "URL_Small", CallType.Let, "http://127.0.0.1:8088/small")
+            CallByName(login, "Dig_Qty", CallType.Let, 0)
             Ctl(login, "branch").Text = "Test"
         End Try
     End Sub
