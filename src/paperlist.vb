@@ -94,6 +94,9 @@ Public Class paperlist
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        ' The read loop below lets clicks through, so the button is off until the list is read.
+        Button1.Enabled = False
+        Try
         byy.Text = Trim(Str(Val(byy.Text)))
         ' Pads to two digits, so 5 becomes 05 and an empty box becomes 00. The text comparison in
         ' BETWEEN needs this to order the same way the dates do.
@@ -130,6 +133,9 @@ Public Class paperlist
         Loop
         rs.Close()
         WinConn.Close() 'end Wingift table--------------------------------------------
+        Finally
+            Button1.Enabled = True
+        End Try
         If Grid1.Rows.Count <> 0 Then Grid1.Sort(Grid1.Columns(0), System.ComponentModel.ListSortDirection.Descending)
         If Grid1.Rows.Count > 0 Then Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
     End Sub
