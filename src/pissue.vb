@@ -71,6 +71,7 @@ Public Class pissue
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         '-------------------------------------------------------------------------------------------------
         SQL = "Select * from logstore where brano=?"
@@ -324,6 +325,7 @@ Public Class pissue
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         ' An empty answer lists today's issues. Otherwise the text is used as a LIKE prefix, so a
         ' year-month entry matches the whole month.
