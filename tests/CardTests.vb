@@ -220,6 +220,31 @@ Public Class CardTests
         Assert.That(WaitUntil(Function() Tickets(CardFile) = 180, 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
         Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select count(*) from handcard where memberno=? and addtick=80", member)) = 1), [Is].True)
         Assert.That(Scalar("WINGIFT", "select mark from paperout where paperno=?", paper), [Is].EqualTo("*"))
+
+        ' An activated card still new in pcoin (newcard '*', all zero), its fee of 10 accepted: the account,
+        ' RFHANDCARD and the day's reissue take the 80 less the fee.
+        Lift()
+        Dim n2 = Uniq(), member2 = "T0R" & n2.ToString("000000000"), cardNo = "0001" & n2.ToString("X6"), re0 = Teater("reissue")
+        paper = Now.ToString("yyMMdd") & n2.ToString("000000") & "00080"
+        Exec("WINGIFT", "insert into paperout (paperno,mark,cardkind,outdate,ban) values (?,'','T',?,'F1')", paper, Now.ToString("yyyy-MM-dd"))
+        Exec("PCOIN", "insert into cardno (memberno,card_no,lastbrano,storeno,cardno,cardkind,class,newcard,lastdate) values (?,?,'001',1,?,'C','N','*','2024-01-01')", member2, cardNo, n2)
+        ServerCard(cardNo, member2, "001")
+        Dim fee = Priv(f, "newticket")
+        f.GetType().GetField("newticket", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, 10)
+        Try
+            Dialogs.Start(DialogResult.Yes)
+            Enter(Ctl(f, "paperno"), paper)
+            Click(f, "Button12")
+            Dim img = ActivatedCard(member2, n2, 1)
+            img(320) = AscW("O")
+            Place(CardFile, img)
+            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains(Lang("msgdone"))), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+            Assert.That(Scalar("PCOIN", "select newticket from cardno where card_no=?", cardNo), [Is].EqualTo(70))
+            Assert.That(Scalar("WINGIFT", "select addtick from rfhandcard where memberno=?", member2), [Is].EqualTo(70))
+            Assert.That(Teater("reissue"), [Is].EqualTo(re0 + 70))
+        Finally
+            f.GetType().GetField("newticket", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, fee)
+        End Try
         f.Hide()
     End Sub
 
