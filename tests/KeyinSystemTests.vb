@@ -562,7 +562,7 @@ Public Class KeyinSystemTests
     End Sub
 
     <Test> Public Sub PromosetAddsAndEditsAStoredValuePackage()
-        Exec("PCOIN", "insert into promoset (promono, promoname, promoban, begtime, endtime, startok, daylim, promokind) values ('PSC01', 'Locked', 'C', '2000-01-01 00:00', '2000-01-02 00:00', 1, '1', 1)")
+        Exec("PCOIN", "insert into promoset (promono, promoname, promoban, begtime, endtime, startok, daylim, promokind) values ('PSC01', 'Locked', 'C', '2000-01-01 00:00', '2000-01-02 00:00', 1, '1', 1), ('PSB02', 'Other', 'A', '2000-01-01 00:00', '2099-01-01 00:00', 1, '1', 1)")
         Dim f = Open("System08ToolStripMenuItem1", "promoset")
         Dim g = Grid(f)
         Click(f, "Button1")
@@ -574,6 +574,11 @@ Public Class KeyinSystemTests
         Assert.That(Scalar("PCOIN", "select promoname from promoset where promono=?", no), [Is].EqualTo("Pack100"))
         Assert.That(Scalar("PCOIN", "select money from promoset where promono=?", no), [Is].EqualTo(100))
         Assert.That(Scalar("PCOIN", "select promoser from promono where promodate=?", Format(Today, "yyMM")), [Is].EqualTo(CInt(no.Substring(4))))
+        ' Edited at once, with no click on the grid: the new package changes, not the row that was current.
+        Click(f, "Button3")
+        Ctl(f, "promoname").Text = "Pack150"
+        Click(f, "saveok")
+        Assert.That(Scalar("PCOIN", "select group_concat(promono) from promoset where promoname='Pack150'"), [Is].EqualTo(no))
 
         Click(f, "Button5")
         Assert.That(Cells(g, 0), Has.Member(no).And.No.Member("PSC01"))
