@@ -371,6 +371,10 @@ Public Class ReportInquireTests
     <Test> Public Sub PlaycreditListsCardsOfADayWithPlayDetail()
         Exec("PCOIN", "insert into cardno (card_no,memberno,member_no,cardkind,ban,lastbrano,issuedate,lastdate,newcredit,newbonus,newticket,lastpoint,amount) values ('PC1','PCM1','PCN1','C','','001','2014-01-01','2014-06-06',10,2,3,4,5)")
         Dim f = Open("Inquire13ToolStripMenuItem", "playcredit")
+        ' A day whose card has no issue date fails its query; the next query still runs.
+        Exec("PCOIN", "insert into cardno (card_no,memberno,cardkind,ban,lastbrano,issuedate,lastdate) values ('PC2','PCM2','C','','001',NULL,'2014-06-07')")
+        SetText(f, "begdate", "2014-06-07")
+        Assert.Catch(Sub() Click(f, "Button1"))
         SetText(f, "begdate", "2014-06-06")
         Click(f, "Button1")
         Assert.That(Rows(f, "GRID1"), [Is].EqualTo({"2014-01-01|2014-06-06|12|3|4|5|PCM1|PCN1|PC1"}))
