@@ -179,6 +179,7 @@ Public Class brestocktick
         Catch myerror As Exception   '連接失敗處理    
             MsgBox("無法連線到資料庫:" & myerror.Message)
             Me.Close()
+            Exit Sub
         End Try
         SQL = "select * from branch where brano=? order by brano"
         ConnCom = New OdbcCommand(SQL, Conn)
