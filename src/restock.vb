@@ -69,6 +69,7 @@ Public Class restock
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         SQL = "Select * from logstore where brano='" & userlogin.Branch_NO & "'"
         ConnCom = New OdbcCommand(SQL, Conn)
@@ -227,6 +228,7 @@ Public Class restock
                 Catch ex As Exception
                     MsgBox("無法連線到資料庫:" & ex.Message)
                     Me.Close()
+                    Exit Sub
                 End Try
         End Select
         SQL = "select * from supp where compno=? order by compno"
@@ -781,6 +783,7 @@ L0:
         Catch ex As Exception
             MsgBox("無法連線到資料庫:" & ex.Message)
             Me.Close()
+            Exit Sub
         End Try
         SQL = "Select * from rfloat where ban=? and floatno like ? and compno like ? and logbrano=? order by floatno desc"
         ConnCom = New OdbcCommand(SQL, Conn)
