@@ -36,7 +36,7 @@ Partial Public Class posexchange
             WinConnCom.Parameters.AddWithValue("@booth", userlogin.Booth_No)
             WinConnCom.Parameters.AddWithValue("@giftno", CStr(vgift_lib.tTransfer(exbarcode.Text)))
             WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
-            Winrs = WinConnCom.ExecuteReader
+            Winrs = ExecLookup(WinConnCom)
             If Winrs.Read Then
                 '載入禮品資料,檢查庫存
                 Dim qty As Integer
@@ -92,11 +92,13 @@ Partial Public Class posexchange
                 On Error Resume Next
                 ' The picture file is named by characters 3 to 8 of the gift number, so "AU123456"
                 ' looks for "123456.jpg".
+                Dim oldImg As Image = ShowGift.Image
                 If File.Exists(Picpath + "\" + Mid$(Winrs("giftno"), 3, 6) + ".jpg") Then
                     ShowGift.Image = Image.FromFile(Picpath + "\" + Mid$(Winrs("giftno"), 3, 6) + ".jpg")
                 Else
                     ShowGift.Image = Nothing
                 End If
+                If oldImg IsNot Nothing AndAlso oldImg IsNot ShowGift.Image Then oldImg.Dispose()
                 ' Difference is gift tickets minus paper tickets taken in. Example: exticket 120
                 ' and Paper_total 100 show "差 20 張" in red; it turns black only once the paper
                 ' total exceeds the gift total.
@@ -121,6 +123,16 @@ Partial Public Class posexchange
             End If
         End If
     End Sub
+
+    ' The lookup's connection is closed when the query fails, so later scans are not dropped as busy.
+    Private Function ExecLookup(ByVal cmd As OdbcCommand) As OdbcDataReader
+        Try
+            Return cmd.ExecuteReader
+        Catch
+            WinConn.Close()
+            Throw
+        End Try
+    End Function
 
     Private Sub exbarcode_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles exbarcode.Leave
     End Sub
