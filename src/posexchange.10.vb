@@ -176,27 +176,37 @@ Partial Public Class posexchange
                 If Write_Sector(ViPIDSTR, 0, 1, Pcoin_Data.HexSTR(d_0 & d_0)) <> "OK" Then
                     _cardPolling.StopPolling()
                     MsgBox("發卡有誤(A)", MsgBoxStyle.OkOnly, "error")
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
                 If Write_Sector(ViPIDSTR, 1, 4, Pcoin_Data.HexSTR(d_0 & d_0 & Keyhex1)) <> "OK" Then
                     _cardPolling.StopPolling()
                     MsgBox("發卡有誤(B)", MsgBoxStyle.OkOnly, "error")
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
                 If Write_Sector(ViPIDSTR, 2, 8, Pcoin_Data.HexSTR(d_2 & Keyhex1 & Keyhex1)) <> "OK" Then
                     _cardPolling.StopPolling()
                     MsgBox("發卡有誤(C)", MsgBoxStyle.OkOnly, "error")
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
 
                 If Write_Sector(ViPIDSTR, 3, 12, Pcoin_Data.HexSTR(d_0 & d_0 & d_0)) <> "OK" Then
                     _cardPolling.StopPolling()
                     MsgBox("發卡有誤(D)", MsgBoxStyle.OkOnly, "error")
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
                 If Write_Sector(ViPIDSTR, 4, 16, Pcoin_Data.HexSTR(d_3 & KeyData & Key_B)) <> "OK" Then
                     _cardPolling.StopPolling()
                     MsgBox("發卡有誤(E)", MsgBoxStyle.OkOnly, "error")
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
                 ' Sectors 0 to 3 move to newViPIDSTR and sector 4 to newViPIDSTR2. All data writes
@@ -206,24 +216,32 @@ Partial Public Class posexchange
                 If ResData = "ERROR" Then
                     _cardPolling.StopPolling()
                     MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
                 ResData = Change_ID(ViPIDSTR, newViPIDSTR, 1)
                 If ResData = "ERROR" Then
                     _cardPolling.StopPolling()
                     MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
                 ResData = Change_ID(ViPIDSTR, newViPIDSTR, 2)
                 If ResData = "ERROR" Then
                     _cardPolling.StopPolling()
                     MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
                 ResData = Change_ID(ViPIDSTR, newViPIDSTR, 3)
                 If ResData = "ERROR" Then
                     _cardPolling.StopPolling()
                     MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
                 codeB = newViPIDSTR2
@@ -231,6 +249,8 @@ Partial Public Class posexchange
                 If ResData = "ERROR" Then
                     _cardPolling.StopPolling()
                     MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
 
@@ -262,6 +282,8 @@ Partial Public Class posexchange
                     Msg.Text = "發卡有誤"
                     MsgBox("發卡有誤...", MsgBoxStyle.OkOnly, "Error")
                     _cardPolling.StopPolling()
+                    ProCard = False
+                    Call ClearData()
                     Exit Sub
                 End If
 
@@ -409,6 +431,7 @@ Partial Public Class posexchange
                 End If
 
             End If
+            ProCard = False
         End If
 
         _cardPolling.StopPolling()
