@@ -206,6 +206,22 @@ Public Class CardTests
         Assert.That(Scalar("PCOIN", "select newticket from cardno where memberno=? and storeno=5", member), [Is].EqualTo(240))
     End Sub
 
+    ' posexchange Button9: two old cards activated one after the other, the second is written and booked too.
+    <Test> Public Sub ActivateTwoOldCardsInPosexchange()
+        Dim f = Desk("Front02ToolStripMenuItem", "posexchange", "T", 1)
+        Click(f, "Button2")
+        For Each n In {Uniq(), Uniq()}
+            Dim member = "T0R" & n.ToString("000000000")
+            Dialogs.Start()
+            Click(f, "Button9")
+            Place(CardFile, Card("M", member, 5, n, 240))
+            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("激活完成")), 10000), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(Scalar("PCOIN", "select newticket from cardno where memberno=? and storeno=5", member), [Is].EqualTo(240))
+            Lift()
+        Next
+        f.Hide()
+    End Sub
+
     ' papercard: a voucher scanned, Button12, its tickets are added to the card and logged in HANDCARD.
     <Test> Public Sub BackEnterAVoucherOntoTheCard()
         Dim n = Uniq(), member = "TP" & n
