@@ -29,6 +29,7 @@ Partial Public Class pospromo
         WinConnCom.Parameters.AddWithValue("@ban", Mid(BItem, 1, 1))
         WinConnCom.Parameters.AddWithValue("@itemno", Mid(BItem, 2, 1))
         Winrs = WinConnCom.ExecuteReader
+        Try
         If Winrs.Read Then
             promoname.Text = Winrs.Item("promoname")
             promono.Text = Winrs.Item("promono")
@@ -61,8 +62,10 @@ Partial Public Class pospromo
             CoinQTY.Text = Winrs.Item("coinqty")
             GiftQTY.Text = Winrs.Item("giftqty")
         End If
-        Winrs.Close()
-        WinConn.Close()
+        Finally
+            Winrs.Close()
+            WinConn.Close()
+        End Try
 
         'Log time
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
@@ -91,6 +94,7 @@ Partial Public Class pospromo
         ' Ban "C" marks an in-store promotion. It is redeemed here without a member card, so the
         ' member fields are still empty from ClearData.
         If Mid(BItem, 1, 1) = "C" Then
+            If promono.Text = "" Then Exit Sub
             Result = MsgBox("店內活動不需插卡確定兌換嗎？", MsgBoxStyle.YesNo, "店內活動")
             If Result = MsgBoxResult.No Then
                 Exit Sub
