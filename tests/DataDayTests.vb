@@ -545,8 +545,14 @@ Public Class DataDayTests
         f.Close()
     End Sub
 
-    ' vippromo: promotions counted by promo no.; a double-click lists the members who took one.
+    ' vippromo: promotions counted by promo no.; a double-click lists the members who took one (on an empty list
+    ' it does nothing).
     <Test> Public Sub VippromoCountsPromotionsAndListsMembers()
+        Exec("PCOIN", "delete from mempromo")
+        Dim empty = Open("Front11ToolStripMenuItem1", "vippromo")
+        Raise(Grid(empty), "OnDoubleClick", EventArgs.Empty)
+        Assert.That(Ctl(empty, "GroupBox1").Visible, [Is].False)
+        empty.Close()
         Exec("PCOIN", "insert into mempromo (vtime,promono,promoname,memberno,ticketqty) values ('2026-04-01 10:00:00','91','Gala','T01000000901',10),('2026-04-02 10:00:00','91','Gala','T01000000902',15)")
         Exec("VIPCARD", "insert into member (memberno,fullname,sex,tel,birthday) values ('T01000000901','Amy Lin','F','0911','1990-01-02')")
         Dim f = Open("Front11ToolStripMenuItem1", "vippromo")

@@ -399,6 +399,25 @@ Public Class FrontDeskTests
         d.Hide()
     End Sub
 
+    ' pospromo: an in-store (C) button whose row is not keyed by its slot letter finds no promotion; a Yes to
+    ' redeeming it records nothing.
+    <Test> Public Sub PospromoInStoreButtonWithoutItsRowRecordsNothing()
+        Exec("WINGIFT", "delete from promoset where ban='C'")
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,coinqty) values ('C','Z','CZ1','Shop Gift',1,3)")
+        AppForm("pospromo").Close()
+        Dim d = OpenDesk("Front02ToolStripMenuItem", "posexchange", "T", 1)
+        Click(d, "Button13")
+        Dim f = AppForm("pospromo")
+        Dim before = Scalar("PCOIN", "select count(*) from mempromo where promono=''")
+        Dialogs.Start(DialogResult.Yes)
+        f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Shop Gift").PerformClick()
+        Dialogs.Stop()
+        Assert.That(Dialogs.Seen, Has.None.Contains("完成兌換"))
+        Assert.That(Scalar("PCOIN", "select count(*) from mempromo where promono=''"), [Is].EqualTo(before))
+        f.Close()
+        d.Hide()
+    End Sub
+
     ' combocard / csocombocard, opened from their gift counter: cancel readies it, merging waits for a card, cancel
     ' stops it, and leaving the screen while it waits asks first.
     <TestCase("T", 0, "exchange", "combocard")>

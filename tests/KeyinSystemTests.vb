@@ -503,6 +503,7 @@ Public Class KeyinSystemTests
 
     <Test> Public Sub ResetfileRebuildsIndexesForASupervisor()
         Exec("WINGIFT", "create index t_sys_idx on logstore (brano, branch)")
+        Exec("WINGIFT", "create table rskey (id int not null auto_increment primary key, code varchar(20) not null default '', unique key code (code))")
         Dim f = Open("System06ToolStripMenuItem", "resetfile")
         Dim list = CType(Ctl(f, "ListBox1"), ListBox)
         Dialogs.Start(DialogResult.Yes)
@@ -512,6 +513,8 @@ Public Class KeyinSystemTests
         Assert.That(Dialogs.Seen, Has.Some.Contains("RESET完成"))
         Assert.That(list.Items.Cast(Of Object).Select(Function(o) CStr(o)), Has.Member("create index t_sys_idx on logstore (brano,branch)"))
         Assert.That(Scalar("WINGIFT", "select count(*) from information_schema.statistics where table_schema='wingift' and index_name='t_sys_idx'"), [Is].EqualTo(2))
+        Assert.That(Scalar("WINGIFT", "select group_concat(index_name,non_unique order by index_name) from information_schema.statistics where table_schema='wingift' and table_name='rskey'"), [Is].EqualTo("code0,PRIMARY0"))
+        Exec("WINGIFT", "drop table rskey")
         f.Close()
     End Sub
 

@@ -527,13 +527,15 @@ Public Class ReportInquireTests
         Click(f, "Button2")
         Assert.That(Ctl(f, "money").Text, [Is].EqualTo("100"))
         Assert.That(Ctl(f, "outcredit").Text, [Is].EqualTo("30"))
+        ' A top-up logged after the summary stays open for the next shift.
+        Exec("PCOIN", "insert into refillcoins (mach_no,kindno,money,vtime,overtime,ban) values ('RC1','R',7,?,'','')", Now.AddMinutes(1).ToString("yyyy-MM-dd HH:mm:ss"))
         Click(f, "Button1")
         Assert.That(WaitUntil(Function() PdfCount() > pdfs, 20000), [Is].True)
         Dialogs.Start(DialogResult.Yes)
         Click(f, "Button4")
         Dialogs.Stop()
         Assert.That(Dialogs.Seen, Has.Some.Contains("完成交易"))
-        Assert.That(Scalar("PCOIN", "select count(*) from refillcoins where mach_no='RC1' and overtime=''"), [Is].EqualTo(0))
+        Assert.That(Scalar("PCOIN", "select group_concat(money) from refillcoins where mach_no='RC1' and overtime=''"), [Is].EqualTo("7"))
         Assert.That(Scalar("PCOIN", "select concat(money,'/',credit,'/',savecredit) from transreport where mach_no='RC1'"), [Is].EqualTo("100/10/30"))
         f.Close()
     End Sub
