@@ -19,6 +19,7 @@ Partial Public Class totalmach
         If PConn.State = ConnectionState.Open Then
             Exit Sub
         End If
+        If Grid1.CurrentRow Is Nothing Then Exit Sub
         listdata.Visible = True
         listdata.Text = Grid1.CurrentRow.Cells(0).Value & "  " & Grid1.CurrentRow.Cells(1).Value
         Grid2.Rows.Clear() 'do lan sau no k xoa giu lieu trong grid2
