@@ -145,14 +145,15 @@ Public Class totalmoney
         Next
         Grid1.Rows.Clear()
         PConn = New OdbcConnection(PCOINStr)
+        Try
         PConn.Open()
         SQL = "select * from system"
         pConnCom = New OdbcCommand(SQL, PConn)
         Pcrs = pConnCom.ExecuteReader
         ' The system table supplies the default token value and point value.
         If Pcrs.Read Then
-            UNPrice.Text = Pcrs.Item("coinvalue")
-            UNPoint.Text = Pcrs.Item("creditvalue")
+            UNPrice.Text = Trim(Str(Pcrs.Item("coinvalue")))
+            UNPoint.Text = Trim(Str(Pcrs.Item("creditvalue")))
         End If
         Pcrs.Close()
         SQL = "select sum(money) tmoney,sum(credit+bonus) total from transreport where vtime>=? and vtime<=?"
@@ -167,7 +168,7 @@ Public Class totalmoney
                     ' Average point value = money / (credit + bonus) over the range, rounded to 2
                     ' places. For example, 1500 / 1000 gives 1.5. When the sum is null or zero,
                     ' the creditvalue read from the system table stays in UNPoint.
-                    UNPoint.Text = Math.Round(Pcrs.Item("tmoney") / Pcrs.Item("total"), 2)
+                    UNPoint.Text = Trim(Str(Math.Round(Pcrs.Item("tmoney") / Pcrs.Item("total"), 2)))
                 End If
             End If
         End If
@@ -257,14 +258,16 @@ Public Class totalmoney
                 ' at 1.5 plus 200 tokens at 5 gives 1500 + 1000 = 2500. The last cell is the
                 ' "machno-machser" key used for sorting.
                 Grid1.Rows.Add(ShowTable(lc1, 0), ShowTable(lc1, 1), ShowTable(lc1, 2), ShowTable(lc1, 3), ShowTable(lc1, 4), Val(ShowTable(lc1, 3)) * Val(UNPoint.Text) + Val(ShowTable(lc1, 4)) * Val(UNPrice.Text), ShowTable(lc1, 0) & "-" & ShowTable(lc1, 1))
-                amount.Text = Val(amount.Text) + Val(ShowTable(lc1, 3)) * Val(UNPoint.Text) + Val(ShowTable(lc1, 4)) * Val(UNPrice.Text)
+                amount.Text = Trim(Str(Val(amount.Text) + Val(ShowTable(lc1, 3)) * Val(UNPoint.Text) + Val(ShowTable(lc1, 4)) * Val(UNPrice.Text)))
             End If
         Next
         If Grid1.Rows.Count <> 0 Then
             ' Sorts on the text key in column 6, so ordering is by string, not by number.
             Grid1.Sort(Grid1.Columns(6), System.ComponentModel.ListSortDirection.Ascending)
         End If
-        PConn.Close()
+        Finally
+            PConn.Close()
+        End Try
         MsgBox("查詢完成", MsgBoxStyle.OkOnly, "End")
 
     End Sub
