@@ -134,6 +134,7 @@ Public Class uploadrate
             Exit Sub
         End Try
 
+        Try
         SQL = "select * from balance where logbrano=? and date=?"
         ConnCom = New OdbcCommand(SQL, Conn)
         ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
@@ -197,7 +198,10 @@ Public Class uploadrate
             Grid1.Rows.Add(rs!kindno, rs!machno, rs!machine, rs!qty, rs!money, Math.Round(rs!giftcost, 2), rs!bonus, rs!ticket, rs!ticksave, rs!ticket - rs!ticksave, RATE)
         End While
         rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            Conn.Close()
+        End Try
         If Grid1.Rows.Count > 0 Then Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
         Grid1.Focus()
 
