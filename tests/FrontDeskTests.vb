@@ -64,7 +64,8 @@ Public Class FrontDeskTests
     ' tickout, then stamps the machine numbers.
     <Test> Public Sub TransmachPostsETicketsAndSaveTickets()
         Dim day = "2020-03-04"
-        Exec("PCOIN", "insert into eleticket (vdate,qty,mach_no,machno) values (?,30,'TMX1',''),(?,12,'TMX1','')", day, day)
+        ' TMX9 has no machcurr row yet, and the 9 tickets of TMX1 were stamped A00 before.
+        Exec("PCOIN", "insert into eleticket (vdate,qty,mach_no,machno) values (?,30,'TMX1',''),(?,12,'TMX1',''),(?,5,'TMX9',''),(?,9,'TMX1','A00')", day, day, day, day)
         Exec("PCOIN", "insert into saveticket (vdate,qty,mach_no,machno) values (?,8,'TMX1','')", day)
         Exec("PCOIN", "insert into machcurr (mach_no,machno,machser,machine) values ('TMX1','A01','1','Claw')")
         Dim f = Open("Front074ToolStripMenuItem", "transmach")

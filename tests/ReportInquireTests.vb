@@ -426,6 +426,8 @@ Public Class ReportInquireTests
         Exec("PCOIN", "insert into realcoins (machno,machser,machine,mach_no,qty,vdate) values ('TMH1','1','Crane','TMH01',3,'2013-04-03')")
         Exec("PCOIN", "insert into eleticket (machno,machser,machine,mach_no,qty,vdate) values ('TMH1','1','Crane','TMH01',9,'2013-04-03')")
         Dim f = Open("Inquire10ToolStripMenuItem", "totalmach")
+        Raise(Grid(f), "OnDoubleClick", EventArgs.Empty)   ' nothing listed yet
+        Assert.That(Ctl(f, "listdata").Visible, [Is].False)
         Range(f, "2013-04-01", "2013-04-30")
         Dialogs.Start()
         Click(f, "button1")
@@ -506,7 +508,10 @@ Public Class ReportInquireTests
         Dialogs.Start()
         Click(f, "Button1")
         Assert.That(Dialogs.Seen, Has.Some.Contains("日期有誤"))
-        SetText(f, "begdate", "2012-03-01")
+        SetText(f, "begdate", "2012-03-01", "Memberno", "TR")
+        Click(f, "Button1")
+        Assert.That(Dialogs.Seen, Has.Some.Contains("查無此卡號"))
+        SetText(f, "Memberno", "TRL123")
         Click(f, "Button1")
         Dialogs.Stop()
         Assert.That(Rows(f, "GRID1"), Has.Some.StartsWith("2012-03-03 10:00:00|ATM1|25|0|0|0|儲值"))
@@ -560,12 +565,16 @@ Public Class ReportInquireTests
     End Sub
 
     <Test> Public Sub TransatmShowsAtmTakingsPrintsAndClosesTheShift()
-        Exec("WINGIFT", "insert into atmip (machno,machine,kindno) values ('TA1','Atm','B')")
+        Exec("WINGIFT", "insert into atmip (machno,machine,kindno) values ('TA1','Atm','B'),('TA0','Atm0','B')")
         Exec("PCOIN", "insert into refillcoins (mach_no,kindno,money,credit,bonus,member_no,vtime,overtime,ban) values ('TA1','B',200,20,4,'MEMTA00000001','2020-03-03 10:00:00','','')")
         Exec("PCOIN", "insert into tradecoins (mach_no,kindno,credit,vtime,overtime) values ('TA1','F',15,'2020-03-03 12:00:00','')")
         Dim pdfs = PdfCount()
         Dim f = Open("Inquire14ToolStripMenuItem", "transatm")
+        CType(Ctl(f, "atm"), ComboBox).SelectedItem = "TA0-Atm0"
+        Click(f, "Button2")
+        ' Another ATM's summary and its close button go when TA1 is picked.
         CType(Ctl(f, "atm"), ComboBox).SelectedItem = "TA1-Atm"
+        Assert.That(Ctl(f, "Button4").Visible, [Is].False)
         Assert.That(Rows(f, "Grid1"), Has.Some.StartsWith("2020-03-03 10:00:00|ATM儲值||200|20|4|"))
         Click(f, "Button2")
         Assert.That(Ctl(f, "money").Text, [Is].EqualTo("200"))
