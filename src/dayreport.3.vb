@@ -10,8 +10,7 @@ Partial Public Class dayreport
         ' starting over the first.
         If pConn.State = ConnectionState.Open Then Exit Sub
         ' Str turns the typed year into a number and back, and Trim drops the sign space Str adds.
-        ' A typed "0113" becomes "113". Text that is not a number throws here, before any grid is
-        ' touched.
+        ' A typed "0113" becomes "113". Text that is not a number becomes 0.
         byy.Text = Trim(Str(Val(byy.Text)))
         ' The value is padded on the left and its last two characters kept. "7" becomes "07", and
         ' "123" becomes "23".

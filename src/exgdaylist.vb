@@ -123,8 +123,7 @@ Public Class exgdaylist
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Str adds a leading space for positive numbers, which Trim removes, so "2024" stays
-        ' "2024". Empty or non-numeric year text raises an error here, before any connection is
-        ' opened.
+        ' "2024". Empty or non-numeric year text becomes 0.
         byy.Text = Trim(Str(Val(byy.Text)))
         ' Left-pads to two digits: "3" becomes "03" and "12" stays "12".
         bmm.Text = Microsoft.VisualBasic.Right("00" + Trim(bmm.Text), 2)

@@ -137,7 +137,7 @@ Public Class headreport
         If PConn.State = ConnectionState.Open Then
             Exit Sub
         End If
-        ' Str converts the text to a number and back, so a non-numeric year throws here. Day and
+        ' Val turns the text into a number, so a non-numeric or empty year becomes 0. Day and
         ' month are left-padded, so "3" becomes "03" and an empty box becomes "00".
         byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Strings.Right(("00" & Trim(bmm.Text)), 2)

@@ -207,7 +207,7 @@ Public Class machseek
         If PConn.State = ConnectionState.Open Then
             Exit Sub
         End If
-        ' Any error, including a year box that is not numeric at the Str call, jumps to err1.
+        ' Any error jumps to err1.
         ' There the connection is closed and the error is shown in a message box.
         On Error GoTo err1
         byy.Text = Trim(Str(Val(byy.Text)))

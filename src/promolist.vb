@@ -152,7 +152,7 @@ Public Class promolist
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Str on the typed year turns it into a number, so a non-numeric year throws here.
+        ' Val turns the typed year into a number, so a non-numeric or empty year becomes 0.
         byy.Text = Trim(Str(Val(byy.Text)))
         ' Pads to two digits, so 5 becomes 05. It also keeps only the last two characters.
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
