@@ -27,6 +27,7 @@ Partial Public Class memberpromo
         WinConnCom.Parameters.AddWithValue("ban", Mid(BItem, 1, 1))
         WinConnCom.Parameters.AddWithValue("itemno", Mid(BItem, 2, 1))
         Winrs = WinConnCom.ExecuteReader
+        Try
         If Winrs.Read = True Then
             promoname.Text = Winrs("promoname")
             promono.Text = Winrs("promono")
@@ -60,8 +61,10 @@ Partial Public Class memberpromo
 
         End If
 
-        Winrs.Close()
-        WinConn.Close()
+        Finally
+            Winrs.Close()
+            WinConn.Close()
+        End Try
         ' Str(9) gives " 9". Trim and Right("00" & ..., 2) turn it into "09", so every part is
         ' fixed-width and compares correctly as a string.
         LogTime = Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Str(Second(TimeOfDay))), 2)
@@ -90,6 +93,7 @@ Partial Public Class memberpromo
         ' Ban "C" is an in-store promotion. It is redeemed after one confirmation, with no card
         ' read.
         If Mid(BItem, 1, 1) = "C" Then
+            If promono.Text = "" Then Exit Sub
             Result = MsgBox("店內活動不需插卡確定兌換嗎？", MsgBoxStyle.YesNo, "店內活動")
             If Result = vbNo Then Exit Sub
 
