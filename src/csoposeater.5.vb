@@ -512,7 +512,7 @@ Partial Public Class csoposeater
             ' The Asc code is turned into hex and then into bytes. One or two hex digits make one
             ' byte, and four digits make two bytes with the first pair sent first. For example,
             ' Chr(12) gives "C", which is padded to "0C" and sent as the single byte 0x0C.
-            Display_DataHEX = Hex(Asc(Mid(LCD_Data, i, 1)))
+            Display_DataHEX = Hex(Asc(Mid(LCD_Data, i, 1)) And &HFFFF)
 
             If userlogin.Win7ok = False Then
             End If
