@@ -400,15 +400,17 @@ Public Class FrontDeskTests
         d.Hide()
     End Sub
 
-    ' pospromo: an in-store (C) button whose row is not keyed by its slot letter finds no promotion; a Yes to
+    ' memberpromo / pospromo: an in-store (C) button whose row is not keyed by its slot letter finds no promotion; a Yes to
     ' redeeming it records nothing.
-    <Test> Public Sub PospromoInStoreButtonWithoutItsRowRecordsNothing()
+    <TestCase(0, "exchange", "memberpromo")>
+    <TestCase(1, "posexchange", "pospromo")>
+    Public Sub PospromoInStoreButtonWithoutItsRowRecordsNothing(pos As Integer, desk As String, form As String)
         Exec("WINGIFT", "delete from promoset where ban='C'")
         Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,coinqty) values ('C','Z','CZ1','Shop Gift',1,3)")
-        AppForm("pospromo").Close()
-        Dim d = OpenDesk("Front02ToolStripMenuItem", "posexchange", "T", 1)
+        AppForm(form).Close()
+        Dim d = OpenDesk("Front02ToolStripMenuItem", desk, "T", pos)
         Click(d, "Button13")
-        Dim f = AppForm("pospromo")
+        Dim f = AppForm(form)
         Dim before = Scalar("PCOIN", "select count(*) from mempromo where promono=''")
         Dialogs.Start(DialogResult.Yes)
         f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Shop Gift").PerformClick()
