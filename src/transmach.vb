@@ -147,6 +147,7 @@ Partial Public Class transmach
         EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" + Trim(EMM.Text), 2)
         Grid1.Rows.Clear()
+        Panel2.Enabled = False
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
 
@@ -188,6 +189,7 @@ Partial Public Class transmach
         Pcrs.Close()
 
         WinConn.Close()
+        Panel2.Enabled = True
         MsgBox("done")
     End Sub
 
@@ -532,6 +534,7 @@ Partial Public Class transmach
         EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" + Trim(EMM.Text), 2)
         Grid1.Rows.Clear()
+        Panel2.Enabled = False
         PConn = New OdbcConnection(PCOINStr)
         PConn.Open()
         WinConn = New OdbcConnection(WinGiftStr)
@@ -557,6 +560,7 @@ Partial Public Class transmach
         Pcrs.Close()
         PConn.Close()
         WinConn.Close()
+        Panel2.Enabled = True
         MsgBox("done")
     End Sub
 
@@ -573,6 +577,7 @@ Partial Public Class transmach
         EYY.Text = Trim(Str(Val(EYY.Text)))
         EMM.Text = Microsoft.VisualBasic.Right("00" + Trim(EMM.Text), 2)
         Grid1.Rows.Clear()
+        Panel2.Enabled = False
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
         ptick.Text = 0
@@ -597,6 +602,7 @@ Partial Public Class transmach
         End While
         Pcrs.Close()
         WinConn.Close()
+        Panel2.Enabled = True
         MsgBox("done")
     End Sub
 End Class
