@@ -274,13 +274,14 @@ Public Class transatm
         Grid2.Rows.Clear()
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
-        ' Voided top-ups (ban='*') are left out of the shift totals. The tradecoins query below
-        ' applies no ban filter.
-        SQL = "select mach_no,kindno,promono,promoname,sum(money) tmoney,sum(credit) tcredit,sum(bonus) tbonus from refillcoins where mach_no=? and overtime='' and ban<>'*' group by  kindno,promono "
+        ' Voided top-ups (ban='*') and rows logged after this summary time are left out of the
+        ' shift totals. The tradecoins query below applies no ban filter.
+        SQL = "select mach_no,kindno,promono,promoname,sum(money) tmoney,sum(credit) tcredit,sum(bonus) tbonus from refillcoins where mach_no=? and overtime='' and ban<>'*' and vtime<=? group by  kindno,promono "
         pConnCom = New OdbcCommand(SQL, pConn)
         ' ODBC parameters are positional. The "?" names are ignored, so the order of the adds must
         ' match the order of the placeholders.
         pConnCom.Parameters.AddWithValue("?", BoothNo)
+        pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
         Pcrs = pConnCom.ExecuteReader()
         While Pcrs.Read()
 
@@ -324,9 +325,10 @@ Public Class transatm
         End While
         Pcrs.Close()
 
-        SQL = "select mach_no,kindno,promono,promoname,sum(money) tmoney,sum(credit) tcredit,sum(bonus) tbonus from tradecoins where mach_no=? and overtime='' group by  kindno,promono "
+        SQL = "select mach_no,kindno,promono,promoname,sum(money) tmoney,sum(credit) tcredit,sum(bonus) tbonus from tradecoins where mach_no=? and overtime='' and vtime<=? group by  kindno,promono "
         pConnCom = New OdbcCommand(SQL, pConn)
         pConnCom.Parameters.AddWithValue("?", BoothNo)
+        pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
         Pcrs = pConnCom.ExecuteReader()
         While Pcrs.Read()
 
@@ -386,21 +388,22 @@ Public Class transatm
 
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
-        ' Every row of this machine with an empty overtime is closed here. That includes rows that
-        ' arrived after the summary was built, even though the totals come from the labels as last
-        ' shown.
-        SQL = "update refillcoins set overtime=? where mach_no=? and overtime=''"
+        ' Only open rows of this machine logged up to the summary time are closed here, matching
+        ' the totals, which come from the labels as last shown.
+        SQL = "update refillcoins set overtime=? where mach_no=? and overtime='' and vtime<=?"
         pConnCom = New OdbcCommand(SQL, pConn)
         ' The cutoff stamp is LogDay and LogTime as set when the summary was built in Button2, not
         ' the moment of this click. The report row gets the same value, so the closed transaction
         ' rows and the report share one timestamp.
         pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
         pConnCom.Parameters.AddWithValue("?", BoothNo)
+        pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
         pConnCom.ExecuteNonQuery()
-        SQL = "update tradecoins set overtime=? where mach_no=? and overtime=''"
+        SQL = "update tradecoins set overtime=? where mach_no=? and overtime='' and vtime<=?"
         pConnCom = New OdbcCommand(SQL, pConn)
         pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
         pConnCom.Parameters.AddWithValue("?", BoothNo)
+        pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
         pConnCom.ExecuteNonQuery()
 
 
