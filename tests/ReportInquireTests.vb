@@ -579,13 +579,15 @@ Public Class ReportInquireTests
         Click(f, "Button2")
         Assert.That(Ctl(f, "money").Text, [Is].EqualTo("200"))
         Assert.That(Ctl(f, "coinfill").Text, [Is].EqualTo("15"))
+        ' A coin fill logged after the summary stays open for the next shift.
+        Exec("PCOIN", "insert into tradecoins (mach_no,kindno,credit,vtime,overtime) values ('TA1','F',9,?,'')", Now.AddMinutes(1).ToString("yyyy-MM-dd HH:mm:ss"))
         Click(f, "Button1")
         Assert.That(WaitUntil(Function() PdfCount() > pdfs, 20000), [Is].True)
         Dialogs.Start(DialogResult.Yes)
         Click(f, "Button4")
         Dialogs.Stop()
         Assert.That(Dialogs.Seen, Has.Some.Contains("完成交易"))
-        Assert.That(Scalar("PCOIN", "select count(*) from tradecoins where mach_no='TA1' and overtime=''"), [Is].EqualTo(0))
+        Assert.That(Scalar("PCOIN", "select group_concat(credit) from tradecoins where mach_no='TA1' and overtime=''"), [Is].EqualTo("9"))
         Assert.That(Scalar("PCOIN", "select concat(money,'/',coinfill) from transreport where mach_no='TA1'"), [Is].EqualTo("200/15"))
         f.Close()
     End Sub
