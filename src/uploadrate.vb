@@ -86,6 +86,7 @@ Public Class uploadrate
 
 
         ' Load shows the stored rate without recomputing it. Only Button1 recalculates rates.
+        Try
         SQL = "Select * from statistic where date=? and logbrano=? order by machno"
         Grid1.Rows.Clear()
         ConnCom = New OdbcCommand(SQL, Conn)
@@ -105,7 +106,10 @@ Public Class uploadrate
             Grid1.Rows.Add(rs!kindno, rs!machno, rs!machine, rs!qty, rs!money, Math.Round(rs!giftcost, 2), rs!bonus, rs!ticket, rs!ticksave, rs!ticket - rs!ticksave, rs!rate)
         End While
         rs.Close()
-        Conn.Close()
+        Finally
+            If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
+            Conn.Close()
+        End Try
         If Grid1.Rows.Count > 0 Then Grid1.CurrentCell = Grid1.Rows(0).Cells(0)
         Grid1.Focus()
 
