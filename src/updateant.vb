@@ -101,8 +101,8 @@ Public Class updateant
                 ' Repaints the counter and lets the Stop button's click set PressSTOP.
                 Application.DoEvents()
                 Txt_Str = "{" & Chr(34) & "method" & Chr(34) & ":" & Chr(34) & "central.renewcardinfo" & Chr(34) & "," & Chr(34) & "data" & Chr(34) & ":" & "{" & Chr(34) & "memberno" & _
-                          Chr(34) & ":" & Chr(34) & rs.Item("memberno") & Chr(34) & "," & Chr(34) & "member_no" & Chr(34) & ":" & Chr(34) & rs.Item("member_no") & Chr(34) & "," & Chr(34) & "card_no" & Chr(34) & ":" & Chr(34) & rs.Item("card_no") & Chr(34) & "," & Chr(34) & "giftcard_no" & _
-                          Chr(34) & ":" & Chr(34) & rs.Item("giftcard_no") & Chr(34) & "," & Chr(34) & "lastbrano" & Chr(34) & ":" & Chr(34) & userlogin.Branch_NO & Chr(34) & "}" & "}"
+                          Chr(34) & ":" & Chr(34) & JStr(rs.Item("memberno")) & Chr(34) & "," & Chr(34) & "member_no" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("member_no")) & Chr(34) & "," & Chr(34) & "card_no" & Chr(34) & ":" & Chr(34) & JStr(rs.Item("card_no")) & Chr(34) & "," & Chr(34) & "giftcard_no" & _
+                          Chr(34) & ":" & Chr(34) & JStr(rs.Item("giftcard_no")) & Chr(34) & "," & Chr(34) & "lastbrano" & Chr(34) & ":" & Chr(34) & userlogin.Branch_NO & Chr(34) & "}" & "}"
                 HttpClient = CreateObject("MSXML2.ServerXMLHTTP") ' 建立物件
                 ' Resolve, connect, send and receive timeouts, 10000 ms each.
                 HttpClient.SetTimeOuts(10000, 10000, 10000, 10000) '做timeout設定
@@ -195,7 +195,7 @@ dbErr:
         PressSTOP = 1
     End Sub
 
-    Private Function JStr(ByVal v As Object) As String
+    Friend Shared Function JStr(ByVal v As Object) As String
         If IsDBNull(v) OrElse v Is Nothing Then Return ""
         Return CStr(v).Replace("\", "\\").Replace(Chr(34), "\" & Chr(34)).Replace(vbCr, "\r").Replace(vbLf, "\n").Replace(vbTab, "\t")
     End Function
