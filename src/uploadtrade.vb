@@ -165,24 +165,24 @@ Public Class uploadtrade
                 Txt_Str = "{" & Chr(34) & "method" & Chr(34) & ":" & Chr(34) & "central.insert" & Chr(34) & "," & Chr(34) & "data" & Chr(34) & ":{" _
                 & Chr(34) & "issuedate" & Chr(34) & ":" & Chr(34) & rs("issuedate") & "T00:00:00" & Chr(34) & "," _
                 & Chr(34) & "lastdate" & Chr(34) & ":" & Chr(34) & rs("lastdate") & "T00:00:00" & Chr(34) & "," _
-                & Chr(34) & "memberno" & Chr(34) & ":" & Chr(34) & rs("memberno") & Chr(34) & "," _
-                & Chr(34) & "ban" & Chr(34) & ":" & Chr(34) & rs("ban") & Chr(34) & "," _
-                & Chr(34) & "lasttime" & Chr(34) & ":" & Chr(34) & rs("lasttime") & Chr(34) & "," _
-                & Chr(34) & "cardkind" & Chr(34) & ":" & Chr(34) & rs("cardkind") & Chr(34) & "," _
-                & Chr(34) & "class" & Chr(34) & ":" & Chr(34) & rs("class") & Chr(34) & "," _
+                & Chr(34) & "memberno" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("memberno")) & Chr(34) & "," _
+                & Chr(34) & "ban" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("ban")) & Chr(34) & "," _
+                & Chr(34) & "lasttime" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("lasttime")) & Chr(34) & "," _
+                & Chr(34) & "cardkind" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("cardkind")) & Chr(34) & "," _
+                & Chr(34) & "class" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("class")) & Chr(34) & "," _
                 & Chr(34) & "storeno" & Chr(34) & ":" & rs("storeno") & "," _
                 & Chr(34) & "cardno" & Chr(34) & ":" & rs("cardno") & "," _
                 & Chr(34) & "amount" & Chr(34) & ":" & rs("amount") & "," _
                 & Chr(34) & "newcredit" & Chr(34) & ":" & rs("newcredit") & "," _
                 & Chr(34) & "newbonus" & Chr(34) & ":" & rs("newbonus") & "," _
                 & Chr(34) & "newticket" & Chr(34) & ":" & rs("newticket") & "," _
-                & Chr(34) & "bday" & Chr(34) & ":" & Chr(34) & rs("bday") & Chr(34) & "," _
+                & Chr(34) & "bday" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("bday")) & Chr(34) & "," _
                 & Chr(34) & "avlcredit" & Chr(34) & ":" & rs("avlcredit") & "," _
                 & Chr(34) & "mark" & Chr(34) & ":" & Chr(34) & "" & Chr(34) & "," _
                 & Chr(34) & "lastpoint" & Chr(34) & ":" & rs("lastpoint") & "," _
-                & Chr(34) & "card_no" & Chr(34) & ":" & Chr(34) & rs("card_no") & Chr(34) & "," _
-                & Chr(34) & "member_no" & Chr(34) & ":" & Chr(34) & rs("member_no") & Chr(34) & "," _
-                & Chr(34) & "giftcard_no" & Chr(34) & ":" & Chr(34) & rs("giftcard_no") & Chr(34) & "," _
+                & Chr(34) & "card_no" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("card_no")) & Chr(34) & "," _
+                & Chr(34) & "member_no" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("member_no")) & Chr(34) & "," _
+                & Chr(34) & "giftcard_no" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("giftcard_no")) & Chr(34) & "," _
                 & Chr(34) & "brano" & Chr(34) & ":" & Chr(34) & userlogin.Branch_NO & Chr(34) & "," _
                 & Chr(34) & "lastbrano" & Chr(34) & ":" & Chr(34) & userlogin.Branch_NO & Chr(34) & "}" _
                 & "}"
@@ -212,24 +212,24 @@ Public Class uploadtrade
                     Txt_Str = "{" & Chr(34) & "method" & Chr(34) & ":" & Chr(34) & "central.insert" & Chr(34) & "," & Chr(34) & "data" & Chr(34) & ":{" _
                     & Chr(34) & "issuedate" & Chr(34) & ":" & Chr(34) & rs("issuedate") & "T00:00:00" & Chr(34) & "," _
                     & Chr(34) & "lastdate" & Chr(34) & ":" & Chr(34) & rs("lastdate") & "T00:00:00" & Chr(34) & "," _
-                    & Chr(34) & "memberno" & Chr(34) & ":" & Chr(34) & rs("memberno") & Chr(34) & "," _
-                    & Chr(34) & "ban" & Chr(34) & ":" & Chr(34) & rs("ban") & Chr(34) & "," _
-                    & Chr(34) & "lasttime" & Chr(34) & ":" & Chr(34) & rs("lasttime") & Chr(34) & "," _
-                    & Chr(34) & "cardkind" & Chr(34) & ":" & Chr(34) & rs("cardkind") & Chr(34) & "," _
-                    & Chr(34) & "class" & Chr(34) & ":" & Chr(34) & rs("class") & Chr(34) & "," _
+                    & Chr(34) & "memberno" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("memberno")) & Chr(34) & "," _
+                    & Chr(34) & "ban" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("ban")) & Chr(34) & "," _
+                    & Chr(34) & "lasttime" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("lasttime")) & Chr(34) & "," _
+                    & Chr(34) & "cardkind" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("cardkind")) & Chr(34) & "," _
+                    & Chr(34) & "class" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("class")) & Chr(34) & "," _
                     & Chr(34) & "storeno" & Chr(34) & ":" & rs("storeno") & "," _
                     & Chr(34) & "cardno" & Chr(34) & ":" & rs("cardno") & "," _
                     & Chr(34) & "amount" & Chr(34) & ":" & rs("amount") & "," _
                     & Chr(34) & "newcredit" & Chr(34) & ":" & rs("newcredit") & "," _
                     & Chr(34) & "newbonus" & Chr(34) & ":" & rs("newbonus") & "," _
                     & Chr(34) & "newticket" & Chr(34) & ":" & rs("newticket") & "," _
-                    & Chr(34) & "bday" & Chr(34) & ":" & Chr(34) & rs("bday") & Chr(34) & "," _
+                    & Chr(34) & "bday" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("bday")) & Chr(34) & "," _
                     & Chr(34) & "avlcredit" & Chr(34) & ":" & rs("avlcredit") & "," _
                     & Chr(34) & "mark" & Chr(34) & ":" & Chr(34) & "" & Chr(34) & "," _
                     & Chr(34) & "lastpoint" & Chr(34) & ":" & rs("lastpoint") & "," _
-                    & Chr(34) & "card_no" & Chr(34) & ":" & Chr(34) & rs("card_no") & Chr(34) & "," _
-                    & Chr(34) & "member_no" & Chr(34) & ":" & Chr(34) & rs("member_no") & Chr(34) & "," _
-                    & Chr(34) & "giftcard_no" & Chr(34) & ":" & Chr(34) & rs("giftcard_no") & Chr(34) & "," _
+                    & Chr(34) & "card_no" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("card_no")) & Chr(34) & "," _
+                    & Chr(34) & "member_no" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("member_no")) & Chr(34) & "," _
+                    & Chr(34) & "giftcard_no" & Chr(34) & ":" & Chr(34) & updateant.JStr(rs("giftcard_no")) & Chr(34) & "," _
                     & Chr(34) & "brano" & Chr(34) & ":" & Chr(34) & userlogin.Branch_NO & Chr(34) & "," _
                     & Chr(34) & "lastbrano" & Chr(34) & ":" & Chr(34) & userlogin.Branch_NO & Chr(34) & "}" _
                     & "}"
