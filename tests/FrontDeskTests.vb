@@ -404,7 +404,7 @@ Public Class FrontDeskTests
     ' redeeming it records nothing.
     <TestCase(0, "exchange", "memberpromo")>
     <TestCase(1, "posexchange", "pospromo")>
-    Public Sub PospromoInStoreButtonWithoutItsRowRecordsNothing(pos As Integer, desk As String, form As String)
+    Public Sub PromoInStoreButtonWithoutItsRowRecordsNothing(pos As Integer, desk As String, form As String)
         Exec("WINGIFT", "delete from promoset where ban='C'")
         Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,coinqty) values ('C','Z','CZ1','Shop Gift',1,3)")
         AppForm(form).Close()
