@@ -469,6 +469,8 @@ Public Class machine
             ' first page again.
             Page = 0
         End If
+        font.Dispose()
+        FONTH.Dispose()
     End Sub
 
     Private Sub Grid1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.SelectionChanged
