@@ -13,7 +13,9 @@ Module GridPrint
         Dim first As Integer = page * lines
         Dim line As Integer = 1
         Dim i, c As Integer
-        G.DrawString("(" & title & ")", New Font("新細明體", 14), Brushes.Black, 310, 16 * line)
+        Dim head As New Font("新細明體", 14)
+        G.DrawString("(" & title & ")", head, Brushes.Black, 310, 16 * line)
+        head.Dispose()
         line = line + 2
         G.DrawString(GLanguage.GLang(userlogin.Area_Loca, "msgprintdate") & " : " & printed, font, Brushes.Black, 10, 16 * line)
         G.DrawString("報表月份: " & month, font, Brushes.Black, 320, 16 * line)
