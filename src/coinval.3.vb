@@ -42,6 +42,7 @@ ERR1:
         RowList = PrintGridPage(e, Me.Text, LogDay & " " & LogTime, yy.Text & "/" & mm.Text, Grid1, Page, Lines, font)
         If e.HasMorePages Then
             Page = Page + 1
+            font.Dispose()
             Exit Sub
         End If
         RowList = RowList + 1
@@ -56,6 +57,7 @@ ERR1:
             RowList = RowList + 1
         Next
         Page = 0
+        font.Dispose()
     End Sub
 
 End Class
