@@ -195,6 +195,7 @@ ErrHand:
         RowList = PrintGridPage(e, Me.Text, LogDay & " " & LogTime, yy.Text & "/" & mm.Text, Grid1, Page, Lines, font)
         If e.HasMorePages Then
             Page = Page + 1
+            font.Dispose()
             Exit Sub
         End If
         RowList = RowList + 1
@@ -205,6 +206,7 @@ ErrHand:
             End If
         Next
         Page = 0
+        font.Dispose()
     End Sub
 
 End Class
