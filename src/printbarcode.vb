@@ -851,6 +851,7 @@ L0:
             Lines = 16
             RowList = 0
         End If
+        printFont.Dispose() : printFont1.Dispose() : printFont2.Dispose() : barFN.Dispose()
     End Sub
 
     ''' <summary>
@@ -957,6 +958,7 @@ L0:
             Lines = 36
             RowList = 0
         End If
+        printFont.Dispose() : printFont1.Dispose() : printFont2.Dispose() : barFN.Dispose()
     End Sub
 
     ''' <summary>
