@@ -407,6 +407,7 @@ L0:
         Dim ptFont2 As New Font("新細明體", 10)
         Dim g As Graphics = e.Graphics
         If Grid2.Rows.Count = 0 Then
+            ptFont.Dispose() : ptFont1.Dispose() : ptFont2.Dispose()
             Exit Sub
         End If
         Count = Page * Lines    ' 計算行數
@@ -473,6 +474,7 @@ L0:
             e.HasMorePages = False
             Page = 0
         End If
+        ptFont.Dispose() : ptFont1.Dispose() : ptFont2.Dispose()
     End Sub
 
     Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
