@@ -704,7 +704,7 @@ ErrHandler:
             ' Resetting Page makes the next print or preview start at page 1.
             Page = 0
         End If
-
+        sPrintFont10.Dispose() : sPrintFont12.Dispose() : sPrintFont16.Dispose()
     End Sub
 
     Private Sub sPrintPre_Load(sender As System.Object, e As System.EventArgs) Handles sPrintPre.Load
