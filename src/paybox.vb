@@ -515,10 +515,12 @@ err_Renamed:
             e.HasMorePages = False
             Page = 0
         End If
+        mFont.Dispose() : mFont1.Dispose()
         Exit Sub
 
 err_Renamed:
         MsgBox(Err.Number & Err.Description, MsgBoxStyle.OkOnly, "error" & PTN & " " & TotalLines)
+        mFont.Dispose() : mFont1.Dispose()
 
     End Sub
 End Class
