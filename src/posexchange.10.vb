@@ -35,7 +35,7 @@ Partial Public Class posexchange
         of_Card_no = ""
         '---------------------------------------------------------------------------------------------------
         On Error GoTo Err_nn
-        ' ProCard blocks re-entry while a card is being processed. The error handler clears it.
+        ' ProCard blocks re-entry while a card is being processed. Every exit clears it.
         If ProCard = False Then
             ProCard = True
             ' Sector 5 holds the member number at offset 11 and the Card_bir field at offset 3.
@@ -47,6 +47,7 @@ Partial Public Class posexchange
 
                 MsgBox("卡片讀取有誤", MsgBoxStyle.OkOnly, "Error")
                 _cardPolling.StopPolling()
+                ProCard = False
                 Call ClearData()
                 Exit Sub
             Else
@@ -58,6 +59,7 @@ Partial Public Class posexchange
                     MsgBox("卡片非會員卡或FUNd83無法激活使用", MsgBoxStyle.OkOnly, "Error")
 
                     _cardPolling.StopPolling()
+                    ProCard = False
                     Call ClearData()
 
                     Exit Sub
@@ -70,6 +72,7 @@ Partial Public Class posexchange
                     _cardPolling.StopPolling()
                     MsgBox("卡片讀取有誤", MsgBoxStyle.OkOnly, "Error")
                     _cardPolling.StopPolling()
+                    ProCard = False
                     Call ClearData()
                     Exit Sub
                 Else
@@ -79,6 +82,7 @@ Partial Public Class posexchange
                         _cardPolling.StopPolling()
                         MsgBox("卡片非正常卡無法使用", MsgBoxStyle.OkOnly, "Error")
                         _cardPolling.StopPolling()
+                        ProCard = False
                         Call ClearData()
                         Exit Sub
                     End If
@@ -89,6 +93,7 @@ Partial Public Class posexchange
                         _cardPolling.StopPolling()
                         MsgBox("卡片重覆激活", MsgBoxStyle.OkOnly, "Error")
                         _cardPolling.StopPolling()
+                        ProCard = False
                         Call ClearData()
                         Exit Sub
                     End If
