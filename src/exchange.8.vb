@@ -53,7 +53,7 @@ Partial Public Class exchange
         InsrtMSG.Visible = False
 
         On Error GoTo ErrHandle
-        ' ProCard is set to True here and cleared only in ErrHandle. While it stays True the whole
+        ' ProCard is set to True here and cleared on every exit. While it stays True the whole
         ' block is skipped and execution drops straight into the ErrHandle steps.
         If ProCard = False Then
 
@@ -64,6 +64,7 @@ Partial Public Class exchange
                 Call _cardPolling.StopPolling()
                 MsgBox("卡片讀取有誤", MsgBoxStyle.OkOnly, "Error")
                 Call _cardPolling.StopPolling()
+                ProCard = False
                 ClearData()
                 Exit Sub
             End If
@@ -75,6 +76,7 @@ Partial Public Class exchange
                 Call _cardPolling.StopPolling()
                 MsgBox("卡片非會員卡或FUNd83無法激活使用", MsgBoxStyle.OkOnly, "Error")
                 Call _cardPolling.StopPolling()
+                ProCard = False
                 ClearData()
                 Exit Sub
             End If
@@ -86,6 +88,7 @@ Partial Public Class exchange
                 Call _cardPolling.StopPolling()
                 MsgBox("卡片讀取有誤", MsgBoxStyle.OkOnly, "Error")
                 Call _cardPolling.StopPolling()
+                ProCard = False
                 ClearData()
                 Exit Sub
             End If
@@ -94,6 +97,7 @@ Partial Public Class exchange
                 Call _cardPolling.StopPolling()
                 MsgBox("卡片非正常卡無法使用", MsgBoxStyle.OkOnly, "Error")
                 Call _cardPolling.StopPolling()
+                ProCard = False
                 ClearData()
                 Exit Sub
             End If
@@ -103,6 +107,7 @@ Partial Public Class exchange
                 Call _cardPolling.StopPolling()
                 MsgBox("卡片重覆激活", MsgBoxStyle.OkOnly, "Error")
                 Call _cardPolling.StopPolling()
+                ProCard = False
                 ClearData()
                 Exit Sub
             End If
@@ -191,30 +196,40 @@ Partial Public Class exchange
             If Write_Sector(ViPIDSTR, 0, 1, HexSTR(infoA & infoA)) <> "OK" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("發卡有誤(A)", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
             If Write_Sector(ViPIDSTR, 1, 4, HexSTR(infoA & infoA & FunCard_ID)) <> "OK" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("發卡有誤(B)", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
             If Write_Sector(ViPIDSTR, 2, 8, HexSTR(infoC & FunCard_ID & FunCard_ID)) <> "OK" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("發卡有誤(C)", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
             If Write_Sector(ViPIDSTR, 3, 12, HexSTR(infoA & infoA & infoA)) <> "OK" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("發卡有誤(D)", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
             If Write_Sector(ViPIDSTR, 4, 16, HexSTR(infoB & CardTicket & infoD)) <> "OK" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("發卡有誤(E)", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
@@ -227,6 +242,8 @@ Partial Public Class exchange
             If ResData = "ERROR" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
@@ -234,6 +251,8 @@ Partial Public Class exchange
             If ResData = "ERROR" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
@@ -241,6 +260,8 @@ Partial Public Class exchange
             If ResData = "ERROR" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
@@ -248,6 +269,8 @@ Partial Public Class exchange
             If ResData = "ERROR" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
@@ -256,6 +279,8 @@ Partial Public Class exchange
             If ResData = "ERROR" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
@@ -287,6 +312,8 @@ Partial Public Class exchange
                 MsgBox("發卡有誤...", MsgBoxStyle.OkOnly, "Error")
 
                 Call _cardPolling.StopPolling()
+                ProCard = False
+                ClearData()
                 Exit Sub
             End If
 
@@ -480,6 +507,7 @@ Partial Public Class exchange
             End If
 
 
+            ProCard = False
             Call _cardPolling.StopPolling()
             MsgBox("激活完成", MsgBoxStyle.OkOnly, "結束")
             Exit Sub
