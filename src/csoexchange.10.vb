@@ -44,7 +44,7 @@ Partial Public Class csoexchange
         '傳入寫入IC卡
         On Error GoTo err_Renamecard
         ' ProCard blocks a second run while one is in progress. A call made while it is True
-        ' returns at once. Only the error handler sets it back to False.
+        ' returns at once. Every exit sets it back to False.
         If ProCard = False Then
             ProCard = True
             ResData = RF_Read(ViPIDSTR, 5, 3)
@@ -52,6 +52,7 @@ Partial Public Class csoexchange
                 _cardPolling.StopPolling()
                 MsgBox("卡片讀取有誤", , "Error")
                 _cardPolling.StopPolling()
+                ProCard = False
                 ClearData()
                 Exit Sub
             Else
@@ -62,6 +63,7 @@ Partial Public Class csoexchange
                     _cardPolling.StopPolling()
                     MsgBox("卡片非會員卡或FUNd83無法激活使用", , "Error")
                     _cardPolling.StopPolling()
+                    ProCard = False
                     ClearData()
                     Exit Sub
                 End If
@@ -71,6 +73,7 @@ Partial Public Class csoexchange
                     _cardPolling.StopPolling()
                     MsgBox("卡片讀取有誤", , "Error")
                     _cardPolling.StopPolling()
+                    ProCard = False
                     ClearData()
                     Exit Sub
                 Else
@@ -78,6 +81,7 @@ Partial Public Class csoexchange
                         _cardPolling.StopPolling()
                         MsgBox("卡片非正常卡無法使用", , "Error")
                         _cardPolling.StopPolling()
+                        ProCard = False
                         ClearData()
                         Exit Sub
                     End If
@@ -86,6 +90,7 @@ Partial Public Class csoexchange
                         _cardPolling.StopPolling()
                         MsgBox("卡片重覆激活", , "Error")
                         _cardPolling.StopPolling()
+                        ProCard = False
                         ClearData()
                         Exit Sub
                     End If
@@ -181,6 +186,8 @@ Partial Public Class csoexchange
                     If ResData <> "OK" Then
                         _cardPolling.StopPolling()
                         MsgBox("發卡有誤(A)", , "error")
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
 
@@ -188,12 +195,16 @@ Partial Public Class csoexchange
                     If ResData <> "OK" Then
                         _cardPolling.StopPolling()
                         MsgBox("發卡有誤(B)", , "error")
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
                     ResData = Write_Sector(ViPIDSTR, 2, 8, Pcoin_Data.HexSTR(new_member_no & vcard2 & vcard2))
                     If ResData <> "OK" Then
                         _cardPolling.StopPolling()
                         MsgBox("發卡有誤(C)", , "error")
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
 
@@ -201,12 +212,16 @@ Partial Public Class csoexchange
                     If ResData <> "OK" Then
                         _cardPolling.StopPolling()
                         MsgBox("發卡有誤(D)", , "error")
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
                     ResData = Write_Sector(ViPIDSTR, 4, 16, Pcoin_Data.HexSTR(new_deposit & vcard1 & block1New2Block))
                     If ResData <> "OK" Then
                         _cardPolling.StopPolling()
                         MsgBox("發卡有誤(E)", , "error")
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
                     ' codeB is set to the key the next Change_ID calls install. Sectors 0 to 3 get
@@ -218,6 +233,8 @@ Partial Public Class csoexchange
                     If ResData = "ERROR" Then
                         _cardPolling.StopPolling()
                         MsgBox("轉卡有誤", , "error")
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
 
@@ -225,6 +242,8 @@ Partial Public Class csoexchange
                     If ResData = "ERROR" Then
                         _cardPolling.StopPolling()
                         MsgBox("轉卡有誤", , "error")
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
 
@@ -232,6 +251,8 @@ Partial Public Class csoexchange
                     If ResData = "ERROR" Then
                         _cardPolling.StopPolling()
                         MsgBox("轉卡有誤", , "error")
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
 
@@ -239,6 +260,8 @@ Partial Public Class csoexchange
                     If ResData = "ERROR" Then
                         _cardPolling.StopPolling()
                         MsgBox("轉卡有誤", , "error")
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
 
@@ -247,6 +270,8 @@ Partial Public Class csoexchange
                     If ResData = "ERROR" Then
                         _cardPolling.StopPolling()
                         MsgBox("轉卡有誤", , "error")
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
                     '模式寫入卡片
@@ -276,6 +301,8 @@ Partial Public Class csoexchange
                         Msg.Text = "發卡有誤"
                         MsgBox("發卡有誤...", , "Error")
                         _cardPolling.StopPolling()
+                        ProCard = False
+                        ClearData()
                         Exit Sub
                     End If
                     pConn = New OdbcConnection(PCOINStr)
@@ -434,6 +461,7 @@ Partial Public Class csoexchange
 
                 End If
             End If
+            ProCard = False
         Else
             Exit Sub
         End If
