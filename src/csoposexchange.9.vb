@@ -41,6 +41,7 @@ Partial Public Class csoposexchange
                 _cardPolling.StopPolling()
                 MsgBox("卡片讀取有誤", MsgBoxStyle.OkOnly, "Error")
                 _cardPolling.StopPolling()
+                ProCard = False
                 Call ClearData()
                 Exit Sub
             End If
@@ -51,6 +52,7 @@ Partial Public Class csoposexchange
                 _cardPolling.StopPolling()
                 MsgBox("卡片非會員卡或FUNd83無法激活使用", MsgBoxStyle.OkOnly, "Error")
                 _cardPolling.StopPolling()
+                ProCard = False
                 Call ClearData()
                 Exit Sub
             End If
@@ -61,6 +63,7 @@ Partial Public Class csoposexchange
                 _cardPolling.StopPolling()
                 MsgBox("卡片讀取有誤", MsgBoxStyle.OkOnly, "Error")
                 _cardPolling.StopPolling()
+                ProCard = False
                 Call ClearData()
                 Exit Sub
             End If
@@ -68,6 +71,7 @@ Partial Public Class csoposexchange
                 _cardPolling.StopPolling()
                 MsgBox("卡片非正常卡無法使用", MsgBoxStyle.OkOnly, "Error")
                 _cardPolling.StopPolling()
+                ProCard = False
                 Call ClearData()
                 Exit Sub
             End If
@@ -77,6 +81,7 @@ Partial Public Class csoposexchange
                 _cardPolling.StopPolling()
                 MsgBox("卡片重覆激活", MsgBoxStyle.OkOnly, "Error")
                 _cardPolling.StopPolling()
+                ProCard = False
                 Call ClearData()
                 Exit Sub
             Else
@@ -134,50 +139,58 @@ Partial Public Class csoposexchange
             ' calls below re-key sectors 0 to 4, so these writes have to come first.
             If Write_Sector(ViPIDSTR, 0, 1, Pcoin_Data.HexSTR(CardMem & CardMem)) <> "OK" Then
                 _cardPolling.StopPolling()
-                MsgBox("發卡有誤(A)", MsgBoxStyle.OkOnly, "error") : Exit Sub
+                MsgBox("發卡有誤(A)", MsgBoxStyle.OkOnly, "error") : ProCard = False : Call ClearData() : Exit Sub
             End If
 
             If Write_Sector(ViPIDSTR, 1, 4, Pcoin_Data.HexSTR(CardMem & CardMem & VipQrcode)) <> "OK" Then
                 _cardPolling.StopPolling()
-                MsgBox("發卡有誤(B)", MsgBoxStyle.OkOnly, "error") : Exit Sub
+                MsgBox("發卡有誤(B)", MsgBoxStyle.OkOnly, "error") : ProCard = False : Call ClearData() : Exit Sub
             End If
 
             If Write_Sector(ViPIDSTR, 2, 8, Pcoin_Data.HexSTR(CardData5 & VipQrcode & VipQrcode)) <> "OK" Then
                 _cardPolling.StopPolling()
-                MsgBox("發卡有誤(C)", MsgBoxStyle.OkOnly, "error") : Exit Sub
+                MsgBox("發卡有誤(C)", MsgBoxStyle.OkOnly, "error") : ProCard = False : Call ClearData() : Exit Sub
             End If
 
             If Write_Sector(ViPIDSTR, 3, 12, Pcoin_Data.HexSTR(CardMem & CardMem & CardMem)) <> "OK" Then
                 _cardPolling.StopPolling()
-                MsgBox("發卡有誤(D)", MsgBoxStyle.OkOnly, "error") : Exit Sub
+                MsgBox("發卡有誤(D)", MsgBoxStyle.OkOnly, "error") : ProCard = False : Call ClearData() : Exit Sub
             End If
             If Write_Sector(ViPIDSTR, 4, 16, Pcoin_Data.HexSTR(CardData6 & TmpData2 & CardData7)) <> "OK" Then
                 _cardPolling.StopPolling()
-                MsgBox("發卡有誤(E)", MsgBoxStyle.OkOnly, "error") : Exit Sub
+                MsgBox("發卡有誤(E)", MsgBoxStyle.OkOnly, "error") : ProCard = False : Call ClearData() : Exit Sub
             End If
             codeB = newViPIDSTR
             ResData = Change_ID(ViPIDSTR, newViPIDSTR, 0)
             If ResData = "ERROR" Then
                 _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                Call ClearData()
                 Exit Sub
             End If
             ResData = Change_ID(ViPIDSTR, newViPIDSTR, 1)
             If ResData = "ERROR" Then
                 _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                Call ClearData()
                 Exit Sub
             End If
             ResData = Change_ID(ViPIDSTR, newViPIDSTR, 2)
             If ResData = "ERROR" Then
                 _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                Call ClearData()
                 Exit Sub
             End If
             ResData = Change_ID(ViPIDSTR, newViPIDSTR, 3)
             If ResData = "ERROR" Then
                 _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                Call ClearData()
                 Exit Sub
             End If
             codeB = newViPIDSTR2
@@ -185,6 +198,8 @@ Partial Public Class csoposexchange
             If ResData = "ERROR" Then
                 _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
+                ProCard = False
+                Call ClearData()
                 Exit Sub
             End If
             ' The loop sums fields 2 to 25, which are the 24 data bytes after the leading "02"
@@ -200,7 +215,7 @@ Partial Public Class csoposexchange
             ResData = Write_Sector(ViPIDSTR, 6, 24, SectorStr & "," & Pcoin_Data.Mem_Data(12, Strings.Left(memberno.Text & Space(12), 12)) & ",0,0,0,0")
             If ResData = "ERROR" Then
                 Msg.Text = "發卡有誤"
-                MsgBox("發卡有誤...", MsgBoxStyle.OkOnly, "Error") : _cardPolling.StopPolling() : Exit Sub
+                MsgBox("發卡有誤...", MsgBoxStyle.OkOnly, "Error") : _cardPolling.StopPolling() : ProCard = False : Call ClearData() : Exit Sub
             End If
             pConn = New OdbcConnection(PCOINStr) : pConn.Open()
             SQL = "Select * from cardno where storeno=? and cardno=?"
@@ -332,6 +347,7 @@ Partial Public Class csoposexchange
             ' the card keeps working at this branch.
             If Val(Json("exstatus", CardJson)) <> 0 Then MsgBox("雲端更新失敗,限本店使用", MsgBoxStyle.OkOnly, "Error")
 
+            ProCard = False
         End If
         _cardPolling.StopPolling()
         MsgBox("激活完成", MsgBoxStyle.OkOnly, "結束")
