@@ -191,7 +191,7 @@ Partial Public Class csoexchange
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
                 WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
                 WinConnCom.Parameters.AddWithValue("@natcode", vgift_lib.tTransfer(exbarcode.Text))
-                Winrs = WinConnCom.ExecuteReader
+                Winrs = ExecLookup(WinConnCom)
                 If Winrs.Read Then
                     exbarcode.Text = Winrs("giftno")
                     Winrs.Close()
@@ -213,7 +213,7 @@ Partial Public Class csoexchange
             WinConnCom.Parameters.AddWithValue("@booth", userlogin.Booth_No)
             WinConnCom.Parameters.AddWithValue("@giftno", vgift_lib.tTransfer(exbarcode.Text))
             WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
-            Winrs = WinConnCom.ExecuteReader
+            Winrs = ExecLookup(WinConnCom)
             If Winrs.Read Then
                 Dim k As Integer
                 If EXCOME = False Then
@@ -266,11 +266,13 @@ Partial Public Class csoexchange
                 ' leaves the row in place, and any later error here is skipped as well.
                 On Error Resume Next
                 ' The image file name comes from giftno characters 3 to 8.
+                Dim oldImg As Image = ShowGift.Image
                 If File.Exists(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg") Then
                     ShowGift.Image = Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg")
                 Else
                     ShowGift.Image = Nothing
                 End If
+                If oldImg IsNot Nothing AndAlso oldImg IsNot ShowGift.Image Then oldImg.Dispose()
                 ' The caption shows total minus paper tickets. For example, 120 - 100 shows 20 in
                 ' red, and only a negative difference is shown in black.
                 GroupBox6.Text = "兌換券兌換(差 " & Val(exticket.Text) - Val(Paper_total.Text) & " 張)"
@@ -294,6 +296,16 @@ Partial Public Class csoexchange
             End If
         End If
     End Sub
+
+    ' The lookup's connection is closed when the query fails, so later scans are not dropped as busy.
+    Private Function ExecLookup(ByVal cmd As Odbc.OdbcCommand) As Odbc.OdbcDataReader
+        Try
+            Return cmd.ExecuteReader
+        Catch
+            WinConn.Close()
+            Throw
+        End Try
+    End Function
 
     Private Sub Grid1_DoubleClick(sender As System.Object, e As System.EventArgs) Handles Grid1.DoubleClick
         If Grid1.Rows.Count = 0 OrElse Grid1.CurrentRow.Cells(0).Value = "" Then
