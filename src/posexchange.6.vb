@@ -176,7 +176,9 @@ Partial Public Class posexchange
         WinConn.Close()
         Msg.Text = "交易完成"
         MsgBox("交易完成", , "完成")
+        Dim oldImg As Image = ShowGift.Image
         ShowGift.Image = Nothing
+        If oldImg IsNot Nothing Then oldImg.Dispose()
         Button4.Enabled = True
         Button16.Enabled = False
         exticket.Text = 0
@@ -190,7 +192,9 @@ Partial Public Class posexchange
         exlable.BackColor = Color.Blue
         exbarcode.Focus()
         GroupBox4.Text = "品名"
+        oldImg = ShowGift.Image
         ShowGift.Image = Nothing
+        If oldImg IsNot Nothing Then oldImg.Dispose()
         Grid1.Rows.Clear()
         ' These 12 empty rows are the ones the blank-row check at the top of the loop skips.
         For i1 As Integer = 1 To 12
