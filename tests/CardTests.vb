@@ -206,9 +206,11 @@ Public Class CardTests
         Assert.That(Scalar("PCOIN", "select newticket from cardno where memberno=? and storeno=5", member), [Is].EqualTo(240))
     End Sub
 
-    ' posexchange Button9: two old cards activated one after the other, the second is written and booked too.
-    <Test> Public Sub ActivateTwoOldCardsInPosexchange()
-        Dim f = Desk("Front02ToolStripMenuItem", "posexchange", "T", 1)
+    ' exchange / posexchange Button9: two old cards activated one after the other, the second is written and booked too.
+    <TestCase(1, "posexchange")>
+    <TestCase(0, "exchange")>
+    Public Sub ActivateTwoOldCards(pos As Integer, form As String)
+        Dim f = Desk("Front02ToolStripMenuItem", form, "T", pos)
         Click(f, "Button2")
         For Each n In {Uniq(), Uniq()}
             Dim member = "T0R" & n.ToString("000000000")
