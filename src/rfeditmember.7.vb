@@ -318,13 +318,18 @@ Err:
         PConn.Close()
         Exit Sub
 Err:
+        CloseAfterError()
+        MsgBox(Err.Number & Err.Description, , "error")
+    End Sub
+
+    ' Closes what a failed area lookup or card write left open: the reader and the connection.
+    Private Sub CloseAfterError()
         If rs IsNot Nothing AndAlso Not rs.IsClosed Then
             rs.Close()
         End If
         If PConn.State = ConnectionState.Open Then
             PConn.Close()
         End If
-        MsgBox(Err.Number & Err.Description, , "error")
     End Sub
 
     Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
@@ -376,12 +381,7 @@ Err:
         End If
         Exit Sub
 Err:
-        If rs IsNot Nothing AndAlso Not rs.IsClosed Then
-            rs.Close()
-        End If
-        If PConn.State = ConnectionState.Open Then
-            PConn.Close()
-        End If
+        CloseAfterError()
         MsgBox(Err.Number & Err.Description, , "error")
     End Sub
 
