@@ -297,16 +297,6 @@ Partial Public Class csoexchange
         End If
     End Sub
 
-    ' The lookup's connection is closed when the query fails, so later scans are not dropped as busy.
-    Private Function ExecLookup(ByVal cmd As Odbc.OdbcCommand) As Odbc.OdbcDataReader
-        Try
-            Return cmd.ExecuteReader
-        Catch
-            WinConn.Close()
-            Throw
-        End Try
-    End Function
-
     Private Sub Grid1_DoubleClick(sender As System.Object, e As System.EventArgs) Handles Grid1.DoubleClick
         If Grid1.Rows.Count = 0 OrElse Grid1.CurrentRow.Cells(0).Value = "" Then
             Exit Sub

@@ -124,16 +124,6 @@ Partial Public Class posexchange
         End If
     End Sub
 
-    ' The lookup's connection is closed when the query fails, so later scans are not dropped as busy.
-    Private Function ExecLookup(ByVal cmd As OdbcCommand) As OdbcDataReader
-        Try
-            Return cmd.ExecuteReader
-        Catch
-            WinConn.Close()
-            Throw
-        End Try
-    End Function
-
     Private Sub exbarcode_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles exbarcode.Leave
     End Sub
     Private Sub exbarcode_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles exbarcode.TextChanged

@@ -307,4 +307,15 @@ Module vgift_lib
             Return 0
         End If
     End Function
+
+    ' Runs a lookup and closes its connection when the query fails, so later scans are not dropped
+    ' as busy by the open-connection check.
+    Public Function ExecLookup(ByVal cmd As Odbc.OdbcCommand) As Odbc.OdbcDataReader
+        Try
+            Return cmd.ExecuteReader
+        Catch
+            cmd.Connection.Close()
+            Throw
+        End Try
+    End Function
 End Module
