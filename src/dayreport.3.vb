@@ -456,7 +456,6 @@ Partial Public Class dayreport
             Grid9.Rows.Add(Pcrs("vdate"), machno, machser, machine, Pcrs("tqty"), Pcrs("mach_no"), Pcrs("mark"))
         Loop
         Pcrs.Close()
-        pConn.Close()
         Finally
             pConn.Close()
         End Try

@@ -192,9 +192,7 @@ Partial Public Class posexchange
         exlable.BackColor = Color.Blue
         exbarcode.Focus()
         GroupBox4.Text = "品名"
-        oldImg = ShowGift.Image
         ShowGift.Image = Nothing
-        If oldImg IsNot Nothing Then oldImg.Dispose()
         Grid1.Rows.Clear()
         ' These 12 empty rows are the ones the blank-row check at the top of the loop skips.
         For i1 As Integer = 1 To 12

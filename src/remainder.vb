@@ -210,8 +210,6 @@ Public Class remainder
                 ConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
                 ConnCom.ExecuteNonQuery()
             End If
-            rs.Close()
-            Conn.Close()
             Finally
                 If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
                 Conn.Close()

@@ -78,7 +78,6 @@ Public Class subcardlist
             End If
 
         Loop
-        rs.Close()
 
         Finally
             If rs1 IsNot Nothing AndAlso Not rs1.IsClosed Then rs1.Close()

@@ -266,8 +266,6 @@ Public Class subtradelist
                 Grid1.Item(7, Grid1.Rows.Count - 1).Style = OColor
             End If
         Loop
-        VIPrs.Close()
-        VIPConn.Close()
         Finally
             If VIPrs IsNot Nothing Then
                 VIPrs.Close()

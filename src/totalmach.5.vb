@@ -55,9 +55,8 @@ Partial Public Class totalmach
 
         rs.Close()
 
-        ' Closing lets the check at the top accept the next double-click.
-        PConn.Close()
         Finally
+            ' Closing lets the check at the top accept the next double-click.
             PConn.Close()
         End Try
     End Sub

@@ -240,8 +240,6 @@ Public Class totalticket
                     totalk = totalk + 1
                 End If
             End While
-            Pcrs.Close()
-            PConn.Close()
             Finally
                 If Pcrs IsNot Nothing AndAlso Not Pcrs.IsClosed Then Pcrs.Close()
                 PConn.Close()

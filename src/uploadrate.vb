@@ -105,7 +105,6 @@ Public Class uploadrate
             prize.Text = Val(prize.Text) + Math.Round(rs!giftcost, 2)
             Grid1.Rows.Add(rs!kindno, rs!machno, rs!machine, rs!qty, rs!money, Math.Round(rs!giftcost, 2), rs!bonus, rs!ticket, rs!ticksave, rs!ticket - rs!ticksave, rs!rate)
         End While
-        rs.Close()
         Finally
             If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
             Conn.Close()
@@ -201,7 +200,6 @@ Public Class uploadrate
 
             Grid1.Rows.Add(rs!kindno, rs!machno, rs!machine, rs!qty, rs!money, Math.Round(rs!giftcost, 2), rs!bonus, rs!ticket, rs!ticksave, rs!ticket - rs!ticksave, RATE)
         End While
-        rs.Close()
         Finally
             If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
             Conn.Close()

@@ -112,9 +112,7 @@ Public Class vippromo
             End If
             rs.Close()
         Loop
-        VIPConn.Close()
         Pcrs.Close()
-        PConn.Close()
         Finally
             VIPConn.Close()
             PConn.Close()
