@@ -256,9 +256,9 @@ Partial Public Class csoposexchange
                     ' The picture file is named after characters 3 to 8 of the gift number, for
                     ' example "AB123456" gives "123456.jpg".
                     If File.Exists(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg") Then  '根據贈品No 读贈品照片
-                        SetGiftImage(Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg"))
+                        SetGiftImage(ShowGift, Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg"))
                     Else
-                        SetGiftImage(Nothing)
+                        SetGiftImage(ShowGift, Nothing)
                     End If
                     '檢查票券計算是否差額
                     GroupBox6.Text = "兌換券兌換(差 " & Val(exticket.Text) - Val(Paper_total.Text) & " 張)"

@@ -187,9 +187,7 @@ Partial Public Class csoexchange
         Msg.Text = "交易完成"
         MsgBox("交易完成", MsgBoxStyle.OkOnly, "完成")
         ComboEX = False
-        Dim oldImg As Image = ShowGift.Image
-        ShowGift.Image = Nothing
-        If oldImg IsNot Nothing Then oldImg.Dispose()
+        SetGiftImage(ShowGift, Nothing)
         Button4.Enabled = True
         Button16.Enabled = False
         exticket.Text = 0

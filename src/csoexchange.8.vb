@@ -266,13 +266,11 @@ Partial Public Class csoexchange
                 ' leaves the row in place, and any later error here is skipped as well.
                 On Error Resume Next
                 ' The image file name comes from giftno characters 3 to 8.
-                Dim oldImg As Image = ShowGift.Image
                 If File.Exists(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg") Then
-                    ShowGift.Image = Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg")
+                    SetGiftImage(ShowGift, Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg"))
                 Else
-                    ShowGift.Image = Nothing
+                    SetGiftImage(ShowGift, Nothing)
                 End If
-                If oldImg IsNot Nothing AndAlso oldImg IsNot ShowGift.Image Then oldImg.Dispose()
                 ' The caption shows total minus paper tickets. For example, 120 - 100 shows 20 in
                 ' red, and only a negative difference is shown in black.
                 GroupBox6.Text = "兌換券兌換(差 " & Val(exticket.Text) - Val(Paper_total.Text) & " 張)"

@@ -90,7 +90,6 @@ L2:
     End Sub
     Private Sub Grid1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.SelectionChanged
         If Grid1.Rows.Count > 0 Then
-            Dim oldImg As Image = ShowGift.Image
             If Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value <> "" Then
                 GroupBox4.Text = Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(1).Value
                 On Error Resume Next
@@ -98,16 +97,15 @@ L2:
                 ' "123456.jpg" from Picpath.
                 If File.Exists(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg") Then
                     Dim fileImg As Image = Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg")
-                    ShowGift.Image = New Bitmap(fileImg)
+                    SetGiftImage(ShowGift, New Bitmap(fileImg))
                     fileImg.Dispose()
                 Else
-                    ShowGift.Image = Nothing
+                    SetGiftImage(ShowGift, Nothing)
                 End If
             Else
                 GroupBox4.Text = "品名"
-                ShowGift.Image = Nothing
+                SetGiftImage(ShowGift, Nothing)
             End If
-            If oldImg IsNot Nothing AndAlso oldImg IsNot ShowGift.Image Then oldImg.Dispose()
         End If
     End Sub
     Private Sub Button9_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button9.Click

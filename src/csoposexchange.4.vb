@@ -94,7 +94,7 @@ Partial Public Class csoposexchange
         Msg.Text = "交易完成"
         MsgBox("交易完成", MsgBoxStyle.OkOnly, "完成")
         ComboEX = False
-        SetGiftImage(Nothing)
+        SetGiftImage(ShowGift, Nothing)
         Button4.Enabled = True
         Button16.Enabled = False
         exticket.Text = 0

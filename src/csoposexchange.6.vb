@@ -270,7 +270,7 @@ Partial Public Class csoposexchange
 
         GroupBox4.Text = "品名"
 
-        SetGiftImage(Nothing)
+        SetGiftImage(ShowGift, Nothing)
         InsrtMSG.Text = "請放上會員卡"
         Msg.Text = "請掃描贈品條碼"
         exlable.Text = "兌換贈品"

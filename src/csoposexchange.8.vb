@@ -94,21 +94,16 @@ L2:
                 ' The picture file is named by characters 3 to 8 of the gift code, so "AB123456"
                 ' loads "123456.jpg".
                 If System.IO.File.Exists(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg") Then
-                    SetGiftImage(Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg"))
+                    SetGiftImage(ShowGift, Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg"))
                 Else
-                    SetGiftImage(Nothing)
+                    SetGiftImage(ShowGift, Nothing)
                 End If
             Else
                 GroupBox4.Text = "品名"
-                SetGiftImage(Nothing)
+                SetGiftImage(ShowGift, Nothing)
             End If
         End If
 
-    End Sub
-    Private Sub SetGiftImage(ByVal img As Image)
-        Dim oldImg As Image = ShowGift.Image
-        ShowGift.Image = img
-        If oldImg IsNot Nothing AndAlso oldImg IsNot img Then oldImg.Dispose()
     End Sub
     Private Sub Button11_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button11.Click
         Dim i As Integer

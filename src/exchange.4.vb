@@ -129,7 +129,7 @@ Partial Public Class exchange
         Msg.Text = "交易完成"
         MsgBox("交易完成", MsgBoxStyle.OkOnly, "完成")
         '交易完成結
-        SetGiftImage(Nothing)
+        SetGiftImage(ShowGift, Nothing)
         Button4.Enabled = True
         Button16.Enabled = False
         exticket.Text = 0
@@ -141,7 +141,7 @@ Partial Public Class exchange
         exlable.BackColor = Color.Blue
         exbarcode.Focus()
         GroupBox4.Text = "品名"
-        SetGiftImage(Nothing)
+        SetGiftImage(ShowGift, Nothing)
         Grid1.Rows.Clear()
 
         For i As Integer = 1 To 12

@@ -132,9 +132,9 @@ Partial Public Class exchange
                 ' The picture name is characters 3 to 8 of giftno. For example, "AU123456" gives
                 ' "123456.jpg".
                 If File.Exists(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg") Then
-                    SetGiftImage(Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg"))
+                    SetGiftImage(ShowGift, Image.FromFile(Picpath & "\" & Mid(Winrs("giftno"), 3, 6) & ".jpg"))
                 Else
-                    SetGiftImage(Nothing)
+                    SetGiftImage(ShowGift, Nothing)
                 End If
 
                 ' The shortfall is the grid total minus the paper tickets taken in. For example,
@@ -367,22 +367,16 @@ FinsParaBad:
                 GroupBox4.Text = Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(1).Value
                 On Error Resume Next
                 If File.Exists(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg") Then
-                    SetGiftImage(Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg"))
+                    SetGiftImage(ShowGift, Image.FromFile(Picpath & "\" & Mid(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) & ".jpg"))
                 Else
-                    SetGiftImage(Nothing)
+                    SetGiftImage(ShowGift, Nothing)
                 End If
             Else
                 ' A row with a blank giftno shows the default caption and no picture.
                 GroupBox4.Text = "品名"
-                SetGiftImage(Nothing)
+                SetGiftImage(ShowGift, Nothing)
             End If
         End If
-    End Sub
-
-    Private Sub SetGiftImage(ByVal img As Image)
-        Dim old As Image = ShowGift.Image
-        ShowGift.Image = img
-        If old IsNot Nothing Then old.Dispose()
     End Sub
 
 

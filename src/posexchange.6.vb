@@ -176,9 +176,7 @@ Partial Public Class posexchange
         WinConn.Close()
         Msg.Text = "交易完成"
         MsgBox("交易完成", , "完成")
-        Dim oldImg As Image = ShowGift.Image
-        ShowGift.Image = Nothing
-        If oldImg IsNot Nothing Then oldImg.Dispose()
+        SetGiftImage(ShowGift, Nothing)
         Button4.Enabled = True
         Button16.Enabled = False
         exticket.Text = 0

@@ -267,9 +267,7 @@ Partial Public Class posexchange
         newtick.Text = ""
         group1.Visible = False
         GroupBox4.Text = "品名"
-        Dim oldImg As Image = ShowGift.Image
-        ShowGift.Image = Nothing
-        If oldImg IsNot Nothing Then oldImg.Dispose()
+        SetGiftImage(ShowGift, Nothing)
         InsrtMSG.Text = "請放上會員卡"
         Msg.Text = "請掃描贈品條碼"
         exlable.Text = "兌換贈品"

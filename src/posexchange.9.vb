@@ -92,13 +92,11 @@ Partial Public Class posexchange
                 On Error Resume Next
                 ' The picture file is named by characters 3 to 8 of the gift number, so "AU123456"
                 ' looks for "123456.jpg".
-                Dim oldImg As Image = ShowGift.Image
                 If File.Exists(Picpath + "\" + Mid$(Winrs("giftno"), 3, 6) + ".jpg") Then
-                    ShowGift.Image = Image.FromFile(Picpath + "\" + Mid$(Winrs("giftno"), 3, 6) + ".jpg")
+                    SetGiftImage(ShowGift, Image.FromFile(Picpath + "\" + Mid$(Winrs("giftno"), 3, 6) + ".jpg"))
                 Else
-                    ShowGift.Image = Nothing
+                    SetGiftImage(ShowGift, Nothing)
                 End If
-                If oldImg IsNot Nothing AndAlso oldImg IsNot ShowGift.Image Then oldImg.Dispose()
                 ' Difference is gift tickets minus paper tickets taken in. Example: exticket 120
                 ' and Paper_total 100 show "差 20 張" in red; it turns black only once the paper
                 ' total exceeds the gift total.
@@ -306,23 +304,21 @@ Open_Error:
 
     Private Sub Grid1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.SelectionChanged
         If Grid1.Rows.Count() > 0 Then
-            Dim oldImg As Image = ShowGift.Image
             If Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value <> "" Then
                 GroupBox4.Text = Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(1).Value
                 On Error Resume Next
                 If File.Exists(Picpath + "\" + Mid$(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) + ".jpg") Then
                     Dim fileImg As Image = Image.FromFile(Picpath + "\" + Mid$(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(0).Value, 3, 6) + ".jpg")
-                    ShowGift.Image = New Bitmap(fileImg)
+                    SetGiftImage(ShowGift, New Bitmap(fileImg))
                     fileImg.Dispose()
                 Else
-                    ShowGift.Image = Nothing
+                    SetGiftImage(ShowGift, Nothing)
                 End If
 
             Else
                 GroupBox4.Text = "品名"
-                ShowGift.Image = Nothing
+                SetGiftImage(ShowGift, Nothing)
             End If
-            If oldImg IsNot Nothing AndAlso oldImg IsNot ShowGift.Image Then oldImg.Dispose()
         End If
     End Sub
 

@@ -318,4 +318,12 @@ Module vgift_lib
             Throw
         End Try
     End Function
+
+    ' Shows a gift picture in box and disposes the one it replaces, so the bitmap and its file are
+    ' let go at once.
+    Public Sub SetGiftImage(ByVal box As PictureBox, ByVal img As Image)
+        Dim oldImg As Image = box.Image
+        box.Image = img
+        If oldImg IsNot Nothing AndAlso oldImg IsNot img Then oldImg.Dispose()
+    End Sub
 End Module
