@@ -1,4 +1,0 @@
-Partial Class csoposeater
-    Inherits System.Windows.Forms.Form
-
-End Class
