@@ -244,12 +244,12 @@ Partial Public Class pospromo
         ' to Simplified Chinese. Buttons keep the promotion names as stored.
         If userlogin.Lang_X = "C" Then
             k = 0
-            Me.Text = StrConv(Me.Text, VbStrConv.SimpLiFIEDChiNeSE, 2052)
+            Me.Text = StrConv(Me.Text, VbStrConv.SimplifiedChinese, 2052)
             ' The control is reached through the index k, kept in step with the loop, rather than
             ' through s.
             For Each s In Me.Controls
                 If TypeOf Me.Controls(k) Is Label Then
-                    Me.Controls(k).Text = StrConv(Me.Controls(k).Text, VbStrConv.SimpLiFIEDChiNeSE, 2052)
+                    Me.Controls(k).Text = StrConv(Me.Controls(k).Text, VbStrConv.SimplifiedChinese, 2052)
                 End If
                 If TypeOf Me.Controls(k) Is Button Then
                 End If
