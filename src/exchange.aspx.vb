@@ -23,16 +23,16 @@ Partial Public Class exchange
 		member_no.Text = ""
 		card_no.Text = ""
 
-		Dim dday, haha, wuk As String
+		Dim dday, thisYear, thisMonth As String
 
-		haha = Trim(Str(Year(Today)))
-		wuk = Strings.Right("00" & Trim(Str(Month(Today))), 2)
+		thisYear = Trim(Str(Year(Today)))
+		thisMonth = Strings.Right("00" & Trim(Str(Month(Today))), 2)
 		YY = Trim(Str(Year(Today)))
 		MM = Strings.Right(("00" & Trim(Str(Month(Today)))), 2)
 		dday = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 		' Processing stops before printing or logging unless Workmon equals the current year and
 		' month as "yyyy/MM".
-		If Not Workmon = haha + "/" + wuk Then
+		If Not Workmon = thisYear + "/" + thisMonth Then
 			MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgworkerror"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
 			Exit Sub
 		End If
