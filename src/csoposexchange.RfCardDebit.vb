@@ -10,14 +10,14 @@ Partial Public Class csoposexchange
         LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         member_no.Text = ""
         card_no.Text = ""
-        Dim tmon, tdate As String
-        tmon = Trim(Str(Year(Today)))
-        tdate = Strings.Right("00" & Trim(Str(Month(Today))), 2)
+        Dim thisYear, thisMonth As String
+        thisYear = Trim(Str(Year(Today)))
+        thisMonth = Strings.Right("00" & Trim(Str(Month(Today))), 2)
         YY = Trim(Str(Year(Today)))
         MM = Strings.Right("00" & Trim(Str(Month(Today))), 2)
         Dim nowdate = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         ' Runs only when the working month matches the current year and month as "yyyy/mm".
-        If Workmon <> tmon + "/" + tdate Then MsgBox(GLang(userlogin.Area_Loca, "msgworkerror"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror")) : Exit Sub
+        If Workmon <> thisYear + "/" + thisMonth Then MsgBox(GLang(userlogin.Area_Loca, "msgworkerror"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror")) : Exit Sub
         ' Reset for each card. addtick starts from what is still left to collect.
         DebitOK = False
         addtick.Text = exticket.Text
@@ -547,16 +547,16 @@ Partial Public Class csoposexchange
 
         ' paybox holds one row per card branch, login branch and month ("yyyy-mm"). It is inserted
         ' on first use; after that, ticket and cost are added to it.
-        SQL = "select * from paybox where ban='*' and brano=? and date='" & tmon & "-" & tdate & "' and logbrano=?"
+        SQL = "select * from paybox where ban='*' and brano=? and date='" & thisYear & "-" & thisMonth & "' and logbrano=?"
         WinConnCom = New OdbcCommand(SQL, WinConn)
         WinConnCom.Parameters.AddWithValue("@brano", brano.Text)
         WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
         rs = WinConnCom.ExecuteReader
         If Not rs.Read Then
-            SQL = "insert into paybox (logbrano,date,brano,branch,ticket,cost,ban) values (?,'" & tmon & "-" & tdate & "',?,?,'" & Val(addtick.Text) & "','" & SubCost & "','*')"
+            SQL = "insert into paybox (logbrano,date,brano,branch,ticket,cost,ban) values (?,'" & thisYear & "-" & thisMonth & "',?,?,'" & Val(addtick.Text) & "','" & SubCost & "','*')"
             SqlArgs = {userlogin.Branch_NO, brano.Text, tTransfer(sbranch.Text)}
         Else
-            SQL = "update paybox set ticket=ticket+'" & Val(addtick.Text) & "',cost=cost+'" & SubCost & "' where  brano=? and date='" & tmon & "-" & tdate & "' and logbrano=? and ban='*'"
+            SQL = "update paybox set ticket=ticket+'" & Val(addtick.Text) & "',cost=cost+'" & SubCost & "' where  brano=? and date='" & thisYear & "-" & thisMonth & "' and logbrano=? and ban='*'"
             SqlArgs = {brano.Text, userlogin.Branch_NO}
         End If
         rs.Close()
