@@ -6,12 +6,12 @@ Partial Public Class pospromo
     '廣告促銷 - 會員卡促銷作業
     Public Sub IC_Start()
         Dim status As Boolean
-        Dim md, ym, daytranfer As String
+        Dim thisDay, thisMonth, daytranfer As String
         Dim reason As String = ""
         RemTimes = 0
-        Dim dd As String = Trim(Str(Year(Today)))
-        ym = Strings.Right("00" & Trim(Str(Month(Today))), 2)
-        md = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        Dim thisYear As String = Trim(Str(Year(Today)))
+        thisMonth = Strings.Right("00" & Trim(Str(Month(Today))), 2)
+        thisDay = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         On Error GoTo IC_StartErr
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
         LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
