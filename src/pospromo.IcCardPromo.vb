@@ -7,7 +7,7 @@ Partial Public Class pospromo
     Public Sub IC_Start()
         Dim status As Boolean
         Dim thisDay, thisMonth, daytranfer As String
-        Dim reason As String = ""
+        Dim CardRecord As String = ""
         RemTimes = 0
         Dim thisYear As String = Trim(Str(Year(Today)))
         thisMonth = Strings.Right("00" & Trim(Str(Month(Today))), 2)
@@ -232,9 +232,9 @@ Partial Public Class pospromo
                 Exit Sub
             End If
             FunCardRs.Close()
-            reason = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & _
+            CardRecord = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & _
                      Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(daytranfer))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
-            ResData = icWRJLData(Reader, "I", 1, 26 & "," & Asc("I") & "," & reason)
+            ResData = icWRJLData(Reader, "I", 1, 26 & "," & Asc("I") & "," & CardRecord)
             If ResData = "NULL" Then
                 Pcoin_Data.ICreader_DATA(Reader, 2 & "," & Asc("J"))
                 IcCloseReader()                                                         '關閉讀卡座
@@ -397,9 +397,9 @@ Partial Public Class pospromo
                             Pcrs.Close()
                         End If
                     End If
-                    reason = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & _
+                    CardRecord = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & _
                              Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(daytranfer))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
-                    ResData = icWRJLData(Reader, "I", 1, 26 & "," & Asc("I") & "," & reason)
+                    ResData = icWRJLData(Reader, "I", 1, 26 & "," & Asc("I") & "," & CardRecord)
                     If ResData = "NULL" Then
                         Pcoin_Data.ICreader_DATA(Reader, 2 & "," & Asc("J"))
                         IcCloseReader()                                                 '關閉讀卡座
@@ -549,9 +549,9 @@ Partial Public Class pospromo
                             FunCardRs.Close()
                         End If
                     End If
-                    reason = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & _
+                    CardRecord = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & _
                              Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(daytranfer))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
-                    ResData = icWRJLData(Reader, "I", 1, 26 & "," & Asc("I") & "," & reason)
+                    ResData = icWRJLData(Reader, "I", 1, 26 & "," & Asc("I") & "," & CardRecord)
                     If ResData = "NULL" Then
                         Pcoin_Data.ICreader_DATA(Reader, 2 & "," & Asc("J"))
                         IcCloseReader()                                                 '關閉讀卡座
