@@ -13,7 +13,7 @@ Partial Public Class csoexchange
     Private Sub ReNewRf_Card()
         Dim xxcardno As String
         Dim cardKey As String
-        Dim brackets As Double
+        Dim cardnum As Double
         Dim BArray(4, 4) As String
         Dim JsonStr As String
         Dim xb As Integer
@@ -23,8 +23,8 @@ Partial Public Class csoexchange
         ReDim BArray(4, 4)
         Dim PRO_DATA3 As String '讀卡時使用
         Dim deposit As Long
-        Dim branch As Double '查詢城市四碼
-        Dim storeno As Long
+        Dim storeno As Double '查詢城市四碼
+        Dim newticket As Long
         Dim logxdate As String
         Dim logNow As Date
         ' Built from LogDay as it stands on entry, before it is reset to today below. The first
@@ -103,18 +103,18 @@ Partial Public Class csoexchange
                     xxcardno = PRO_DATA3 &
                                 VB.Right(("0000000" & Trim(Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3))))), 7 - (Len(PRO_DATA3) - 3))
 
-                    branch = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 3, 2))
-                    storeno = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 11, 3))
-                    brackets = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3)) '4碼
+                    storeno = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 3, 2))
+                    newticket = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 11, 3))
+                    cardnum = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3)) '4碼
                     deposit = Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 3))) '押金(面額)
-                    ' Branch as 4 hex digits followed by the card number as 6 hex digits. Example:
-                    ' branch 18 and brackets 4660 give "0012001234". card_no.Text uses the same
+                    ' storeno as 4 hex digits followed by the card number as 6 hex digits. Example:
+                    ' storeno 18 and cardnum 4660 give "0012001234". card_no.Text uses the same
                     ' layout.
-                    cardKey = VB.Right("0000" & Hex(branch), 4) & VB.Right("000000" & Hex(brackets), 6)
-                    card_no.Text = VB.Right("0000" & Hex(branch), 4) & VB.Right("000000" & Hex(brackets), 6)    ' 卡號:B2桶測試
+                    cardKey = VB.Right("0000" & Hex(storeno), 4) & VB.Right("000000" & Hex(cardnum), 6)
+                    card_no.Text = VB.Right("0000" & Hex(storeno), 4) & VB.Right("000000" & Hex(cardnum), 6)    ' 卡號:B2桶測試
                     ' Next(1, 999999) returns 1 to 999998, and the number is not zero-padded, so
                     ' the last part is 1 to 6 digits long.
-                    member_no.Text = VB.Right("0000" & Hex(branch), 4) & logxdate & Pcoin_Data.FillChar(6, "0") &  '卡號:台號+日期+0
+                    member_no.Text = VB.Right("0000" & Hex(storeno), 4) & logxdate & Pcoin_Data.FillChar(6, "0") &  '卡號:台號+日期+0
                         VB.Right(("" & (Trim(Str(rnd.Next(1, 999999))))), 6) '卡號:亂數6碼
                     cardtick = Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4)))         '借轉票面額
 
@@ -277,7 +277,7 @@ Partial Public Class csoexchange
                     '模式寫入卡片
                     Dim Mem_Line1 As String
                     Mem_Line1 = "02" & "," & 67 & "," &
-                    Pcoin_Data.DecByte(2, Hex(Val(branch))) & "," & Pcoin_Data.DecByte(3, Hex(Val(brackets))) & "," &
+                    Pcoin_Data.DecByte(2, Hex(Val(storeno))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardnum))) & "," &
                     Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," &
                     "78" & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & "49" & "," & Pcoin_Data.DecByte(4, Hex(Val(logstr))) & "," &
                     Pcoin_Data.DecByte(3, Hex(Val(0))) & ""
@@ -289,8 +289,8 @@ Partial Public Class csoexchange
                         DataChecksum = DataChecksum + Pcoin_Data.SelData("A", Mem_Line1, ik, 1)
                     Next
                     DataChecksum = DataChecksum Mod 256
-                    '                                           [brackets]
-                    Mem_Line1 = Trim(67) & "," & Pcoin_Data.DecByte(2, Hex(Val(branch))) & "," & Pcoin_Data.DecByte(3, Hex(Val(brackets))) & "," &
+                    '                                           [cardnum]
+                    Mem_Line1 = Trim(67) & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardnum))) & "," &
                     Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," &
                     "78" & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & "49" & "," & Pcoin_Data.DecByte(4, Hex(Val(logstr))) & "," &
                     Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & DataChecksum & "" & ",0,0,0,0,0,0,0"
@@ -309,8 +309,8 @@ Partial Public Class csoexchange
                     pConn.Open()
                     SQL = "Select * from cardno where storeno=? and cardno=?"
                     pConnCom = New OdbcCommand(SQL, pConn)
-                    pConnCom.Parameters.AddWithValue("@storeno", CStr(branch))
-                    pConnCom.Parameters.AddWithValue("@cardno", CStr(brackets))
+                    pConnCom.Parameters.AddWithValue("@storeno", CStr(storeno))
+                    pConnCom.Parameters.AddWithValue("@cardno", CStr(cardnum))
                     rs = pConnCom.ExecuteReader
 
                     ' This leaves exactly one cardno row per storeno and cardno. An existing row
@@ -322,18 +322,18 @@ Partial Public Class csoexchange
                         pConnCom.Parameters.AddWithValue("@lastdate", LogDay)
                         pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
                         pConnCom.Parameters.AddWithValue("@lasttime", LogTime)
-                        pConnCom.Parameters.AddWithValue("@storeno", CStr(branch))
-                        pConnCom.Parameters.AddWithValue("@cardno", CStr(brackets))
+                        pConnCom.Parameters.AddWithValue("@storeno", CStr(storeno))
+                        pConnCom.Parameters.AddWithValue("@cardno", CStr(cardnum))
                         pConnCom.Parameters.AddWithValue("@card_no", card_no.Text)
                         pConnCom.Parameters.AddWithValue("@member_no", member_no.Text)
                         pConnCom.Parameters.AddWithValue("@lastbrano", userlogin.Branch_NO)
-                        pConnCom.Parameters.AddWithValue("@newticket", CStr(storeno))
+                        pConnCom.Parameters.AddWithValue("@newticket", CStr(newticket))
                         pConnCom.ExecuteNonQuery()
                     Else
                         SQL = "delete from cardno where storeno=? and cardno=?"
                         pConnCom = New OdbcCommand(SQL, pConn)
-                        pConnCom.Parameters.AddWithValue("@storeno", CStr(branch))
-                        pConnCom.Parameters.AddWithValue("@cardno", CStr(brackets))
+                        pConnCom.Parameters.AddWithValue("@storeno", CStr(storeno))
+                        pConnCom.Parameters.AddWithValue("@cardno", CStr(cardnum))
                         pConnCom.ExecuteNonQuery()
                         SQL = "insert into cardno(issuedate,lastdate,memberno,lasttime,class,cardkind,storeno,cardno,card_no,member_no,lastbrano,newticket) values (?,?,?,?,'N','C',?,?,?,?,?,?)"
                         pConnCom = New OdbcCommand(SQL, pConn)
@@ -341,12 +341,12 @@ Partial Public Class csoexchange
                         pConnCom.Parameters.AddWithValue("@lastdate", LogDay)
                         pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
                         pConnCom.Parameters.AddWithValue("@lasttime", LogTime)
-                        pConnCom.Parameters.AddWithValue("@storeno", CStr(branch))
-                        pConnCom.Parameters.AddWithValue("@cardno", CStr(brackets))
+                        pConnCom.Parameters.AddWithValue("@storeno", CStr(storeno))
+                        pConnCom.Parameters.AddWithValue("@cardno", CStr(cardnum))
                         pConnCom.Parameters.AddWithValue("@card_no", card_no.Text)
                         pConnCom.Parameters.AddWithValue("@member_no", member_no.Text)
                         pConnCom.Parameters.AddWithValue("@lastbrano", userlogin.Branch_NO)
-                        pConnCom.Parameters.AddWithValue("@newticket", CStr(storeno))
+                        pConnCom.Parameters.AddWithValue("@newticket", CStr(newticket))
                         pConnCom.ExecuteNonQuery()
                     End If
 
@@ -362,7 +362,7 @@ Partial Public Class csoexchange
                     ' Ticket transfer logs are written only when the old card holds a ticket
                     ' balance. HANDCARD records it going out (addtick negative) and rfhandcard
                     ' records it coming in.
-                    If Val(storeno) > 0 Then
+                    If Val(newticket) > 0 Then
                         LogDay = Trim(Str(VB.DateAndTime.Year(VB.DateAndTime.Today))) & "-" & VB.Right("00" & Trim(Str(VB.DateAndTime.Month(VB.DateAndTime.Today))), 2) & "-" & VB.Right("00" & Trim(Str(VB.DateAndTime.Day(VB.DateAndTime.Today))), 2)
                         LogTime = VB.Right("00" & Trim(Str(VB.DateAndTime.Hour(TimeOfDay))), 2) & ":" & VB.Right("00" & Trim(Str(VB.DateAndTime.Minute(TimeOfDay))), 2) & ":" & VB.Right("00" & Trim(Str(VB.DateAndTime.Second(TimeOfDay))), 2)
                         WinConn = New OdbcConnection(WinGiftStr)
@@ -373,8 +373,8 @@ Partial Public Class csoexchange
                         WinConnCom.Parameters.AddWithValue("@date", LogDay)
                         WinConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
                         WinConnCom.Parameters.AddWithValue("@cardno", xxcardno)
-                        WinConnCom.Parameters.AddWithValue("@fntick", CStr(Val(storeno)))
-                        WinConnCom.Parameters.AddWithValue("@addtick", CStr(-1 * Val(storeno)))
+                        WinConnCom.Parameters.AddWithValue("@fntick", CStr(Val(newticket)))
+                        WinConnCom.Parameters.AddWithValue("@addtick", CStr(-1 * Val(newticket)))
                         WinConnCom.Parameters.AddWithValue("@user", VB.Left(tTransfer(userlogin.Branch_User), 10))
                         WinConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
                         WinConnCom.ExecuteNonQuery()
@@ -390,7 +390,7 @@ Partial Public Class csoexchange
                         WinConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
                         WinConnCom.Parameters.AddWithValue("@cardno", xxcardno)
                         WinConnCom.Parameters.AddWithValue("@fntick", CStr(Val(0)))
-                        WinConnCom.Parameters.AddWithValue("@addtick", CStr(Val(storeno)))
+                        WinConnCom.Parameters.AddWithValue("@addtick", CStr(Val(newticket)))
                         WinConnCom.Parameters.AddWithValue("@user", VB.Left(tTransfer(userlogin.Branch_User), 10))
                         WinConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
                         WinConnCom.Parameters.AddWithValue("@member_no", member_no.Text)
