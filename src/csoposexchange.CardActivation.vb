@@ -14,13 +14,13 @@ Partial Public Class csoposexchange
         Dim CardData(4, 4) As String
         Dim CardNo As String
         Dim OldCardNo As String
-        Dim CardSum As String
+        Dim CardBrano As String
         Dim I, J, K, Flag, N As Integer
         Dim TmpStr, SectorStr, CardMem, CardData5, CardData6 As String
         Dim CardNp As Long
         Dim CardData3, CardData7 As String
-        Dim CardDays As Double
-        Dim CardMoney As Double
+        Dim CardStoreNo As Double
+        Dim CardNum As Double
         Dim CardPoint As Long
         LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(DateAndTime.Day(Today))), 2)
         Dim Vtime As String = Strings.Right("00" & Hex(Val(Mid(LogDay, 1, 4)) - 1991), 2) & Hex(Val(Mid(LogDay, 6, 2)))
@@ -56,7 +56,7 @@ Partial Public Class csoposexchange
                 Call ClearData()
                 Exit Sub
             End If
-            CardSum = Trim(Pcoin_Data.SelData("C", ResData, 3, 4))
+            CardBrano = Trim(Pcoin_Data.SelData("C", ResData, 3, 4))
 
             ResData = RF_Read(ViPIDSTR, 6, 3)
             If ResData = "ERROR" Then
@@ -85,22 +85,22 @@ Partial Public Class csoposexchange
                 Call ClearData()
                 Exit Sub
             Else
-                ' The number is padded to 7 - (Len(CardSum) - 3) digits, so OldCardNo is 10
-                ' characters whenever CardSum is 3 to 10 characters long. A 4-character CardSum
+                ' The number is padded to 7 - (Len(CardBrano) - 3) digits, so OldCardNo is 10
+                ' characters whenever CardBrano is 3 to 10 characters long. A 4-character CardBrano
                 ' gets 6 digits.
-                OldCardNo = CardSum & Strings.Right("0000000" & Trim(Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3)))), 7 - (Len(CardSum) - 3))
+                OldCardNo = CardBrano & Strings.Right("0000000" & Trim(Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3)))), 7 - (Len(CardBrano) - 3))
             End If
-            CardDays = CDbl(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 3, 2)))
-            CardMoney = CDbl(Strings.Right("00000000" & Trim(Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3)))), 8))
+            CardStoreNo = CDbl(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 3, 2)))
+            CardNum = CDbl(Strings.Right("00000000" & Trim(Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3)))), 8))
             CardNp = CLng(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 11, 3)))
             CardPoint = CLng(Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4))))
-            ' This is 4 hex digits of CardDays (2 bytes) plus 6 hex digits of CardMoney (3 bytes).
-            ' CardDays 1 and CardMoney 255 give "00010000FF".
-            CardNo = Strings.Right("0000" & Hex(CardDays), 4) & Strings.Right("000000" & Hex(CardMoney), 6)
+            ' This is 4 hex digits of CardStoreNo (2 bytes) plus 6 hex digits of CardNum (3 bytes).
+            ' CardStoreNo 1 and CardNum 255 give "00010000FF".
+            CardNo = Strings.Right("0000" & Hex(CardStoreNo), 4) & Strings.Right("000000" & Hex(CardNum), 6)
             card_no.Text = CardNo
             ' This is the same 4 hex digits, then the 3-character Vtime, then a 6-digit random
             ' number from 1 to 999998, for 13 characters.
-            member_no.Text = Strings.Right("0000" & Hex(CardDays), 4) & Vtime & Strings.Right(Pcoin_Data.FillChar(6, "0") & Trim(Str(rnd.Next(1, 999999))), 6)
+            member_no.Text = Strings.Right("0000" & Hex(CardStoreNo), 4) & Vtime & Strings.Right(Pcoin_Data.FillChar(6, "0") & Trim(Str(rnd.Next(1, 999999))), 6)
             CardJson = SrCardReader.CardReader.BuildCardDataJson(CardNo)
             K = 0 : J = 0 : Flag = 0
             TmpStr = ""
@@ -205,13 +205,13 @@ Partial Public Class csoposexchange
             ' The loop sums fields 2 to 25, which are the 24 data bytes after the leading "02"
             ' (assuming DecByte(n, …) yields n bytes). Seeding DataChecksum with 2 counts that
             ' lead byte, so the checksum is (2 + sum of the data bytes) Mod 256.
-            SectorStr = "02," & CStr(&H43) & "," & Pcoin_Data.DecByte(2, Hex(Val(CardDays))) & "," & Pcoin_Data.DecByte(3, Hex(Val(CardMoney))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & &H4E & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & &H31 & "," & Pcoin_Data.DecByte(4, Hex(Val(CardData3))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0)))
+            SectorStr = "02," & CStr(&H43) & "," & Pcoin_Data.DecByte(2, Hex(Val(CardStoreNo))) & "," & Pcoin_Data.DecByte(3, Hex(Val(CardNum))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & &H4E & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & &H31 & "," & Pcoin_Data.DecByte(4, Hex(Val(CardData3))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0)))
             DataChecksum = 2
             For N = 2 To 25
                 DataChecksum = DataChecksum + Pcoin_Data.SelData("A", SectorStr, N, 1)
             Next
             DataChecksum = DataChecksum Mod 256
-            SectorStr = CStr(&H43) & "," & Pcoin_Data.DecByte(2, Hex(Val(CardDays))) & "," & Pcoin_Data.DecByte(3, Hex(Val(CardMoney))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & &H4E & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & &H31 & "," & Pcoin_Data.DecByte(4, Hex(Val(CardData3))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & DataChecksum & ",0,0,0,0,0,0,0"
+            SectorStr = CStr(&H43) & "," & Pcoin_Data.DecByte(2, Hex(Val(CardStoreNo))) & "," & Pcoin_Data.DecByte(3, Hex(Val(CardNum))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & &H4E & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & &H31 & "," & Pcoin_Data.DecByte(4, Hex(Val(CardData3))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & DataChecksum & ",0,0,0,0,0,0,0"
             ResData = Write_Sector(ViPIDSTR, 6, 24, SectorStr & "," & Pcoin_Data.Mem_Data(12, Strings.Left(memberno.Text & Space(12), 12)) & ",0,0,0,0")
             If ResData = "ERROR" Then
                 Msg.Text = "發卡有誤"
@@ -220,8 +220,8 @@ Partial Public Class csoposexchange
             pConn = New OdbcConnection(PCOINStr) : pConn.Open()
             SQL = "Select * from cardno where storeno=? and cardno=?"
             pConnCom = New OdbcCommand(SQL, pConn)
-            pConnCom.Parameters.AddWithValue("storeno", CStr(CardDays))
-            pConnCom.Parameters.AddWithValue("cardno", CStr(CardMoney))
+            pConnCom.Parameters.AddWithValue("storeno", CStr(CardStoreNo))
+            pConnCom.Parameters.AddWithValue("cardno", CStr(CardNum))
             rs = pConnCom.ExecuteReader()
             ' An existing storeno/cardno row is deleted and re-inserted, so issuedate restarts at
             ' today. storeno and cardno hold decimal forms, while card_no holds the hex form.
@@ -232,8 +232,8 @@ Partial Public Class csoposexchange
                 pConnCom.Parameters.AddWithValue("lastdate", LogDay)
                 pConnCom.Parameters.AddWithValue("memberno", memberno.Text)
                 pConnCom.Parameters.AddWithValue("lasttime", LogTime)
-                pConnCom.Parameters.AddWithValue("storeno", CStr(CardDays))
-                pConnCom.Parameters.AddWithValue("cardno", CStr(CardMoney))
+                pConnCom.Parameters.AddWithValue("storeno", CStr(CardStoreNo))
+                pConnCom.Parameters.AddWithValue("cardno", CStr(CardNum))
                 pConnCom.Parameters.AddWithValue("card_no", card_no.Text)
                 pConnCom.Parameters.AddWithValue("member_no", member_no.Text)
                 pConnCom.Parameters.AddWithValue("lastbrano", userlogin.Branch_NO & "")
@@ -242,8 +242,8 @@ Partial Public Class csoposexchange
             Else
                 SQL = "delete from cardno where storeno=? and cardno=?"
                 pConnCom = New OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("storeno", CStr(CardDays))
-                pConnCom.Parameters.AddWithValue("cardno", CStr(CardMoney))
+                pConnCom.Parameters.AddWithValue("storeno", CStr(CardStoreNo))
+                pConnCom.Parameters.AddWithValue("cardno", CStr(CardNum))
                 pConnCom.ExecuteNonQuery()
                 SQL = "insert into cardno(issuedate,lastdate,memberno,lasttime,class,cardkind,storeno,cardno,card_no,member_no,lastbrano,newticket) values (?,?,?,?,'N','C',?,?,?,?,?,?)"
                 pConnCom = New OdbcCommand(SQL, pConn)
@@ -251,8 +251,8 @@ Partial Public Class csoposexchange
                 pConnCom.Parameters.AddWithValue("lastdate", LogDay)
                 pConnCom.Parameters.AddWithValue("memberno", memberno.Text)
                 pConnCom.Parameters.AddWithValue("lasttime", LogTime)
-                pConnCom.Parameters.AddWithValue("storeno", CStr(CardDays))
-                pConnCom.Parameters.AddWithValue("cardno", CStr(CardMoney))
+                pConnCom.Parameters.AddWithValue("storeno", CStr(CardStoreNo))
+                pConnCom.Parameters.AddWithValue("cardno", CStr(CardNum))
                 pConnCom.Parameters.AddWithValue("card_no", card_no.Text)
                 pConnCom.Parameters.AddWithValue("member_no", member_no.Text)
                 pConnCom.Parameters.AddWithValue("lastbrano", userlogin.Branch_NO & "")
