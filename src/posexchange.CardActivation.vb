@@ -13,12 +13,12 @@ Partial Public Class posexchange
         Dim VGet_ID As String
         Dim Card_Id2 As Double
         Dim BufAry(4, 4) As String
-        Dim d_idx As String
+        Dim d_data As String
         Dim ss As String = ""
         Dim of_Card_no As String
-        Dim ACMD As String
-        Dim Card_Kind As Double
-        Dim Card_bir As String
+        Dim TodayYmd As String
+        Dim Card_StoreNo As Double
+        Dim Card_Brano As String
         Dim VTime As String
         Dim VGift As Long
         Dim Vcoin As Long
@@ -29,8 +29,8 @@ Partial Public Class posexchange
         VTime = String.Format("{0}{1}", Strings.Right(New String("0"c, 2) & Hex(Val(Mid(LogDay, 1, 4)) - 1991), 2), Hex(Val(Mid(LogDay, 6, 2))))
         LogDay = Trim(Str(DateAndTime.Year(Today))) & "-" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Month(Today))), 2) & "-" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Day(Today))), 2)
         LogTime = Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Hour(TimeOfDay))), 2) & ":" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Minute(TimeOfDay))), 2)
-        ' ACMD is an 8-digit yyyymmdd number, which fits the 4 bytes it is given in sector 6.
-        ACMD = Trim(Str(DateAndTime.Year(LogDay))) & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Month(LogDay))), 2) & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Day(LogDay))), 2)
+        ' TodayYmd is an 8-digit yyyymmdd number, which fits the 4 bytes it is given in sector 6.
+        TodayYmd = Trim(Str(DateAndTime.Year(LogDay))) & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Month(LogDay))), 2) & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Day(LogDay))), 2)
         InsrtMSG.Visible = False
         of_Card_no = ""
         '---------------------------------------------------------------------------------------------------
@@ -38,7 +38,7 @@ Partial Public Class posexchange
         ' ProCard blocks re-entry while a card is being processed. Every exit clears it.
         If ProCard = False Then
             ProCard = True
-            ' Sector 5 holds the member number at offset 11 and the Card_bir field at offset 3.
+            ' Sector 5 holds the member number at offset 11 and the Card_Brano field at offset 3.
             ResData = RF_Read(ViPIDSTR, 5, 3)
 
 
@@ -65,7 +65,7 @@ Partial Public Class posexchange
                     Exit Sub
                 End If
 
-                Card_bir = Trim(Pcoin_Data.SelData("C", ResData, 3, 4))
+                Card_Brano = Trim(Pcoin_Data.SelData("C", ResData, 3, 4))
 
                 ResData = RF_Read(ViPIDSTR, 6, 3)
                 If ResData = "ERROR" Then
@@ -100,10 +100,10 @@ Partial Public Class posexchange
 
 
 
-                    ' The result is always 10 characters: Card_bir plus zero-padded card digits
-                    ' filling the rest. A 4-character Card_bir leaves 6 digits.
-                    of_Card_no = Card_bir & Strings.Right("0000000" & Trim(Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3)))), 7 - (Strings.Len(Card_bir) - 3))
-                    Card_Kind = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 3, 2))
+                    ' The result is always 10 characters: Card_Brano plus zero-padded card digits
+                    ' filling the rest. A 4-character Card_Brano leaves 6 digits.
+                    of_Card_no = Card_Brano & Strings.Right("0000000" & Trim(Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3)))), 7 - (Strings.Len(Card_Brano) - 3))
+                    Card_StoreNo = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 3, 2))
                     Card_Id2 = Strings.Right("00000000" & Trim(Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3)))), 8)
 
                     ' Sector 6 holds the 3-byte ticket balance at offset 11. This balance is what
@@ -112,14 +112,14 @@ Partial Public Class posexchange
                     Vcoin = Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4)))
 
 
-                    ' VGet_ID is 4 hex digits of the card kind plus 6 hex digits of the 3-byte
-                    ' card id. Kind 1 with id 255 gives "0001" & "0000FF".
-                    VGet_ID = Strings.Right(String.Format("{0}", "0000" & Hex(Card_Kind)), 4) & Strings.Right(New String("0"c, 6) & String.Format("{0}", Hex(Card_Id2)), 6)
+                    ' VGet_ID is 4 hex digits of the store number plus 6 hex digits of the 3-byte
+                    ' card id. Store 1 with id 255 gives "0001" & "0000FF".
+                    VGet_ID = Strings.Right(String.Format("{0}", "0000" & Hex(Card_StoreNo)), 4) & Strings.Right(New String("0"c, 6) & String.Format("{0}", Hex(Card_Id2)), 6)
 
                     card_no.Text = VGet_ID
                     ' member_no is 4 hex kind digits, the 3-character VTime and a 6-digit random
                     ' number from 1 to 999998, which makes 13 characters.
-                    member_no.Text = Strings.Right(String.Format("{0}", "0000" & Hex(Card_Kind)), 4) & VTime & Strings.Right(Pcoin_Data.FillChar(6, "0") & Trim(Str(rnd.Next(1, 999999))), 6)
+                    member_no.Text = Strings.Right(String.Format("{0}", "0000" & Hex(Card_StoreNo)), 4) & VTime & Strings.Right(Pcoin_Data.FillChar(6, "0") & Trim(Str(rnd.Next(1, 999999))), 6)
 
 
                 End If
@@ -130,7 +130,7 @@ Partial Public Class posexchange
                 i = 0
                 j = 0
                 k = 0
-                d_idx = ""
+                d_data = ""
                 ' Scanning starts at 2 to skip the outer bracket. Quotes are dropped. "]" closes a
                 ' row, and a comma right after it only resets k, so the separator between rows
                 ' adds no empty field.
@@ -143,8 +143,8 @@ Partial Public Class posexchange
                             k = 1
                             k = k + 1
                             If k <= 4 Then
-                                BufAry(i, j) = d_idx
-                                d_idx = ""
+                                BufAry(i, j) = d_data
+                                d_data = ""
                                 i = i + 1
                                 j = 0
                             End If
@@ -152,15 +152,15 @@ Partial Public Class posexchange
 
                         Case ","c
                             If k = 0 Then
-                                BufAry(i, j) = d_idx
-                                Debug.Print(i & "  " & j & "   " & d_idx)
-                                d_idx = ""
+                                BufAry(i, j) = d_data
+                                Debug.Print(i & "  " & j & "   " & d_data)
+                                d_data = ""
 
                                 j = j + 1
                             End If
                             k = 0
                         Case Else
-                            d_idx = d_idx & Mid(ss, idx, 1)
+                            d_data = d_data & Mid(ss, idx, 1)
                     End Select
 
                 Next
@@ -259,29 +259,29 @@ Partial Public Class posexchange
                     Exit Sub
                 End If
 
-                d_idx = "02," & Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(Card_Kind))) & "," & Pcoin_Data.DecByte(3, Hex(Val(Card_Id2))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) _
+                d_data = "02," & Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(Card_StoreNo))) & "," & Pcoin_Data.DecByte(3, Hex(Val(Card_Id2))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) _
                       & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) _
-                      & "," & Asc("1") & "," & Pcoin_Data.DecByte(4, Hex(Val(ACMD))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0)))
+                      & "," & Asc("1") & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0)))
 
                 ' The leading "02" is not summed in the loop, so starting the sum at 2 counts it.
                 ' Fields 2 to 25 are the 24 bytes after it. The result is the byte sum mod 256; a
                 ' sum of 600 stores 88.
                 DataChecksum = 2
                 For idx = 2 To 25 Step 1
-                    DataChecksum = DataChecksum + Pcoin_Data.SelData("A", d_idx, idx, 1)
+                    DataChecksum = DataChecksum + Pcoin_Data.SelData("A", d_data, idx, 1)
                 Next
                 DataChecksum = DataChecksum Mod 256
 
                 ' This is the record actually written: the same 24 bytes without the "02", then
                 ' the checksum, then 7 zero bytes, which makes 32 bytes. Twelve bytes of the
                 ' space-padded member number and 4 zero bytes follow in the write call.
-                d_idx = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(Card_Kind))) & "," & Pcoin_Data.DecByte(3, Hex(Val(Card_Id2))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) _
+                d_data = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(Card_StoreNo))) & "," & Pcoin_Data.DecByte(3, Hex(Val(Card_Id2))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) _
                       & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) _
-                      & "," & Asc("1") & "," & Pcoin_Data.DecByte(4, Hex(Val(ACMD))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) _
+                      & "," & Asc("1") & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) _
                       & "," & DataChecksum & ",0,0,0,0,0,0,0"
                 ' Sector 6 is not in the key changes above, so it is still written with the old
                 ' key ViPIDSTR.
-                ResData = Write_Sector(ViPIDSTR, 6, 24, d_idx & "," & Pcoin_Data.Mem_Data(12, Strings.Left(memberno.Text & Strings.Space(12), 12)) & ",0,0,0,0")
+                ResData = Write_Sector(ViPIDSTR, 6, 24, d_data & "," & Pcoin_Data.Mem_Data(12, Strings.Left(memberno.Text & Strings.Space(12), 12)) & ",0,0,0,0")
 
                 If ResData = "ERROR" Then
                     Msg.Text = "發卡有誤"
@@ -296,7 +296,7 @@ Partial Public Class posexchange
                 pConn.Open()
                 SQL = "Select * from cardno where storeno=? and cardno=?"
                 pConnCom = New OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("@storeno", CStr(Card_Kind))
+                pConnCom.Parameters.AddWithValue("@storeno", CStr(Card_StoreNo))
                 pConnCom.Parameters.AddWithValue("@cardno", CStr(Card_Id2))
                 rs = pConnCom.ExecuteReader
                 If rs.Read = False Then
@@ -306,7 +306,7 @@ Partial Public Class posexchange
                     pConnCom.Parameters.AddWithValue("@lastdate", LogDay)
                     pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
                     pConnCom.Parameters.AddWithValue("@lasttime", LogTime)
-                    pConnCom.Parameters.AddWithValue("@storeno", CStr(Card_Kind))
+                    pConnCom.Parameters.AddWithValue("@storeno", CStr(Card_StoreNo))
                     pConnCom.Parameters.AddWithValue("@cardno", CStr(Card_Id2))
                     pConnCom.Parameters.AddWithValue("@card_no", card_no.Text)
                     pConnCom.Parameters.AddWithValue("@member_no", member_no.Text)
@@ -318,7 +318,7 @@ Partial Public Class posexchange
                     ' the transferred balance stored as newticket.
                     SQL = "delete from cardno where storeno=? and cardno=?"
                     pConnCom = New OdbcCommand(SQL, pConn)
-                    pConnCom.Parameters.AddWithValue("@storeno", CStr(Card_Kind))
+                    pConnCom.Parameters.AddWithValue("@storeno", CStr(Card_StoreNo))
                     pConnCom.Parameters.AddWithValue("@cardno", CStr(Card_Id2))
                     pConnCom.ExecuteNonQuery()
                     SQL = "insert into cardno(issuedate,lastdate,memberno,lasttime,class,cardkind,storeno,cardno,card_no,member_no,lastbrano,newticket) values (?,?,?,?,'N','C',?,?,?,?,?,?)"
@@ -327,7 +327,7 @@ Partial Public Class posexchange
                     pConnCom.Parameters.AddWithValue("@lastdate", LogDay)
                     pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
                     pConnCom.Parameters.AddWithValue("@lasttime", LogTime)
-                    pConnCom.Parameters.AddWithValue("@storeno", CStr(Card_Kind))
+                    pConnCom.Parameters.AddWithValue("@storeno", CStr(Card_StoreNo))
                     pConnCom.Parameters.AddWithValue("@cardno", CStr(Card_Id2))
                     pConnCom.Parameters.AddWithValue("@card_no", card_no.Text)
                     pConnCom.Parameters.AddWithValue("@member_no", member_no.Text)
