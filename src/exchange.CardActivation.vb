@@ -7,14 +7,14 @@ Partial Public Class exchange
 
         Dim CardTicket, FunCard_ID, ResData As String
         Dim CardNo As Double
-        Dim CardSeq As Double
+        Dim CardStoreNo As Double
         Dim CardData(4, 4) As String
         Dim I As Integer
         Dim k As Integer
         Dim X As Integer
         Dim Char_Data As String
         Dim Check_Sum As Double
-        Dim CardDayNo As Double
+        Dim CardBalance As Double
         Dim Input_cardno As String
         Dim infoA As String
         Dim infoB As String
@@ -36,7 +36,7 @@ Partial Public Class exchange
 
 
         CardNo = 0
-        CardSeq = 0
+        CardStoreNo = 0
         ActivityNo = 0
         For I = 0 To 4
             For k = 0 To 4
@@ -118,26 +118,26 @@ Partial Public Class exchange
             FunCardNo = StoreNo + Strings.Right("0000000" & Trim(Str(HexDec(SelData("H", ResData, 5, 3)))), 7 - (Len(StoreNo) - 3))
 
 
-            CardSeq = CType(HexDec(SelData("H", ResData, 3, 2)), Double)
+            CardStoreNo = CType(HexDec(SelData("H", ResData, 3, 2)), Double)
             ' The padded string is converted back to a Double, so the leading zeros are lost
             ' again. Only the numeric value is kept.
             CardNo = Strings.Right("00000000" & Trim(Str(HexDec(SelData("H", ResData, 5, 3)))), 8)
             ' This is the ticket balance held on the card. It is saved as newticket and moved to
             ' electronic tickets further down.
-            CardDayNo = CType(HexDec(SelData("H", ResData, 11, 3)), Long)
+            CardBalance = CType(HexDec(SelData("H", ResData, 11, 3)), Long)
             ActivityNo = CType(Trim(CType(HexDec(SelData("H", ResData, 19, 4)), String)), Long)
-            ' Four hex digits of the sequence number are followed by six hex digits of the card
-            ' number. For example, CardSeq 10 and CardNo 255 give "000A0000FF".
-            Input_cardno = Strings.Right("0000" & Hex(CardSeq), 4) & Strings.Right("000000" & Hex(CardNo), 6)
+            ' Four hex digits of the store number are followed by six hex digits of the card
+            ' number. For example, CardStoreNo 10 and CardNo 255 give "000A0000FF".
+            Input_cardno = Strings.Right("0000" & Hex(CardStoreNo), 4) & Strings.Right("000000" & Hex(CardNo), 6)
 
 
             card_no.Text = Input_cardno
 
 
-            ' The value is 4 hex digits of the sequence number, then the yyyyMMdd date, then a
+            ' The value is 4 hex digits of the store number, then the yyyyMMdd date, then a
             ' 6-digit random number from 1 to 999998, for 18 characters. A random value of 42
             ' becomes "000042".
-            member_no.Text = Strings.Right("0000" & Hex(CardSeq), 4) & LastDay & Strings.Right(Pcoin_Data.FillChar(6, "0") & Trim(Str(rnd.Next(1, 999999))), 6)
+            member_no.Text = Strings.Right("0000" & Hex(CardStoreNo), 4) & LastDay & Strings.Right(Pcoin_Data.FillChar(6, "0") & Trim(Str(rnd.Next(1, 999999))), 6)
 
             '抓取檔案卡
             CardTicket = SrCardReader.CardReader.BuildCardDataJson(Input_cardno)
@@ -286,7 +286,7 @@ Partial Public Class exchange
 
             ' LastDay is an 8-digit yyyyMMdd number. The largest such value, 99991231, still fits
             ' in 4 bytes.
-            Txt_Card_No = "02," & 67 & "," & DecByte(2, Hex(Val(CardSeq))) & "," & DecByte(3, Hex(Val(CardNo))) & "," & DecByte(3, Hex(Val(0))) & "," & DecByte(3, Hex(Val(0))) & "," & 78 & "," & DecByte(3, Hex(Val(0))) & "," & 49 & "," & DecByte(4, Hex(Val(LastDay))) & "," & DecByte(3, Hex(Val(0)))
+            Txt_Card_No = "02," & 67 & "," & DecByte(2, Hex(Val(CardStoreNo))) & "," & DecByte(3, Hex(Val(CardNo))) & "," & DecByte(3, Hex(Val(0))) & "," & DecByte(3, Hex(Val(0))) & "," & 78 & "," & DecByte(3, Hex(Val(0))) & "," & 49 & "," & DecByte(4, Hex(Val(LastDay))) & "," & DecByte(3, Hex(Val(0)))
 
             Check_Sum = 2
 
@@ -301,7 +301,7 @@ Partial Public Class exchange
 
             ' This is the same list without the leading "02", plus the checksum and seven zeros:
             ' 24 + 1 + 7 = 32 values.
-            Txt_Card_No = 67 & "," & DecByte(2, Hex(Val(CardSeq))) & "," & DecByte(3, Hex(Val(CardNo))) & "," & DecByte(3, Hex(Val(0))) & "," & DecByte(3, Hex(Val(0))) & "," & 78 & "," & DecByte(3, Hex(Val(0))) & "," & 49 & "," & DecByte(4, Hex(Val(LastDay))) & "," & DecByte(3, Hex(Val(0))) & "," & Check_Sum & ",0,0,0,0,0,0,0"
+            Txt_Card_No = 67 & "," & DecByte(2, Hex(Val(CardStoreNo))) & "," & DecByte(3, Hex(Val(CardNo))) & "," & DecByte(3, Hex(Val(0))) & "," & DecByte(3, Hex(Val(0))) & "," & 78 & "," & DecByte(3, Hex(Val(0))) & "," & 49 & "," & DecByte(4, Hex(Val(LastDay))) & "," & DecByte(3, Hex(Val(0))) & "," & Check_Sum & ",0,0,0,0,0,0,0"
 
 
             ' 32 values, then 12 member-number bytes, then 4 zeros make 48 values in total, which
@@ -324,7 +324,7 @@ Partial Public Class exchange
 
             SQL = "Select * from cardno where storeno=? and cardno=?"
             pConnCom = New OdbcCommand(SQL, pConn)
-            pConnCom.Parameters.AddWithValue("storeno", CStr(CardSeq))
+            pConnCom.Parameters.AddWithValue("storeno", CStr(CardStoreNo))
             pConnCom.Parameters.AddWithValue("cardno", CStr(CardNo))
             rs = pConnCom.ExecuteReader
             If rs.Read = False Then
@@ -338,12 +338,12 @@ Partial Public Class exchange
                 pConnCom.Parameters.AddWithValue("lastdate", LogDay)
                 pConnCom.Parameters.AddWithValue("memberno", memberno.Text)
                 pConnCom.Parameters.AddWithValue("lasttime", LogTime)
-                pConnCom.Parameters.AddWithValue("storeno", CStr(CardSeq))
+                pConnCom.Parameters.AddWithValue("storeno", CStr(CardStoreNo))
                 pConnCom.Parameters.AddWithValue("cardno", CStr(CardNo))
                 pConnCom.Parameters.AddWithValue("card_no", card_no.Text)
                 pConnCom.Parameters.AddWithValue("member_no", member_no.Text)
                 pConnCom.Parameters.AddWithValue("lastbrano", userlogin.Branch_NO & "")
-                pConnCom.Parameters.AddWithValue("newticket", CStr(CardDayNo))
+                pConnCom.Parameters.AddWithValue("newticket", CStr(CardBalance))
                 pConnCom.ExecuteNonQuery()
 
             Else
@@ -351,7 +351,7 @@ Partial Public Class exchange
                 ' storeno and cardno, with today's issue date.
                 SQL = "delete from cardno where storeno=? and cardno=?"
                 pConnCom = New OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("storeno", CStr(CardSeq))
+                pConnCom.Parameters.AddWithValue("storeno", CStr(CardStoreNo))
                 pConnCom.Parameters.AddWithValue("cardno", CStr(CardNo))
                 pConnCom.ExecuteNonQuery()
 
@@ -363,12 +363,12 @@ Partial Public Class exchange
                 pConnCom.Parameters.AddWithValue("lastdate", LogDay)
                 pConnCom.Parameters.AddWithValue("memberno", memberno.Text)
                 pConnCom.Parameters.AddWithValue("lasttime", LogTime)
-                pConnCom.Parameters.AddWithValue("storeno", CStr(CardSeq))
+                pConnCom.Parameters.AddWithValue("storeno", CStr(CardStoreNo))
                 pConnCom.Parameters.AddWithValue("cardno", CStr(CardNo))
                 pConnCom.Parameters.AddWithValue("card_no", card_no.Text)
                 pConnCom.Parameters.AddWithValue("member_no", member_no.Text)
                 pConnCom.Parameters.AddWithValue("lastbrano", userlogin.Branch_NO & "")
-                pConnCom.Parameters.AddWithValue("newticket", CStr(CardDayNo))
+                pConnCom.Parameters.AddWithValue("newticket", CStr(CardBalance))
                 pConnCom.ExecuteNonQuery()
             End If
             rs.Close()
@@ -384,7 +384,7 @@ Partial Public Class exchange
 
 
             '順便有資料要轉入,則順便轉入
-            If Val(CardDayNo) > 0 Then
+            If Val(CardBalance) > 0 Then
                 ' The timestamps are taken again, now with seconds, because vtime combines date
                 ' and time.
                 LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
@@ -401,10 +401,10 @@ Partial Public Class exchange
                 WinConnCom.Parameters.AddWithValue("date", LogDay)
                 WinConnCom.Parameters.AddWithValue("vtime", LogDay & " " & LogTime)
                 WinConnCom.Parameters.AddWithValue("cardno", FunCardNo)
-                WinConnCom.Parameters.AddWithValue("fntick", CStr(Val(CardDayNo)))
+                WinConnCom.Parameters.AddWithValue("fntick", CStr(Val(CardBalance)))
                 ' The old card gives up its whole balance here: fntick is the balance and addtick
                 ' is its negative. The rfhandcard entry below adds the same amount back.
-                WinConnCom.Parameters.AddWithValue("addtick", CStr(-1 * Val(CardDayNo)))
+                WinConnCom.Parameters.AddWithValue("addtick", CStr(-1 * Val(CardBalance)))
                 ' The user name is cut to at most 10 characters.
                 WinConnCom.Parameters.AddWithValue("user", Strings.Left(tTransfer(userlogin.Branch_User), 10))
                 WinConnCom.Parameters.AddWithValue("memberno", memberno.Text)
@@ -424,7 +424,7 @@ Partial Public Class exchange
                 WinConnCom.Parameters.AddWithValue("vtime", LogDay & " " & LogTime)
                 WinConnCom.Parameters.AddWithValue("cardno", FunCardNo)
                 WinConnCom.Parameters.AddWithValue("fntick", CStr(Val(0)))
-                WinConnCom.Parameters.AddWithValue("addtick", CStr(Val(CardDayNo)))
+                WinConnCom.Parameters.AddWithValue("addtick", CStr(Val(CardBalance)))
                 WinConnCom.Parameters.AddWithValue("user", Strings.Left(tTransfer(userlogin.Branch_User), 10))
                 WinConnCom.Parameters.AddWithValue("memberno", memberno.Text)
                 WinConnCom.Parameters.AddWithValue("member_no", member_no.Text)
@@ -527,7 +527,7 @@ ErrHandle:
             ' The ring index wraps within 0 to 63. For example, 63 + 1 = 64, and 64 And &H3F = 0.
             Member_Ptr = Member_Ptr + 1
             Member_Ptr = Member_Ptr And &H3F
-            Member_Data(Member_Ptr, 0) = CardSeq & Trim(Str(CardNo))
+            Member_Data(Member_Ptr, 0) = CardStoreNo & Trim(Str(CardNo))
             Member_Data(Member_Ptr, 1) = Strings.Right("0000" & Trim(member_no.Text), 4)
             ' The date is stored as yyMMdd, using the last two digits of the year.
             Member_Data(Member_Ptr, 2) = Format(Mid(DatePart("yyyy", Now), 3, 2), "00") & Format(DatePart("m", Now), "00") & Format(DatePart("d", Now), "00")
