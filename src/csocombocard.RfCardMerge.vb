@@ -9,10 +9,10 @@ Partial Public Class csocombocard
         Dim MyData As Boolean = True
         On Error GoTo RF_ERROR
         Dim NTRes1 As Boolean = False
-        Dim mnText As String, mdText As String, mmText As String, mText As String, QueryValueStr As String, VipLastDate As String, mPlus As String
-        mmText = Trim(Str(Year(Today)))
-        mdText = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
-        mPlus = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        Dim mnText As String, thisMonth As String, thisYear As String, mText As String, QueryValueStr As String, VipLastDate As String, thisDay As String
+        thisYear = Trim(Str(Year(Today)))
+        thisMonth = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
+        thisDay = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         ' This is yyyymmdd with month and day padded to two digits, so month 5 becomes "05". Its
         ' numeric value is written as the card's last-use date.
         VipLastDate = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
