@@ -2,14 +2,14 @@ Partial Public Class csoposeater
     Inherits System.Windows.Forms.Form
 
     Public Sub IC_Start()
-        Dim end_path, end_month As String
+        Dim end_day, end_month As String
         Dim end_year As String
         Dim startdate As String
         Dim lifetick As Double
 
         end_year = Trim(Str(Year(Today)))
         end_month = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
-        end_path = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
+        end_day = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
         member_no.Text = ""
         card_no.Text = ""
         ' Each part is padded to two digits by taking the right two characters of "00" plus the
