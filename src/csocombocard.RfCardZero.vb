@@ -9,7 +9,7 @@ Partial Public Class csocombocard
         Dim datadd As String
         Dim datamm As String
         Dim dataff As String
-        Dim datayyyymmdd As String
+        Dim datayyyy As String
         Dim RDRDAT As String
         Dim i, n, k As Integer
         Dim MRecData As String
@@ -17,7 +17,7 @@ Partial Public Class csocombocard
 
         ' Any runtime error jumps to err. That handler closes only pConn and WinConn.
         On Error GoTo err
-        datayyyymmdd = Trim(Str(Year(Today)))
+        datayyyy = Trim(Str(Year(Today)))
         datamm = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
         datadd = Microsoft.VisualBasic.Right("00" & Trim(Str(DateAndTime.Day(Today))), 2)
         dataff = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(DateAndTime.Day(Today))), 2)
