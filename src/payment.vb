@@ -259,7 +259,7 @@ Public Class payment
 
   Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
     On Error GoTo L0
-    Dim screen As Integer
+    Dim i As Integer
     restcost = 0
     comecost = 0
     PayCompNO = ""
@@ -268,21 +268,21 @@ Public Class payment
     Page = 0
     Count = 0
     CurrentLines = 0
-    For screen = 0 To Grid1.Rows.Count - 1
-      PTdata(TotalLines, 0) = Grid1.Rows(screen).Cells(0).Value
-      PTdata(TotalLines, 1) = Grid1.Rows(screen).Cells(1).Value
-      PTdata(TotalLines, 2) = Grid1.Rows(screen).Cells(2).Value
-      PTdata(TotalLines, 3) = Grid1.Rows(screen).Cells(3).Value
-      PTdata(TotalLines, 4) = Grid1.Rows(screen).Cells(4).Value
-      PTdata(TotalLines, 5) = unFormatNum(Grid1.Rows(screen).Cells(5).Value)
-      PTdata(TotalLines, 6) = Grid1.Rows(screen).Cells(6).Value
-      PTdata(TotalLines, 7) = Grid1.Rows(screen).Cells(7).Value
-      PTdata(TotalLines, 8) = Grid1.Rows(screen).Cells(8).Value
-      PTdata(TotalLines, 9) = Grid1.Rows(screen).Cells(9).Value
-      PTdata(TotalLines, 10) = Grid1.Rows(screen).Cells(10).Value
-      PTdata(TotalLines, 11) = Grid1.Rows(screen).Cells(11).Value
-      PTdata(TotalLines, 12) = Grid1.Rows(screen).Cells(12).Value
-      PTdata(TotalLines, 13) = Grid1.Rows(screen).Cells(13).Value
+    For i = 0 To Grid1.Rows.Count - 1
+      PTdata(TotalLines, 0) = Grid1.Rows(i).Cells(0).Value
+      PTdata(TotalLines, 1) = Grid1.Rows(i).Cells(1).Value
+      PTdata(TotalLines, 2) = Grid1.Rows(i).Cells(2).Value
+      PTdata(TotalLines, 3) = Grid1.Rows(i).Cells(3).Value
+      PTdata(TotalLines, 4) = Grid1.Rows(i).Cells(4).Value
+      PTdata(TotalLines, 5) = unFormatNum(Grid1.Rows(i).Cells(5).Value)
+      PTdata(TotalLines, 6) = Grid1.Rows(i).Cells(6).Value
+      PTdata(TotalLines, 7) = Grid1.Rows(i).Cells(7).Value
+      PTdata(TotalLines, 8) = Grid1.Rows(i).Cells(8).Value
+      PTdata(TotalLines, 9) = Grid1.Rows(i).Cells(9).Value
+      PTdata(TotalLines, 10) = Grid1.Rows(i).Cells(10).Value
+      PTdata(TotalLines, 11) = Grid1.Rows(i).Cells(11).Value
+      PTdata(TotalLines, 12) = Grid1.Rows(i).Cells(12).Value
+      PTdata(TotalLines, 13) = Grid1.Rows(i).Cells(13).Value
       TotalLines = TotalLines + 1
     Next
     ' Seeding with the first row's prefix keeps row 0 from counting as a supplier change. Left
