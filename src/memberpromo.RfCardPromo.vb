@@ -281,9 +281,9 @@ Partial Public Class memberpromo
         Pcrs.Close()
         pConn.Close()
 
-        Dim Prid As String
+        Dim TodayYmd As String
 
-        Prid = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        TodayYmd = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         FunCardCon = New OdbcConnection(FunCardStr)
         FunCardCon.Open()
@@ -383,14 +383,14 @@ Partial Public Class memberpromo
 
 
                     If SelReader = 2 Then
-                        newDEC = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(Prid))) & "," & DecByte(3, Hex(Val(total.Text))))
+                        newDEC = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))))
 
                         DataChecksum = 2
                         For X As Integer = 2 To 25
                             DataChecksum = DataChecksum + SelData("A", newDEC, X, 1)
                         Next
                         DataChecksum = (DataChecksum Mod 256)
-                        newDEC = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(Prid))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
+                        newDEC = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
 
                         ResData = RF_Write(ViPIDSTR, 6, newDEC)
                         'Write VIP record fail
@@ -594,14 +594,14 @@ Partial Public Class memberpromo
                     End If
 
                     If SelReader = 2 Then
-                        newDEC = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(Prid))) & "," & DecByte(3, Hex(Val(total.Text))))
+                        newDEC = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))))
 
                         DataChecksum = 2
                         For X As Integer = 2 To 25
                             DataChecksum = DataChecksum + SelData("A", newDEC, X, 1)
                         Next
                         DataChecksum = (DataChecksum Mod 256)
-                        newDEC = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(Prid))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
+                        newDEC = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
 
                         ResData = RF_Write(ViPIDSTR, 6, newDEC)
                         'Write VIP record fail
@@ -792,14 +792,14 @@ Partial Public Class memberpromo
                     End If
 
                     If SelReader = 2 Then
-                        newDEC = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(Prid))) & "," & DecByte(3, Hex(Val(total.Text))))
+                        newDEC = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))))
 
                         DataChecksum = 2
                         For X As Integer = 2 To 25
                             DataChecksum = DataChecksum + SelData("A", newDEC, X, 1)
                         Next
                         DataChecksum = (DataChecksum Mod 256)
-                        newDEC = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(Prid))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
+                        newDEC = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
 
                         ResData = RF_Write(ViPIDSTR, 6, newDEC)
                         'Write VIP record fail
