@@ -10,7 +10,7 @@ Partial Public Class pospromo
     ''' transaction across the databases, so rows written before a failing step stay written.
     ''' </summary>
     Public Sub RF_Start()
-        Dim tmpStr, tmpStr_1, tmpStr_2, nowd, RefundCode, CardStr As String
+        Dim tmpStr, tmpStr_1, tmpStr_2, nowd, TodayYmd, CardStr As String
         Dim CheckExists As Boolean
         Dim allok As Boolean = True
         Dim tmpi, cnfm As Integer
@@ -349,10 +349,10 @@ Partial Public Class pospromo
         Pcrs.Close()
         pConn.Close()
 
-        ' RefundCode is YYYYMMDD from the system date, with month and day padded to two
+        ' TodayYmd is YYYYMMDD from the system date, with month and day padded to two
         ' digits. It goes into the card's four-byte date field, so the next read shows today
         ' in redate.
-        RefundCode = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        TodayYmd = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         FunCardCon = New OdbcConnection(FunCardStr)
         FunCardCon.Open()
 
@@ -470,7 +470,7 @@ Partial Public Class pospromo
                       & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," _
                       & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," _
                       & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," _
-                      & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(RefundCode))) & "," _
+                      & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," _
                       & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
 
                 ' This is the same rule as the read check: start at 2, add fields 2 to 25,
@@ -492,7 +492,7 @@ Partial Public Class pospromo
                       & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," _
                       & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," _
                       & 78 & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) _
-                      & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(RefundCode))) & "," _
+                      & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," _
                       & Pcoin_Data.DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0"
                 ' The card is written before any database row. A failed write leaves every
                 ' table untouched. A database error after this point leaves the card already
@@ -736,7 +736,7 @@ Partial Public Class pospromo
                               & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," _
                               & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," _
                               & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," _
-                              & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(RefundCode))) & "," _
+                              & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," _
                               & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
 
                         DataChecksum = 2
@@ -750,7 +750,7 @@ Partial Public Class pospromo
                               & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," _
                               & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," _
                               & 78 & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) _
-                              & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(RefundCode))) & "," _
+                              & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," _
                               & Pcoin_Data.DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0"
 
                         ' As in the birthday branch, the card is written before any database
@@ -961,7 +961,7 @@ Partial Public Class pospromo
                               & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," _
                               & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," _
                               & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," _
-                              & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(RefundCode))) & "," _
+                              & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," _
                               & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
 
                         DataChecksum = 2
@@ -975,7 +975,7 @@ Partial Public Class pospromo
                               & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," _
                               & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," _
                               & 78 & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) _
-                              & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(RefundCode))) & "," _
+                              & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," _
                               & Pcoin_Data.DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0"
 
                         ' The card is written before the member and store databases are
