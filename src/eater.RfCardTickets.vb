@@ -11,7 +11,7 @@ Partial Public Class eater
     Inherits System.Windows.Forms.Form
     Sub RF_Start()
         Dim sp As Boolean
-        Dim S, y, m, d, halt As String
+        Dim S, y, m, d, TodayYmd As String
         Dim li, j, i As Integer
         sp = True
         LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
@@ -319,16 +319,16 @@ Partial Public Class eater
         Pcrs.Close() : pConn.Close()
         LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
         LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
-        halt = Trim(Str(Year(Today))) + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        TodayYmd = Trim(Str(Year(Today))) + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If SelReader = 2 Then
-            S = "02," & CStr(Asc("C")) & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & CStr(Asc("N")) & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & CStr(Asc(1)) & "," & Pcoin_Data.DecByte(4, Hex(Val(halt))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
+            S = "02," & CStr(Asc("C")) & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & CStr(Asc("N")) & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & CStr(Asc(1)) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
 
             DataChecksum = 2
             For j = 2 To 25
                 DataChecksum = DataChecksum + Pcoin_Data.SelData("A", S, j, 1)
             Next
             DataChecksum = DataChecksum Mod 256
-            S = CStr(Asc("C")) & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & CStr(Asc("N")) & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & CStr(Asc(1)) & "," & Pcoin_Data.DecByte(4, Hex(Val(halt))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text))) & "," & CStr(DataChecksum) & ",0,0,0,0,0"
+            S = CStr(Asc("C")) & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & CStr(Asc("N")) & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & CStr(Asc(1)) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text))) & "," & CStr(DataChecksum) & ",0,0,0,0,0"
 
             ResData = RF_Write(ViPIDSTR, 6, S)
             If ResData <> "OK" Then
