@@ -5,7 +5,7 @@ Partial Public Class posexchange
     Inherits Form
 
     Sub RF_Start()
-        Dim exitCID As Boolean = True
+        Dim searching As Boolean = True
         Dim newcard As String
         Dim i As Integer
         Dim tmpstr As String
@@ -317,7 +317,7 @@ Partial Public Class posexchange
 
                 Txt_Str = "{""method"":""reader.incard"",""data"":{""mach_no"":""Booth" & userlogin.Booth_No & """,""card_no"":""" & card_no.Text & """,""value"":" & 0 & "}}"
                 Execount = 0
-                While exitCID And CardRD And Execount < 3
+                While searching And CardRD And Execount < 3
                     Execount = Execount + 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
