@@ -6,7 +6,7 @@ Partial Public Class csocombocard
     ''' (etotal) into the card on the reader, then logs each positive amount.
     ''' </summary>
     Sub RF_ComBo()
-        Dim MyData As Boolean = True
+        Dim searching As Boolean = True
         On Error GoTo RF_ERROR
         Dim NTRes1 As Boolean = False
         Dim mnText As String, thisMonth As String, thisYear As String, mText As String, QueryValueStr As String, VipLastDate As String, thisDay As String
@@ -171,15 +171,15 @@ Partial Public Class csocombocard
                     Return
                 End If
                 card_no.Text = SelData("HC", ResData, 18, 5)
-                Dim ReaderData As Integer, DataFlag As Boolean = False
+                Dim SearchCount As Integer, DataFlag As Boolean = False
                 ' The service is queried with a value of 0.
                 Txt_Str = "{""method"":""reader.incard"",""data"":{""mach_no"":""Booth" & userlogin.Booth_No & """,""card_no"":""" & card_no.Text & """,""value"":" & 0 & "}}"
-                ReaderData = 0
+                SearchCount = 0
                 ' There are up to three attempts, each with 10-second timeouts and a one-second
                 ' pause after a non-zero exstatus. The loop stops on exstatus 0, but the database
                 ' lookup below runs whichever way the loop ends.
-                Do While MyData = True And CardRD And ReaderData < 3
-                    ReaderData = ReaderData + 1
+                Do While searching = True And CardRD And SearchCount < 3
+                    SearchCount = SearchCount + 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
                     HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
