@@ -3,7 +3,7 @@ Partial Public Class combocard
     Inherits System.Windows.Forms.Form
 
     Public Sub RF_ComBo()
-        Dim runai As Boolean = True
+        Dim searching As Boolean = True
         On Error GoTo PROC_ERR
         Dim NowMonth, Nowday, yy, CardstDate As String
         Dim OverStDate As Boolean = False
@@ -149,7 +149,7 @@ Partial Public Class combocard
                 card_no.Text = SelData("HC", ResData, 18, 5)
                 Txt_Str = "{""method"":""reader.incard"",""data"":{""mach_no"":""Booth" & userlogin.Booth_No & """,""card_no"":""" & card_no.Text & """,""value"":" & 0 & "}}"
                 Dim Timeout = 0
-                While runai And CardRD And Timeout < 3
+                While searching And CardRD And Timeout < 3
                     Timeout = Timeout + 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
