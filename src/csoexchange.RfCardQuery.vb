@@ -12,13 +12,13 @@ Partial Public Class csoexchange
         ' Reads the member card, checks it, confirms it against the stores, then shows the
         ' original and remaining tickets. Any error that is not trapped jumps to ErrTrap, which
         ' stops polling and closes any open connections.
-        Dim DcardAuth As Boolean
+        Dim searching As Boolean
         Dim kk As Integer
         ClearData()
         ' Set after ClearData, so a failure inside ClearData is not sent to ErrTrap.
         On Error GoTo ErrTrap
 
-        DcardAuth = True
+        searching = True
         ReadCardOnly = 2
         InsrtMSG.Visible = False
         ' Polling is stopped before reading so the timer cannot start a second read of the same
@@ -126,7 +126,7 @@ Partial Public Class csoexchange
                 ij = 0
                 ' At most three tries, one second apart. After three failures the code still goes
                 ' on to the database lookup.
-                While DcardAuth = True And CardRD = True And ij < 3
+                While searching = True And CardRD = True And ij < 3
                     ij = ij + 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
