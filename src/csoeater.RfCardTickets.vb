@@ -7,7 +7,7 @@ Partial Public Class csoeater
     Sub RF_Start()
         Dim m1, d1, y1, y2, cardData As String
         Dim i As Integer
-        Dim warn As Boolean = True
+        Dim searching As Boolean = True
 
         LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
         LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
@@ -225,7 +225,7 @@ Partial Public Class csoeater
                 Txt_Str = Txt_Str + ControlChars.Quote + "card_no" + ControlChars.Quote + ":" + ControlChars.Quote + card_no.Text + ControlChars.Quote + ","
                 Txt_Str = Txt_Str + ControlChars.Quote + "value" + ControlChars.Quote + ":" + CStr(0) + "}}"
                 i = 0
-                While warn And CardRD And i < 3
+                While searching And CardRD And i < 3
                     i = i + 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
