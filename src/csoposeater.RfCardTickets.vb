@@ -346,19 +346,19 @@ Partial Public Class csoposeater
 
         tmplogday = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If SelReader = 2 Then
-            Dim RS1 As String
+            Dim CardRecord As String
 
-            RS1 = ("02," & 67 & "," & Pcoin_Data.DecByte(2, (Hex(Val(storeno.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(cardno.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(credit.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(newtick.Text)))) & "," & Asc("N") & "," & Pcoin_Data.DecByte(3, (Hex(Val(point.Text)))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, (Hex(Val(tmplogday)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(total.Text)))))
+            CardRecord = ("02," & 67 & "," & Pcoin_Data.DecByte(2, (Hex(Val(storeno.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(cardno.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(credit.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(newtick.Text)))) & "," & Asc("N") & "," & Pcoin_Data.DecByte(3, (Hex(Val(point.Text)))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, (Hex(Val(tmplogday)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(total.Text)))))
             DataChecksum = 2
 
             For j = 2 To 25
-                DataChecksum = DataChecksum + Pcoin_Data.SelData("A", RS1, j, 1)
+                DataChecksum = DataChecksum + Pcoin_Data.SelData("A", CardRecord, j, 1)
             Next
             DataChecksum = DataChecksum Mod 256
 
-            RS1 = (67 & "," & Pcoin_Data.DecByte(2, (Hex(Val(storeno.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(cardno.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(credit.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(newtick.Text)))) & "," & Asc("N") & "," & Pcoin_Data.DecByte(3, (Hex(Val(point.Text)))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, (Hex(Val(tmplogday)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(total.Text)))) & "," & DataChecksum & ",0,0,0,0,0")
+            CardRecord = (67 & "," & Pcoin_Data.DecByte(2, (Hex(Val(storeno.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(cardno.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(credit.Text)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(newtick.Text)))) & "," & Asc("N") & "," & Pcoin_Data.DecByte(3, (Hex(Val(point.Text)))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, (Hex(Val(tmplogday)))) & "," & Pcoin_Data.DecByte(3, (Hex(Val(total.Text)))) & "," & DataChecksum & ",0,0,0,0,0")
 
-            ResData = RF_Write(ViPIDSTR, 6, RS1)
+            ResData = RF_Write(ViPIDSTR, 6, CardRecord)
             If ResData <> "OK" Then
                 Msg.Text = GLang(userlogin.Area_Loca, "msgwrerror") '===>寫卡錯誤
                 MsgBox(GLang(userlogin.Area_Loca, "msgwrerror"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
