@@ -11,7 +11,7 @@ Partial Public Class csoexchange
 
     Sub RF_Start()
         Dim c_ok As Boolean = True
-        Dim update, rtime, rday, WorkYear, WorkMonth, WorkDay, sql1, TCode As String
+        Dim update, rtime, rday, WorkYear, WorkMonth, WorkDay, CardRecord, TCode As String
         Dim rrec, k, j, rec As Integer
         On Error GoTo ErrorHandler
         ' LogTime is HH:MM:SS and LogDay is YYYY-MM-DD, each part zero-padded. For example,
@@ -471,22 +471,22 @@ Partial Public Class csoexchange
             ' 2 to 25 match the card layout read at 140. The seed 2 plays the same role as the
             ' leading byte. The 24 data bytes are: kind "C" (1), store (2), card (3), credit (3),
             ' tickets (3), "N" (1), points (3), "1" (1), date (4), total (3).
-            sql1 = "02," & Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text))) & "," & Asc("1") & "," & DecByte(4, Hex(Val(TCode))) & "," & DecByte(3, Hex(Val(total.Text)))
+            CardRecord = "02," & Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text))) & "," & Asc("1") & "," & DecByte(4, Hex(Val(TCode))) & "," & DecByte(3, Hex(Val(total.Text)))
             DataChecksum = 2
             For k = 2 To 25
-                DataChecksum = DataChecksum + SelData("A", sql1, k, 1)
+                DataChecksum = DataChecksum + SelData("A", CardRecord, k, 1)
             Next
             DataChecksum = DataChecksum Mod 256
 
             ' This is the record actually written: the same 24 bytes without the "02" prefix, then
             ' the checksum and five zero bytes. The level byte is always written as "N", whatever
             ' was read into level.
-            sql1 = Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text))) & "," & Asc("1") & "," & DecByte(4, Hex(Val(TCode))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0"
+            CardRecord = Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text))) & "," & Asc("1") & "," & DecByte(4, Hex(Val(TCode))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0"
 
 
             ' The card is written before any database change. If the write fails, the routine
             ' leaves with nothing recorded and card polling stopped.
-            ResData = RF_Write(ViPIDSTR, 6, sql1)
+            ResData = RF_Write(ViPIDSTR, 6, CardRecord)
             If ResData <> "OK" Then
                 Msg.Text = GLanguage.GLang(userlogin.Area_Loca, "msgwrerror")
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgwrerror"), MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
