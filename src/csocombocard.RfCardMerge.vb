@@ -9,7 +9,7 @@ Partial Public Class csocombocard
         Dim searching As Boolean = True
         On Error GoTo RF_ERROR
         Dim NTRes1 As Boolean = False
-        Dim mnText As String, thisMonth As String, thisYear As String, mText As String, QueryValueStr As String, VipLastDate As String, thisDay As String
+        Dim mnText As String, thisMonth As String, thisYear As String, mText As String, CardRecord As String, VipLastDate As String, thisDay As String
         thisYear = Trim(Str(Year(Today)))
         thisMonth = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
         thisDay = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
@@ -273,19 +273,19 @@ Partial Public Class csocombocard
             ' 8-10, tickets 11-13, level 14, points 15-17, flag 18, date 19-22 and total 23-25.
             ' The level is always written as "N" and the flag as "1" (Asc(1) is 49), whatever the
             ' card held.
-            QueryValueStr = "02," & Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text) + Val(ecredit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text) + Val(epoint.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(VipLastDate))) & "," & DecByte(3, Hex(Val(total.Text) + Val(etotal.Text)))
+            CardRecord = "02," & Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text) + Val(ecredit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text) + Val(epoint.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(VipLastDate))) & "," & DecByte(3, Hex(Val(total.Text) + Val(etotal.Text)))
             DataChecksum = 2
             For I = 2 To 25
-                DataChecksum = DataChecksum + SelData("A", QueryValueStr, I, 1)
+                DataChecksum = DataChecksum + SelData("A", CardRecord, I, 1)
             Next
             DataChecksum = DataChecksum Mod 256
             ' This holds the same fields without the leading 02, followed by the checksum and five
             ' zero bytes. Each total must fit its width: three bytes hold at most 16,777,215, and
             ' the yyyymmdd date fits in four.
-            QueryValueStr = Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text) + Val(ecredit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text) + Val(epoint.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(VipLastDate))) & "," & DecByte(3, Hex(Val(total.Text) + Val(etotal.Text))) & "," & CByte(DataChecksum) & ",0,0,0,0,0"
+            CardRecord = Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text) + Val(ecredit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text) + Val(epoint.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(VipLastDate))) & "," & DecByte(3, Hex(Val(total.Text) + Val(etotal.Text))) & "," & CByte(DataChecksum) & ",0,0,0,0,0"
             ' The card is written before any database change. If the write fails, nothing is
             ' logged; if a later database step fails, the card already holds the merged balances.
-            ResData = RF_Write(ViPIDSTR, 6, QueryValueStr)
+            ResData = RF_Write(ViPIDSTR, 6, CardRecord)
             If ResData <> "OK" Then
                 Msg.Text = GLanguage.GLang(userlogin.Area_Loca, "msgwrerror")
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgwrerror"), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, GLanguage.GLang(userlogin.Area_Loca, "msgerror"))
