@@ -350,27 +350,27 @@ Public Class uploadtrade
                 VIPConnCom.ExecuteNonQuery()
             End If
             rs2.Close()
-            Dim cardkindX As Integer = 4, fncardno As String, fnCardStoreno As Int64, fnCardCardxno As Int64, getdick As Int64
+            Dim cardkindX As Integer = 4, fncardno As String, fnCardStoreno As Int64, fnCardCardxno As Int64, gettick As Int64
             If Mid(rs1("cardno"), 4, 1) = "0" Then cardkindX = 3
             fncardno = Strings.Left(rs1("cardno"), cardkindX)
             fnCardCardxno = Val(Strings.Right(rs1("cardno"), 10 - cardkindX))
             fnCardStoreno = Pcoin_Data.Store_Num(Strings.Left(rs1("cardno"), cardkindX))
-            getdick = rs1("fntick") + rs1("extick")
+            gettick = rs1("fntick") + rs1("extick")
             SQL = "select * from CARDNO where storeno='" & fnCardStoreno & "' and cardno='" & fnCardCardxno & "'"
             VIPConnCom = New OdbcCommand(SQL, VIPConn)
             rs = VIPConnCom.ExecuteReader
             If rs.Read Then
-                If rs("vtime") <= rs1("vtime") And getdick >= 0 Then
+                If rs("vtime") <= rs1("vtime") And gettick >= 0 Then
                     If rs1("cardkind") <> "C" Then
-                        SQL = "update CARDNO set lastticket='" & getdick & "',vtime='" & rs1("vtime") & "',lastdate='" & rs1("date") & "',lasttime='" & Mid(rs1("vtime"), 12, 5) & "' where storeno='" & fnCardStoreno & "' and cardno='" & fnCardCardxno & "'"
+                        SQL = "update CARDNO set lastticket='" & gettick & "',vtime='" & rs1("vtime") & "',lastdate='" & rs1("date") & "',lasttime='" & Mid(rs1("vtime"), 12, 5) & "' where storeno='" & fnCardStoreno & "' and cardno='" & fnCardCardxno & "'"
                     Else
-                        SQL = "update CARDNO set lastcredit='" & getdick & "',vtime='" & rs1("vtime") & "',lastdate='" & rs1("date") & "',lasttime='" & Mid(rs1("vtime"), 12, 5) & "' where storeno='" & fnCardStoreno & "' and cardno='" & fnCardCardxno & "'"
+                        SQL = "update CARDNO set lastcredit='" & gettick & "',vtime='" & rs1("vtime") & "',lastdate='" & rs1("date") & "',lasttime='" & Mid(rs1("vtime"), 12, 5) & "' where storeno='" & fnCardStoreno & "' and cardno='" & fnCardCardxno & "'"
                     End If
                     VIPConnCom = New OdbcCommand(SQL, VIPConn)
                     VIPConnCom.ExecuteNonQuery()
                 End If
             Else
-                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,memberno,issuedate,lastticket,brano) values ('" & LogDay & "','" & Mid(LogTime, 1, 5) & "','" & "C" & "','" & "N" & "','" & fnCardStoreno & "','" & fnCardCardxno & "','" & rs1("memberno") & "','" & LogDay & "','" & getdick & "','" & fncardno & "')"
+                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,memberno,issuedate,lastticket,brano) values ('" & LogDay & "','" & Mid(LogTime, 1, 5) & "','" & "C" & "','" & "N" & "','" & fnCardStoreno & "','" & fnCardCardxno & "','" & rs1("memberno") & "','" & LogDay & "','" & gettick & "','" & fncardno & "')"
                 VIPConnCom = New OdbcCommand(SQL, VIPConn)
                 VIPConnCom.ExecuteNonQuery()
             End If
@@ -402,27 +402,27 @@ Public Class uploadtrade
                 VIPConnCom.ExecuteNonQuery()
             End If
             rs2.Close()
-            Dim cardkindX As Integer = 4, fncardno As String, fnCardStoreno As Int64, fnCardCardxno As Int64, getdick As Int64
+            Dim cardkindX As Integer = 4, fncardno As String, fnCardStoreno As Int64, fnCardCardxno As Int64, gettick As Int64
             If Mid(rs1("cardno"), 4, 1) = "0" Then cardkindX = 3
             fncardno = Strings.Left(rs1("cardno"), cardkindX)
             fnCardCardxno = Val(Strings.Right(rs1("cardno"), 10 - cardkindX))
             fnCardStoreno = Pcoin_Data.Store_Num(Strings.Left(rs1("cardno"), cardkindX))
-            getdick = rs1("fntick") + rs1("addtick")
+            gettick = rs1("fntick") + rs1("addtick")
             SQL = "select * from CARDNO where storeno='" & fnCardStoreno & "' and cardno='" & fnCardCardxno & "'"
             VIPConnCom = New OdbcCommand(SQL, VIPConn)
             rs = VIPConnCom.ExecuteReader
             If rs.Read Then
-                If rs("vtime") <= rs1("vtime") And getdick >= 0 Then
+                If rs("vtime") <= rs1("vtime") And gettick >= 0 Then
                     If rs1("cardkind") <> "C" Then
-                        SQL = "update CARDNO set lastticket='" & getdick & "',vtime='" & rs1("vtime") & "',lastdate='" & rs1("date") & "',lasttime='" & Mid(rs1("vtime"), 12, 5) & "' where storeno='" & fnCardStoreno & "' and cardno='" & fnCardCardxno & "'"
+                        SQL = "update CARDNO set lastticket='" & gettick & "',vtime='" & rs1("vtime") & "',lastdate='" & rs1("date") & "',lasttime='" & Mid(rs1("vtime"), 12, 5) & "' where storeno='" & fnCardStoreno & "' and cardno='" & fnCardCardxno & "'"
                     Else
-                        SQL = "update CARDNO set lastcredit='" & getdick & "',vtime='" & rs1("vtime") & "',lastdate='" & rs1("date") & "',lasttime='" & Mid(rs1("vtime"), 12, 5) & "' where storeno='" & fnCardStoreno & "' and cardno='" & fnCardCardxno & "'"
+                        SQL = "update CARDNO set lastcredit='" & gettick & "',vtime='" & rs1("vtime") & "',lastdate='" & rs1("date") & "',lasttime='" & Mid(rs1("vtime"), 12, 5) & "' where storeno='" & fnCardStoreno & "' and cardno='" & fnCardCardxno & "'"
                     End If
                     VIPConnCom = New OdbcCommand(SQL, VIPConn)
                     VIPConnCom.ExecuteNonQuery()
                 End If
             Else
-                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,memberno,issuedate,lastticket,brano) values ('" & LogDay & "','" & Mid(LogTime, 1, 5) & "','" & "C" & "','" & "N" & "','" & fnCardStoreno & "','" & fnCardCardxno & "','" & rs1("memberno") & "','" & LogDay & "','" & getdick & "','" & fncardno & "')"
+                SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,memberno,issuedate,lastticket,brano) values ('" & LogDay & "','" & Mid(LogTime, 1, 5) & "','" & "C" & "','" & "N" & "','" & fnCardStoreno & "','" & fnCardCardxno & "','" & rs1("memberno") & "','" & LogDay & "','" & gettick & "','" & fncardno & "')"
                 VIPConnCom = New OdbcCommand(SQL, VIPConn)
                 VIPConnCom.ExecuteNonQuery()
             End If
