@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.Reflection
 
-' The Load, click, key and print handlers that issue 6 joined or wrote, each through its screen.
+' The screens' Load, click, key and print handlers, each run through its screen.
 Public Class EventTests
 
     Private Shared Function Member(o As Object, name As String) As Object

@@ -724,7 +724,7 @@ Public Class KeyinSystemTests
         Assert.That(Field(login, "Branch_User"), [Is].EqualTo("admin"))
     End Sub
 
-    ' ---- issue 11: jobs not covered above ----
+    ' ---- jobs not covered above ----
 
     <Test> Public Sub BackupdataButton2DumpsPcoin()
         Exec("PCOIN", "insert into promono (promodate, promoser) values ('BK2P', 77)")

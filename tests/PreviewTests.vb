@@ -101,7 +101,7 @@ Public Class PreviewTests
         Check(Rows(f, grid).Contains(code), "seeded row not listed: " & Rows(f, grid))
     End Sub
 
-    ' Issue 8: the Data and Day menus' lists.
+    ' The Data and Day menus' lists.
     <Test> Public Sub DataDayScreensPreviewTheirPrint()
         Dim month7 = Format(Today, "yyyy-MM-") & "01"
         Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001',?,'1','99990001','PV','Pvsup',8),('001',?,'7','99990002','PB','Pvbr',6)", month7, month7)
@@ -156,7 +156,7 @@ Public Class PreviewTests
         Assert.That(Failures, [Is].Empty)
     End Sub
 
-    ' Issue 9: the front desk's booth stock list and the barcode screen's two sheets.
+    ' The front desk's booth stock list and the barcode screen's two sheets.
     <Test> Public Sub FrontDeskScreensPreviewTheirPrint()
         Dim lg = AppForm("userlogin")
         Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,talking,stock) values ('PVF01','Finch','001',?,5,5)", Booth())
@@ -183,7 +183,7 @@ Public Class PreviewTests
         Assert.That(Failures, [Is].Empty)
     End Sub
 
-    ' Issue 10: the Report menu's monthly reports.
+    ' The Report menu's monthly reports.
     <Test> Public Sub ReportScreensPreviewTheirPrint()
         Exec("WINGIFT", "insert into rfloat (logbrano,date,compno,ecomp,ban,amount) values ('001','2016-03-02','PV1','Pvbill',1,100)")
         Screen("Report021ToolStripMenuItem", "bill", Sub(f)

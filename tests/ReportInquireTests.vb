@@ -782,7 +782,7 @@ Public Class ReportInquireTests
         Assert.That(text, Does.Match("CV1\s+CvKind\s+250\s"))   ' pdftotext puts the short card figures before 21 9 40
         f.Close()
     End Sub
-    ' --- Audit of issue 10: the jobs no test above takes ---
+    ' --- the jobs no test above takes ---
 
     Private Shared Sub ClickOn(c As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
