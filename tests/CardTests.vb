@@ -39,7 +39,7 @@ Public Class CardTests
         Return Text.Encoding.ASCII.GetBytes(s)
     End Function
 
-    ' A 1K card (card-reader.md §8): every trailer keyed with key (VipID_STR unless given), sector 5
+    ' A 1K card: every trailer keyed with key (VipID_STR unless given), sector 5
     ' the member header, sector 6 the purse with its checksum; copy = the member-no copy at 6/32.
     Shared Function Card(kind As String, memberNo As String, storeNo As Integer, cardNo As Integer, tickets As Integer,
                          Optional copy As String = "", Optional keyName As String = "VipID_STR") As Byte()
