@@ -176,8 +176,8 @@ Public Class Dialogs
     Private Shared Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType().Name = "MessageBoxForm" Then
-                Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                Seen.Add(f.Text & ": " & If(text Is Nothing, "", CStr(text.GetValue(f))))
+                Dim textField = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                Seen.Add(f.Text & ": " & If(textField Is Nothing, "", CStr(textField.GetValue(f))))
                 f.DialogResult = Answer
             End If
         Next
@@ -229,9 +229,9 @@ Public Module Session
     Public Function MenuItem(items As ToolStripItemCollection, name As String) As ToolStripMenuItem
         For Each i As ToolStripItem In items
             If String.Equals(i.Name, name, StringComparison.OrdinalIgnoreCase) Then Return CType(i, ToolStripMenuItem)
-            Dim sub_ = TryCast(i, ToolStripMenuItem)
-            If sub_ IsNot Nothing Then
-                Dim found = MenuItem(sub_.DropDownItems, name)
+            Dim subMenu = TryCast(i, ToolStripMenuItem)
+            If subMenu IsNot Nothing Then
+                Dim found = MenuItem(subMenu.DropDownItems, name)
                 If found IsNot Nothing Then Return found
             End If
         Next
