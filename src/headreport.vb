@@ -358,7 +358,6 @@ Public Class headreport
         On Error GoTo MyError
         Dim RowId, ColumnId As Integer
         Dim excelApp As Object
-        Dim excelBook As Object
         excelApp = CreateObject("excel.application")
         excelApp.Visible = True
         excelApp.workbooks.Add()
