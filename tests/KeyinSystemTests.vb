@@ -446,8 +446,7 @@ Public Class KeyinSystemTests
         Dialogs.Stop()
         Assert.That(Dialogs.Seen, Has.Some.Contains("上傳完成"))
         Assert.That(CStr(Scalar("PCOIN", "select uptime from cardno where card_no='UPA01'")), Does.StartWith(Format(Today, "yyyy-MM-dd")))
-        Dim data = IO.File.ReadAllText("/tmp/alderix/server/data.json")
-        Assert.That(data, Does.Contain("UPM01").And.Contain("UPMB1"))
+        Assert.That(IO.File.ReadAllText("/tmp/alderix/server/data.json"), Does.Contain("UPM01").And.Contain("UPMB1"))
     End Sub
 
     ' Loads a backupdata dump, a statement a line ("#" lines are notes), into a scratch database as a
@@ -471,8 +470,7 @@ Public Class KeyinSystemTests
         Click(f, "Button1")
         Assert.That(Dialogs.Seen, Has.Some.Contains("備份完成"))
         Dim file = IO.Path.Combine(Application.StartupPath, "backup", "001" & Format(Today, "yyyy-MM-dd") & "wingift.sql")
-        Dim text = IO.File.ReadAllText(file)
-        Assert.That(text, Does.Contain("create table logstore (").And.Contain("'BK9','Backup9'").Or.Contain("Backup9"))
+        Assert.That(IO.File.ReadAllText(file), Does.Contain("create table logstore (").And.Contain("'BK9','Backup9'").Or.Contain("Backup9"))
         Assert.That(LoadDump(file), Has.Member("promoset").And.Member("logstore"))
 
         Assert.That(Ctl(f, "Button3").Visible, [Is].True)
@@ -734,8 +732,7 @@ Public Class KeyinSystemTests
         Dialogs.Stop()
         Assert.That(Dialogs.Seen, Has.Some.Contains("是否要備份會員資料庫").And.Some.Contains("備份完成"))
         Dim file = IO.Path.Combine(Application.StartupPath, "backup", "001" & Format(Today, "yyyy-MM-dd") & "pcoin.sql")
-        Dim text = IO.File.ReadAllText(file)
-        Assert.That(text, Does.Contain("create table promono (").And.Contain("insert into promono values ('BK2P','77')").And.Contain("#cardno------  Done"))
+        Assert.That(IO.File.ReadAllText(file), Does.Contain("create table promono (").And.Contain("insert into promono values ('BK2P','77')").And.Contain("#cardno------  Done"))
         Assert.That(LoadDump(file), Has.Member("cardno").And.Member("promono"))
         f.Close()
     End Sub
