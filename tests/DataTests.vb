@@ -39,7 +39,7 @@ Public Class DataTests
         Assert.That(Ctl(f, "booth").Text, [Is].EqualTo(Ctl(AppForm("userlogin"), "booth").Text))
         Assert.That(Ctl(f, "readera").Text, [Is].EqualTo("NULL"))
         Assert.That(Ctl(f, "ticketprinter").Text, [Is].EqualTo("PDF"))
-        Dim oldBooth = Ctl(f, "booth").Text, oldTicka = Ctl(f, "eatera").Text
+        Dim oldBooth = Ctl(f, "booth").Text, oldEatera = Ctl(f, "eatera").Text
         Dim mark = "9" & Format(Now, "HHmmss")
         Ctl(f, "booth").Text = mark
         Ctl(f, "eatera").Text = "3"
@@ -54,7 +54,7 @@ Public Class DataTests
         Assert.That(Ctl(f, "booth").Text, [Is].EqualTo(mark))
         Assert.That(Ctl(f, "eatera").Text, [Is].EqualTo("3"))
         Ctl(f, "booth").Text = oldBooth
-        Ctl(f, "eatera").Text = oldTicka
+        Ctl(f, "eatera").Text = oldEatera
         Click(f, "Button1")
     End Sub
 

@@ -103,8 +103,8 @@ Public Class PreviewTests
 
     ' The Data and Day menus' lists.
     <Test> Public Sub DataDayScreensPreviewTheirPrint()
-        Dim month7 = Format(Today, "yyyy-MM-") & "01"
-        Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001',?,'1','99990001','PV','Pvsup',8),('001',?,'7','99990002','PB','Pvbr',6)", month7, month7)
+        Dim monthStart = Format(Today, "yyyy-MM-") & "01"
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001',?,'1','99990001','PV','Pvsup',8),('001',?,'7','99990002','PB','Pvbr',6)", monthStart, monthStart)
         Exec("WINGIFT", "insert into restock (logbrano,ban,floatno,giftno,gift,unpri,qty,vtime) values ('001','1','99990001','PVR01','Rook',2,4,now()),('001','7','99990002','PVB01','Bolt',2,3,now())")
         Screen("Rest01ToolStripMenuItem", "restock", Sub(f)
                                                           Check(Rows(f, "Grid2").Contains("PVR01"), "seeded row not listed")
