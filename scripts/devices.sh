@@ -34,7 +34,7 @@ stop() {
 	done
 }
 
-# start NAME LINK ARGS...: runs serdev in the background and waits for its COM link
+# start1 NAME LINK ARGS...: runs serdev in the background and waits for its COM link
 start1() {
 	local name=$1 link=$2 i
 	shift 2

@@ -56,7 +56,7 @@ static void ic_reply(int fd, const unsigned char *data, int n)
 		perror("serdev: write");
 }
 
-/* Reads (write=0) or writes 24 bytes of the card image at offset off. */
+/* Reads (wr=0) or writes 24 bytes of the card image at offset off. */
 static int card_io(long off, unsigned char *rec, int wr)
 {
 	int fd = open(card_path, wr ? O_WRONLY : O_RDONLY), n;
