@@ -635,8 +635,7 @@ Public Class DataDayTests
 
     ' adjust: Enter in the gift box before a source is chosen looks nothing up, and the lookup works once one is chosen.
     <Test> Public Sub AdjustGiftLookupWaitsForASource()
-        Dim b = Booth()
-        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,stock,talking,untick,unpri) values ('ADJ05','Frog','001',?,4,4,10,1)", b)
+        Exec("WINGIFT", "insert into fgift (giftno,gift,logbrano,booth,stock,talking,untick,unpri) values ('ADJ05','Frog','001',?,4,4,10,1)", Booth())
         Exec("WINGIFT", "insert into adjust (logbrano,date,outlocal,inlocal,giftno,gift,qty) values ('001',?,'P','D','ADJ06','Toad',1)", Today10)
         Dim f = Open("Adjust04ToolStripMenuItem", "adjust")
         Click(f, "Button1")
