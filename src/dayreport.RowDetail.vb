@@ -51,7 +51,6 @@ Partial Public Class dayreport
             GList_1.Rows.Add(Pcrs.Item("vdate"), Pcrs.Item("vtime"), Pcrs.Item("mach_no"), Pcrs.Item("qty"))
         End While
         Pcrs.Close()
-        pConn.Close()
         Finally
             pConn.Close()
         End Try
@@ -110,7 +109,6 @@ Partial Public Class dayreport
             End If
         End While
         Pcrs.Close()
-        pConn.Close()
         Finally
             pConn.Close()
         End Try
