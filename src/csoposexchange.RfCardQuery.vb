@@ -8,9 +8,9 @@ Partial Public Class csoposexchange
 
     Sub CardDES()
         Dim tx As Integer
-        Dim tq As Boolean
+        Dim searching As Boolean
 
-        tq = True
+        searching = True
         ClearData()
         On Error GoTo tn
         ' ReadCardOnly stays 2 on every refusal and is set to 1 only after all checks pass.
@@ -121,7 +121,7 @@ Partial Public Class csoposexchange
                 tx = 0
                 ' The server lookup is tried at most 3 times, one second apart. It stops early
                 ' when exstatus is "0" or when CardRD turns False during DoEvents.
-                While tq = True And CardRD = True And tx < 3
+                While searching = True And CardRD = True And tx < 3
                     tx = tx + 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
