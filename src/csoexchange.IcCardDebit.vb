@@ -15,7 +15,7 @@ Partial Public Class csoexchange
         DD = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
 
 
-        Dim ThisBiz As String
+        Dim TodayYmd As String
         Dim newCard As Boolean = False
         Dim newPay As Boolean = False
         ' Refuses to run unless the work month equals the current year and month as "YYYY/MM".
@@ -25,7 +25,7 @@ Partial Public Class csoexchange
             End If
             ' Eight-digit business day; month and day are padded to two digits, so month 3 becomes
             ' "03". It is written to the card later.
-            ThisBiz = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
+            TodayYmd = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
 
             member_no.Text = ""
             card_no.Text = ""
@@ -249,7 +249,7 @@ Partial Public Class csoexchange
             ' Rebuilds the card record from the values just read, with only the ticket balance and
             ' the day changed. Each value must fit its byte width; 3 bytes hold at most 16777215.
             ' Asc(1) is the character code of "1", 49.
-            tempStr = 67 & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(ThisBiz))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
+            tempStr = 67 & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
             ResData = icWRJLData(Reader, "I", 1, "26," & 73 & "," & tempStr)
             ' A failed card write stops here, before any database record, so the records never
             ' show a deduction the card lacks.
