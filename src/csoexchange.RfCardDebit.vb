@@ -11,7 +11,7 @@ Partial Public Class csoexchange
 
     Sub RF_Start()
         Dim c_ok As Boolean = True
-        Dim update, rtime, rday, WorkYear, WorkMonth, WorkDay, CardRecord, TCode As String
+        Dim update, rtime, rday, WorkYear, WorkMonth, WorkDay, CardRecord, TodayYmd As String
         Dim rrec, k, j, rec As Integer
         On Error GoTo ErrorHandler
         ' LogTime is HH:MM:SS and LogDay is YYYY-MM-DD, each part zero-padded. For example,
@@ -463,15 +463,15 @@ Partial Public Class csoexchange
         rs.Close()
         WinConn.Close()
 
-        ' TCode is today as the number yyyymmdd, stored in 4 bytes on the card.
-        TCode = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        ' TodayYmd is today as the number yyyymmdd, stored in 4 bytes on the card.
+        TodayYmd = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         If SelReader = 2 Then
             ' The checksum is summed over a copy that starts with "02," so that SelData positions
             ' 2 to 25 match the card layout read at 140. The seed 2 plays the same role as the
             ' leading byte. The 24 data bytes are: kind "C" (1), store (2), card (3), credit (3),
             ' tickets (3), "N" (1), points (3), "1" (1), date (4), total (3).
-            CardRecord = "02," & Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text))) & "," & Asc("1") & "," & DecByte(4, Hex(Val(TCode))) & "," & DecByte(3, Hex(Val(total.Text)))
+            CardRecord = "02," & Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text))) & "," & Asc("1") & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text)))
             DataChecksum = 2
             For k = 2 To 25
                 DataChecksum = DataChecksum + SelData("A", CardRecord, k, 1)
@@ -481,7 +481,7 @@ Partial Public Class csoexchange
             ' This is the record actually written: the same 24 bytes without the "02" prefix, then
             ' the checksum and five zero bytes. The level byte is always written as "N", whatever
             ' was read into level.
-            CardRecord = Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text))) & "," & Asc("1") & "," & DecByte(4, Hex(Val(TCode))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0"
+            CardRecord = Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text))) & "," & Asc("1") & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0"
 
 
             ' The card is written before any database change. If the write fails, the routine
