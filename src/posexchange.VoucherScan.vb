@@ -53,7 +53,7 @@ Partial Public Class posexchange
     End Sub
 
     Private Sub paperno_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles paperno.KeyPress
-        Dim Day As String, ao As Integer, time As String
+        Dim Day As String, paper As Integer, time As String
         ' Str leaves a leading space that Trim drops, and Right pads to two digits, so 9:05:03
         ' becomes "09:05:03".
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
@@ -78,7 +78,7 @@ Partial Public Class posexchange
             Day = "20" & Mid(paperno.Text, 1, 2) & "-" & Mid(paperno.Text, 3, 2) & "-" & Mid(paperno.Text, 5, 2)
             time = Mid(paperno.Text, 7, 2) & ":" & Mid(paperno.Text, 9, 2) & ":" & Mid(paperno.Text, 11, 2)
             ' The last five digits give the quantity, e.g. "00002" gives 2.
-            ao = Val(Mid(paperno.Text, 13, 5))
+            paper = Val(Mid(paperno.Text, 13, 5))
             ' The date and the time digits are both validated.
             If IsDate(Day) = False OrElse IsDate(Day & " " & time) = False Then
                 MsgBox("條碼有誤", , "Error")
@@ -111,12 +111,12 @@ Partial Public Class posexchange
                 ' A mark of "*" means already redeemed, so each ticket counts toward the total
                 ' only once.
                 If rs.Item("mark") <> "*" Then
-                    Paper_total.Text = Val(Paper_total.Text) + Val(ao)
+                    Paper_total.Text = Val(Paper_total.Text) + Val(paper)
                     ' Cardkind B adds to the B tally. Every other kind adds to the T tally.
                     If rs.Item("cardkind") = "B" Then
-                        Bpaperin += Val(ao)
+                        Bpaperin += Val(paper)
                     Else
-                        Tpaperin += Val(ao)
+                        Tpaperin += Val(paper)
                     End If
                     SQL = "update paperout set mark='*',intime=? where paperno=?"
                     WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -126,7 +126,7 @@ Partial Public Class posexchange
 
                     ' Newest first. Columns are code, issue date, quantity; the undo button reads
                     ' columns 0 and 2.
-                    Grid2.Rows.Insert(0, paperno.Text, Day, ao)
+                    Grid2.Rows.Insert(0, paperno.Text, Day, paper)
                     If rs.Item("cardkind") = "B" Then Grid2.Rows(0).Tag = "B" Else Grid2.Rows(0).Tag = "T"
                     Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
 
@@ -147,7 +147,7 @@ Partial Public Class posexchange
 
                     If Result = MsgBoxResult.Yes Then
 
-                        Paper_total.Text = Val(Paper_total.Text) + Val(ao)
+                        Paper_total.Text = Val(Paper_total.Text) + Val(paper)
 
 
                         SQL = "select * from TEATER where date=? and logbrano=? order by logbrano,date"
@@ -168,8 +168,8 @@ Partial Public Class posexchange
                         ' Both counters rise by the ticket quantity.
                         SQL = "update TEATER set tickout=tickout+?,tpaperout=tpaperout+? where date=? and logbrano=?"
                         WinConnCom = New OdbcCommand(SQL, WinConn)
-                        WinConnCom.Parameters.AddWithValue("@tickout", CStr(Val(ao)))
-                        WinConnCom.Parameters.AddWithValue("@tpaperout", CStr(Val(ao)))
+                        WinConnCom.Parameters.AddWithValue("@tickout", CStr(Val(paper)))
+                        WinConnCom.Parameters.AddWithValue("@tpaperout", CStr(Val(paper)))
                         WinConnCom.Parameters.AddWithValue("@date", LogDay)
                         WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
                         WinConnCom.ExecuteNonQuery()
@@ -187,7 +187,7 @@ Partial Public Class posexchange
                         WinConnCom.Parameters.AddWithValue("@intime", LogDay & " " & LogTime)
                         WinConnCom.ExecuteNonQuery()
 
-                        Grid2.Rows.Insert(0, paperno.Text, Day, ao)
+                        Grid2.Rows.Insert(0, paperno.Text, Day, paper)
                         Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
 
                         GroupBox6.Text = "兌換券兌換(差 " & Val(exticket.Text) - Val(Paper_total.Text) & " 張)"
