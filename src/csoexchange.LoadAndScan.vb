@@ -95,17 +95,17 @@ Partial Public Class csoexchange
         ClearData()
         exbarcode.Focus()
         If userlogin.Lang_X = "C" Then
-            Dim filed As Integer = 0
+            Dim icount As Integer = 0
             Text = StrConv(Text, VbStrConv.SimplifiedChinese, 2052)
-            ' filed indexes Controls in step with the loop. Labels and buttons are converted
+            ' icount indexes Controls in step with the loop. Labels and buttons are converted
             ' directly, and containers go to exChangSimpLe.
             For Each var As Object In Me.Controls
-                If TypeOf (Controls(filed)) Is Label Then Controls(filed).Text = StrConv(Controls(filed).Text, VbStrConv.SimplifiedChinese, 2052)
-                If TypeOf (Controls(filed)) Is Button Then Controls(filed).Text = StrConv(Controls(filed).Text, VbStrConv.SimplifiedChinese, 2052)
-                If TypeOf (Controls(filed)) Is GroupBox Then vgift_lib.exChangSimpLe(Controls(filed))
-                If TypeOf (Controls(filed)) Is Panel Then vgift_lib.exChangSimpLe(Controls(filed))
-                If TypeOf (Controls(filed)) Is MenuStrip Then vgift_lib.exChangSimpLe(Controls(filed))
-                filed += 1
+                If TypeOf (Controls(icount)) Is Label Then Controls(icount).Text = StrConv(Controls(icount).Text, VbStrConv.SimplifiedChinese, 2052)
+                If TypeOf (Controls(icount)) Is Button Then Controls(icount).Text = StrConv(Controls(icount).Text, VbStrConv.SimplifiedChinese, 2052)
+                If TypeOf (Controls(icount)) Is GroupBox Then vgift_lib.exChangSimpLe(Controls(icount))
+                If TypeOf (Controls(icount)) Is Panel Then vgift_lib.exChangSimpLe(Controls(icount))
+                If TypeOf (Controls(icount)) Is MenuStrip Then vgift_lib.exChangSimpLe(Controls(icount))
+                icount += 1
             Next
             For fild = 0 To Grid1.ColumnCount - 1
                 Grid1.Columns(fild).HeaderText = StrConv(Grid1.Columns(fild).HeaderText, VbStrConv.SimplifiedChinese, 2052)
