@@ -98,7 +98,7 @@ ErrTrap:
 
     End Sub
     Private Sub sPrint_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrint.PrintPage
-        Dim baseTime As String
+        Dim vUseDay As String
         Dim Font_finame As New Font("CODE 3of9", 25, FontStyle.Regular)
         Dim Fontcn9 As New Font("新細明體", 9, FontStyle.Bold)
         Dim Fontcn10 As New Font("新細明體", 10, FontStyle.Bold)
@@ -109,11 +109,11 @@ ErrTrap:
 
         If userlogin.Area_Loca = "V" Then
             ' The expiry date is today plus UseDay days.
-            baseTime = "Phiếu có giá trị trong ngày " & Trim(Str(Microsoft.VisualBasic.DateAndTime.Year(Microsoft.VisualBasic.DateAndTime.DateAdd("d", UseDay, Today)))) & "-" & _
+            vUseDay = "Phiếu có giá trị trong ngày " & Trim(Str(Microsoft.VisualBasic.DateAndTime.Year(Microsoft.VisualBasic.DateAndTime.DateAdd("d", UseDay, Today)))) & "-" & _
                   Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Month(Microsoft.VisualBasic.DateAndTime.DateAdd("d", UseDay, Today)))), 2) & "-" _
                   & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Microsoft.VisualBasic.DateAndTime.DateAdd("d", UseDay, Today)))), 2)
         Else
-            baseTime = "本券有效日期至 " & Trim(Str(Microsoft.VisualBasic.DateAndTime.Year(Microsoft.VisualBasic.DateAndTime.DateAdd("d", UseDay, Today)))) & "-" & _
+            vUseDay = "本券有效日期至 " & Trim(Str(Microsoft.VisualBasic.DateAndTime.Year(Microsoft.VisualBasic.DateAndTime.DateAdd("d", UseDay, Today)))) & "-" & _
                   Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Month(Microsoft.VisualBasic.DateAndTime.DateAdd("d", UseDay, Today)))), 2) & "-" _
                   & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Microsoft.VisualBasic.DateAndTime.DateAdd("d", UseDay, Today)))), 2) & " 止"
         End If
