@@ -99,7 +99,7 @@ ErrTrap:
     End Sub
     Private Sub sPrint_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrint.PrintPage
         Dim vUseDay As String
-        Dim Font_finame As New Font("CODE 3of9", 25, FontStyle.Regular)
+        Dim Font_bar As New Font("CODE 3of9", 25, FontStyle.Regular)
         Dim Fontcn9 As New Font("新細明體", 9, FontStyle.Bold)
         Dim Fontcn10 As New Font("新細明體", 10, FontStyle.Bold)
         Dim Fontcn12 As New Font("新細明體", 12, FontStyle.Bold)
@@ -134,7 +134,7 @@ ErrTrap:
             End If
             ' Code 3of9 uses asterisks as start and stop characters, so they frame the data to be
             ' scannable.
-            .DrawString("*" & ResData & "*", Font_finame, Brushes.Black, 0, 55)
+            .DrawString("*" & ResData & "*", Font_bar, Brushes.Black, 0, 55)
             ' The human-readable copy is indented with 25 spaces so it sits below the barcode.
             .DrawString(Microsoft.VisualBasic.Space(25) & ResData, Fontcn9, Brushes.Black, 0, 95)
 
@@ -153,7 +153,7 @@ ErrTrap:
             End If
 
         End With
-        Font_finame.Dispose() : Fontcn9.Dispose() : Fontcn10.Dispose() : Fontcn12.Dispose()
+        Font_bar.Dispose() : Fontcn9.Dispose() : Fontcn10.Dispose() : Fontcn12.Dispose()
         Fontcn15.Dispose() : Fontcn20.Dispose() : Fontcn22.Dispose()
     End Sub
     Private Sub Grid1_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles Grid1.RowsRemoved
