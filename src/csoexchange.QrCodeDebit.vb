@@ -12,18 +12,18 @@ Partial Public Class csoexchange
         Dim TickStr As String
         Dim JSBarcode As String
         Dim JSChecksum As String
-        Dim JSClientChecksum As String
+        Dim JSSecretKey As String
         Dim R As String
         Dim ndata As String
-        Dim beginchar As Integer
+        Dim fieldNo As Integer
         Dim tickno As Long
-        Dim rank As String
+        Dim err_code As String
         Dim IC_Card_No As String
         Dim i As Integer
 
         '== for ex tickets
-        Dim ticksolo As String
-        Dim selectCode As String
+        Dim JSBirthday As String
+        Dim RequestURL As String
         Dim MT As Long
 
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
@@ -45,35 +45,35 @@ Partial Public Class csoexchange
 
         On Error GoTo L0
         TickStr = ""
-        beginchar = 0
+        fieldNo = 0
         For i = 1 To Len(QrCode.Text)
             If Mid(QrCode.Text, i, 1) <> "," And Asc(Mid(QrCode.Text, i, 1)) <> 13 Then
                 TickStr = TickStr & Mid(QrCode.Text, i, 1)
             Else
-                JSStr(beginchar) = TickStr
-                beginchar = beginchar + 1
+                JSStr(fieldNo) = TickStr
+                fieldNo = fieldNo + 1
                 TickStr = ""
             End If
         Next i
-        JSStr(beginchar) = TickStr
+        JSStr(fieldNo) = TickStr
 
-        JSClientChecksum = "YOUR_API_TOKEN"
+        JSSecretKey = "YOUR_API_TOKEN"
 
         JSBarcode = JSStr(0)
         JSChecksum = JSStr(2)
-        ticksolo = JSStr(1)
+        JSBirthday = JSStr(1)
         '-**mark for check code
-        If UCase(getMd5Hash(JSBarcode & ticksolo & JSClientChecksum)) <> UCase(JSChecksum) Then
+        If UCase(getMd5Hash(JSBarcode & JSBirthday & JSSecretKey)) <> UCase(JSChecksum) Then
             MsgBox("請重產生二維碼", 0, "Checksum error")
             Exit Sub
         End If
         '*****************************************
-        selectCode = SmallURL & "/api/legacy/getMemberByCode/" & Uri.EscapeDataString(JSBarcode)
+        RequestURL = SmallURL & "/api/legacy/getMemberByCode/" & Uri.EscapeDataString(JSBarcode)
         HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
         HttpClient.SetTimeOuts(10000, 10000, 10000, 10000)
-        HttpClient.Open("GET", selectCode, False)
+        HttpClient.Open("GET", RequestURL, False)
         HttpClient.setRequestHeader("Content-Type", "application/json")
-        HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSClientChecksum)
+        HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSSecretKey)
         HttpClient.send()
         While HttpClient.readyState <> 4
             Application.DoEvents()
@@ -83,7 +83,7 @@ Partial Public Class csoexchange
         IC_Card_No = ""
         R = Json("status", JSONString)
         If UCase(R) = "ERROR" Then
-            rank = Json("error", JSONString)
+            err_code = Json("error", JSONString)
         Else
             IC_Card_No = Json("member_id", JSONString)
         End If
@@ -94,12 +94,12 @@ Partial Public Class csoexchange
         End If
 
 
-        selectCode = SmallURL & "/api/legacy/ticket/num/" & Uri.EscapeDataString(IC_Card_No)
+        RequestURL = SmallURL & "/api/legacy/ticket/num/" & Uri.EscapeDataString(IC_Card_No)
         HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
         HttpClient.SetTimeOuts(10000, 10000, 10000, 10000)
-        HttpClient.Open("GET", selectCode, False)
+        HttpClient.Open("GET", RequestURL, False)
         HttpClient.setRequestHeader("Content-Type", "application/json")
-        HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSClientChecksum)
+        HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSSecretKey)
         HttpClient.send()
         While HttpClient.readyState <> 4
             Application.DoEvents()
@@ -120,7 +120,7 @@ Partial Public Class csoexchange
         ticket.Text = tickno
         cardno.Text = IC_Card_No
 
-        selectCode = SmallURL & "/api/legacy/ticket/" & Uri.EscapeDataString(IC_Card_No)
+        RequestURL = SmallURL & "/api/legacy/ticket/" & Uri.EscapeDataString(IC_Card_No)
 
         If Not EXCOME Then
             If tickno >= Val(exticket.Text) Then
@@ -148,9 +148,9 @@ Partial Public Class csoexchange
 
                             HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
                             HttpClient.SetTimeOuts(10000, 10000, 10000, 10000)
-                            HttpClient.Open("POST", selectCode, False)
+                            HttpClient.Open("POST", RequestURL, False)
                             HttpClient.setRequestHeader("Content-Type", "application/json")
-                            HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSClientChecksum)
+                            HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSSecretKey)
                             HttpClient.send(ndata)
                             While HttpClient.readyState <> 4
                                 Application.DoEvents()
@@ -179,9 +179,9 @@ Partial Public Class csoexchange
 
                     HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
                     HttpClient.SetTimeOuts(10000, 10000, 10000, 10000)
-                    HttpClient.Open("POST", selectCode, False)
+                    HttpClient.Open("POST", RequestURL, False)
                     HttpClient.setRequestHeader("Content-Type", "application/json")
-                    HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSClientChecksum)
+                    HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSSecretKey)
                     HttpClient.send(ndata)
                     While HttpClient.readyState <> 4
                         Application.DoEvents()
@@ -210,9 +210,9 @@ Partial Public Class csoexchange
 
                     HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
                     HttpClient.SetTimeOuts(10000, 10000, 10000, 10000)
-                    HttpClient.Open("POST", selectCode, False)
+                    HttpClient.Open("POST", RequestURL, False)
                     HttpClient.setRequestHeader("Content-Type", "application/json")
-                    HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSClientChecksum)
+                    HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSSecretKey)
                     HttpClient.send(ndata)
                     While HttpClient.readyState <> 4
                         Application.DoEvents()
@@ -246,9 +246,9 @@ Partial Public Class csoexchange
 
                         HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
                         HttpClient.SetTimeOuts(10000, 10000, 10000, 10000)
-                        HttpClient.Open("POST", selectCode, False)
+                        HttpClient.Open("POST", RequestURL, False)
                         HttpClient.setRequestHeader("Content-Type", "application/json")
-                        HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSClientChecksum)
+                        HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSSecretKey)
                         HttpClient.send(ndata)
                         While HttpClient.readyState <> 4
                             Application.DoEvents()
@@ -292,9 +292,9 @@ Partial Public Class csoexchange
 
                     HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
                     HttpClient.SetTimeOuts(10000, 10000, 10000, 10000)
-                    HttpClient.Open("POST", selectCode, False)
+                    HttpClient.Open("POST", RequestURL, False)
                     HttpClient.setRequestHeader("Content-Type", "application/json")
-                    HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSClientChecksum)
+                    HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", JSSecretKey)
                     HttpClient.send(ndata)
                     While HttpClient.readyState <> 4
                         Application.DoEvents()
