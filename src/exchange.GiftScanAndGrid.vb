@@ -6,7 +6,7 @@ Partial Public Class exchange
     Inherits System.Windows.Forms.Form
 
     Private Sub exbarcode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles exbarcode.KeyPress
-        Dim Ucno As Integer
+        Dim i As Integer
         Dim Ttick As Integer
 
         ' While the card prompt is showing, Enter and scanned keys are ignored, so nothing can be
@@ -79,9 +79,9 @@ Partial Public Class exchange
                 ' which is refused when tqty is 3.
                 If EXCOME = False Then
                     Ttick = 0
-                    For Ucno = 0 To Grid1.Rows.Count - 1
-                        If Grid1.Rows(Ucno).Cells(0).Value = exbarcode.Text Then
-                            Ttick = Ttick + Val(Grid1.Rows(Ucno).Cells(3).Value)
+                    For i = 0 To Grid1.Rows.Count - 1
+                        If Grid1.Rows(i).Cells(0).Value = exbarcode.Text Then
+                            Ttick = Ttick + Val(Grid1.Rows(i).Cells(3).Value)
                         End If
                     Next
                     Ttick = Ttick + 1
@@ -200,8 +200,8 @@ ScanFailed:
     End Sub
 
     Private Sub KeyData_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KeyData.KeyPress
-        Dim lastsernum As String
-        Dim KeyAct As Integer
+        Dim GiftNo As String
+        Dim i As Integer
         Dim Ttick As Integer
         Dim CurColIdx As Integer
         Dim RowIdx As Integer
@@ -213,7 +213,7 @@ ScanFailed:
             End If
             CurColIdx = Grid1.CurrentCell.ColumnIndex
             If CurColIdx = 3 Then
-                lastsernum = Grid1.CurrentRow.Cells(0).Value
+                GiftNo = Grid1.CurrentRow.Cells(0).Value
 
                 ' The new quantity is written before the stock check. The line total is quantity
                 ' times unit tickets, so 3 x 50 = 150.
@@ -227,16 +227,16 @@ ScanFailed:
 
                 SQL = "select * from fgift where giftno = ? and logbrano = ? and booth = ?"
                 WinConnCom = New OdbcCommand(SQL, WinConn)
-                WinConnCom.Parameters.AddWithValue("giftno", lastsernum)
+                WinConnCom.Parameters.AddWithValue("giftno", GiftNo)
                 WinConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
                 WinConnCom.Parameters.AddWithValue("booth", userlogin.Booth_No)
                 Winrs = WinConnCom.ExecuteReader()
                 If Winrs.Read Then
                     If EXCOME = False Then
                         Ttick = 0
-                        For KeyAct = 0 To Grid1.Rows.Count - 1
-                            If Grid1.Rows(KeyAct).Cells(0).Value = lastsernum Then
-                                Ttick = Ttick + Val(Grid1.Rows(KeyAct).Cells(3).Value)
+                        For i = 0 To Grid1.Rows.Count - 1
+                            If Grid1.Rows(i).Cells(0).Value = GiftNo Then
+                                Ttick = Ttick + Val(Grid1.Rows(i).Cells(3).Value)
                             End If
                         Next
                         ' The edited row is already in the sum, so no extra 1 is added here. Over
