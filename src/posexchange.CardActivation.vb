@@ -364,9 +364,9 @@ Partial Public Class posexchange
 
                     ' The credit entry is stamped 2 seconds after the debit so it sorts after it.
                     ' LogDay and LogTime keep this later time for the update further down.
-                    Dim telno2 As Date = DateAdd("S", 2, Now)
-                    LogDay = Trim(Str(DateAndTime.Year(telno2))) & "-" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Month(telno2))), 2) & "-" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Day(telno2))), 2)
-                    LogTime = Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Hour(telno2))), 2) & ":" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Minute(telno2))), 2) & ":" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Second(telno2))), 2)
+                    Dim VDate As Date = DateAdd("S", 2, Now)
+                    LogDay = Trim(Str(DateAndTime.Year(VDate))) & "-" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Month(VDate))), 2) & "-" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Day(VDate))), 2)
+                    LogTime = Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Hour(VDate))), 2) & ":" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Minute(VDate))), 2) & ":" & Strings.Right(New String("0"c, 2) & Trim(Str(DateAndTime.Second(VDate))), 2)
 
                     SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban,memberno,member_no) values (?,?,'CO','轉存電子票','T','彩票',?,?,?,?,'*',?,?)"
                     WinConnCom = New OdbcCommand(SQL, WinConn)
