@@ -17,7 +17,7 @@ Partial Public Class csoexchange
         Dim BArray(4, 4) As String
         Dim JsonStr As String
         Dim xb As Integer
-        Dim yy As String = ""
+        Dim CardJson As String = ""
         Dim vcard1 As String = ""
         Dim vcard2 As String = ""
         ReDim BArray(4, 4)
@@ -118,7 +118,7 @@ Partial Public Class csoexchange
                         VB.Right(("" & (Trim(Str(rnd.Next(1, 999999))))), 6) '卡號:亂數6碼
                     cardtick = Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4)))         '借轉票面額
 
-                    yy = SrCardReader.CardReader.BuildCardDataJson(cardKey)
+                    CardJson = SrCardReader.CardReader.BuildCardDataJson(cardKey)
 
                     Dim EP_DATA(4, 2) As String
                     Dim ar_i As Integer
@@ -135,8 +135,8 @@ Partial Public Class csoexchange
                     ' and "]" ends the row. Example: "[[a,b],[c]]" gives EP_DATA(0,0)=a, (0,1)=b,
                     ' (1,0)=c. EP_DATA holds 5 rows of 3 fields, and more than that raises an
                     ' error into err_Renamecard.
-                    For xb = 2 To Len(yy)
-                        Select Case Mid(yy, xb, 1)
+                    For xb = 2 To Len(CardJson)
+                        Select Case Mid(CardJson, xb, 1)
                             Case "["
                             Case "]"
                                 ar_n = 1
@@ -160,7 +160,7 @@ Partial Public Class csoexchange
                                 ' rows stores no empty field. It only clears the flag.
                                 ar_n = 0
                             Case Else
-                                ep_str = ep_str + Mid(yy, xb, 1)
+                                ep_str = ep_str + Mid(CardJson, xb, 1)
                         End Select
                     Next
                     Dim new_card_no As String
@@ -451,8 +451,8 @@ Partial Public Class csoexchange
                     Loop
                     '傳回post
                     Rec_Data = HttpClient.responseText
-                    yy = Rec_Data
-                    JsonStr = Json("exstatus", yy)
+                    CardJson = Rec_Data
+                    JsonStr = Json("exstatus", CardJson)
                     ' A non-zero exstatus only warns staff. The card and the local databases are
                     ' already updated, so the card is limited to this store.
                     If Val(JsonStr) <> 0 Then
