@@ -7,7 +7,7 @@ Partial Public Class exchange
     ''' 將所有子字串load到所屬ComboBox
     ''' </summary>
     Sub LoadListToControl(ByVal Ctrl As ComboBox, ByVal ReaderList As String)
-        Dim User As Integer = 1
+        Dim Counter As Integer = 1
         Dim Item As String = ""
 
         Ctrl.Items.Clear()
@@ -15,14 +15,14 @@ Partial Public Class exchange
         ' Items are separated by a null character, and the list must end with an extra null. Mid
         ' past the end returns an empty string, never vbNullChar, so neither loop would stop.
         ' Example: "A" & vbNullChar & "B" & vbNullChar & vbNullChar loads A and B.
-        While Not Mid(ReaderList, User, 1) = vbNullChar
-            While Not Mid(ReaderList, User, 1) = vbNullChar
-                Item = Item + Mid(ReaderList, User, 1)
+        While Not Mid(ReaderList, Counter, 1) = vbNullChar
+            While Not Mid(ReaderList, Counter, 1) = vbNullChar
+                Item = Item + Mid(ReaderList, Counter, 1)
                 Debug.Print(Item)
-                User = User + 1
+                Counter = Counter + 1
             End While
             ' Skips the null that ends each item.
-            User = User + 1             'Add Null character length
+            Counter = Counter + 1             'Add Null character length
             Ctrl.Items.Add(Item)
             Item = ""
         End While
