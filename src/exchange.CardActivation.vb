@@ -237,7 +237,7 @@ Partial Public Class exchange
             ' takes newViPIDSTR2, so the assignment must stay ahead of each group of Change_ID
             ' calls.
             codeB = newViPIDSTR
-            ResData = CStr(Change_ID(ViPIDSTR, newViPIDSTR, 0))
+            ResData = Change_ID(ViPIDSTR, newViPIDSTR, 0)
 
             If ResData = "ERROR" Then
                 Call _cardPolling.StopPolling()
@@ -247,7 +247,7 @@ Partial Public Class exchange
                 Exit Sub
             End If
 
-            ResData = CStr(Change_ID(ViPIDSTR, newViPIDSTR, 1))
+            ResData = Change_ID(ViPIDSTR, newViPIDSTR, 1)
             If ResData = "ERROR" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
@@ -256,7 +256,7 @@ Partial Public Class exchange
                 Exit Sub
             End If
 
-            ResData = CStr(Change_ID(ViPIDSTR, newViPIDSTR, 2))
+            ResData = Change_ID(ViPIDSTR, newViPIDSTR, 2)
             If ResData = "ERROR" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
@@ -265,7 +265,7 @@ Partial Public Class exchange
                 Exit Sub
             End If
 
-            ResData = CStr(Change_ID(ViPIDSTR, newViPIDSTR, 3))
+            ResData = Change_ID(ViPIDSTR, newViPIDSTR, 3)
             If ResData = "ERROR" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
@@ -275,7 +275,7 @@ Partial Public Class exchange
             End If
 
             codeB = newViPIDSTR2
-            ResData = CStr(Change_ID(ViPIDSTR, newViPIDSTR2, 4))
+            ResData = Change_ID(ViPIDSTR, newViPIDSTR2, 4)
             If ResData = "ERROR" Then
                 Call _cardPolling.StopPolling()
                 MsgBox("轉卡有誤", MsgBoxStyle.OkOnly, "error")
