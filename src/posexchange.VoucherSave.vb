@@ -245,15 +245,15 @@ Partial Public Class posexchange
             Grid1.CurrentCell = Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(3)
             ' Cell rectangles are relative to the grid, so the grid's Left and Top are added to
             ' place KeyData over the cell.
-            Dim Column1 As Integer = Grid1.GetCellDisplayRectangle(Grid1.CurrentCell.ColumnIndex, Grid1.CurrentCell.RowIndex, False).Left + Grid1.Left
-            Dim Row1 As Integer = Grid1.GetCellDisplayRectangle(Grid1.CurrentCell.ColumnIndex, Grid1.CurrentCell.RowIndex, False).Top + Grid1.Top
+            Dim X As Integer = Grid1.GetCellDisplayRectangle(Grid1.CurrentCell.ColumnIndex, Grid1.CurrentCell.RowIndex, False).Left + Grid1.Left
+            Dim Y As Integer = Grid1.GetCellDisplayRectangle(Grid1.CurrentCell.ColumnIndex, Grid1.CurrentCell.RowIndex, False).Top + Grid1.Top
             ' The grid stays disabled while KeyData is shown, so the edited cell cannot change
             ' underneath it.
             Grid1.Enabled = False
             KeyData.Visible = True
             KeyData.Width = Grid1.Columns(Grid1.CurrentCell.ColumnIndex).Width
-            KeyData.Top = Row1
-            KeyData.Left = Column1
+            KeyData.Top = Y
+            KeyData.Left = X
             KeyData.Text = Grid1.CurrentRow.Cells(Grid1.CurrentCell.ColumnIndex).Value
             KeyData.Focus()
         End If
