@@ -190,11 +190,10 @@ Public Class handcard
 
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         If Asc(e.KeyChar) = 13 Then
-            If WinConn.State() = 1 Then Exit Sub
+            If WinConn.State() = ConnectionState.Open Then Exit Sub
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
-            Dim Key_Index As Integer = Grid1.CurrentCell.ColumnIndex
-            Select Case Key_Index
+            Select Case Grid1.CurrentCell.ColumnIndex
                 Case 2
                     SQL = "select * from machine where machno=?"
 
