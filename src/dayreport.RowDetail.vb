@@ -37,14 +37,14 @@ Partial Public Class dayreport
         pConnCom = New Odbc.OdbcCommand(SQL, pConn)
         If bYYMMDD = eYYMMDD Then
             ' For a single day the date comes from the clicked row's cell 0, not from bYYMMDD.
-            pConnCom.Parameters.AddWithValue("?", CStr(Grid9.Rows(Grid9.CurrentCell.RowIndex).Cells(0).Value & ""))
+            pConnCom.Parameters.AddWithValue("?", Grid9.Rows(Grid9.CurrentCell.RowIndex).Cells(0).Value & "")
         Else
             pConnCom.Parameters.AddWithValue("?", bYYMMDD & "")
             pConnCom.Parameters.AddWithValue("?", eYYMMDD & "")
         End If
         ' ODBC binds "?" markers by position, so mach_no from cell 5 must be added after the date
         ' values.
-        pConnCom.Parameters.AddWithValue("?", CStr(Grid9.Rows(Grid9.CurrentCell.RowIndex).Cells(5).Value & ""))
+        pConnCom.Parameters.AddWithValue("?", Grid9.Rows(Grid9.CurrentCell.RowIndex).Cells(5).Value & "")
         Pcrs = pConnCom.ExecuteReader
         While Pcrs.Read
             ' Only columns 0 to 3 are filled, which is why column 4 has no header.
@@ -98,8 +98,8 @@ Partial Public Class dayreport
         pConnCom = New Odbc.OdbcCommand(SQL, pConn)
         pConnCom.Parameters.AddWithValue("?", bYYMMDD & If(mc >= 0, "", " 00:00:00"))
         pConnCom.Parameters.AddWithValue("?", eYYMMDD & If(mc >= 0, "", " 24:00:00"))
-        If mc >= 0 Then pConnCom.Parameters.AddWithValue("?", CStr(r.Cells(mc).Value & ""))
-        If cc >= 0 Then pConnCom.Parameters.AddWithValue("?", CStr(r.Cells(cc).Value & ""))
+        If mc >= 0 Then pConnCom.Parameters.AddWithValue("?", r.Cells(mc).Value & "")
+        If cc >= 0 Then pConnCom.Parameters.AddWithValue("?", r.Cells(cc).Value & "")
         Pcrs = pConnCom.ExecuteReader
         While Pcrs.Read
             If mc >= 0 Then
