@@ -35,7 +35,7 @@ Public Class exgift
     ''' Focus goes back to the code box each time the form is activated, so staff can type straight
     ''' away.
     ''' </summary>
-    Private Sub subdaylisexgift_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub exgift_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         giftno.Focus()
     End Sub
 
