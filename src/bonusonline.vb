@@ -87,7 +87,7 @@ Public Class bonusonline
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
 
-        Dim tDate, brango As String
+        Dim tDate, brano As String
         Dim Tickqty As Double
         Dim kkk As Long
 
@@ -190,7 +190,7 @@ Public Class bonusonline
                 Do While Len(Json("data[" & kkk & "].code", JSONString)) > 0 And press_stop = False
                     Application.DoEvents()
                     ' Only the first ten characters of code take part in the branch comparison.
-                    brango = Microsoft.VisualBasic.Left(Json("data[" & kkk & "].code", JSONString), 10)
+                    brano = Microsoft.VisualBasic.Left(Json("data[" & kkk & "].code", JSONString), 10)
                     tDate = Microsoft.VisualBasic.Left(Json("data[" & kkk & "].created_time", JSONString), 10)
                     Tickqty = Val(Json("data[" & kkk & "].num", JSONString))
                     machno = Json("data[" & kkk & "].machine_code", JSONString)
@@ -199,7 +199,7 @@ Public Class bonusonline
                     machname = Json("data[" & kkk & "].name", JSONString)
                     ' The first ten characters of code must equal the branch number. Records for
                     ' other branches are skipped but still advance kkk.
-                    If brango = userlogin.Branch_NO Then
+                    If brano = userlogin.Branch_NO Then
                         SQL = "select * from bonusonline where vtime=? and memberid=? and machno=?"
                         pConnCom = New Odbc.OdbcCommand(SQL, pConn)
                         pConnCom.Parameters.AddWithValue("vtime", stime & "")
@@ -251,7 +251,7 @@ Public Class bonusonline
                             pConnCom.Parameters.AddWithValue("machno", machno & "")
                             pConnCom.Parameters.AddWithValue("machine", tTransfer(machname) & "")
                             pConnCom.ExecuteNonQuery()
-                            Grid1.Rows.Add(stime, machno, machname, Tickqty, memberid, brango, "B")
+                            Grid1.Rows.Add(stime, machno, machname, Tickqty, memberid, brano, "B")
                         End If
                         rs.Close()
                     End If
