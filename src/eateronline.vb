@@ -116,14 +116,14 @@ Public Class eateronline
         Dim VTime As String
         Dim MachineCode, Item As String
         Dim MemID As String
-        Dim TheBarcode As String
+        Dim Brano As String
         Dim GetTicket As Double
         Dim Tickets As Long
         J = 0
 
         Grid1.Rows.Clear()
         Label6.Text = 0
-        Dim [CDate] As String
+        Dim tDate As String
         Tickets = 0
         press_stop = False
         Dim INDEX As Integer
@@ -168,8 +168,8 @@ Public Class eateronline
             ' from data[0] again.
             Do While Len(vgift_lib.Json("data[" & J & "].code", JSONString)) > 0 And press_stop = False
                 Application.DoEvents()
-                TheBarcode = Microsoft.VisualBasic.Left(vgift_lib.Json("data[" & J & "].code", JSONString), 10)
-                [CDate] = Microsoft.VisualBasic.Left(vgift_lib.Json("data[" & J & "].created_time", JSONString), 10)
+                Brano = Microsoft.VisualBasic.Left(vgift_lib.Json("data[" & J & "].code", JSONString), 10)
+                tDate = Microsoft.VisualBasic.Left(vgift_lib.Json("data[" & J & "].created_time", JSONString), 10)
                 GetTicket = Val(vgift_lib.Json("data[" & J & "].num", JSONString))
                 MachineCode = vgift_lib.Json("data[" & J & "].machine_code", JSONString)
                 VTime = vgift_lib.Json("data[" & J & "].created_time", JSONString)
@@ -200,7 +200,7 @@ Public Class eateronline
                     pConnCom.Parameters.AddWithValue("@machine", Item)
                     pConnCom.ExecuteNonQuery()
 
-                    Grid1.Rows.Add(VTime, Item, GetTicket, MemID, TheBarcode)
+                    Grid1.Rows.Add(VTime, Item, GetTicket, MemID, Brano)
                 End If
                 rs.Close()
                 J = J + 1
@@ -241,8 +241,8 @@ Public Class eateronline
             pConn.Open()
             Do While Len(vgift_lib.Json("data[" & J & "].code", JSONString)) > 0 And press_stop = False
                 Application.DoEvents()
-                TheBarcode = Microsoft.VisualBasic.Left(vgift_lib.Json("data[" & J & "].code", JSONString), 10)
-                [CDate] = Microsoft.VisualBasic.Left(vgift_lib.Json("data[" & J & "].created_time", JSONString), 10)
+                Brano = Microsoft.VisualBasic.Left(vgift_lib.Json("data[" & J & "].code", JSONString), 10)
+                tDate = Microsoft.VisualBasic.Left(vgift_lib.Json("data[" & J & "].created_time", JSONString), 10)
                 GetTicket = Val(vgift_lib.Json("data[" & J & "].num", JSONString))
                 MachineCode = vgift_lib.Json("data[" & J & "].machine_code", JSONString)
                 VTime = vgift_lib.Json("data[" & J & "].created_time", JSONString)
@@ -268,7 +268,7 @@ Public Class eateronline
                     pConnCom.Parameters.AddWithValue("@machine", vgift_lib.tTransfer(Item))
                     pConnCom.ExecuteNonQuery()
 
-                    Grid1.Rows.Add(VTime, Item, GetTicket, MemID, TheBarcode, MachineCode, "B")
+                    Grid1.Rows.Add(VTime, Item, GetTicket, MemID, Brano, MachineCode, "B")
                 End If
                 rs.Close()
                 J = J + 1
