@@ -310,9 +310,9 @@ L0:
   ''' calls.
   ''' </summary>
   Private Sub sPrintDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrintDoc.PrintPage
-    Dim Screen As Integer
+    Dim PageRows As Integer
     Dim i As Integer
-    Dim screen1 As Integer
+    Dim row As Integer
     Dim ShowPayment As Boolean
     Dim font As New Font("新細明體", 10)
     Dim head As New Font("新細明體", 14)
@@ -320,18 +320,18 @@ L0:
     ' With no rows nothing is drawn and HasMorePages stays False, which gives a single blank page.
     If TotalLines = 0 Then font.Dispose() : head.Dispose() : Exit Sub
 
-    ' Supplier breaks can end pages early, so CurrentLines may be below Count. The Screen count,
+    ' Supplier breaks can end pages early, so CurrentLines may be below Count. The PageRows count,
     ' not this loop bound, is what caps a page at Lines rows.
     Count = Page * Lines
-    Screen = 0
+    PageRows = 0
     RowList = 0
-    For screen1 = CurrentLines To Count + Lines - 1
+    For row = CurrentLines To Count + Lines - 1
       ' Rows must arrive grouped by the first two characters of the item code, as the giftno order
       ' of the query gives them. On a prefix change the loop stops before drawing that row and
       ' without advancing CurrentLines, so the row opens the next page and this page closes with
       ' its supplier's totals.
-      If PayCompNO <> Mid(PTdata(screen1, 1), 1, 2) Then
-        PayCompNO = Mid(PTdata(screen1, 1), 1, 2)
+      If PayCompNO <> Mid(PTdata(row, 1), 1, 2) Then
+        PayCompNO = Mid(PTdata(row, 1), 1, 2)
         ShowPayment = True
         Exit For
       Else
@@ -347,7 +347,7 @@ L0:
         g.DrawString("請款月份: " & yy.Text & "/" & mm.Text, font, Brushes.Black, 320, 10 * RowList)
         g.DrawString(GLang(userlogin.Area_Loca, "msgpage") & " : " & (Page + 1), font, Brushes.Black, 550, 10 * RowList)
         RowList = RowList + 2
-        g.DrawString("廠商名稱: " & PTdata(screen1, 3), font, Brushes.Black, 20, 10 * RowList)
+        g.DrawString("廠商名稱: " & PTdata(row, 3), font, Brushes.Black, 20, 10 * RowList)
         g.DrawString("分店名稱: " & userlogin.Branch_Name, font, Brushes.Black, 550, 10 * RowList)
         RowList = RowList + 1
         For i = 20 To 760 Step 10
@@ -416,26 +416,26 @@ L0:
       g.DrawString("│", font, Brushes.Black, 640, 10 * RowList)
       g.DrawString("│", font, Brushes.Black, 710, 10 * RowList)
       g.DrawString("│", font, Brushes.Black, 770, 10 * RowList)
-      If PTdata(screen1, 0) = "Y" Then
+      If PTdata(row, 0) = "Y" Then
         g.DrawString("*", font, Brushes.Black, 5, 10 * RowList)
       End If
-      g.DrawString(PTdata(screen1, 1), font, Brushes.Black, 20, 10 * RowList)
-      g.DrawString(PTdata(screen1, 2), font, Brushes.Black, 90, 10 * RowList)
+      g.DrawString(PTdata(row, 1), font, Brushes.Black, 20, 10 * RowList)
+      g.DrawString(PTdata(row, 2), font, Brushes.Black, 90, 10 * RowList)
       ' Numbers are right-aligned by shifting about 6 units per missing character. A 14-wide field
       ' holding "1,234.00" (8 characters) starts at 260 + 6 × 6 = 296.
-      g.DrawString(PTdata(screen1, 4), font, Brushes.Black, 260 + (14 - Len(PTdata(screen1, 4))) * 6, 10 * RowList) '請款金額
-      g.DrawString(PTdata(screen1, 5), font, Brushes.Black, 350 + (13 - Len(PTdata(screen1, 5))) * 6, 10 * RowList)
-      g.DrawString(PTdata(screen1, 6), font, Brushes.Black, 440 + (10 - Len(PTdata(screen1, 6))) * 6, 10 * RowList)
-      g.DrawString(PTdata(screen1, 8), font, Brushes.Black, 510 + (10 - Len(PTdata(screen1, 8))) * 6, 10 * RowList)
-      g.DrawString(PTdata(screen1, 10), font, Brushes.Black, 580 + (10 - Len(PTdata(screen1, 10))) * 6, 10 * RowList)
-      g.DrawString(PTdata(screen1, 12), font, Brushes.Black, 650 + (10 - Len(PTdata(screen1, 12))) * 6, 10 * RowList)
-      g.DrawString(PTdata(screen1, 13), font, Brushes.Black, 710 + (10 - Len(PTdata(screen1, 13))) * 6, 10 * RowList) '盤存數
+      g.DrawString(PTdata(row, 4), font, Brushes.Black, 260 + (14 - Len(PTdata(row, 4))) * 6, 10 * RowList) '請款金額
+      g.DrawString(PTdata(row, 5), font, Brushes.Black, 350 + (13 - Len(PTdata(row, 5))) * 6, 10 * RowList)
+      g.DrawString(PTdata(row, 6), font, Brushes.Black, 440 + (10 - Len(PTdata(row, 6))) * 6, 10 * RowList)
+      g.DrawString(PTdata(row, 8), font, Brushes.Black, 510 + (10 - Len(PTdata(row, 8))) * 6, 10 * RowList)
+      g.DrawString(PTdata(row, 10), font, Brushes.Black, 580 + (10 - Len(PTdata(row, 10))) * 6, 10 * RowList)
+      g.DrawString(PTdata(row, 12), font, Brushes.Black, 650 + (10 - Len(PTdata(row, 12))) * 6, 10 * RowList)
+      g.DrawString(PTdata(row, 13), font, Brushes.Black, 710 + (10 - Len(PTdata(row, 13))) * 6, 10 * RowList) '盤存數
       ' Cells 9 and 11 hold grid-formatted text, and Val alone would stop at the first thousands
       ' separator.
-      restcost = restcost + Val(unFormatNum(CStr(PTdata(screen1, 9))))
-      comecost = comecost + Val(unFormatNum(CStr(PTdata(screen1, 11))))
-      TotalPayment += Val(unFormatNum(CStr(PTdata(screen1, 4))))
-      Screen = Screen + 1
+      restcost = restcost + Val(unFormatNum(CStr(PTdata(row, 9))))
+      comecost = comecost + Val(unFormatNum(CStr(PTdata(row, 11))))
+      TotalPayment += Val(unFormatNum(CStr(PTdata(row, 4))))
+      PageRows = PageRows + 1
       CurrentLines = CurrentLines + 1
       RowList = RowList + 1
       For i = 20 To 760 Step 10
@@ -454,8 +454,8 @@ L0:
 
       RowList = RowList + 1
       If CurrentLines >= TotalLines Then Exit For
-      If Screen = Lines Then
-        Screen = 0
+      If PageRows = Lines Then
+        PageRows = 0
         If PayCompNO <> Mid(PTdata(CurrentLines, 1), 1, 2) Then PayCompNO = Mid(PTdata(CurrentLines, 1), 1, 2) : ShowPayment = True
         Exit For
       End If
