@@ -432,9 +432,9 @@ L0:
       g.DrawString(PTdata(row, 13), font, Brushes.Black, 710 + (10 - Len(PTdata(row, 13))) * 6, 10 * RowList) '盤存數
       ' Cells 9 and 11 hold grid-formatted text, and Val alone would stop at the first thousands
       ' separator.
-      restcost = restcost + Val(unFormatNum(CStr(PTdata(row, 9))))
-      comecost = comecost + Val(unFormatNum(CStr(PTdata(row, 11))))
-      TotalPayment += Val(unFormatNum(CStr(PTdata(row, 4))))
+      restcost = restcost + Val(unFormatNum(PTdata(row, 9)))
+      comecost = comecost + Val(unFormatNum(PTdata(row, 11)))
+      TotalPayment += Val(unFormatNum(PTdata(row, 4)))
       PageRows = PageRows + 1
       CurrentLines = CurrentLines + 1
       RowList = RowList + 1
