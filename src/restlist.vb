@@ -139,40 +139,40 @@ Public Class restlist
         Try
         ConnCom.Parameters.AddWithValue("@compno", compno.Text) : rs = ConnCom.ExecuteReader()
         Do While rs.Read()
-            Dim cargo As String = ""
+            Dim tban As String = ""
             ' Codes 1, 5, 3 and 7 add unpri*qty to resttotal, and codes 2, 6, 4 and 8 add it to
-            ' cometotal. Any other code leaves cargo empty and adds nothing to either total.
+            ' cometotal. Any other code leaves tban empty and adds nothing to either total.
             If rs("ban") = "1" Then
-                cargo = GLanguage.GLang(userlogin.Area_Loca, "msgrestock")
+                tban = GLanguage.GLang(userlogin.Area_Loca, "msgrestock")
                 ' The running totals are carried as unformatted text and read back with Val on
                 ' each row. They are formatted only after the loop.
                 resttotal.Text = Val(resttotal.Text) + rs("unpri") * rs("qty")
             ElseIf rs("ban") = "5" Then
-                cargo = GLanguage.GLang(userlogin.Area_Loca, "msgrestock")
+                tban = GLanguage.GLang(userlogin.Area_Loca, "msgrestock")
                 resttotal.Text = Val(resttotal.Text) + rs("unpri") * rs("qty")
             ElseIf rs("ban") = "2" Then
-                cargo = GLanguage.GLang(userlogin.Area_Loca, "msgcome")
+                tban = GLanguage.GLang(userlogin.Area_Loca, "msgcome")
                 cometotal.Text = Val(cometotal.Text) + rs("unpri") * rs("qty")
             ElseIf rs("ban") = "6" Then
-                cargo = GLanguage.GLang(userlogin.Area_Loca, "msgcome")
+                tban = GLanguage.GLang(userlogin.Area_Loca, "msgcome")
                 cometotal.Text = Val(cometotal.Text) + rs("unpri") * rs("qty")
 
             ElseIf rs("ban") = "3" Then
-                cargo = GLanguage.GLang(userlogin.Area_Loca, "msgrestticket")
+                tban = GLanguage.GLang(userlogin.Area_Loca, "msgrestticket")
                 resttotal.Text = Val(resttotal.Text) + rs("unpri") * rs("qty")
             ElseIf rs("ban") = "7" Then
-                cargo = GLanguage.GLang(userlogin.Area_Loca, "msgrestticket")
+                tban = GLanguage.GLang(userlogin.Area_Loca, "msgrestticket")
                 resttotal.Text = Val(resttotal.Text) + rs("unpri") * rs("qty")
             ElseIf rs("ban") = "4" Then
-                cargo = GLanguage.GLang(userlogin.Area_Loca, "msgcometick")
+                tban = GLanguage.GLang(userlogin.Area_Loca, "msgcometick")
                 cometotal.Text = Val(cometotal.Text) + rs("unpri") * rs("qty")
             ElseIf rs("ban") = "8" Then
-                cargo = GLanguage.GLang(userlogin.Area_Loca, "msgcometick")
+                tban = GLanguage.GLang(userlogin.Area_Loca, "msgcometick")
                 cometotal.Text = Val(cometotal.Text) + rs("unpri") * rs("qty")
             ElseIf rs("ban") = "S" Then
-                cargo = GLanguage.GLang(userlogin.Area_Loca, "msgsale")
+                tban = GLanguage.GLang(userlogin.Area_Loca, "msgsale")
             ElseIf rs("ban") = "T" Then
-                cargo = GLanguage.GLang(userlogin.Area_Loca, "msgtsale")
+                tban = GLanguage.GLang(userlogin.Area_Loca, "msgtsale")
             End If
 
             ' LogDay is reused here for each row's date in yyyy-MM-dd form, so after a search it
@@ -181,7 +181,7 @@ Public Class restlist
             ' Cell 7 keeps the raw ban code, and the colouring pass below reads it back. The row
             ' amount uses Math.Round's default to-even rounding, while the totals below round away
             ' from zero.
-            Grid1.Rows.Add(LogDay, rs("giftno"), rs("gift"), FormatNumber(Math.Round(rs("unpri"), 5), 5), rs("qty"), FormatNumber(Math.Round(rs("unpri") * rs("qty"), userlogin.Dig_Qty), userlogin.Dig_Qty), cargo, rs("ban"))
+            Grid1.Rows.Add(LogDay, rs("giftno"), rs("gift"), FormatNumber(Math.Round(rs("unpri"), 5), 5), rs("qty"), FormatNumber(Math.Round(rs("unpri") * rs("qty"), userlogin.Dig_Qty), userlogin.Dig_Qty), tban, rs("ban"))
         Loop
         ' This rounds the total away from zero to Dig_Qty places. With 2 places, 0.125 becomes
         ' 0.13, where to-even rounding would give 0.12.
