@@ -222,7 +222,7 @@ Public Class restlist
         Dim Fnt As New Font("新細明體", 10)
         Dim tilt As New Font("新細明體", 14)
         Dim G As System.Drawing.Graphics = e.Graphics
-        Dim yy = 70
+        Dim l1 = 70
         On Error GoTo errp
         Count = Page * Lines
         RowList = 5
@@ -239,81 +239,81 @@ Public Class restlist
                 RowList = RowList + 2
                 G.DrawString("廠商名稱: " & ecomp.Text, Fnt, Brushes.Black, 10, 10 * RowList)
                 RowList = RowList + 2
-                ' The column edges at 10, 90, 160, 360, 430, 500, 570 and 640 (each shifted by yy)
+                ' The column edges at 10, 90, 160, 360, 430, 500, 570 and 640 (each shifted by l1)
                 ' must match the header, row and footer rules. Grid column 7, the raw ban code, is
                 ' never printed.
                 For X2 = 20 To 630 Step 10
-                    G.DrawString("─", Fnt, Brushes.Black, X2 + yy, 10 * RowList)
+                    G.DrawString("─", Fnt, Brushes.Black, X2 + l1, 10 * RowList)
                 Next
-                G.DrawString("┌", Fnt, Brushes.Black, 10 + yy, 10 * RowList)
-                G.DrawString("┬", Fnt, Brushes.Black, 90 + yy, 10 * RowList)
-                G.DrawString("┬", Fnt, Brushes.Black, 160 + yy, 10 * RowList)
-                G.DrawString("┬", Fnt, Brushes.Black, 360 + yy, 10 * RowList)
-                G.DrawString("┬", Fnt, Brushes.Black, 430 + yy, 10 * RowList)
-                G.DrawString("┬", Fnt, Brushes.Black, 500 + yy, 10 * RowList)
-                G.DrawString("┬", Fnt, Brushes.Black, 570 + yy, 10 * RowList)
-                G.DrawString("┐", Fnt, Brushes.Black, 640 + yy, 10 * RowList)
+                G.DrawString("┌", Fnt, Brushes.Black, 10 + l1, 10 * RowList)
+                G.DrawString("┬", Fnt, Brushes.Black, 90 + l1, 10 * RowList)
+                G.DrawString("┬", Fnt, Brushes.Black, 160 + l1, 10 * RowList)
+                G.DrawString("┬", Fnt, Brushes.Black, 360 + l1, 10 * RowList)
+                G.DrawString("┬", Fnt, Brushes.Black, 430 + l1, 10 * RowList)
+                G.DrawString("┬", Fnt, Brushes.Black, 500 + l1, 10 * RowList)
+                G.DrawString("┬", Fnt, Brushes.Black, 570 + l1, 10 * RowList)
+                G.DrawString("┐", Fnt, Brushes.Black, 640 + l1, 10 * RowList)
                 RowList = RowList + 1
-                G.DrawString("│" & Grid1.Columns(0).HeaderText, Fnt, Brushes.Black, 10 + yy, 10 * RowList)
-                G.DrawString("│" & Grid1.Columns(1).HeaderText, Fnt, Brushes.Black, 90 + yy, 10 * RowList)
-                G.DrawString("│" & Grid1.Columns(2).HeaderText, Fnt, Brushes.Black, 160 + yy, 10 * RowList)
-                G.DrawString("│" & Grid1.Columns(3).HeaderText, Fnt, Brushes.Black, 360 + yy, 10 * RowList)
-                G.DrawString("│" & Grid1.Columns(4).HeaderText, Fnt, Brushes.Black, 430 + yy, 10 * RowList)
-                G.DrawString("│" & Grid1.Columns(5).HeaderText, Fnt, Brushes.Black, 500 + yy, 10 * RowList)
-                G.DrawString("│" & Grid1.Columns(6).HeaderText, Fnt, Brushes.Black, 570 + yy, 10 * RowList)
-                G.DrawString("│", Fnt, Brushes.Black, 640 + yy, 10 * RowList)
+                G.DrawString("│" & Grid1.Columns(0).HeaderText, Fnt, Brushes.Black, 10 + l1, 10 * RowList)
+                G.DrawString("│" & Grid1.Columns(1).HeaderText, Fnt, Brushes.Black, 90 + l1, 10 * RowList)
+                G.DrawString("│" & Grid1.Columns(2).HeaderText, Fnt, Brushes.Black, 160 + l1, 10 * RowList)
+                G.DrawString("│" & Grid1.Columns(3).HeaderText, Fnt, Brushes.Black, 360 + l1, 10 * RowList)
+                G.DrawString("│" & Grid1.Columns(4).HeaderText, Fnt, Brushes.Black, 430 + l1, 10 * RowList)
+                G.DrawString("│" & Grid1.Columns(5).HeaderText, Fnt, Brushes.Black, 500 + l1, 10 * RowList)
+                G.DrawString("│" & Grid1.Columns(6).HeaderText, Fnt, Brushes.Black, 570 + l1, 10 * RowList)
+                G.DrawString("│", Fnt, Brushes.Black, 640 + l1, 10 * RowList)
                 RowList = RowList + 1
                 For X2 = 20 To 630 Step 10
-                    G.DrawString("─", Fnt, Brushes.Black, X2 + yy, 10 * RowList)
+                    G.DrawString("─", Fnt, Brushes.Black, X2 + l1, 10 * RowList)
                 Next
-                G.DrawString("├", Fnt, Brushes.Black, 10 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 90 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 160 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 360 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 430 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 500 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 570 + yy, 10 * RowList)
-                G.DrawString("┤", Fnt, Brushes.Black, 640 + yy, 10 * RowList)
+                G.DrawString("├", Fnt, Brushes.Black, 10 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 90 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 160 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 360 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 430 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 500 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 570 + l1, 10 * RowList)
+                G.DrawString("┤", Fnt, Brushes.Black, 640 + l1, 10 * RowList)
                 RowList = RowList + 1
             End If
             ' On the last page the loop runs past the final grid row, and this test stops it from
             ' reading rows that do not exist.
             If X1 < TotalLines Then
-                G.DrawString("│" & Grid1.Rows(X1).Cells(0).Value, Fnt, Brushes.Black, 10 + yy, 10 * RowList)
-                G.DrawString("│" & Grid1.Rows(X1).Cells(1).Value, Fnt, Brushes.Black, 90 + yy, 10 * RowList)
+                G.DrawString("│" & Grid1.Rows(X1).Cells(0).Value, Fnt, Brushes.Black, 10 + l1, 10 * RowList)
+                G.DrawString("│" & Grid1.Rows(X1).Cells(1).Value, Fnt, Brushes.Black, 90 + l1, 10 * RowList)
                 ' The item name is cut to 11 characters so it stays inside the 160–360 column.
-                G.DrawString("│" & Microsoft.VisualBasic.Left(Grid1.Rows(X1).Cells(2).Value, 11), Fnt, Brushes.Black, 160 + yy, 10 * RowList)
-                G.DrawString("│" & Math.Round(CDbl(Grid1.Rows(X1).Cells(3).Value), 3), Fnt, Brushes.Black, 360 + yy, 10 * RowList)
-                G.DrawString("│" & Grid1.Rows(X1).Cells(4).Value, Fnt, Brushes.Black, 430 + yy, 10 * RowList)
-                G.DrawString("│" & Grid1.Rows(X1).Cells(5).Value, Fnt, Brushes.Black, 500 + yy, 10 * RowList)
-                G.DrawString("│" & Grid1.Rows(X1).Cells(6).Value, Fnt, Brushes.Black, 570 + yy, 10 * RowList)
-                G.DrawString("│", Fnt, Brushes.Black, 640 + yy, 10 * RowList)
+                G.DrawString("│" & Microsoft.VisualBasic.Left(Grid1.Rows(X1).Cells(2).Value, 11), Fnt, Brushes.Black, 160 + l1, 10 * RowList)
+                G.DrawString("│" & Math.Round(CDbl(Grid1.Rows(X1).Cells(3).Value), 3), Fnt, Brushes.Black, 360 + l1, 10 * RowList)
+                G.DrawString("│" & Grid1.Rows(X1).Cells(4).Value, Fnt, Brushes.Black, 430 + l1, 10 * RowList)
+                G.DrawString("│" & Grid1.Rows(X1).Cells(5).Value, Fnt, Brushes.Black, 500 + l1, 10 * RowList)
+                G.DrawString("│" & Grid1.Rows(X1).Cells(6).Value, Fnt, Brushes.Black, 570 + l1, 10 * RowList)
+                G.DrawString("│", Fnt, Brushes.Black, 640 + l1, 10 * RowList)
                 RowList = RowList + 1
                 For X2 = 20 To 630 Step 10
-                    G.DrawString("─", Fnt, Brushes.Black, X2 + yy, 10 * RowList)
+                    G.DrawString("─", Fnt, Brushes.Black, X2 + l1, 10 * RowList)
                 Next
-                G.DrawString("├", Fnt, Brushes.Black, 10 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 90 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 160 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 360 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 430 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 500 + yy, 10 * RowList)
-                G.DrawString("┼", Fnt, Brushes.Black, 570 + yy, 10 * RowList)
-                G.DrawString("┤", Fnt, Brushes.Black, 640 + yy, 10 * RowList)
+                G.DrawString("├", Fnt, Brushes.Black, 10 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 90 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 160 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 360 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 430 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 500 + l1, 10 * RowList)
+                G.DrawString("┼", Fnt, Brushes.Black, 570 + l1, 10 * RowList)
+                G.DrawString("┤", Fnt, Brushes.Black, 640 + l1, 10 * RowList)
                 RowList = RowList + 1
             End If
         Next i
         For X2 = 20 To 630 Step 10
-            G.DrawString("─", Fnt, Brushes.Black, X2 + yy, 10 * RowList)
+            G.DrawString("─", Fnt, Brushes.Black, X2 + l1, 10 * RowList)
         Next
-        G.DrawString("└", Fnt, Brushes.Black, 10 + yy, 10 * RowList)
-        G.DrawString("┴", Fnt, Brushes.Black, 90 + yy, 10 * RowList)
-        G.DrawString("┴", Fnt, Brushes.Black, 160 + yy, 10 * RowList)
-        G.DrawString("┴", Fnt, Brushes.Black, 360 + yy, 10 * RowList)
-        G.DrawString("┴", Fnt, Brushes.Black, 430 + yy, 10 * RowList)
-        G.DrawString("┴", Fnt, Brushes.Black, 500 + yy, 10 * RowList)
-        G.DrawString("┴", Fnt, Brushes.Black, 570 + yy, 10 * RowList)
-        G.DrawString("┘", Fnt, Brushes.Black, 640 + yy, 10 * RowList)
+        G.DrawString("└", Fnt, Brushes.Black, 10 + l1, 10 * RowList)
+        G.DrawString("┴", Fnt, Brushes.Black, 90 + l1, 10 * RowList)
+        G.DrawString("┴", Fnt, Brushes.Black, 160 + l1, 10 * RowList)
+        G.DrawString("┴", Fnt, Brushes.Black, 360 + l1, 10 * RowList)
+        G.DrawString("┴", Fnt, Brushes.Black, 430 + l1, 10 * RowList)
+        G.DrawString("┴", Fnt, Brushes.Black, 500 + l1, 10 * RowList)
+        G.DrawString("┴", Fnt, Brushes.Black, 570 + l1, 10 * RowList)
+        G.DrawString("┘", Fnt, Brushes.Black, 640 + l1, 10 * RowList)
         ' With 100 rows, 0+45 and 45+45 are below 100, so more pages follow. At 90+45 the totals
         ' and signature line are drawn instead.
         If Count + Lines < TotalLines Then
