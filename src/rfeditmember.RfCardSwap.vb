@@ -11,7 +11,7 @@ Partial Public Class rfeditmember
         Dim L, FN, C, i, j, t1 As Integer
         Dim Xnote, as2, comam, win_id, Temp, NewCardname, TempStr As String
 
-        Dim ci As New Random
+        Dim rnd As New Random
         ' Indices run 0 to 4. The outer closing bracket also stores a row, so the JSON may hold at
         ' most four inner arrays of at most five values each. Anything larger raises an error that
         ' goes to L3. Values holding commas, quotes or brackets are split or altered.
@@ -130,10 +130,10 @@ Partial Public Class rfeditmember
         eCard_no.Text = Strings.Right("0000" & Hex(Val(estoreno.Text)), 4) & Strings.Right("000000" & Hex(Val(ecardno.Text)), 6)
         If emember_no.Text = "" Then
             ' Built only when the form has no member_no: four hex digits of the store, the
-            ' three-character IssueMonth, then six characters of a random number. ci.Next(1,
+            ' three-character IssueMonth, then six characters of a random number. rnd.Next(1,
             ' 999999) returns 1 to 999998 because the upper bound is exclusive. Hex is given the
             ' text itself here, so a non-numeric store number raises an error.
-            emember_no.Text = Strings.Right("0000" & Hex(estoreno.Text), 4) & IssueMonth & Strings.Right(Pcoin_Data.FillChar(6, "0") & Trim(Str(ci.Next(1, 999999))), 6)
+            emember_no.Text = Strings.Right("0000" & Hex(estoreno.Text), 4) & IssueMonth & Strings.Right(Pcoin_Data.FillChar(6, "0") & Trim(Str(rnd.Next(1, 999999))), 6)
         End If
 
         comam = SrCardReader.CardReader.BuildCardDataJson(eCard_no.Text)
