@@ -9,7 +9,7 @@ Partial Public Class rfeditmember
     ''' </summary>
     Private Sub RF_Start()
         Dim L, FN, C, i, j, t1 As Integer
-        Dim Xnote, as2, comam, win_id, Temp, NewCardname, TempStr As String
+        Dim Xnote, as2, CardJson, win_id, Temp, NewCardname, TempStr As String
 
         Dim rnd As New Random
         ' Indices run 0 to 4. The outer closing bracket also stores a row, so the JSON may hold at
@@ -18,7 +18,7 @@ Partial Public Class rfeditmember
         Dim Data_Temp(4, 4) As String
         Dim acc, f, dp, fstr, tempc As String
 
-        comam = ""
+        CardJson = ""
         win_id = ""
         Temp = ""
 
@@ -136,7 +136,7 @@ Partial Public Class rfeditmember
             emember_no.Text = Strings.Right("0000" & Hex(estoreno.Text), 4) & IssueMonth & Strings.Right(Pcoin_Data.FillChar(6, "0") & Trim(Str(rnd.Next(1, 999999))), 6)
         End If
 
-        comam = SrCardReader.CardReader.BuildCardDataJson(eCard_no.Text)
+        CardJson = SrCardReader.CardReader.BuildCardDataJson(eCard_no.Text)
 
         FN = 0
         C = 0
@@ -148,8 +148,8 @@ Partial Public Class rfeditmember
         ' next column. A ']' stores it and moves to the next row. After a ']' L is 2, so the comma
         ' that follows stores nothing and only resets L to 0. Example: [["a","b"],["c"]] gives
         ' (0,0)="a", (0,1)="b" and (1,0)="c", and the outer ']' adds an empty (2,0).
-        For j = 2 To Len(comam)
-            Select Case Mid(comam, j, 1)
+        For j = 2 To Len(CardJson)
+            Select Case Mid(CardJson, j, 1)
                 Case "["
                 Case "]"
                     L = 1
@@ -169,7 +169,7 @@ Partial Public Class rfeditmember
                     End If
                     L = 0
                 Case Else
-                    TempStr = TempStr + Mid(comam, j, 1)
+                    TempStr = TempStr + Mid(CardJson, j, 1)
             End Select
         Next j
 
