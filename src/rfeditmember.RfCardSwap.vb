@@ -9,7 +9,7 @@ Partial Public Class rfeditmember
     ''' </summary>
     Private Sub RF_Start()
         Dim L, FN, C, i, j, t1 As Integer
-        Dim Xnote, as2, CardJson, win_id, Temp, NewCardname, TempStr As String
+        Dim Xnote, as2, CardJson, KeyData, Temp, NewCardname, TempStr As String
 
         Dim rnd As New Random
         ' Indices run 0 to 4. The outer closing bracket also stores a row, so the JSON may hold at
@@ -19,7 +19,7 @@ Partial Public Class rfeditmember
         Dim acc, f, dp, fstr, tempc As String
 
         CardJson = ""
-        win_id = ""
+        KeyData = ""
         Temp = ""
 
         ' Uses LogDay as it stands before it is refreshed below. The year minus 1911 becomes two
@@ -182,8 +182,8 @@ Partial Public Class rfeditmember
 
         '-----------week pass-----------
         dp = "32303030313030303033FFFFFFFFFF1F"
-        ' win_id and dp are fixed hex strings, written unchanged after f into the sector 4 block.
-        win_id = "733C696168574805C95CD7187C23AEB2"
+        ' KeyData and dp are fixed hex strings, written unchanged after f into the sector 4 block.
+        KeyData = "733C696168574805C95CD7187C23AEB2"
         Temp = Data_Temp(1, 2)
 
         ' Lets the form repaint Msg before the card writes. It also runs any queued UI events, so
@@ -263,7 +263,7 @@ Partial Public Class rfeditmember
             VIPConn.Close()
             Exit Sub
         End If
-        If Write_Sector(ViPIDSTR, 4, 16, Pcoin_Data.HexSTR(f & win_id & dp)) <> "OK" Then
+        If Write_Sector(ViPIDSTR, 4, 16, Pcoin_Data.HexSTR(f & KeyData & dp)) <> "OK" Then
             _cardPolling.StopPolling()
             MsgBox("發卡有誤(E)", , "error")
             WinConn.Close()
