@@ -27,18 +27,18 @@ Partial Public Class rfeditmember
         VIPConnCom.Parameters.AddWithValue("memberno", memberno.Text)
         VIPrs = VIPConnCom.ExecuteReader
 
-        Dim houst As String
+        Dim BranchCode As String
 
         ' Only the first matching card row is used. If no card is found, Bcardno stays empty and
         ' is passed as the cardno parameter below.
         If VIPrs.Read() Then
 
-            houst = VIPrs.Item("ebrano")
+            BranchCode = VIPrs.Item("ebrano")
 
             ' The card number is the branch code plus the zero-padded card number, kept to 10
             ' characters. For example, branch "AB" and card 123 give "AB" & Right("0000000123", 8)
             ' = "AB00000123". Str adds a leading space for positive numbers, and Trim removes it.
-            Bcardno.Text = houst & Microsoft.VisualBasic.Right("0000000" & Microsoft.VisualBasic.Trim(Str(VIPrs.Item("ecardno"))), 10 - Microsoft.VisualBasic.Len(Microsoft.VisualBasic.Trim(houst)))
+            Bcardno.Text = BranchCode & Microsoft.VisualBasic.Right("0000000" & Microsoft.VisualBasic.Trim(Str(VIPrs.Item("ecardno"))), 10 - Microsoft.VisualBasic.Len(Microsoft.VisualBasic.Trim(BranchCode)))
 
             Bmemberno.Text = memberno.Text
         End If
