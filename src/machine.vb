@@ -595,7 +595,7 @@ Public Class machine
     End Sub
 
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
-        Dim SearchStr As String = ""
+        Dim FloorNo As String = ""
         Dim KindNo2 As String = ""
         Dim KindName As String = ""
         Dim diviStr As String = ""
@@ -615,10 +615,10 @@ Public Class machine
         MIS2GiftRs = MIS2GiftConCom.ExecuteReader
         Do While MIS2GiftRs.Read
             System.Windows.Forms.Application.DoEvents()
-            SearchStr = Trim(MIS2GiftRs.Item("fe1no"))
+            FloorNo = Trim(MIS2GiftRs.Item("fe1no"))
             ' Floor "A" maps to an empty suffix, so the machine key is bb1no alone and flno is
             ' stored empty.
-            If SearchStr = "A" Then SearchStr = ""
+            If FloorNo = "A" Then FloorNo = ""
             SQL = "select *  from bb1 where  bb1no=@bb1no order by bb1no"
             MISGiftConCom = New SqlClient.SqlCommand(SQL, MISConn)
             MISGiftConCom.Parameters.AddWithValue("@bb1no", Trim((MIS2GiftRs.Item("bb1no"))))
@@ -628,7 +628,7 @@ Public Class machine
             If MISGiftRs.Read Then
                 SQL = "select * from MACHINE where machno=? and logbrano='" & userlogin.Branch_NO & "'"
                 ConnCom = New OdbcCommand(SQL, Conn)
-                ConnCom.Parameters.AddWithValue("?", Trim(MIS2GiftRs.Item("bb1no")) & SearchStr)
+                ConnCom.Parameters.AddWithValue("?", Trim(MIS2GiftRs.Item("bb1no")) & FloorNo)
                 rs = ConnCom.ExecuteReader
                 ' A machine already in MACHINE is left untouched, including its qty. Only keys
                 ' that are missing get inserted.
@@ -651,14 +651,14 @@ Public Class machine
                     ConnCom = New OdbcCommand(SQL, Conn)
                     ConnCom.Parameters.AddWithValue("?", KindNo2)
                     ConnCom.Parameters.AddWithValue("?", KindName)
-                    ConnCom.Parameters.AddWithValue("?", Trim(MIS2GiftRs.Item("bb1no")) & SearchStr)
+                    ConnCom.Parameters.AddWithValue("?", Trim(MIS2GiftRs.Item("bb1no")) & FloorNo)
                     ConnCom.Parameters.AddWithValue("?", Trim(MISGiftRs.Item("bb1name")))
                     ConnCom.Parameters.AddWithValue("?", Convert.ToString(MIS2GiftRs.Item("qty")))
                     ' meno is the first character of the key, which is the same head letter used
                     ' for the KIND lookup.
-                    ConnCom.Parameters.AddWithValue("?", Mid(MIS2GiftRs.Item("bb1no") & SearchStr, 1, 1))
+                    ConnCom.Parameters.AddWithValue("?", Mid(MIS2GiftRs.Item("bb1no") & FloorNo, 1, 1))
                     ConnCom.Parameters.AddWithValue("?", diviStr)
-                    ConnCom.Parameters.AddWithValue("?", SearchStr)
+                    ConnCom.Parameters.AddWithValue("?", FloorNo)
                     ConnCom.ExecuteNonQuery()
                 End If
                 rs.Close()
