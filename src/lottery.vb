@@ -94,9 +94,9 @@ Public Class lottery
         Dim total As Double = 0
         Dim UnTick As Double = 0
         Dim Giftno As String = ""
-        Dim hidden As Integer = 0
+        Dim UsedQty As Integer = 0
         Dim hold As Double = 0
-        Dim giftptotal As Double = 0
+        Dim UnitPrice As Double = 0
 
 
         If Conn.State = ConnectionState.Open Then
@@ -196,20 +196,20 @@ Public Class lottery
                     UnTick = rs("untick")
                     Giftno = rs("giftno")
                     tmpgift = rs("gift")
-                    giftptotal = Round(rs("avepri"), 4, MidpointRounding.AwayFromZero)
-                    hidden = rs("fbeuse") - rs("comeback")
+                    UnitPrice = Round(rs("avepri"), 4, MidpointRounding.AwayFromZero)
+                    UsedQty = rs("fbeuse") - rs("comeback")
                     hold = Round(rs("avepri") * (rs("fbeuse") - rs("comeback")), userlogin.Dig_Qty, MidpointRounding.AwayFromZero)
                 Else
                     ' The right half takes the current row's PriNum, while the left half uses the
                     ' hold value saved from the previous row.
-                    Grid1.Rows.Add(UnTick, Giftno, tmpgift, giftptotal, hidden, hold, rs("untick"), rs("giftno"), rs("gift"), Round(rs("avepri"), 4, MidpointRounding.AwayFromZero), rs("fbeuse") - rs("comeback"), PriNum)
+                    Grid1.Rows.Add(UnTick, Giftno, tmpgift, UnitPrice, UsedQty, hold, rs("untick"), rs("giftno"), rs("gift"), Round(rs("avepri"), 4, MidpointRounding.AwayFromZero), rs("fbeuse") - rs("comeback"), PriNum)
                 End If
 
             Loop
             ' An odd row count leaves the last record buffered, so it is written as a half row
             ' with the right columns empty.
             If Val(Label8.Text) Mod 2 = 1 Then
-                Grid1.Rows.Add(UnTick, Giftno, tmpgift, giftptotal, hidden, hold)
+                Grid1.Rows.Add(UnTick, Giftno, tmpgift, UnitPrice, UsedQty, hold)
 
             End If
             rs.Close()
