@@ -300,10 +300,10 @@ Public Class restock
             pt1code = MISGiftRs("pt1code")
             Dim model As String
             model = MISGiftRs("model")
-            Dim talking2 As Double
-            talking2 = MISGiftRs("point2") '匯率*2
-            Dim talking As Long
-            talking = MISGiftRs("point") '匯率
+            Dim sectick As Double
+            sectick = MISGiftRs("point2") '匯率*2
+            Dim untick As Long
+            untick = MISGiftRs("point") '匯率
             Dim yesno As String
             yesno = MISGiftRs("flag")
             If yesno <> "Y" Then '生效否
@@ -322,10 +322,10 @@ Public Class restock
                 ConnCom.Parameters.AddWithValue("@compno", compno.Text)
                 ConnCom.Parameters.AddWithValue("@giftno", New_Gift)
                 ConnCom.Parameters.AddWithValue("@unpri", CStr(MISGiftRs("cost")))
-                ConnCom.Parameters.AddWithValue("@untick", CStr(talking))
+                ConnCom.Parameters.AddWithValue("@untick", CStr(untick))
                 ConnCom.Parameters.AddWithValue("@natcode", pt1code)
                 ConnCom.Parameters.AddWithValue("@memo", model)
-                ConnCom.Parameters.AddWithValue("@sectick", CStr(talking2))
+                ConnCom.Parameters.AddWithValue("@sectick", CStr(sectick))
                 ConnCom.Parameters.AddWithValue("@yesno", yesno)
             Else
                 SQL = "update mgift set" & " " & "date=?,unpri=?,yesno=?,untick=?,sectick=?,gift='" & tTransfer(gift.Text) & "',ecomp='" & tTransfer(ecomp.Text) & "' where logbrano=? and giftno=?"
@@ -333,8 +333,8 @@ Public Class restock
                 ConnCom.Parameters.AddWithValue("@date", rdate.Text)
                 ConnCom.Parameters.AddWithValue("@unpri", CStr(Val(unpri.Text)))
                 ConnCom.Parameters.AddWithValue("@yesno", yesno)
-                ConnCom.Parameters.AddWithValue("@untick", CStr(talking))
-                ConnCom.Parameters.AddWithValue("@sectick", CStr(talking2))
+                ConnCom.Parameters.AddWithValue("@untick", CStr(untick))
+                ConnCom.Parameters.AddWithValue("@sectick", CStr(sectick))
                 ConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
                 ConnCom.Parameters.AddWithValue("@giftno", New_Gift)
             End If
