@@ -310,10 +310,10 @@ Public Class newmach
         Dim idate As Date
         Dim R As Integer
         Dim Iqty As Double
-        Dim HitRate As Double
+        Dim Amount As Double
         Dim tmpDouble As Double
         tmpDouble = 0
-        HitRate = 0
+        Amount = 0
         ' yy and mm are concatenated and compared as text, so months before 201704 are refused.
         If yy.Text + mm.Text < "201704" Then
             MsgBox("日期格式有誤", 0, "結束")
@@ -372,7 +372,7 @@ Public Class newmach
         PCrs.Close()
         For R = 0 To Grid2.Rows.Count - 1
             Application.DoEvents()
-            HitRate = 0
+            Amount = 0
             ' This returns one row per machine and serial, counting qty plus lastbonus as coins
             ' played.
             SQL = "select vdate,machno,machser,sum(qty+lastbonus) credit from elecoins where  vdate>=? and vdate<=? and machno=? and machser=? group by machno,machser"
@@ -387,12 +387,12 @@ Public Class newmach
                     ' From here Label1 sums coins across all machines instead of counting rows.
                     Label1.Text = Val(Label1.Text) + PCrs("credit")
                     ' Amount = coins × rate, rounded to one decimal, e.g. 1234 × 1.25 = 1542.5.
-                    HitRate = Math.Round((PCrs("credit") * tmpDouble), 1, MidpointRounding.AwayFromZero)
+                    Amount = Math.Round((PCrs("credit") * tmpDouble), 1, MidpointRounding.AwayFromZero)
                 End If
             End If
             PCrs.Close()
             ' Machines with no play in the week get 0.
-            Grid2.Rows(R).Cells(13).Value = HitRate
+            Grid2.Rows(R).Cells(13).Value = Amount
         Next
         PConn.Close()
         MsgBox(GLanguage.GLang(userlogin.Lang_X, "msgdone"), 0, GLanguage.GLang(userlogin.Lang_X, "msgend"))
