@@ -609,19 +609,19 @@ Public Class transatm
                     UseBan = "ATM補幣"
             End Select
 
-            Dim uticket = ""
+            Dim umember = ""
             If Len(Pcrs!member_no) = 13 Then
                 SQL = "select * from cardno where member_no=?"
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("?", Pcrs!member_no)
                 rs1 = pConnCom.ExecuteReader()
                 If rs1.Read() Then
-                    uticket = rs1!memberno
+                    umember = rs1!memberno
                 End If
                 rs1.Close()
             End If
 
-            Grid3.Rows.Add(Pcrs!vtime, UseBan, Pcrs!promoname, Pcrs!money, Pcrs!credit, Pcrs!bonus, uticket, Pcrs!member_no, Pcrs!mach_no, Pcrs!kindno, Pcrs!ticket, Pcrs!user)
+            Grid3.Rows.Add(Pcrs!vtime, UseBan, Pcrs!promoname, Pcrs!money, Pcrs!credit, Pcrs!bonus, umember, Pcrs!member_no, Pcrs!mach_no, Pcrs!kindno, Pcrs!ticket, Pcrs!user)
 
         End While
         Pcrs.Close()
