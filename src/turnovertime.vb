@@ -115,22 +115,22 @@ Public Class turnovertime
 
         PConn.Close()
 
-        Dim slot As Integer, ButtNum As String
+        Dim slot As Integer, hh As String
         Grid1.Rows.Clear()
         ' There is one row per hour, and the row index equals the hour. The five values fill the
         ' time label and the four count columns; the revenue column is left empty until a query
         ' runs.
         For slot = 0 To 23
-            ButtNum = Microsoft.VisualBasic.Right("00" & Trim(Str(slot)), 2)
-            Grid1.Rows.Add(ButtNum & ":00 ~ " & ButtNum & ":59", 0, 0, 0, 0)
+            hh = Microsoft.VisualBasic.Right("00" & Trim(Str(slot)), 2)
+            Grid1.Rows.Add(hh & ":00 ~ " & hh & ":59", 0, 0, 0, 0)
         Next
 
     End Sub
 
     Private Sub button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button1.Click
-        Dim slot, ButtNum, data As String
+        Dim slot, hh, data As String
         Dim i As Integer
-        Dim ButtonsDown As Integer
+        Dim j As Integer
         Dim car As String = ""
         Dim data1 As String = ""
         Dim newInsertcode As String = ""
@@ -149,8 +149,8 @@ Public Class turnovertime
             ' from the previous query.
             Grid1.Rows.Clear()
             For i = 0 To 23
-                ButtNum = Microsoft.VisualBasic.Right("00" & Trim(Str(i)), 2)
-                Grid1.Rows.Add(ButtNum & ":00 ~ " & ButtNum & ":59", 0, 0, 0, 0)
+                hh = Microsoft.VisualBasic.Right("00" & Trim(Str(i)), 2)
+                Grid1.Rows.Add(hh & ":00 ~ " & hh & ":59", 0, 0, 0, 0)
             Next
             PConn = New Odbc.OdbcConnection(PCOINStr)
             PConn.Open()
@@ -238,8 +238,8 @@ Public Class turnovertime
             End While
             Pcrs.Close()
             PConn.Close()
-            For ButtonsDown = 0 To Grid1.Rows.Count - 1
-                Grid1.Rows(ButtonsDown).Cells(5).Value = Val(Grid1.Rows(ButtonsDown).Cells(1).Value) * Val(UNPoint.Text) + Val(Grid1.Rows(ButtonsDown).Cells(2).Value) * Val(UNPrice.Text)
+            For j = 0 To Grid1.Rows.Count - 1
+                Grid1.Rows(j).Cells(5).Value = Val(Grid1.Rows(j).Cells(1).Value) * Val(UNPoint.Text) + Val(Grid1.Rows(j).Cells(2).Value) * Val(UNPrice.Text)
             Next
             MsgBox("查詢完成", , "End")
         End If
