@@ -198,12 +198,12 @@ Public Class salelist
         ' l1 shifts the whole table right. Column edges are at 10, 90, 160, 360, 430, 500, 570 and
         ' 640 plus this offset.
         Dim l1 As Integer = 80
-        Dim i, ii, j, jj, k, da As Integer
+        Dim i, ii, j, jj, k, PTN As Integer
         On Error GoTo error1
         Count = Page * Lines
         RowList = 5
         For i = Count To Count + Lines - 1
-            da = i
+            PTN = i
             ' RowList is reset to 5 at the start of each page, so the title, period, page number
             ' and column header print once per page, before its first row.
             If RowList = 5 Then
@@ -312,7 +312,7 @@ Public Class salelist
 ' Any drawing error shows the failing row index and TotalLines. The page then ends without
 ' HasMorePages set, so the job stops here.
 error1:
-        MsgBox(Err.Number & Err.Description, , "error" & da & " " & TotalLines)
+        MsgBox(Err.Number & Err.Description, , "error" & PTN & " " & TotalLines)
         prtFont.Dispose()
         prtFontB.Dispose()
     End Sub
