@@ -78,7 +78,7 @@ Public Class setpromo
                 ' This compares strings and works only because both sides are yyyy-MM-dd. A blank
                 ' Enddate sorts before any date, so a period row without a valid end date is never
                 ' highlighted.
-                If CStr(Enddate) >= CStr(LogDay) And rs!break <> 0 Then
+                If Enddate >= LogDay And rs!break <> 0 Then
                     Grid1.Item(5, Grid1.Rows.Count - 1).Style = RColor
                 End If
             Else
