@@ -36,7 +36,7 @@ Public Class subcardlist
         ' Zero-pads each part, e.g. 9:05:03 becomes "09:05:03".
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
         LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
-        Dim subcardno As String
+        Dim mastermemberno As String
 
         DColor.ForeColor = Color.White
         DColor.BackColor = Color.Red
@@ -54,14 +54,14 @@ Public Class subcardlist
         rs = ConnCom.ExecuteReader()
         Do While rs.Read()
             Application.DoEvents()
-            subcardno = ""
+            mastermemberno = ""
             SQL = "Select * from cardno where card_no=?"
             ConnCom = New OdbcCommand(SQL, Conn)
             ConnCom.Parameters.AddWithValue("@card_no", "" & rs("master_no"))
             rs1 = ConnCom.ExecuteReader()
             ' If no main card matches master_no, the main member number stays empty.
             If rs1.Read() Then
-                subcardno = rs1("memberno")
+                mastermemberno = rs1("memberno")
             End If
             rs1.Close()
 
@@ -69,7 +69,7 @@ Public Class subcardlist
             ' Column order is fixed here: 0 issue date, 1 time, 2 sub-card member number, 3 card
             ' number, 4 main card's member number, 5 master_no, 6 ban flag. The void button reads
             ' cells 2, 3 and 6 by index.
-            Grid1.Rows.Add(Format(CDate(rs("issuedate")), "yyyy-MM-dd"), rs("lasttime"), rs("memberno"), rs("card_no"), subcardno, rs("master_no"), rs("ban"))
+            Grid1.Rows.Add(Format(CDate(rs("issuedate")), "yyyy-MM-dd"), rs("lasttime"), rs("memberno"), rs("card_no"), mastermemberno, rs("master_no"), rs("ban"))
             ' "*" in ban marks a locked card: it is counted and its two number cells turn red.
             If rs("ban") = "*" Then
                 Label2.Text = Val(Label2.Text) + 1
