@@ -17,7 +17,7 @@ Partial Public Class totalmach
         '保留
         '合計
 
-        Dim showall As Boolean = False
+        Dim find As Boolean = False
         Dim byDate As Boolean = False
 
         ' PConn stays open until the four coin and ticket passes finish, and DoEvents lets the
@@ -256,7 +256,7 @@ Partial Public Class totalmach
         While Pcrs.Read = True
             Application.DoEvents()
             realcoin.Text = Val(realcoin.Text) + Pcrs("credit")
-            showall = False
+            find = False
             ' This is a linear search per result row, so the cost grows with rows times existing
             ' rows. With listok checked and a filter typed, it also runs one machcurr query for
             ' every row it compares.
@@ -264,7 +264,7 @@ Partial Public Class totalmach
                 If listok.Checked = False Then
                     If ShowTable(cnt, 0) = Pcrs("machno") Then
                         ShowTable(cnt, 3) = Pcrs("credit")
-                        showall = True
+                        find = True
                         Exit For
                     End If
                 Else
@@ -280,14 +280,14 @@ Partial Public Class totalmach
                             Coin_NO = rs("coinno")
                             If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") & "-" & rs("coinno") Then
                                 ShowTable(cnt, 3) = Pcrs("credit")
-                                showall = True
+                                find = True
                                 rs.Close()
                                 Exit For
                             End If
                         Else
                             If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") Then
                                 ShowTable(cnt, 3) = Pcrs("credit")
-                                showall = True
+                                find = True
                                 rs.Close()
                                 Exit For
                             End If
@@ -296,7 +296,7 @@ Partial Public Class totalmach
                     Else
                         If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") Then
                             ShowTable(cnt, 3) = Pcrs("credit")
-                            showall = True
+                            find = True
                             Exit For
                         End If
                     End If
@@ -305,7 +305,7 @@ Partial Public Class totalmach
 
             ' A machine with real coins but no electronic coin-in gets its own row carrying only
             ' column 3.
-            If showall = False Then
+            If find = False Then
                 If listok.Checked = False Then
                     ShowTable(i, 0) = Pcrs("machno")
                 Else
@@ -343,12 +343,12 @@ Partial Public Class totalmach
         While Pcrs.Read = True
             Application.DoEvents()
             eleticket.Text = Val(eleticket.Text) + Pcrs("credit")
-            showall = False
+            find = False
             For cnt = 0 To j - 1
                 If listok.Checked = False Then
                     If ShowTable(cnt, 0) = Pcrs("machno") Then
                         ShowTable(cnt, 4) = Pcrs("credit")
-                        showall = True
+                        find = True
                         Exit For
                     End If
                 Else
@@ -364,14 +364,14 @@ Partial Public Class totalmach
                             Coin_NO = rs("coinno")
                             If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") & "-" & rs("coinno") Then
                                 ShowTable(cnt, 4) = Pcrs("credit")
-                                showall = True
+                                find = True
                                 rs.Close()
                                 Exit For
                             End If
                         Else
                             If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") Then
                                 ShowTable(cnt, 4) = Pcrs("credit")
-                                showall = True
+                                find = True
                                 rs.Close()
                                 Exit For
                             End If
@@ -380,7 +380,7 @@ Partial Public Class totalmach
                     Else
                         If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") Then
                             ShowTable(cnt, 4) = Pcrs("credit")
-                            showall = True
+                            find = True
                             Exit For
                         End If
                     End If
@@ -388,7 +388,7 @@ Partial Public Class totalmach
             Next
 
             ' This is a payout-only machine. It gets a new row with only column 4 set.
-            If showall = False Then
+            If find = False Then
 
                 If listok.Checked = False Then
                     ShowTable(i, 0) = Pcrs("machno")
@@ -426,12 +426,12 @@ Partial Public Class totalmach
         While Pcrs.Read = True
             Application.DoEvents()
             realticket.Text = Val(realticket.Text) + Pcrs("credit")
-            showall = False
+            find = False
             For cnt = 0 To j - 1
                 If listok.Checked = False Then
                     If ShowTable(cnt, 0) = Pcrs("machno") Then
                         ShowTable(cnt, 5) = Pcrs("credit")
-                        showall = True
+                        find = True
                         Exit For
                     End If
                 Else
@@ -447,14 +447,14 @@ Partial Public Class totalmach
                             Coin_NO = rs("coinno")
                             If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") & "-" & rs("coinno") Then
                                 ShowTable(cnt, 5) = Pcrs("credit")
-                                showall = True
+                                find = True
                                 rs.Close()
                                 Exit For
                             End If
                         Else
                             If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") Then
                                 ShowTable(cnt, 5) = Pcrs("credit")
-                                showall = True
+                                find = True
                                 rs.Close()
                                 Exit For
                             End If
@@ -463,7 +463,7 @@ Partial Public Class totalmach
                     Else
                         If ShowTable(cnt, 0) = Pcrs("machno") & "-" & Pcrs("machser") Then
                             ShowTable(cnt, 5) = Pcrs("credit")
-                            showall = True
+                            find = True
                             Exit For
                         End If
                     End If
@@ -471,7 +471,7 @@ Partial Public Class totalmach
             Next
 
             ' This new row carries only column 5.
-            If showall = False Then
+            If find = False Then
 
                 If listok.Checked = False Then
                     ShowTable(i, 0) = Pcrs("machno")
@@ -513,15 +513,15 @@ Partial Public Class totalmach
             While Winrs.Read = True
                 Application.DoEvents()
                 bonus.Text = Val(bonus.Text) + Winrs("credit")
-                showall = False
+                find = False
                 For cnt = 0 To j - 1
                     If ShowTable(cnt, 0) = Winrs("machno") Then
                         ShowTable(cnt, 6) = Winrs("credit")
-                        showall = True
+                        find = True
                         Exit For
                     End If
                 Next
-                If showall = False Then
+                If find = False Then
                     ShowTable(i, 0) = Winrs("machno")
                     ShowTable(i, 1) = Winrs("machine")
                     ShowTable(i, 2) = 0
@@ -547,16 +547,16 @@ Partial Public Class totalmach
             While Winrs.Read = True
                 Application.DoEvents()
                 bonus.Text = Val(bonus.Text) + Winrs("credit")
-                showall = False
+                find = False
                 For cnt = 0 To j - 1
                     If ShowTable(cnt, 0) = Winrs("machno") Then
                         ' Val turns a blank or numeric column 6 into a number before adding.
                         ShowTable(cnt, 6) = Val(ShowTable(cnt, 6)) + Winrs("credit")
-                        showall = True
+                        find = True
                         Exit For
                     End If
                 Next
-                If showall = False Then
+                If find = False Then
                     ShowTable(i, 0) = Winrs("machno")
                     ShowTable(i, 1) = Winrs("machine")
                     ShowTable(i, 2) = 0
