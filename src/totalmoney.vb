@@ -220,25 +220,25 @@ Public Class totalmoney
         While Pcrs.Read
             Application.DoEvents()
             realcoin.Text = Val(realcoin.Text) + Pcrs.Item("credit")
-            Dim Isout As Boolean = False
+            Dim find As Boolean = False
             ' Only rows 0 to i-1 are searched. Machines appended from realcoins are not checked
             ' again, which relies on the GROUP BY returning each key once.
             For lc1 As Integer = 0 To i - 1
                 If Not listok.Checked Then
                     If ShowTable(lc1, 0) = Pcrs.Item("machno") Then
                         ShowTable(lc1, 4) = Pcrs.Item("credit")
-                        Isout = True
+                        find = True
                         Exit For
                     End If
                 Else
                     If ShowTable(lc1, 0) = Pcrs.Item("machno") And ShowTable(lc1, 1) = Pcrs.Item("machser") Then
                         ShowTable(lc1, 4) = Pcrs.Item("credit")
-                        Isout = True
+                        find = True
                         Exit For
                     End If
                 End If
             Next
-            If Isout = False Then
+            If find = False Then
                 ShowTable(j, 0) = Pcrs.Item("machno")
                 If Not listok.Checked Then
                     ShowTable(j, 1) = ""
