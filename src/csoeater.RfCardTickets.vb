@@ -5,7 +5,7 @@ Partial Public Class csoeater
     Inherits Form
 
     Sub RF_Start()
-        Dim m1, d1, y1, y2, cardData As String
+        Dim m1, d1, TodayYmd, y1, cardData As String
         Dim i As Integer
         Dim searching As Boolean = True
 
@@ -13,7 +13,7 @@ Partial Public Class csoeater
         LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         member_no.Text = ""
         card_no.Text = ""
-        y2 = Trim(Str(Year(Today)))
+        y1 = Trim(Str(Year(Today)))
         m1 = Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2)
         d1 = Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         debticket = 0
@@ -390,17 +390,17 @@ Partial Public Class csoeater
 
         LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Second(TimeOfDay))), 2)
         LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
-        y1 = Trim(Str(Year(Today))) + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        TodayYmd = Trim(Str(Year(Today))) + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         If SelReader = 2 Then
 
-            cardData = "02," & 67 & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(y1))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
+            cardData = "02," & 67 & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
             DataChecksum = 2
             For i = 2 To 25
                 DataChecksum = DataChecksum + Pcoin_Data.SelData("A", cardData, i, 1)
             Next
             DataChecksum = DataChecksum Mod 256
-            cardData = 67 & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(y1))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0"
+            cardData = 67 & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0"
             ResData = RF_Write(ViPIDSTR, 6, cardData)
             If ResData <> "OK" Then
                 Msg.Text = GLanguage.GLang(userlogin.Area_Loca, "msgwrerror")
