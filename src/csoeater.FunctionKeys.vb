@@ -451,20 +451,20 @@ Partial Public Class csoeater
     End Sub
 
     Private Sub sPrint_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrint.PrintPage
-        Dim gSets As New Font("CODE 3of9", 25, FontStyle.Regular)
+        Dim gBarcode As New Font("CODE 3of9", 25, FontStyle.Regular)
         Dim gSmall As New Font("新細明體", 9, FontStyle.Bold)
         Dim gMid As New Font("新細明體", 10, FontStyle.Bold)
-        Dim g10 As New Font("新細明體", 12, FontStyle.Bold)
+        Dim g12 As New Font("新細明體", 12, FontStyle.Bold)
         Dim g15 As New Font("新細明體", 15, FontStyle.Bold)
         Dim g20 As New Font("新細明體", 20, FontStyle.Bold)
         Dim g22 As New Font("新細明體", 22, FontStyle.Bold)
-        Dim followlimit As String
+        Dim VsUse As String
 
         If userlogin.Area_Loca = "V" Then
             ' The expiry date is today plus Useday days, written as year-month-day.
-            followlimit = "Phiếu có giá trị trong ngày " + Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Year(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))) & "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Month(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Day(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))), 2)
+            VsUse = "Phiếu có giá trị trong ngày " + Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Year(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))) & "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Month(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Day(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))), 2)
         Else
-            followlimit = "本券有效日期至 " + Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Year(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))) & "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Month(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Day(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))), 2) + " 止"
+            VsUse = "本券有效日期至 " + Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Year(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))) & "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Month(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Day(Microsoft.VisualBasic.DateAdd("d", Useday, Microsoft.VisualBasic.Today)))), 2) + " 止"
         End If
 
         ' The count is padded to five digits after cbDayTime. Right keeps the last five, so 37
@@ -480,7 +480,7 @@ Partial Public Class csoeater
         End If
         ' Code 39 needs "*" as its start and stop characters before a scanner can read the
         ' barcode.
-        e.Graphics.DrawString("*" & ResData & "*", gSets, Brushes.Black, 0, 55)
+        e.Graphics.DrawString("*" & ResData & "*", gBarcode, Brushes.Black, 0, 55)
 
         ' Prints the same value as text under the barcode.
         e.Graphics.DrawString(Space(25) + ResData, gSmall, Brushes.Black, 0, 95)
@@ -499,7 +499,7 @@ Partial Public Class csoeater
             e.Graphics.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", gSmall, Brushes.Black, 0, 195)
             e.Graphics.DrawString("本券不得轉售或偽造，如經發現，依法處理。", gSmall, Brushes.Black, 0, 210)
         End If
-        gSets.Dispose() : gSmall.Dispose() : gMid.Dispose() : g10.Dispose() : g15.Dispose() : g20.Dispose() : g22.Dispose()
+        gBarcode.Dispose() : gSmall.Dispose() : gMid.Dispose() : g12.Dispose() : g15.Dispose() : g20.Dispose() : g22.Dispose()
 
 
     End Sub
