@@ -4,7 +4,7 @@ Partial Public Class csoposeater
     Public Sub IC_Start()
         Dim end_day, end_month As String
         Dim end_year As String
-        Dim startdate As String
+        Dim TodayYmd As String
         Dim lifetick As Double
 
         end_year = Trim(Str(Year(Today)))
@@ -18,7 +18,7 @@ Partial Public Class csoposeater
         LogDay = Trim(Str(Year(Today))) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
         ' The yyyymmdd digits are packed as a number into the 4-byte date field written to the
         ' card.
-        startdate = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
+        TodayYmd = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.Day(Today))), 2)
         addtick.Text = Val(vticket.Text)
         Cardname = ""
         lifetick = 0
@@ -122,11 +122,11 @@ Partial Public Class csoposeater
                 Finally
                 WinConn.Close()
                 End Try
-                Dim strcho As String
+                Dim CardRecord As String
                 ' Field order and widths mirror the offsets read above, from the kind byte at 3
                 ' through the total at 24. The level is always written as "N", the flag byte as
                 ' the character "1" (Asc(1) is the code of "1", not 1), and the date as today.
-                strcho = Asc("C") & "," & _
+                CardRecord = Asc("C") & "," & _
                     DecByte(2, Hex(Val(storeno.Text))) & "," & _
                     DecByte(3, Hex(Val(cardno.Text))) & "," & _
                     DecByte(3, Hex(Val(credit.Text))) & "," & _
@@ -134,11 +134,11 @@ Partial Public Class csoposeater
                     Asc("N") & "," & _
                     DecByte(3, Hex(Val(point.Text))) & "," & _
                     Asc(1) & "," & _
-                     DecByte(4, Hex(Val(startdate))) & "," & _
+                     DecByte(4, Hex(Val(TodayYmd))) & "," & _
                    DecByte(3, Hex(Val(total.Text)))
                 ' On "NULL" the reader is closed without sending "J". On "ERROR", PressSTOP is set
                 ' to True and polling is not restarted here.
-                ResData = icWRJLData(Reader, "I", 1, "26," & Asc("I") & "," & strcho)
+                ResData = icWRJLData(Reader, "I", 1, "26," & Asc("I") & "," & CardRecord)
                 If ResData = "NULL" Then
                     IcCloseReader()
                     Exit Sub
