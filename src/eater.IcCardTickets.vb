@@ -5,7 +5,7 @@ Partial Public Class eater
     Public Sub IC_Start()
         Dim PmDay, PmMon, PmYr, bDate As String
         Dim nTotal As Double
-        Dim buyStr As String
+        Dim CardRecord As String
 
         PmYr = Trim(Str(Year(Today)))
         PmMon = Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2)
@@ -185,11 +185,11 @@ Partial Public Class eater
                 ' The fields follow the layout read above: kind "C", store, card, credit, new
                 ' balance, level "N", points, one byte, date and total. The level becomes "N" and
                 ' the date at offset 20 is replaced with today's yyyymmdd.
-                buyStr = Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & _
+                CardRecord = Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & _
                    DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & _
                    "," & DecByte(3, Hex(Val(point.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(bDate))) & _
                     "," & DecByte(3, Hex(Val(total.Text)))
-                ResData = icWRJLData(Reader, "I", 1, "26," & Asc("I") & "," & buyStr)
+                ResData = icWRJLData(Reader, "I", 1, "26," & Asc("I") & "," & CardRecord)
                 ' "NULL" and "ERROR" both close the reader without updating points. Only "ERROR"
                 ' also sends J and sets PressSTOP, and only another reply reaches EditPoint.
                 If ResData = "NULL" Then
