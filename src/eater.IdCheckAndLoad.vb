@@ -452,7 +452,7 @@ le:
     Private Sub Send_Display(ByVal COM_Port As Integer, ByVal LCD_Data As String)
         Dim PCode, PCode2 As String
         Dim LCDLen As Integer
-        Dim Display_len As Integer
+        Dim i As Integer
         If COM_Port = 0 Then
             Exit Sub
         End If
@@ -469,11 +469,11 @@ le:
         userlogin.LCD_COM.WriteTimeout = 100
 
         LCDLen = Len(LCD_Data)
-        For Display_len = 1 To LCDLen
+        For i = 1 To LCDLen
             ' The character code is converted to hex. A single-byte character gives 1 or 2 digits,
             ' for example Chr(12) gives "C", which is padded to "0C". A double-byte character
             ' gives 4 digits, which are sent as a lead byte and a trail byte.
-            PCode = Hex(CShort(Asc(Mid(LCD_Data, Display_len, 1))))
+            PCode = Hex(CShort(Asc(Mid(LCD_Data, i, 1))))
             If userlogin.Win7ok <> True Then
 
             End If
