@@ -169,21 +169,21 @@ Partial Public Class csoposeater
         ' "00000": 5 × 48 = 240, plus 3 gives 243.
         CheckSum = (CheckSum + 3) Mod (256)
 
-        Dim data102 As Integer = 0
+        Dim EatXor As Integer = 0
         For i = 1 To Len(Data)
-            data102 = data102 Xor Asc(Mid(Data, i, 1))
+            EatXor = EatXor Xor Asc(Mid(Data, i, 1))
         Next
-        data102 = data102 Xor 3
+        EatXor = EatXor Xor 3
         ' The second check byte XORs the data bytes, the ETX value 3 and the checksum. For
         ' "00000": five 48s XOR to 48, XOR 3 gives 51, and XOR 243 gives 192.
-        data102 = data102 Xor CheckSum
+        EatXor = EatXor Xor CheckSum
         bDataOut(0) = 02 'STX
         For i = 1 To 5
             bDataOut(i) = Asc(Mid(Data, i, 1))
         Next
         bDataOut(6) = 3 'ETX
         bDataOut(7) = CheckSum
-        bDataOut(8) = data102
+        bDataOut(8) = EatXor
 
         Buffer = ""
         Dim buf As Byte()
