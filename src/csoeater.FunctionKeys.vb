@@ -92,12 +92,12 @@ Partial Public Class csoeater
 
     Private Function EaterRead(ByVal xx As SerialPort) As String
         Dim WatchEat As String
-        Dim childbuff As String
+        Dim EatStatus As String
         WatchEat = EatCheck(xx, "00000")
         ' Character 1 of the reply is skipped. Characters 2 to 6 hold the status field and
         ' characters 7 to 14 hold the count.
-        childbuff = Mid(WatchEat, 2, 5)
-        If childbuff = "00000" Then
+        EatStatus = Mid(WatchEat, 2, 5)
+        If EatStatus = "00000" Then
             EaterRead = Val(Mid(WatchEat, 7, 8))
             If Val(EaterRead) <> 0 Then
 
@@ -110,11 +110,11 @@ Partial Public Class csoeater
                 Loop While Mid(WatchEat, 2, 5) <> "00600" And WatchEat <> "Error" And PressSTOP = False
                 If Mid(WatchEat, 2, 5) <> "00600" Then EaterRead = "0"
             End If
-        ElseIf childbuff = "00600" Then
+        ElseIf EatStatus = "00600" Then
             EaterRead = "0"
-        ElseIf childbuff = "00700" Then
+        ElseIf EatStatus = "00700" Then
             EaterRead = "0"
-        ElseIf childbuff = "00500" Then
+        ElseIf EatStatus = "00500" Then
             EaterRead = "0"
         Else
             EaterRead = "0"
