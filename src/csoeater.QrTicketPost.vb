@@ -8,7 +8,7 @@ Partial Public Class csoeater
 
     Private Sub Post_Data()
         Dim values(3) As String
-        Dim getten, mgs, memberId As String
+        Dim JSONStatus, mgs, memberId As String
         Dim ApiURL As String
 
         LogTime = Microsoft.VisualBasic.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Microsoft.VisualBasic.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
@@ -62,14 +62,14 @@ Partial Public Class csoeater
         Rec_Data = HttpClient.responseText
         JSONString = Rec_Data
         memberId = ""
-        getten = Json("status", JSONString)
-        If UCase(getten) = "ERROR" Then
+        JSONStatus = Json("status", JSONString)
+        If UCase(JSONStatus) = "ERROR" Then
             mgs = Json("error", JSONString)
         Else
             memberId = Json("member_id", JSONString)
         End If
 
-        If UCase(getten) = "ERROR" Then
+        If UCase(JSONStatus) = "ERROR" Then
             MsgBox("無此卡號", , "Error")
             InsrtMSG.Visible = False
             Panel3.Visible = True
@@ -92,10 +92,10 @@ Partial Public Class csoeater
         'Has to use responseText as we need a string in the response (apposed to responseBody for binary data)
         Rec_Data = HttpClient.responseText
         JSONString = Rec_Data
-        getten = Json("status", JSONString)
+        JSONStatus = Json("status", JSONString)
         Dim amount As Long
 
-        If UCase(getten) = "OK" Then
+        If UCase(JSONStatus) = "OK" Then
             amount = Val(Json("value", JSONString))
         Else
             MsgBox("無此卡號", , "Error")
