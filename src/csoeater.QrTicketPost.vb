@@ -117,7 +117,7 @@ Partial Public Class csoeater
             QrCode.Focus()
             Exit Sub
         End If
-        Dim PostDataStr, returnStr As String
+        Dim PostDataStr As String
         PostDataStr = ""
         Select Case Fun_Key
             Case "F1"
@@ -184,7 +184,6 @@ Partial Public Class csoeater
                    Chr(&H22) & "value" & Chr(&H22) & ":" & Val(vticket.Text) & "," & _
                    Chr(&H22) & "note" & Chr(&H22) & ":" & Chr(&H22) & "來店禮1000張" & Chr(&H22) & "}" & "}"
         End Select
-        returnStr = PostDataStr
 
         URL = SmallURL & "/api/legacy/ticket/" & memberId
         HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
@@ -193,7 +192,7 @@ Partial Public Class csoeater
         HttpClient.setRequestHeader("If-Modified-Since", "0")
         HttpClient.setRequestHeader("Zenmenex-Admin-Api-Token", "YOUR_API_TOKEN")
         HttpClient.setRequestHeader("Content-Type", "text/xml; charset=UTF-8")
-        HttpClient.send(returnStr)
+        HttpClient.send(PostDataStr)
         Do Until HttpClient.readyState = 4
             Application.DoEvents()
         Loop
