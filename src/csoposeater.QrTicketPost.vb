@@ -13,7 +13,7 @@ Partial Public Class csoposeater
 
     Private Sub Post_Data()
         Dim tr(3) As String
-        Dim err2 As Integer
+        Dim CTmp As Integer
         Dim J As Integer
 
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) + ":" + Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
@@ -23,22 +23,22 @@ Partial Public Class csoposeater
         DD = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         member_no.Text = ""
         card_no.Text = ""
-        Dim sqlx As String
+        Dim TmpS As String
         addtick.Text = vticket.Text
         On Error GoTo L1
-        sqlx = ""
-        err2 = 0
+        TmpS = ""
+        CTmp = 0
 
         For J = 1 To Len(QrCode.Text)
             If Mid(QrCode.Text, J, 1) <> "," And Asc(Mid(QrCode.Text, J, 1)) <> 13 Then
-                sqlx = sqlx + Mid(QrCode.Text, J, 1)
+                TmpS = TmpS + Mid(QrCode.Text, J, 1)
             Else
-                tr(err2) = sqlx
-                err2 = err2 + 1
-                sqlx = ""
+                tr(CTmp) = TmpS
+                CTmp = CTmp + 1
+                TmpS = ""
             End If
         Next
-        tr(err2) = sqlx
+        tr(CTmp) = TmpS
 
         Dim v1, v2, v3, CodeStr As String
 
