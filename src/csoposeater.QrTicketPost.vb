@@ -157,7 +157,6 @@ Partial Public Class csoposeater
 
         '存票
         Dim Post_string As String = ""
-        Dim My_String As String
         Select Case Fun_Key
             Case "F1"
                 Post_string = "{""method"":""F1"",""data"":{""vtime"":""" + LogDay + " " + LogTime + """,""memberno"":""" + _
@@ -188,7 +187,6 @@ Partial Public Class csoposeater
 
         End Select
 
-        My_String = Post_string
 
         URL = SmallURL & "/api/legacy/ticket/" & memberid
         HttpClient = CreateObject("MSXML2.ServerXMLHTTP") '如要用 MSXML2.XMLHTTP 改成 MSXML2.XMLHTTP
@@ -198,7 +196,7 @@ Partial Public Class csoposeater
             .setRequestHeader("If-Modified-Since", "0")
             .setRequestHeader("Zenmenex-Admin-Api-Token", "YOUR_API_TOKEN")
             .setRequestHeader("Content-Type", "text/xml; charset=UTF-8") '宣告回傳編碼
-            .send(My_String)
+            .send(Post_string)
             While .readyState <> 4
                 Application.DoEvents()
             End While
