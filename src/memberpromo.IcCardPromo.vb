@@ -6,16 +6,16 @@ Partial Public Class memberpromo
 
     Sub IC_Start()
         Dim IState As Boolean
-        Dim AccDay, AccMon, AccDate As String
-        Dim SerNo As String = ""
+        Dim thisDay, thisMonth, TodayYmd As String
+        Dim CardRecord As String = ""
         RemTimes = 0
-        Dim AccYea As String = Trim(Str(DateAndTime.Year(Today)))
-        AccMon = VB.Right("00" & Trim(Str(DateAndTime.Month(Today))), 2)
-        AccDay = VB.Right("00" & Trim(Str(DateAndTime.Day(Today))), 2)
+        Dim thisYear As String = Trim(Str(DateAndTime.Year(Today)))
+        thisMonth = VB.Right("00" & Trim(Str(DateAndTime.Month(Today))), 2)
+        thisDay = VB.Right("00" & Trim(Str(DateAndTime.Day(Today))), 2)
         On Error GoTo ErrPart
         LogTime = VB.Right("00" & Trim(Str(DateAndTime.Hour(TimeOfDay))), 2) & ":" & VB.Right("00" & Trim(Str(DateAndTime.Minute(TimeOfDay))), 2) & ":" & VB.Right("00" & Trim(Str(DateAndTime.Second(TimeOfDay))), 2)
         LogDay = Trim(Str(DateAndTime.Year(Today))) & "-" & VB.Right("00" & Trim(Str(DateAndTime.Month(Today))), 2) & "-" & VB.Right("00" & Trim(Str(DateAndTime.Day(Today))), 2)
-        AccDate = Trim(Str(DateAndTime.Year(Today))) & VB.Right("00" & Trim(Str(DateAndTime.Month(Today))), 2) & VB.Right("00" & Trim(Str(DateAndTime.Day(Today))), 2)
+        TodayYmd = Trim(Str(DateAndTime.Year(Today))) & VB.Right("00" & Trim(Str(DateAndTime.Month(Today))), 2) & VB.Right("00" & Trim(Str(DateAndTime.Day(Today))), 2)
 
         Cardname = ""
         ResData = icWRJLData(Reader, "F", 0, "2," & 70)
@@ -186,18 +186,18 @@ Partial Public Class memberpromo
                     Exit Sub
                 End If
                 FunCardRs.Close()
-                SerNo = 67 & ","
-                SerNo = SerNo & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & ","
-                SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & ","
-                SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & ","
-                SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & ","
-                SerNo = SerNo & Asc("N") & ","
-                SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & ","
-                SerNo = SerNo & Asc(CStr(1)) & ","
-                SerNo = SerNo & Pcoin_Data.DecByte(4, Hex(Val(AccDate))) & ","
-                SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
+                CardRecord = 67 & ","
+                CardRecord = CardRecord & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & ","
+                CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & ","
+                CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & ","
+                CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & ","
+                CardRecord = CardRecord & Asc("N") & ","
+                CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & ","
+                CardRecord = CardRecord & Asc(CStr(1)) & ","
+                CardRecord = CardRecord & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & ","
+                CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
                 'COIN SEND **S
-                ResData = icWRJLData(Reader, "I", 1, "26," & 73 & "," & SerNo)
+                ResData = icWRJLData(Reader, "I", 1, "26," & 73 & "," & CardRecord)
                 If ResData = "NULL" Then
                     Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                     IcCloseReader()
@@ -297,8 +297,8 @@ Partial Public Class memberpromo
                 FunCardConCom.ExecuteNonQuery()
                 RemTimes = 1 : WinConn.Close() : FunCardCon.Close() : pConn.Close()
             Else
-                Dim SQLBAN As String = Mid(Ban.Text, 1, 1)
-                If SQLBAN = "B" Then
+                Dim memban As String = Mid(Ban.Text, 1, 1)
+                If memban = "B" Then
 
                     If dayonly.Checked = True Then
                         SQL = "select * from MEMPROMO where date='" & LogDay & "' and promono=? and memberno=?"
@@ -344,18 +344,18 @@ Partial Public Class memberpromo
                             Pcrs.Close()
                         End If
                     End If
-                    SerNo = 67 & ","
-                    SerNo = SerNo & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & ","
-                    SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & ","
-                    SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & ","
-                    SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & ","
-                    SerNo = SerNo & Asc("N") & ","
-                    SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & ","
-                    SerNo = SerNo & Asc(CStr(1)) & ","
-                    SerNo = SerNo & Pcoin_Data.DecByte(4, Hex(Val(AccDate))) & ","
-                    SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
+                    CardRecord = 67 & ","
+                    CardRecord = CardRecord & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & ","
+                    CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & ","
+                    CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & ","
+                    CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & ","
+                    CardRecord = CardRecord & Asc("N") & ","
+                    CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & ","
+                    CardRecord = CardRecord & Asc(CStr(1)) & ","
+                    CardRecord = CardRecord & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & ","
+                    CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
                     'COIN SEND *B
-                    ResData = icWRJLData(Reader, "I", 1, "26," & 73 & "," & SerNo)
+                    ResData = icWRJLData(Reader, "I", 1, "26," & 73 & "," & CardRecord)
                     If ResData = "NULL" Then
                         Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                         IcCloseReader()
@@ -441,7 +441,7 @@ Partial Public Class memberpromo
                     pConnCom.Parameters.AddWithValue("memberno", memberno.Text)
                     pConnCom.ExecuteNonQuery() : WinConn.Close() : pConn.Close()
                 Else
-                    If SQLBAN = "P" Then
+                    If memban = "P" Then
                         FunCardCon = New OdbcConnection(FunCardStr)
                         FunCardCon.Open()
                         If dayonly.Checked = True Then
@@ -486,18 +486,18 @@ Partial Public Class memberpromo
                                 FunCardRs.Close()
                             End If
                         End If
-                        SerNo = 67 & ","
-                        SerNo = SerNo & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & ","
-                        SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & ","
-                        SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & ","
-                        SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & ","
-                        SerNo = SerNo & Asc("N") & ","
-                        SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & ","
-                        SerNo = SerNo & Asc(CStr(1)) & ","
-                        SerNo = SerNo & Pcoin_Data.DecByte(4, Hex(Val(AccDate))) & ","
-                        SerNo = SerNo & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
+                        CardRecord = 67 & ","
+                        CardRecord = CardRecord & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & ","
+                        CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & ","
+                        CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & ","
+                        CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & ","
+                        CardRecord = CardRecord & Asc("N") & ","
+                        CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & ","
+                        CardRecord = CardRecord & Asc(CStr(1)) & ","
+                        CardRecord = CardRecord & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & ","
+                        CardRecord = CardRecord & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
                         'COIN SEND *B
-                        ResData = icWRJLData(Reader, "I", 1, "26," & 73 & "," & SerNo)
+                        ResData = icWRJLData(Reader, "I", 1, "26," & 73 & "," & CardRecord)
                         If ResData = "NULL" Then
                             Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                             IcCloseReader()
