@@ -6,7 +6,7 @@ Partial Public Class pospromo
     '廣告促銷 - 會員卡促銷作業
     Public Sub IC_Start()
         Dim status As Boolean
-        Dim thisDay, thisMonth, daytranfer As String
+        Dim thisDay, thisMonth, TodayYmd As String
         Dim CardRecord As String = ""
         RemTimes = 0
         Dim thisYear As String = Trim(Str(Year(Today)))
@@ -15,7 +15,7 @@ Partial Public Class pospromo
         On Error GoTo IC_StartErr
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
         LogDay = Trim(Str(Year(Today))) & "-" & Strings.Right("00" & Trim(Str(Month(Today))), 2) & "-" & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
-        daytranfer = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        TodayYmd = Trim(Str(Year(Today))) & Strings.Right("00" & Trim(Str(Month(Today))), 2) & Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         '
         '   讀卡座
         '
@@ -233,7 +233,7 @@ Partial Public Class pospromo
             End If
             FunCardRs.Close()
             CardRecord = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & _
-                     Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(daytranfer))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
+                     Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
             ResData = icWRJLData(Reader, "I", 1, 26 & "," & Asc("I") & "," & CardRecord)
             If ResData = "NULL" Then
                 Pcoin_Data.ICreader_DATA(Reader, 2 & "," & Asc("J"))
@@ -398,7 +398,7 @@ Partial Public Class pospromo
                         End If
                     End If
                     CardRecord = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & _
-                             Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(daytranfer))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
+                             Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
                     ResData = icWRJLData(Reader, "I", 1, 26 & "," & Asc("I") & "," & CardRecord)
                     If ResData = "NULL" Then
                         Pcoin_Data.ICreader_DATA(Reader, 2 & "," & Asc("J"))
@@ -550,7 +550,7 @@ Partial Public Class pospromo
                         End If
                     End If
                     CardRecord = Asc("C") & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & Pcoin_Data.DecByte(3, Hex(Val(newtick.Text))) & "," & _
-                             Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(daytranfer))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
+                             Asc("N") & "," & Pcoin_Data.DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & Pcoin_Data.DecByte(4, Hex(Val(TodayYmd))) & "," & Pcoin_Data.DecByte(3, Hex(Val(total.Text)))
                     ResData = icWRJLData(Reader, "I", 1, 26 & "," & Asc("I") & "," & CardRecord)
                     If ResData = "NULL" Then
                         Pcoin_Data.ICreader_DATA(Reader, 2 & "," & Asc("J"))
