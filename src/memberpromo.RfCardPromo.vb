@@ -4,16 +4,16 @@ Partial Public Class memberpromo
     Inherits System.Windows.Forms.Form
 
     Sub RF_Start() '//***會員生日禮
-        Dim CheckReader1 As Boolean = True
+        Dim searching As Boolean = True
         Dim SearchTimes As Integer
         RemTimes = 0
-        Dim TestYear As String
-        Dim BDY As String
-        Dim BDM As String
-        Dim newDEC As String
-        TestYear = Trim(Str(Year(Today)))
-        BDM = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
-        BDY = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        Dim thisYear As String
+        Dim thisDay As String
+        Dim thisMonth As String
+        Dim CardStr As String
+        thisYear = Trim(Str(Year(Today)))
+        thisMonth = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
+        thisDay = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         On Error GoTo Err
         InsrtMSG.Visible = False
         _cardPolling.StopPolling()
@@ -147,7 +147,7 @@ Partial Public Class memberpromo
                 Txt_Str = "{""method"":""reader.incard"",""data"":{""mach_no"":""Booth" & userlogin.Booth_No & """,""card_no"":""" & card_no.Text & """,""value"":" & 0 & "}}"
 
                 SearchTimes = 0
-                While CheckReader1 = True And CardRD = True And SearchTimes < 3
+                While searching = True And CardRD = True And SearchTimes < 3
                     SearchTimes = SearchTimes + 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
@@ -383,16 +383,16 @@ Partial Public Class memberpromo
 
 
                     If SelReader = 2 Then
-                        newDEC = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))))
+                        CardStr = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))))
 
                         DataChecksum = 2
                         For X As Integer = 2 To 25
-                            DataChecksum = DataChecksum + SelData("A", newDEC, X, 1)
+                            DataChecksum = DataChecksum + SelData("A", CardStr, X, 1)
                         Next
                         DataChecksum = (DataChecksum Mod 256)
-                        newDEC = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
+                        CardStr = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
 
-                        ResData = RF_Write(ViPIDSTR, 6, newDEC)
+                        ResData = RF_Write(ViPIDSTR, 6, CardStr)
                         'Write VIP record fail
                         If ResData <> "OK" Then
                             FunCardCon.Close()
@@ -594,16 +594,16 @@ Partial Public Class memberpromo
                     End If
 
                     If SelReader = 2 Then
-                        newDEC = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))))
+                        CardStr = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))))
 
                         DataChecksum = 2
                         For X As Integer = 2 To 25
-                            DataChecksum = DataChecksum + SelData("A", newDEC, X, 1)
+                            DataChecksum = DataChecksum + SelData("A", CardStr, X, 1)
                         Next
                         DataChecksum = (DataChecksum Mod 256)
-                        newDEC = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
+                        CardStr = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
 
-                        ResData = RF_Write(ViPIDSTR, 6, newDEC)
+                        ResData = RF_Write(ViPIDSTR, 6, CardStr)
                         'Write VIP record fail
                         If ResData <> "OK" Then
                             pConn.Close()
@@ -792,16 +792,16 @@ Partial Public Class memberpromo
                     End If
 
                     If SelReader = 2 Then
-                        newDEC = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))))
+                        CardStr = ("02," & 67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))))
 
                         DataChecksum = 2
                         For X As Integer = 2 To 25
-                            DataChecksum = DataChecksum + SelData("A", newDEC, X, 1)
+                            DataChecksum = DataChecksum + SelData("A", CardStr, X, 1)
                         Next
                         DataChecksum = (DataChecksum Mod 256)
-                        newDEC = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
+                        CardStr = (67 & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & 78 & "," & DecByte(3, Hex(Val(point.Text) + Val(PointQTY.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TodayYmd))) & "," & DecByte(3, Hex(Val(total.Text))) & "," & DataChecksum & ",0,0,0,0,0")
 
-                        ResData = RF_Write(ViPIDSTR, 6, newDEC)
+                        ResData = RF_Write(ViPIDSTR, 6, CardStr)
                         'Write VIP record fail
                         If ResData <> "OK" Then
                             FunCardCon.Close()
