@@ -10,19 +10,19 @@ Partial Public Class pospromo
     ''' transaction across the databases, so rows written before a failing step stay written.
     ''' </summary>
     Public Sub RF_Start()
-        Dim tmpStr, tmpStr_1, tmpStr_2, nowd, TodayYmd, CardStr As String
+        Dim tmpStr, thisDay, thisMonth, thisYear, TodayYmd, CardStr As String
         Dim CheckExists As Boolean
-        Dim allok As Boolean = True
+        Dim searching As Boolean = True
         Dim tmpi, cnfm As Integer
         Dim SqlArgs() As Object
         ' RemTimes starts at 0 on each run, so the closing message counts only what this run
         ' read.
         RemTimes = 0
-        nowd = Trim(Str(Year(Today)))
+        thisYear = Trim(Str(Year(Today)))
         ' Padding with "00" and keeping the right two characters turns 3 into "03" and leaves
         ' 12 as "12".
-        tmpStr_2 = Strings.Right("00" & Trim(Str(Month(Today))), 2)
-        tmpStr_1 = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        thisMonth = Strings.Right("00" & Trim(Str(Month(Today))), 2)
+        thisDay = Strings.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
 
         ' Any runtime error below jumps to DiaErr1. The handler stops polling, shows
         ' Err.Number and Err.Description, and closes whichever of the three connections is
@@ -193,10 +193,10 @@ Partial Public Class pospromo
                 Txt_Str = "{""method"":""reader.incard"",""data"":{""mach_no"":""Booth" & userlogin.Booth_No & """,""card_no"":""" & card_no.Text & """,""value"":" & 0 & "}}"
 
                 tmpi = 0
-                ' CardRD alone decides whether the online request runs. allok stays True here,
+                ' CardRD alone decides whether the online request runs. searching stays True here,
                 ' so at most three tries are made. The request's outcome never stops the
                 ' routine; the cardno lookup below accepts or rejects the card.
-                While (allok And CardRD And tmpi < 3)
+                While (searching And CardRD And tmpi < 3)
                     tmpi = tmpi + 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
