@@ -16,7 +16,7 @@ Partial Public Class memberpromo
             ' whichever of the three connections is still open.
             On Error GoTo err_message
             InsrtMSG.Visible = 0
-            Dim success As Boolean
+            Dim CheckExists As Boolean
 
 
             If QRCODE.Text = "" Then
@@ -253,7 +253,7 @@ Partial Public Class memberpromo
             ' below resets them to 0 and the old balance, so the screen shows no change.
             addtick.Text = Val(TicketQTY.Text)
             newtick.Text = Val(ticket.Text) + Val(addtick.Text)
-            success = False
+            CheckExists = False
             WinConn = New OdbcConnection(WinGiftStr)
             WinConn.Open()
             pConn = New OdbcConnection(PCOINStr)
@@ -284,12 +284,12 @@ Partial Public Class memberpromo
                 FunCardRs = FunCardConCom.ExecuteReader()
                 Do While FunCardRs.Read() = True
                     If Year(FunCardRs("date")) = Year(LogDay) Then
-                        success = True
+                        CheckExists = True
                         Msg.Text = "已取消作業"
                         MsgBox(FunCardRs("vtime") & "本年度生日禮已領取過", 0, "Error")
                     End If
                 Loop
-                If success = True Then
+                If CheckExists = True Then
                     addtick.Text = 0
                     newtick.Text = Val(ticket.Text)
                     FunCardRs.Close()
