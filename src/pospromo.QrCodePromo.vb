@@ -189,7 +189,7 @@ Partial Public Class pospromo
         Me.addtick.Text = Val(Me.TicketQTY.Text)
         Me.newtick.Text = Val(Me.ticket.Text) + Val(Me.addtick.Text)
 
-        Dim Success As Boolean = False
+        Dim CheckExists As Boolean = False
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
         pConn = New OdbcConnection(PCOINStr)
@@ -212,12 +212,12 @@ Partial Public Class pospromo
             FunCardRs = FunCardConCom.ExecuteReader()
             While FunCardRs.Read
                 If Year(FunCardRs.Item("date")) = Year(CDate(LogDay)) Then
-                    Success = True
+                    CheckExists = True
                     Msg.Text = "已取消作業"
                     MsgBox(FunCardRs.Item("vtime") & "本年度生日禮已領取過", , "Error")
                 End If
             End While
-            If Success Then
+            If CheckExists Then
                 Me.addtick.Text = 0
                 Me.newtick.Text = Val(Me.ticket.Text)
                 FunCardRs.Close()
