@@ -20,7 +20,7 @@ Partial Public Class combocard
         DD = Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         ' Today's date as year, month and day digits with no separators. It is written to the card
         ' as a 4-byte number.
-        Dim newcardd As [String] = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
+        Dim TDATE As [String] = Trim(Str(Year(Today))) & Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2) & Microsoft.VisualBasic.Right("00" & Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         Dim newcardno As [String]
         newcardno = ""
         ' Cards that are not activated are rejected before the reader is queried.
@@ -135,7 +135,7 @@ Partial Public Class combocard
         ' (3), new tickets (3), "N", point sum (3), Asc(1), today's date (4), spending sum (3).
         ' Each sum is taken in place, so the card gets the merged totals. A 3-byte field holds at
         ' most 16,777,215.
-        tempStr = Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text) + Val(ecredit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text) + Val(epoint.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(newcardd))) & "," & DecByte(3, Hex(Val(total.Text) + Val(etotal.Text)))
+        tempStr = Asc("C") & "," & DecByte(2, Hex(Val(storeno.Text))) & "," & DecByte(3, Hex(Val(cardno.Text))) & "," & DecByte(3, Hex(Val(credit.Text) + Val(ecredit.Text))) & "," & DecByte(3, Hex(Val(newtick.Text))) & "," & Asc("N") & "," & DecByte(3, Hex(Val(point.Text) + Val(epoint.Text))) & "," & Asc(1) & "," & DecByte(4, Hex(Val(TDATE))) & "," & DecByte(3, Hex(Val(total.Text) + Val(etotal.Text)))
         ' "NULL" only closes the reader. "ERROR" also sends "J" and sets PressSTOP. In both cases
         ' no database is touched.
         ResData = icWRJLData(Reader, "I", 1, "26," & Asc("I") & "," & tempStr)
