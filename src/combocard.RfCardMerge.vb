@@ -6,7 +6,7 @@ Partial Public Class combocard
         Dim searching As Boolean = True
         On Error GoTo PROC_ERR
         Dim NowMonth, Nowday, yy, CardstDate As String
-        Dim OverStDate As Boolean = False
+        Dim FirstIssue As Boolean = False
         Dim DataStr As String
         yy = Trim(Str(Year(Today)))
         NowMonth = Strings.Right("00" & Trim(Str(Month(Today))), 2)
@@ -148,9 +148,9 @@ Partial Public Class combocard
                 End If
                 card_no.Text = SelData("HC", ResData, 18, 5)
                 Txt_Str = "{""method"":""reader.incard"",""data"":{""mach_no"":""Booth" & userlogin.Booth_No & """,""card_no"":""" & card_no.Text & """,""value"":" & 0 & "}}"
-                Dim Timeout = 0
-                While searching And CardRD And Timeout < 3
-                    Timeout = Timeout + 1
+                Dim SearchCount = 0
+                While searching And CardRD And SearchCount < 3
+                    SearchCount = SearchCount + 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
                     HttpClient = CreateObject("MSXML2.ServerXMLHTTP")
@@ -220,7 +220,7 @@ Partial Public Class combocard
                 addtick.Text = Val(eticket.Text)
                 newtick.Text = Val(ticket.Text) + Val(addtick.Text)
                 If Pcrs.Item("newticket") = 0 And Pcrs.Item("newcredit") + Pcrs.Item("newbonus") = 0 And Pcrs.Item("amount") = 0 And kindclass.Text <> "M" Then
-                    OverStDate = True
+                    FirstIssue = True
                 End If
                 Pcrs.Close()
                 pConn.Close()
@@ -258,13 +258,13 @@ Partial Public Class combocard
                 Exit Sub
             End If
         End If
-        Dim cardstatus As String = ""
+        Dim NewCard As String = ""
 
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
-        cardstatus = Trim(brano.Text) + Strings.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
+        NewCard = Trim(brano.Text) + Strings.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
 
         SQL = "select * from branch where brano=?"
         WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -272,7 +272,7 @@ Partial Public Class combocard
         rs = WinConnCom.ExecuteReader
         If rs.Read Then
             sbranch.Text = rs.Item("branch")
-            cardstatus = Trim(brano.Text) + Strings.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
+            NewCard = Trim(brano.Text) + Strings.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
         End If
         rs.Close()
         If SelReader = 1 Then
@@ -294,7 +294,7 @@ Partial Public Class combocard
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 WinConnCom.Parameters.AddWithValue("@date", LogDay)
                 WinConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
-                WinConnCom.Parameters.AddWithValue("@cardno", cardstatus)
+                WinConnCom.Parameters.AddWithValue("@cardno", NewCard)
                 WinConnCom.Parameters.AddWithValue("@fntick", CStr(Val(ticket.Text)))
                 WinConnCom.Parameters.AddWithValue("@addtick", CStr(Val(eticket.Text)))
                 WinConnCom.Parameters.AddWithValue("@user", CStr(tTransfer(userlogin.User_Name)))
@@ -307,7 +307,7 @@ Partial Public Class combocard
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("@date", LogDay)
                 pConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
-                pConnCom.Parameters.AddWithValue("@cardno", cardstatus)
+                pConnCom.Parameters.AddWithValue("@cardno", NewCard)
                 pConnCom.Parameters.AddWithValue("@fntick", CStr(Val(credit.Text)))
                 pConnCom.Parameters.AddWithValue("@addtick", CStr(Val(ecredit.Text)))
                 pConnCom.Parameters.AddWithValue("@user", CStr(tTransfer(userlogin.User_Name)))
@@ -318,7 +318,7 @@ Partial Public Class combocard
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("@date", LogDay)
                 pConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
-                pConnCom.Parameters.AddWithValue("@cardno", cardstatus)
+                pConnCom.Parameters.AddWithValue("@cardno", NewCard)
                 pConnCom.Parameters.AddWithValue("@fntick", CStr(Val(point.Text)))
                 pConnCom.Parameters.AddWithValue("@addtick", CStr(Val(epoint.Text)))
                 pConnCom.Parameters.AddWithValue("@user", CStr(tTransfer(userlogin.User_Name)))
@@ -329,14 +329,14 @@ Partial Public Class combocard
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("@date", LogDay)
                 pConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
-                pConnCom.Parameters.AddWithValue("@cardno", cardstatus)
+                pConnCom.Parameters.AddWithValue("@cardno", NewCard)
                 pConnCom.Parameters.AddWithValue("@fntick", CStr(Val(total.Text)))
                 pConnCom.Parameters.AddWithValue("@addtick", CStr(Val(etotal.Text)))
                 pConnCom.Parameters.AddWithValue("@user", CStr(tTransfer(userlogin.User_Name)))
                 pConnCom.ExecuteNonQuery()
             End If
 
-            If OverStDate And kindclass.Text <> "M" Then
+            If FirstIssue And kindclass.Text <> "M" Then
                 SQL = "update tmat set beuse=beuse+1,stock=stock-1,talking=talking-1 where giftno='FUNCARD' and logbrano=?"
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
@@ -349,13 +349,13 @@ Partial Public Class combocard
             FunCardCon.Open()
             SQL = "update exgcard set newcardno=?,member_no=? where cardno=?"
             FunCardConCom = New OdbcCommand(SQL, FunCardCon)
-            FunCardConCom.Parameters.AddWithValue("@newcardno", cardstatus)
+            FunCardConCom.Parameters.AddWithValue("@newcardno", NewCard)
             FunCardConCom.Parameters.AddWithValue("@member_no", member_no.Text)
             FunCardConCom.Parameters.AddWithValue("@cardno", OldCardname)
             FunCardConCom.ExecuteNonQuery()
             SQL = "update subpaybox set newcardno=?,member_no=? where cardno=?"
             FunCardConCom = New OdbcCommand(SQL, FunCardCon)
-            FunCardConCom.Parameters.AddWithValue("@newcardno", cardstatus)
+            FunCardConCom.Parameters.AddWithValue("@newcardno", NewCard)
             FunCardConCom.Parameters.AddWithValue("@member_no", member_no.Text)
             FunCardConCom.Parameters.AddWithValue("@cardno", OldCardname)
             FunCardConCom.ExecuteNonQuery()
@@ -367,7 +367,7 @@ Partial Public Class combocard
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 WinConnCom.Parameters.AddWithValue("@date", LogDay)
                 WinConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
-                WinConnCom.Parameters.AddWithValue("@cardno", cardstatus)
+                WinConnCom.Parameters.AddWithValue("@cardno", NewCard)
                 WinConnCom.Parameters.AddWithValue("@fntick", CStr(Val(ticket.Text)))
                 WinConnCom.Parameters.AddWithValue("@addtick", CStr(Val(eticket.Text)))
                 WinConnCom.Parameters.AddWithValue("@user", CStr(tTransfer(userlogin.User_Name)))
@@ -379,7 +379,7 @@ Partial Public Class combocard
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("@date", LogDay)
                 pConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
-                pConnCom.Parameters.AddWithValue("@cardno", cardstatus)
+                pConnCom.Parameters.AddWithValue("@cardno", NewCard)
                 pConnCom.Parameters.AddWithValue("@fntick", CStr(Val(credit.Text)))
                 pConnCom.Parameters.AddWithValue("@addtick", CStr(Val(ecredit.Text)))
                 pConnCom.Parameters.AddWithValue("@user", CStr(tTransfer(userlogin.User_Name)))
@@ -390,7 +390,7 @@ Partial Public Class combocard
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("@date", LogDay)
                 pConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
-                pConnCom.Parameters.AddWithValue("@cardno", cardstatus)
+                pConnCom.Parameters.AddWithValue("@cardno", NewCard)
                 pConnCom.Parameters.AddWithValue("@fntick", CStr(Val(point.Text)))
                 pConnCom.Parameters.AddWithValue("@addtick", CStr(Val(epoint.Text)))
                 pConnCom.Parameters.AddWithValue("@user", CStr(tTransfer(userlogin.User_Name)))
@@ -401,7 +401,7 @@ Partial Public Class combocard
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("@date", LogDay)
                 pConnCom.Parameters.AddWithValue("@vtime", LogDay & " " & LogTime)
-                pConnCom.Parameters.AddWithValue("@cardno", cardstatus)
+                pConnCom.Parameters.AddWithValue("@cardno", NewCard)
                 pConnCom.Parameters.AddWithValue("@fntick", CStr(Val(total.Text)))
                 pConnCom.Parameters.AddWithValue("@addtick", CStr(Val(etotal.Text)))
                 pConnCom.Parameters.AddWithValue("@user", CStr(tTransfer(userlogin.User_Name)))
@@ -457,12 +457,12 @@ Partial Public Class combocard
             FunCardCon.Open()
             SQL = "update exgcard set newcardno=? where cardno=?"
             FunCardConCom = New OdbcCommand(SQL, FunCardCon)
-            FunCardConCom.Parameters.AddWithValue("@newcardno", cardstatus)
+            FunCardConCom.Parameters.AddWithValue("@newcardno", NewCard)
             FunCardConCom.Parameters.AddWithValue("@cardno", OldCardname)
             FunCardConCom.ExecuteNonQuery()
             SQL = "update subpaybox set newcardno=? where cardno=?"
             FunCardConCom = New OdbcCommand(SQL, FunCardCon)
-            FunCardConCom.Parameters.AddWithValue("@newcardno", cardstatus)
+            FunCardConCom.Parameters.AddWithValue("@newcardno", NewCard)
             FunCardConCom.Parameters.AddWithValue("@cardno", OldCardname)
             FunCardConCom.ExecuteNonQuery()
             FunCardCon.Close()
