@@ -8,7 +8,7 @@ Partial Public Class csocombocard
     Sub RF_ComBo()
         Dim searching As Boolean = True
         On Error GoTo RF_ERROR
-        Dim NTRes1 As Boolean = False
+        Dim FirstIssue As Boolean = False
         Dim mnText As String, thisMonth As String, thisYear As String, mText As String, CardRecord As String, VipLastDate As String, thisDay As String
         thisYear = Trim(Str(Year(Today)))
         thisMonth = Microsoft.VisualBasic.Right("00" & Trim(Str(Month(Today))), 2)
@@ -258,7 +258,7 @@ Partial Public Class csocombocard
                         ' whose kind is not "M", is treated as a first issue. It takes one FUNCARD
                         ' unit from branch stock below.
                         If Pcrs("newticket") = 0 And Pcrs("newcredit") + Pcrs("newbonus") = 0 And Pcrs("amount") = 0 And Not kindclass.Text = "M" Then
-                            NTRes1 = True
+                            FirstIssue = True
                         End If
                         Pcrs.Close()
                         pConn.Close()
@@ -375,7 +375,7 @@ Partial Public Class csocombocard
                 pConnCom.Parameters.AddWithValue("?", CStr(tTransfer(userlogin.User_Name)))
                 pConnCom.ExecuteNonQuery()
             End If
-            If NTRes1 And Not kindclass.Text = "M" Then
+            If FirstIssue And Not kindclass.Text = "M" Then
                 SQL = "update tmat set beuse=beuse+1,stock=stock-1,talking=talking-1 where giftno='" & "FUNCARD" & "' and logbrano=?"
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
                 WinConnCom.Parameters.AddWithValue("?", CStr(userlogin.Branch_NO))
