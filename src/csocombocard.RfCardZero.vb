@@ -12,8 +12,8 @@ Partial Public Class csocombocard
         Dim datayyyy As String
         Dim RDRDAT As String
         Dim i, n, k As Integer
-        Dim MRecData As String
-        Dim ba As Boolean = True
+        Dim rcardno As String
+        Dim searching As Boolean = True
 
         ' Any runtime error jumps to err. That handler closes only pConn and WinConn.
         On Error GoTo err
@@ -223,7 +223,7 @@ Partial Public Class csocombocard
                 ' This makes at most three tries, 1 s apart, and stops early when the service
                 ' returns exstatus 0. Whether a try succeeded is not checked after the loop; the
                 ' database lookup at 242 decides whether the card exists.
-                Do While ba = True And CardRD = True And n < 3
+                Do While searching = True And CardRD = True And n < 3
                     n += 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
@@ -351,7 +351,7 @@ Partial Public Class csocombocard
 
         ' The card label is the branch code followed by the card number, 10 characters in all. For
         ' example, brano "AB" and card 1234 give "AB" & Right("00000001234", 8) = "AB00001234".
-        MRecData = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
+        rcardno = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
 
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
@@ -360,7 +360,7 @@ Partial Public Class csocombocard
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
 
-        MRecData = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
+        rcardno = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
 
         SQL = "select * from branch where brano=?"
 
@@ -370,12 +370,12 @@ Partial Public Class csocombocard
 
         If rs.Read Then
             sbranch.Text = rs("branch")
-            MRecData = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
+            rcardno = Trim(brano.Text) & Microsoft.VisualBasic.Right("0000000" & Trim(Str(cardno.Text)), 10 - Len(Trim(brano.Text)))
         End If
         rs.Close()
 
         ' This keeps the label of the reset card for use after this method.
-        OldCardname = MRecData
+        OldCardname = rcardno
 
         If SelReader = 1 Then
             ' A ticket log row is written only when there were tickets to clear; the update below
@@ -384,7 +384,7 @@ Partial Public Class csocombocard
                 SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban,memberno) values " &
                       "('" & LogDay & "','" & LogDay & " " & LogTime & "','" & "DE" & "','" & "IC卡彩票數清除" & "','" & "T" & "','" & "彩票" & "',?,'" & Val(ticket.Text) & "','" & -1 * Val(ticket.Text) & "',?,'" & "*" & "',?)"
                 WinConnCom = New OdbcCommand(SQL, WinConn)
-                WinConnCom.Parameters.AddWithValue("cardno", MRecData)
+                WinConnCom.Parameters.AddWithValue("cardno", rcardno)
                 WinConnCom.Parameters.AddWithValue("user", vgift_lib.tTransfer(userlogin.User_Name))
                 WinConnCom.Parameters.AddWithValue("memberno", memberno.Text)
                 WinConnCom.ExecuteNonQuery()
@@ -419,7 +419,7 @@ Partial Public Class csocombocard
                 SQL = "insert into HANDCARD (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban,memberno) values " &
                       "('" & LogDay & "','" & LogDay & " " & LogTime & "','" & "DE" & "','" & "IC卡彩票數清除" & "','" & "T" & "','" & "彩票" & "',?,'" & Val(ticket.Text) & "','" & -1 * Val(ticket.Text) & "',?,'" & "*" & "',?)"
                 WinConnCom = New OdbcCommand(SQL, WinConn)
-                WinConnCom.Parameters.AddWithValue("cardno", MRecData)
+                WinConnCom.Parameters.AddWithValue("cardno", rcardno)
                 WinConnCom.Parameters.AddWithValue("user", vgift_lib.tTransfer(userlogin.User_Name))
                 WinConnCom.Parameters.AddWithValue("memberno", memberno.Text)
                 WinConnCom.ExecuteNonQuery()
@@ -431,7 +431,7 @@ Partial Public Class csocombocard
                 SQL = "insert into HANDCREDIT (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban) values " &
                        "('" & LogDay & "','" & LogDay & " " & LogTime & "','" & "DE" & "','" & "代幣儲值清除" & "','" & "C" & "','" & "儲值" & "',?,'" & Val(credit.Text) & "','" & -1 * Val(credit.Text) & "',?,'" & "*" & "')"
                 pConnCom = New OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("cardno", MRecData)
+                pConnCom.Parameters.AddWithValue("cardno", rcardno)
                 pConnCom.Parameters.AddWithValue("user", vgift_lib.tTransfer(userlogin.User_Name))
                 pConnCom.ExecuteNonQuery()
             End If
@@ -440,7 +440,7 @@ Partial Public Class csocombocard
                 SQL = "insert into HANDPOINT (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban) values " &
                        "('" & LogDay & "','" & LogDay & " " & LogTime & "','" & "DE" & "','" & "回餽點數清除" & "','" & "P" & "','" & "點數" & "',?,'" & Val(point.Text) & "','" & -1 * Val(point.Text) & "',?,'" & "*" & "')"
                 pConnCom = New OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("cardno", MRecData)
+                pConnCom.Parameters.AddWithValue("cardno", rcardno)
                 pConnCom.Parameters.AddWithValue("user", vgift_lib.tTransfer(userlogin.User_Name))
                 pConnCom.ExecuteNonQuery()
             End If
@@ -449,7 +449,7 @@ Partial Public Class csocombocard
                 SQL = "insert into HANDMONEY (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban) values " &
                        "('" & LogDay & "','" & LogDay & " " & LogTime & "','" & "DE" & "','" & "累計金額清除" & "','" & "M" & "','" & "金額" & "',?,'" & Val(total.Text) & "','" & -1 * Val(total.Text) & "',?,'" & "*" & "')"
                 pConnCom = New OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("cardno", MRecData)
+                pConnCom.Parameters.AddWithValue("cardno", rcardno)
                 pConnCom.Parameters.AddWithValue("user", vgift_lib.tTransfer(userlogin.User_Name))
                 pConnCom.ExecuteNonQuery()
             End If
