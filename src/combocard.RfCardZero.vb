@@ -5,7 +5,7 @@ Partial Public Class combocard
         Dim i As Integer, j As Integer
         Dim Temp2, rcardno As String
         Dim Crt_Year, Crt_Month, Crt_Day, Crt_Date As String
-        Dim Retry_True As Boolean = True
+        Dim searching As Boolean = True
 
         On Error GoTo err_trap
 
@@ -237,7 +237,7 @@ Partial Public Class combocard
                 ' Up to three attempts, and only while CardRD is set. An exstatus of 0 ends the
                 ' loop early. Otherwise the database lookup below still runs after the third
                 ' attempt.
-                Do While (Retry_True = True) And (CardRD = True) And (Retry < 3)
+                Do While (searching = True) And (CardRD = True) And (Retry < 3)
                     Retry = Retry + 1
 
                     Msg.Text = "Searching VIP Card......"
