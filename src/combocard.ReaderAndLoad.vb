@@ -314,7 +314,7 @@ Partial Public Class combocard
 
     Private Sub combocard_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim x As Integer
-        Dim thingy
+        Dim c
 
 
         AreaNO = userlogin.Area_Loca
@@ -407,7 +407,7 @@ Partial Public Class combocard
             ' x has to move in step with the loop so that Me.Controls(x) is the current control.
             ' Labels and buttons are converted here; group boxes, panels and menus go through
             ' exChangSimpLe. Other controls, such as text boxes, keep their text.
-            For Each thingy In Me.Controls
+            For Each c In Me.Controls
                 If TypeOf (Me.Controls(x)) Is Label Then
                     Me.Controls(x).Text = StrConv(Me.Controls(x).Text, VbStrConv.SimplifiedChinese, 2052)
                 End If
