@@ -7,9 +7,9 @@ Partial Public Class papercard
 
     Public Sub RF_Start()
         Dim cardtype, cardday As String
-        Dim Today_RD, Temp_Plan As String
+        Dim Today_RD, CardRecord As String
         Dim CardArgs() As String
-        Dim rd_Paper As Boolean = True
+        Dim searching As Boolean = True
 
         ' Reset on every call. It is set only when a new-card fee is accepted, and it drives the
         ' FUNCARD stock update below.
@@ -243,7 +243,7 @@ Partial Public Class papercard
                     ' polling and ends the loop; otherwise the loop waits one second and retries.
                     Txt_Str = "{""method"":""reader.incard"",""data"":{""mach_no"":""Booth" & userlogin.Booth_No & """,""card_no"":""" & card_no.Text & """,""value"":" & 0 & "}}"
                     x = 0
-                    While rd_Paper = True And CardRD = True And x < 3
+                    While searching = True And CardRD = True And x < 3
                         x = x + 1
                         Msg.Text = "Searching VIP Card......"
                         Application.DoEvents()
@@ -260,7 +260,7 @@ Partial Public Class papercard
                         JSONstring = Rec_Data
                         If Val(vgift_lib.Json("exstatus", JSONstring)) = 0 Then
                             _cardPolling.StopPolling()
-                            rd_Paper = False
+                            searching = False
                         Else
                             Msg.Text = "尋找中......"
                             Pcoin_Data.TimeDelay(1000)
@@ -361,7 +361,7 @@ Partial Public Class papercard
                 ' The layout follows the read offsets above: byte 18 receives Asc("1"), so on the
                 ' next read Val(Flag.Text) is 1 and the new-card fee is not asked again. Dates go
                 ' in as 4 bytes of YYYYMMDD digits.
-                Temp_Plan = "02," & 67 & "," & _
+                CardRecord = "02," & 67 & "," & _
                             Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & _
                             Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & _
                             Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & _
@@ -376,12 +376,12 @@ Partial Public Class papercard
                 ' is never summed.
                 DataChecksum = 2
                 For x = 2 To 25
-                    DataChecksum += Pcoin_Data.SelData("A", Temp_Plan, x, 1)
+                    DataChecksum += Pcoin_Data.SelData("A", CardRecord, x, 1)
                 Next
                 DataChecksum = DataChecksum Mod 256
                 ' This is the payload actually written. It drops the leading "02", places the
                 ' checksum right after the total field, and pads with five zero bytes.
-                Temp_Plan = 67 & "," & _
+                CardRecord = 67 & "," & _
                             Pcoin_Data.DecByte(2, Hex(Val(storeno.Text))) & "," & _
                             Pcoin_Data.DecByte(3, Hex(Val(cardno.Text))) & "," & _
                             Pcoin_Data.DecByte(3, Hex(Val(credit.Text))) & "," & _
@@ -396,7 +396,7 @@ Partial Public Class papercard
                 ' The card is written before any database change. If the write does not return
                 ' "OK", the method exits with no database rows touched, so card and database stay
                 ' consistent for this call.
-                ResData = RF_Write(ViPIDSTR, 6, Temp_Plan)
+                ResData = RF_Write(ViPIDSTR, 6, CardRecord)
                 If ResData <> "OK" Then
                     Msg.Text = GLang(userlogin.Area_Loca, "msgwrerror")
                     MsgBox(GLang(userlogin.Area_Loca, "msgwrerror"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
