@@ -43,8 +43,8 @@ Partial Public Class papercard
 
 
     Private Sub paperno_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles paperno.KeyPress
-        Dim Datein, Carno As String
-        Dim Ban As Integer
+        Dim Datein, Timein As String
+        Dim Amount As Integer
         ' Both strings are zero-padded and taken fresh on every key, for example 9:5:7 becomes
         ' "09:05:07".
         LogTime = Strings.Right("00" & Trim(Str(Hour(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Minute(TimeOfDay))), 2) & ":" & Strings.Right("00" & Trim(Str(Second(TimeOfDay))), 2)
@@ -69,10 +69,10 @@ Partial Public Class papercard
                         KeyOk = False
                         Timer1.Enabled = False
                         Datein = "20" & Mid(paperno.Text, 1, 2) & "-" & Mid(paperno.Text, 3, 2) & "-" & Mid(paperno.Text, 5, 2)
-                        Carno = Mid(paperno.Text, 7, 2) & ":" & Mid(paperno.Text, 9, 2) & ":" & Mid(paperno.Text, 11, 2)
+                        Timein = Mid(paperno.Text, 7, 2) & ":" & Mid(paperno.Text, 9, 2) & ":" & Mid(paperno.Text, 11, 2)
                         ' Layout of the 17 characters: 1-6 are yymmdd, 7-12 become three
-                        ' colon-joined pairs, and 13-17 are the amount; "00150" gives Ban 150.
-                        Ban = CInt(Val(Mid(paperno.Text, 13, 5)))
+                        ' colon-joined pairs, and 13-17 are the amount; "00150" gives Amount 150.
+                        Amount = CInt(Val(Mid(paperno.Text, 13, 5)))
 
                         If Not IsDate(Datein) Then
                             MsgBox("條碼有誤", MsgBoxStyle.OkOnly, "Error")
@@ -108,11 +108,11 @@ Partial Public Class papercard
                             If rs.Item("mark") <> "*" Then
                                 ' The total and the B or other counters grow only for a ticket not
                                 ' yet marked.
-                                Paper_total.Text = Val(Paper_total.Text) + Val(Ban)
+                                Paper_total.Text = Val(Paper_total.Text) + Val(Amount)
                                 If rs.Item("cardkind") = "B" Then
-                                    Bpaperin = Bpaperin + Val(Ban)
+                                    Bpaperin = Bpaperin + Val(Amount)
                                 Else
-                                    Tpaperin = Tpaperin + Val(Ban)
+                                    Tpaperin = Tpaperin + Val(Amount)
                                 End If
                                 SQL = "update paperout set mark='*',intime=? where paperno=?"
                                 WinConnCom = New OdbcCommand(SQL, WinConn)
@@ -121,7 +121,7 @@ Partial Public Class papercard
                                 WinConnCom.ExecuteNonQuery()
                                 ' The newest scan goes in row 0 and becomes the current cell,
                                 ' which is the row Button10 undoes first.
-                                Grid2.Rows.Insert(0, paperno.Text, Datein, Ban)
+                                Grid2.Rows.Insert(0, paperno.Text, Datein, Amount)
                                 Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
                             Else
                                 MsgBox(GLang(userlogin.Area_Loca, "msgpaperdone"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
@@ -130,7 +130,7 @@ Partial Public Class papercard
                             If autoeaterok = 1 Then
                                 Result = MsgBox("是否為自助存票券？", MsgBoxStyle.YesNo, "自助存票券")
                                 If Result = MsgBoxResult.Yes Then
-                                    Paper_total.Text = Val(Paper_total.Text) + Val(Ban)
+                                    Paper_total.Text = Val(Paper_total.Text) + Val(Amount)
                                     SQL = "select * from TEATER where date=? and logbrano=? order by logbrano,date"
                                     WinConnCom = New OdbcCommand(SQL, WinConn)
                                     WinConnCom.Parameters.AddWithValue("@date", LogDay)
@@ -148,8 +148,8 @@ Partial Public Class papercard
                                     rs.Close()
                                     SQL = "update TEATER set tickout=tickout+?,tpaperout=tpaperout+? where date=? and logbrano=?"
                                     WinConnCom = New OdbcCommand(SQL, WinConn)
-                                    WinConnCom.Parameters.AddWithValue("@tickout", CStr(Val(Ban)))
-                                    WinConnCom.Parameters.AddWithValue("@tpaperout", CStr(Val(Ban)))
+                                    WinConnCom.Parameters.AddWithValue("@tickout", CStr(Val(Amount)))
+                                    WinConnCom.Parameters.AddWithValue("@tpaperout", CStr(Val(Amount)))
                                     WinConnCom.Parameters.AddWithValue("@date", LogDay)
                                     WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
                                     WinConnCom.ExecuteNonQuery()
@@ -164,7 +164,7 @@ Partial Public Class papercard
                                     WinConnCom.Parameters.AddWithValue("@mark", "*")
                                     WinConnCom.Parameters.AddWithValue("@intime", LogDay & " " & LogTime)
                                     WinConnCom.ExecuteNonQuery()
-                                    Grid2.Rows.Insert(0, paperno.Text, Datein, Ban)
+                                    Grid2.Rows.Insert(0, paperno.Text, Datein, Amount)
                                     Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
                                 End If
                             Else
