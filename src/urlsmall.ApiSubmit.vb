@@ -7,7 +7,7 @@ Partial Public Class urlsmall
 
     Private Sub Button10_Click(sender As System.Object, e As System.EventArgs) Handles Button10.Click
         Dim URLfnc As String = ""
-        Dim level As String, levelx As Integer, datalist As String, datalistx As Integer
+        Dim codelist As String, codelistx As Integer, datalist As String, datalistx As Integer
 
         Txt_Str = ""
         If xKindno = "" Then
@@ -56,18 +56,18 @@ Partial Public Class urlsmall
                 ' Mode 3 always sends zero coins and tickets, whatever the screen shows.
                 Txt_Str = "{""member_id"":""" & member_id.Text & """,""card_no"":""" & Card_no.Text & """,""mode"":" & 3 & ",""coin_num"":" & 0 & ",""ticket_num"":" & 0 & ",""device_id"":"""",""shop"":""" & BranchNO & """}"
             Case "F" '發卡(兌換券)
-                level = ""
+                codelist = ""
                 ' Joins column 1 of every Grid1 row with commas and no trailing comma, so three
                 ' rows give "x,y,z". An empty grid sends an empty code.
-                For levelx = 0 To (Grid1.Rows.Count - 1)
-                    If levelx = (Grid1.Rows.Count - 1) Then
-                        level = level & Grid1.Rows(levelx).Cells(1).Value
+                For codelistx = 0 To (Grid1.Rows.Count - 1)
+                    If codelistx = (Grid1.Rows.Count - 1) Then
+                        codelist = codelist & Grid1.Rows(codelistx).Cells(1).Value
                     Else
-                        level = level & Grid1.Rows(levelx).Cells(1).Value & ","
+                        codelist = codelist & Grid1.Rows(codelistx).Cells(1).Value & ","
                     End If
                 Next
                 URLfnc = "/api/card_machine/issue"
-                Txt_Str = "{""member_id"":""" & member_id.Text & """,""card_no"":""" & Card_no.Text & """,""mode"":" & 2 & ",""code"":""" & level & """,""device_id"":"""",""shop"":""" & BranchNO & """}"
+                Txt_Str = "{""member_id"":""" & member_id.Text & """,""card_no"":""" & Card_no.Text & """,""mode"":" & 2 & ",""code"":""" & codelist & """,""device_id"":"""",""shop"":""" & BranchNO & """}"
             Case "G" '續充值(兌換券)
                 datalist = ""
                 For datalistx = 0 To (Grid1.Rows.Count - 1)
