@@ -115,7 +115,7 @@ Partial Public Class urlsmall
     Public Sub RF_Start()
         Dim Ai As Integer
 
-        Dim dg As Boolean = True
+        Dim searching As Boolean = True
         InsrtMSG.Visible = False
         On Error GoTo Error0
         ' ProCard is set once the card passes the checks below, so later calls skip the RF reads
@@ -183,7 +183,7 @@ Partial Public Class urlsmall
 
         ' At most 3 attempts, one second apart, and only while CardRD is set. The lookup below
         ' runs whether or not any attempt returned exstatus 0.
-        While dg And CardRD And Ai < 3
+        While searching And CardRD And Ai < 3
             Ai = Ai + 1
             Msg.Text = "Searching VIP Card......"
             Application.DoEvents()
