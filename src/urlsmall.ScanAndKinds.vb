@@ -34,10 +34,9 @@ Partial Public Class urlsmall
             End If
 
             Dim chk As Boolean
-            Dim action, s As String
+            Dim action As String
             action = ""
-            s = xKindno
-            Select Case s
+            Select Case xKindno
 
                 Case "F"
                     action = "/api/card_machine/query_coupon"
