@@ -315,7 +315,7 @@ Partial Public Class csocombocard
             ' is updated.
             SQL = "update CARDNO set lastdate=?,lasttime=?,newticket=?,newcredit=?,lastpoint=?,amount=?,newbonus='0' where  memberno=? and card_no=? and lastbrano=?"
             pConnCom = New Odbc.OdbcCommand(SQL, pConn)
-            pConnCom.Parameters.AddWithValue("?", CStr(LogDay))
+            pConnCom.Parameters.AddWithValue("?", LogDay)
             pConnCom.Parameters.AddWithValue("?", Microsoft.VisualBasic.Left(LogTime, 5))
             pConnCom.Parameters.AddWithValue("?", CStr(Val(newtick.Text)))
             pConnCom.Parameters.AddWithValue("?", CStr(Val(credit.Text) + Val(ecredit.Text)))
@@ -332,7 +332,7 @@ Partial Public Class csocombocard
                 ' is above zero.
                 SQL = "insert into rfhandcard (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban,memberno,member_no) values (?,?,'" & "CO" & "','" & "IC卡彩票數合併" & "','" & "T" & "','" & "彩票" & "',?,?,?,?,'" & "*" & "',?,?)"
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-                WinConnCom.Parameters.AddWithValue("?", CStr(LogDay))
+                WinConnCom.Parameters.AddWithValue("?", LogDay)
                 WinConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
                 WinConnCom.Parameters.AddWithValue("?", NewCard)
                 WinConnCom.Parameters.AddWithValue("?", CStr(Val(ticket.Text)))
@@ -345,7 +345,7 @@ Partial Public Class csocombocard
             If Val(ecredit.Text) > 0 Then
                 SQL = "insert into HANDCREDIT (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban) values (?,?,'" & "CO" & "','" & "代幣儲值合併" & "','" & "C" & "','" & "儲值" & "',?,?,?,?,'" & "*" & "')"
                 pConnCom = New Odbc.OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("?", CStr(LogDay))
+                pConnCom.Parameters.AddWithValue("?", LogDay)
                 pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
                 pConnCom.Parameters.AddWithValue("?", NewCard)
                 pConnCom.Parameters.AddWithValue("?", CStr(Val(credit.Text)))
@@ -356,7 +356,7 @@ Partial Public Class csocombocard
             If Val(epoint.Text) > 0 Then
                 SQL = "insert into HANDPOINT (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban) values (?,?,'" & "CO" & "','" & "回饋點數合併" & "','" & "P" & "','" & "點數" & "',?,?,?,?,'" & "*" & "')"
                 pConnCom = New Odbc.OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("?", CStr(LogDay))
+                pConnCom.Parameters.AddWithValue("?", LogDay)
                 pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
                 pConnCom.Parameters.AddWithValue("?", NewCard)
                 pConnCom.Parameters.AddWithValue("?", CStr(Val(point.Text)))
@@ -367,7 +367,7 @@ Partial Public Class csocombocard
             If Val(etotal.Text) > 0 Then
                 SQL = "insert into HANDMONEY (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban) values (?,?,'" & "CO" & "','" & "消費額合併" & "','" & "M" & "','" & "金額" & "',?,?,?,?,'" & "*" & "')"
                 pConnCom = New Odbc.OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("?", CStr(LogDay))
+                pConnCom.Parameters.AddWithValue("?", LogDay)
                 pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
                 pConnCom.Parameters.AddWithValue("?", NewCard)
                 pConnCom.Parameters.AddWithValue("?", CStr(Val(total.Text)))
@@ -405,7 +405,7 @@ Partial Public Class csocombocard
                 ' Ticket merges for balances stored on the card go to HANDCARD, without member_no.
                 SQL = "insert into HANDCARD (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban,memberno) values (?,?,'" & "CO" & "','" & "IC卡彩票數合併" & "','" & "T" & "','" & "彩票" & "',?,?,?,?,'" & "*" & "',?)"
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-                WinConnCom.Parameters.AddWithValue("?", CStr(LogDay))
+                WinConnCom.Parameters.AddWithValue("?", LogDay)
                 WinConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
                 WinConnCom.Parameters.AddWithValue("?", NewCard)
                 WinConnCom.Parameters.AddWithValue("?", CStr(Val(ticket.Text)))
@@ -417,7 +417,7 @@ Partial Public Class csocombocard
             If Val(ecredit.Text) > 0 Then
                 SQL = "insert into HANDCREDIT (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban) values (?,?,'" & "CO" & "','" & "代幣儲值合併" & "','" & "C" & "','" & "儲值" & "',?,?,?,?,'" & "*" & "')"
                 pConnCom = New Odbc.OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("?", CStr(LogDay))
+                pConnCom.Parameters.AddWithValue("?", LogDay)
                 pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
                 pConnCom.Parameters.AddWithValue("?", NewCard)
                 pConnCom.Parameters.AddWithValue("?", CStr(Val(credit.Text)))
@@ -428,7 +428,7 @@ Partial Public Class csocombocard
             If Val(epoint.Text) > 0 Then
                 SQL = "insert into HANDPOINT (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban) values (?,?,'" & "CO" & "','" & "回饋點數合併" & "','" & "P" & "','" & "點數" & "',?,?,?,?,'" & "*" & "')"
                 pConnCom = New Odbc.OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("?", CStr(LogDay))
+                pConnCom.Parameters.AddWithValue("?", LogDay)
                 pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
                 pConnCom.Parameters.AddWithValue("?", NewCard)
                 pConnCom.Parameters.AddWithValue("?", CStr(Val(point.Text)))
@@ -439,7 +439,7 @@ Partial Public Class csocombocard
             If Val(etotal.Text) > 0 Then
                 SQL = "insert into HANDMONEY (date,vtime,handkind,handname,cardkind,cardname,cardno,fntick,addtick,user,ban) values (?,?,'" & "CO" & "','" & "消費額合併" & "','" & "M" & "','" & "金額" & "',?,?,?,?,'" & "*" & "')"
                 pConnCom = New Odbc.OdbcCommand(SQL, pConn)
-                pConnCom.Parameters.AddWithValue("?", CStr(LogDay))
+                pConnCom.Parameters.AddWithValue("?", LogDay)
                 pConnCom.Parameters.AddWithValue("?", LogDay & " " & LogTime)
                 pConnCom.Parameters.AddWithValue("?", NewCard)
                 pConnCom.Parameters.AddWithValue("?", CStr(Val(total.Text)))
@@ -457,10 +457,10 @@ Partial Public Class csocombocard
             ' the existing row and clears avlcredit.
             If Not Pcrs.Read Then
                 SQL = "insert into cardno (lastdate,lasttime,cardkind,class,storeno,cardno,amount,lastpoint,lastcredit,lastticket,memberno,issuedate) values (?,?,?,?,?,?,?,?,?,?,?,?)"
-                CardNoValues = New Object() {CStr(LogDay), Microsoft.VisualBasic.Left(LogTime, 5), kindno.Text, level.Text, CStr(Val(storeno.Text)), CStr(Val(cardno.Text)), CStr(Val(total.Text) + Val(etotal.Text)), CStr(Val(point.Text) + Val(epoint.Text)), CStr(Val(credit.Text) + Val(ecredit.Text)), CStr(Val(newtick.Text)), memberno.Text, isudate.Text}
+                CardNoValues = New Object() {LogDay, Microsoft.VisualBasic.Left(LogTime, 5), kindno.Text, level.Text, CStr(Val(storeno.Text)), CStr(Val(cardno.Text)), CStr(Val(total.Text) + Val(etotal.Text)), CStr(Val(point.Text) + Val(epoint.Text)), CStr(Val(credit.Text) + Val(ecredit.Text)), CStr(Val(newtick.Text)), memberno.Text, isudate.Text}
             Else
                 SQL = "update CARDNO set lastdate=?,lasttime=?,memberno=?,lastticket=?,lastcredit=?,lastpoint=?,amount=?,avlcredit='0' where cardno=? and storeno=?"
-                CardNoValues = New Object() {CStr(LogDay), Microsoft.VisualBasic.Left(LogTime, 5), memberno.Text, CStr(Val(newtick.Text)), CStr(Val(credit.Text) + Val(ecredit.Text)), CStr(Val(point.Text) + Val(epoint.Text)), CStr(Val(total.Text) + Val(etotal.Text)), CStr(Val(cardno.Text)), CStr(Val(storeno.Text))}
+                CardNoValues = New Object() {LogDay, Microsoft.VisualBasic.Left(LogTime, 5), memberno.Text, CStr(Val(newtick.Text)), CStr(Val(credit.Text) + Val(ecredit.Text)), CStr(Val(point.Text) + Val(epoint.Text)), CStr(Val(total.Text) + Val(etotal.Text)), CStr(Val(cardno.Text)), CStr(Val(storeno.Text))}
             End If
             pConnCom = New Odbc.OdbcCommand(SQL, pConn)
             For Each CardNoValue In CardNoValues
