@@ -212,7 +212,7 @@ Partial Public Class csocombocard
                 pConnCom = New Odbc.OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("?", memberno.Text)
                 pConnCom.Parameters.AddWithValue("?", card_no.Text)
-                pConnCom.Parameters.AddWithValue("?", CStr(userlogin.Branch_NO))
+                pConnCom.Parameters.AddWithValue("?", userlogin.Branch_NO)
                 Pcrs = pConnCom.ExecuteReader
                 If Not Pcrs.Read Then
                     WinConn.Close()
@@ -323,7 +323,7 @@ Partial Public Class csocombocard
             pConnCom.Parameters.AddWithValue("?", CStr(Val(total.Text) + Val(etotal.Text)))
             pConnCom.Parameters.AddWithValue("?", memberno.Text)
             pConnCom.Parameters.AddWithValue("?", card_no.Text)
-            pConnCom.Parameters.AddWithValue("?", CStr(userlogin.Branch_NO))
+            pConnCom.Parameters.AddWithValue("?", userlogin.Branch_NO)
             pConnCom.ExecuteNonQuery()
             If Val(eticket.Text) > 0 Then
                 ' Ticket merges for activated cards are logged in rfhandcard in the WinGift
@@ -378,7 +378,7 @@ Partial Public Class csocombocard
             If FirstIssue And Not kindclass.Text = "M" Then
                 SQL = "update tmat set beuse=beuse+1,stock=stock-1,talking=talking-1 where giftno='" & "FUNCARD" & "' and logbrano=?"
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-                WinConnCom.Parameters.AddWithValue("?", CStr(userlogin.Branch_NO))
+                WinConnCom.Parameters.AddWithValue("?", userlogin.Branch_NO)
                 WinConnCom.ExecuteNonQuery()
             End If
             pConn.Close()
@@ -473,7 +473,7 @@ Partial Public Class csocombocard
             If Val(Flag.Text) <> 1 And Not kindclass.Text = "M" Then
                 SQL = "update tmat set beuse=beuse+1,stock=stock-1,talking=talking-1 where giftno='" & "FUNCARD" & "' and logbrano=?"
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-                WinConnCom.Parameters.AddWithValue("?", CStr(userlogin.Branch_NO))
+                WinConnCom.Parameters.AddWithValue("?", userlogin.Branch_NO)
                 WinConnCom.ExecuteNonQuery()
             End If
             Pcrs.Close()
