@@ -187,7 +187,7 @@ Partial Public Class eater
                 pConnCom = New OdbcCommand(SQL, pConn)
                 pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
                 pConnCom.Parameters.AddWithValue("@card_no", card_no.Text)
-                pConnCom.Parameters.AddWithValue("@lastbrano", CStr(userlogin.Branch_NO))
+                pConnCom.Parameters.AddWithValue("@lastbrano", userlogin.Branch_NO)
                 Pcrs = pConnCom.ExecuteReader
                 If Pcrs.Read() = False Then
                     WinConn.Close()
