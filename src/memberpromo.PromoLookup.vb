@@ -13,7 +13,7 @@ Partial Public Class memberpromo
         End If
         ' State 1 is ConnectionState.Open. An open WinConn means another lookup or redemption is
         ' still using it.
-        If WinConn.State = 1 Then
+        If WinConn.State = ConnectionState.Open Then
             Exit Sub
         End If
         Call ClearData()

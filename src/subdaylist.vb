@@ -55,7 +55,7 @@ Public Class subdaylist
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' State 1 is ConnectionState.Open. A handler leaves at once while a query on Conn is still
         ' open.
-        If Conn.State = 1 Then
+        If Conn.State = ConnectionState.Open Then
             Exit Sub
         End If
         yy.Text = Trim(Str(Val(yy.Text)))
@@ -120,7 +120,7 @@ Public Class subdaylist
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        If Conn.State = 1 Then
+        If Conn.State = ConnectionState.Open Then
             Exit Sub
         End If
         yy.Text = Trim(Str(Val(yy.Text)))
@@ -271,7 +271,7 @@ Public Class subdaylist
     ''' This fills the grid and both ticket totals for the date and count time shown in vtime.
     ''' </summary>
     Private Sub Show_data()
-        If Conn.State = 1 Then
+        If Conn.State = ConnectionState.Open Then
             Exit Sub
         End If
         yy.Text = Trim(Str(Val(yy.Text)))
