@@ -117,7 +117,7 @@ Partial Public Class posexchange
                     VGet_ID = Strings.Right(String.Format("{0}", "0000" & Hex(Card_StoreNo)), 4) & Strings.Right(New String("0"c, 6) & String.Format("{0}", Hex(Card_Id2)), 6)
 
                     card_no.Text = VGet_ID
-                    ' member_no is 4 hex kind digits, the 3-character VTime and a 6-digit random
+                    ' member_no is 4 hex store digits, the 3-character VTime and a 6-digit random
                     ' number from 1 to 999998, which makes 13 characters.
                     member_no.Text = Strings.Right(String.Format("{0}", "0000" & Hex(Card_StoreNo)), 4) & VTime & Strings.Right(Pcoin_Data.FillChar(6, "0") & Trim(Str(rnd.Next(1, 999999))), 6)
 
