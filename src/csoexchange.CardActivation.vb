@@ -23,7 +23,7 @@ Partial Public Class csoexchange
         ReDim BArray(4, 4)
         Dim PRO_DATA3 As String '讀卡時使用
         Dim deposit As Long
-        Dim storeno As Double '查詢城市四碼
+        Dim CardStoreNo As Double '查詢城市四碼
         Dim newticket As Long
         Dim logxdate As String
         Dim logNow As Date
@@ -103,18 +103,18 @@ Partial Public Class csoexchange
                     xxcardno = PRO_DATA3 &
                                 VB.Right(("0000000" & Trim(Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3))))), 7 - (Len(PRO_DATA3) - 3))
 
-                    storeno = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 3, 2))
+                    CardStoreNo = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 3, 2))
                     newticket = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 11, 3))
                     cardnum = Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 5, 3)) '4碼
                     deposit = Trim(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 3))) '押金(面額)
-                    ' storeno as 4 hex digits followed by the card number as 6 hex digits. Example:
-                    ' storeno 18 and cardnum 4660 give "0012001234". card_no.Text uses the same
+                    ' CardStoreNo as 4 hex digits followed by the card number as 6 hex digits. Example:
+                    ' CardStoreNo 18 and cardnum 4660 give "0012001234". card_no.Text uses the same
                     ' layout.
-                    cardKey = VB.Right("0000" & Hex(storeno), 4) & VB.Right("000000" & Hex(cardnum), 6)
-                    card_no.Text = VB.Right("0000" & Hex(storeno), 4) & VB.Right("000000" & Hex(cardnum), 6)    ' 卡號:B2桶測試
+                    cardKey = VB.Right("0000" & Hex(CardStoreNo), 4) & VB.Right("000000" & Hex(cardnum), 6)
+                    card_no.Text = VB.Right("0000" & Hex(CardStoreNo), 4) & VB.Right("000000" & Hex(cardnum), 6)    ' 卡號:B2桶測試
                     ' Next(1, 999999) returns 1 to 999998, and the number is not zero-padded, so
                     ' the last part is 1 to 6 digits long.
-                    member_no.Text = VB.Right("0000" & Hex(storeno), 4) & logxdate & Pcoin_Data.FillChar(6, "0") &  '卡號:台號+日期+0
+                    member_no.Text = VB.Right("0000" & Hex(CardStoreNo), 4) & logxdate & Pcoin_Data.FillChar(6, "0") &  '卡號:台號+日期+0
                         VB.Right(("" & (Trim(Str(rnd.Next(1, 999999))))), 6) '卡號:亂數6碼
                     cardtick = Str(Pcoin_Data.HexDec(Pcoin_Data.SelData("H", ResData, 19, 4)))         '借轉票面額
 
@@ -277,7 +277,7 @@ Partial Public Class csoexchange
                     '模式寫入卡片
                     Dim Mem_Line1 As String
                     Mem_Line1 = "02" & "," & 67 & "," &
-                    Pcoin_Data.DecByte(2, Hex(Val(storeno))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardnum))) & "," &
+                    Pcoin_Data.DecByte(2, Hex(Val(CardStoreNo))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardnum))) & "," &
                     Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," &
                     "78" & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & "49" & "," & Pcoin_Data.DecByte(4, Hex(Val(logstr))) & "," &
                     Pcoin_Data.DecByte(3, Hex(Val(0))) & ""
@@ -290,7 +290,7 @@ Partial Public Class csoexchange
                     Next
                     DataChecksum = DataChecksum Mod 256
                     '                                           [cardnum]
-                    Mem_Line1 = Trim(67) & "," & Pcoin_Data.DecByte(2, Hex(Val(storeno))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardnum))) & "," &
+                    Mem_Line1 = Trim(67) & "," & Pcoin_Data.DecByte(2, Hex(Val(CardStoreNo))) & "," & Pcoin_Data.DecByte(3, Hex(Val(cardnum))) & "," &
                     Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," &
                     "78" & "," & Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & "49" & "," & Pcoin_Data.DecByte(4, Hex(Val(logstr))) & "," &
                     Pcoin_Data.DecByte(3, Hex(Val(0))) & "," & DataChecksum & "" & ",0,0,0,0,0,0,0"
@@ -309,7 +309,7 @@ Partial Public Class csoexchange
                     pConn.Open()
                     SQL = "Select * from cardno where storeno=? and cardno=?"
                     pConnCom = New OdbcCommand(SQL, pConn)
-                    pConnCom.Parameters.AddWithValue("@storeno", CStr(storeno))
+                    pConnCom.Parameters.AddWithValue("@storeno", CStr(CardStoreNo))
                     pConnCom.Parameters.AddWithValue("@cardno", CStr(cardnum))
                     rs = pConnCom.ExecuteReader
 
@@ -322,7 +322,7 @@ Partial Public Class csoexchange
                         pConnCom.Parameters.AddWithValue("@lastdate", LogDay)
                         pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
                         pConnCom.Parameters.AddWithValue("@lasttime", LogTime)
-                        pConnCom.Parameters.AddWithValue("@storeno", CStr(storeno))
+                        pConnCom.Parameters.AddWithValue("@storeno", CStr(CardStoreNo))
                         pConnCom.Parameters.AddWithValue("@cardno", CStr(cardnum))
                         pConnCom.Parameters.AddWithValue("@card_no", card_no.Text)
                         pConnCom.Parameters.AddWithValue("@member_no", member_no.Text)
@@ -332,7 +332,7 @@ Partial Public Class csoexchange
                     Else
                         SQL = "delete from cardno where storeno=? and cardno=?"
                         pConnCom = New OdbcCommand(SQL, pConn)
-                        pConnCom.Parameters.AddWithValue("@storeno", CStr(storeno))
+                        pConnCom.Parameters.AddWithValue("@storeno", CStr(CardStoreNo))
                         pConnCom.Parameters.AddWithValue("@cardno", CStr(cardnum))
                         pConnCom.ExecuteNonQuery()
                         SQL = "insert into cardno(issuedate,lastdate,memberno,lasttime,class,cardkind,storeno,cardno,card_no,member_no,lastbrano,newticket) values (?,?,?,?,'N','C',?,?,?,?,?,?)"
@@ -341,7 +341,7 @@ Partial Public Class csoexchange
                         pConnCom.Parameters.AddWithValue("@lastdate", LogDay)
                         pConnCom.Parameters.AddWithValue("@memberno", memberno.Text)
                         pConnCom.Parameters.AddWithValue("@lasttime", LogTime)
-                        pConnCom.Parameters.AddWithValue("@storeno", CStr(storeno))
+                        pConnCom.Parameters.AddWithValue("@storeno", CStr(CardStoreNo))
                         pConnCom.Parameters.AddWithValue("@cardno", CStr(cardnum))
                         pConnCom.Parameters.AddWithValue("@card_no", card_no.Text)
                         pConnCom.Parameters.AddWithValue("@member_no", member_no.Text)
