@@ -84,8 +84,8 @@ Public Class issuelist
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim inTotal As Long
-        Dim outTotal As Long
+        Dim issuedTotal As Long
+        Dim returnedTotal As Long
         ' An open connection means a query loop is still running; DoEvents lets this button be
         ' clicked again mid-loop, and this check stops a second run.
         If pConn.State = ConnectionState.Open Then
@@ -124,13 +124,13 @@ Public Class issuelist
 
         While Pcrs.Read
             Application.DoEvents()
-            inTotal = 0 : outTotal = 0
+            issuedTotal = 0 : returnedTotal = 0
             ' G rows count as issued and H rows as returned; C04, C14 and other promono values
             ' appear in the grid but add nothing to the labels.
             Select Case Pcrs("kindno")
                 Case "G"
-                    inTotal = Pcrs("total")
-                    outTotal = 0
+                    issuedTotal = Pcrs("total")
+                    returnedTotal = 0
                     Select Case Pcrs("promono")
                         Case "C01"
                             cardout.Text = Val(cardout.Text) + Pcrs("total")
@@ -144,8 +144,8 @@ Public Class issuelist
                         Case "C14"
                     End Select
                 Case "H"
-                    inTotal = 0
-                    outTotal = Pcrs("total")
+                    issuedTotal = 0
+                    returnedTotal = Pcrs("total")
                     Select Case Pcrs("promono")
                         Case "C02"
                             cardin.Text = Val(cardin.Text) + Pcrs("total")
@@ -156,7 +156,7 @@ Public Class issuelist
 
                     End Select
             End Select
-            Grid1.Rows.Add(Pcrs("tvtime"), inTotal, outTotal, Pcrs("tqty"), Pcrs("promono") & Pcrs("promoname"), Pcrs("kindno"))
+            Grid1.Rows.Add(Pcrs("tvtime"), issuedTotal, returnedTotal, Pcrs("tqty"), Pcrs("promono") & Pcrs("promoname"), Pcrs("kindno"))
 
 
         End While
