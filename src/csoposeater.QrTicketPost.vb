@@ -187,7 +187,6 @@ Partial Public Class csoposeater
 
         End Select
 
-
         URL = SmallURL & "/api/legacy/ticket/" & memberid
         HttpClient = CreateObject("MSXML2.ServerXMLHTTP") '如要用 MSXML2.XMLHTTP 改成 MSXML2.XMLHTTP
         With HttpClient
