@@ -125,7 +125,7 @@ Public Class headreport
     ''' rows that the token and ticket queries fill in.
     ''' </summary>
     Private Sub button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button1.Click
-        Dim matched As Boolean
+        Dim find As Boolean
         Dim NB As Integer
         Dim NC As Integer
         Dim NI As Integer
@@ -293,13 +293,13 @@ Public Class headreport
         While Pcrs.Read
             Application.DoEvents()
             realcoin.Text = Val(realcoin.Text) + Pcrs.Item("credit")
-            matched = False
+            find = False
             ' Matches on mach_no with a linear scan over the NB rows built above. A reader with no
             ' match is counted only in the panel total.
             For NC = 0 To NB - 1
                 If ShowTable(NC, 0) = Pcrs.Item("mach_no") Then
                     ShowTable(NC, 6) = Pcrs.Item("credit")
-                    matched = True
+                    find = True
                     Exit For
                 End If
             Next
@@ -314,11 +314,11 @@ Public Class headreport
         While Pcrs.Read
             Application.DoEvents()
             eleticket.Text = Val(eleticket.Text) + Pcrs.Item("credit")
-            matched = False
+            find = False
             For NC = 0 To NB - 1
                 If ShowTable(NC, 0) = Pcrs.Item("mach_no") Then
                     ShowTable(NC, 7) = Pcrs.Item("credit")
-                    matched = True
+                    find = True
                     Exit For
                 End If
             Next
@@ -333,11 +333,11 @@ Public Class headreport
         While Pcrs.Read
             Application.DoEvents()
             realticket.Text = Val(realticket.Text) + Pcrs.Item("credit")
-            matched = False
+            find = False
             For NC = 0 To NB - 1
                 If ShowTable(NC, 0) = Pcrs.Item("mach_no") Then
                     ShowTable(NC, 8) = Pcrs.Item("credit")
-                    matched = True
+                    find = True
                     Exit For
                 End If
             Next
