@@ -14,7 +14,7 @@ Partial Public Class posexchange
         Dim isudd As String
         Dim chk, i As Integer
         Dim no_state As Boolean
-        Dim rdok As Boolean = True
+        Dim searching As Boolean = True
         ClearData()
         isudd = Trim(Str(Year(Today))) + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         If IsDate(isudate.Text) Then
@@ -107,7 +107,7 @@ Partial Public Class posexchange
 
                 Txt_Str = "{""method"":""reader.incard"",""data"":{""mach_no"":""" & "Booth" & "" & userlogin.Booth_No & """,""card_no"":""" & card_no.Text & """,""value"":" & 0 & "}}"
                 chk = 0
-                Do While rdok And CardRD And chk < 3
+                Do While searching And CardRD And chk < 3
                     chk = chk + 1
                     Msg.Text = "Searching VIP Card......"
                     Application.DoEvents()
