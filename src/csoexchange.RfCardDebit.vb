@@ -10,7 +10,7 @@ Partial Public Class csoexchange
 
 
     Sub RF_Start()
-        Dim c_ok As Boolean = True
+        Dim searching As Boolean = True
         Dim update, rtime, rday, WorkYear, WorkMonth, WorkDay, CardRecord, TodayYmd As String
         Dim rrec, k, j, rec As Integer
         On Error GoTo ErrorHandler
@@ -294,7 +294,7 @@ Partial Public Class csoexchange
                 ' Up to 3 lookups are tried while CardRD holds, with 1 s between tries whenever
                 ' exstatus is non-zero. The loop never stops the redemption itself; the cardno
                 ' query below decides whether the card exists.
-                While c_ok = True And CardRD = True And rec < 3
+                While searching = True And CardRD = True And rec < 3
 
                     rec = rec + 1
                     Msg.Text = "Searching VIP Card......"
