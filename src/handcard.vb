@@ -338,12 +338,12 @@ Public Class handcard
 
         Dim hFont As New Font("新細明體", 10)
         Dim titleFont As New Font("新細明體", 14)
-        Dim Font12 As New Font("新細明體", 10)
+        Dim columnFont As New Font("新細明體", 10)
         Dim p As Graphics = e.Graphics
         If Grid1.Rows.Count = 0 Then
             hFont.Dispose()
             titleFont.Dispose()
-            Font12.Dispose()
+            columnFont.Dispose()
             Exit Sub
         End If
         Count = Page * Lines
@@ -358,13 +358,13 @@ Public Class handcard
                 p.DrawString("======================================================================================================", hFont, Brushes.Black, 10, 20 * RowList)
 
                 RowList = RowList + 1
-                p.DrawString(GLanguage.GWord(Column1.HeaderText, 1, 10), Font12, Brushes.Black, 10, 20 * RowList)
-                p.DrawString(GLanguage.GWord(Column2.HeaderText, 1, 20), Font12, Brushes.Black, 130, 20 * RowList)
-                p.DrawString(GLanguage.GWord(Column3.HeaderText, 1, 10), Font12, Brushes.Black, 250, 20 * RowList)
-                p.DrawString(GLanguage.GWord(Column4.HeaderText, 1, 10), Font12, Brushes.Black, 310, 20 * RowList)
-                p.DrawString(GLanguage.GWord(Column5.HeaderText, 1, 10), Font12, Brushes.Black, 450, 20 * RowList)
-                p.DrawString(GLanguage.GWord(Column6.HeaderText, 1, 10), Font12, Brushes.Black, 500, 20 * RowList)
-                p.DrawString(GLanguage.GWord(Column9.HeaderText, 1, 10), Font12, Brushes.Black, 720, 20 * RowList)
+                p.DrawString(GLanguage.GWord(Column1.HeaderText, 1, 10), columnFont, Brushes.Black, 10, 20 * RowList)
+                p.DrawString(GLanguage.GWord(Column2.HeaderText, 1, 20), columnFont, Brushes.Black, 130, 20 * RowList)
+                p.DrawString(GLanguage.GWord(Column3.HeaderText, 1, 10), columnFont, Brushes.Black, 250, 20 * RowList)
+                p.DrawString(GLanguage.GWord(Column4.HeaderText, 1, 10), columnFont, Brushes.Black, 310, 20 * RowList)
+                p.DrawString(GLanguage.GWord(Column5.HeaderText, 1, 10), columnFont, Brushes.Black, 450, 20 * RowList)
+                p.DrawString(GLanguage.GWord(Column6.HeaderText, 1, 10), columnFont, Brushes.Black, 500, 20 * RowList)
+                p.DrawString(GLanguage.GWord(Column9.HeaderText, 1, 10), columnFont, Brushes.Black, 720, 20 * RowList)
 
                 RowList = RowList + 1
                 p.DrawString("===============", hFont, Brushes.Black, 10, 20 * RowList)
@@ -430,7 +430,7 @@ Public Class handcard
         End If
         hFont.Dispose()
         titleFont.Dispose()
-        Font12.Dispose()
+        columnFont.Dispose()
 
     End Sub
     Private Sub sPrintPre_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sPrintPre.Load
