@@ -343,7 +343,7 @@ Public Class handcredit
     Private Sub sPrintDoc_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrintDoc.PrintPage
         Dim myFont As New System.Drawing.Font("新細明體", 10)
         Dim myFontTitle As New System.Drawing.Font("新細明體", 14)
-        Dim myFont11 As New System.Drawing.Font("新細明體", 10)
+        Dim myFontColumn As New System.Drawing.Font("新細明體", 10)
         ' Get the Graphics object. 
         Dim gph As Graphics = e.Graphics
         Dim i As Integer
@@ -352,7 +352,7 @@ Public Class handcredit
         If Grid1.Rows.Count = 0 Then
             myFont.Dispose()
             myFontTitle.Dispose()
-            myFont11.Dispose()
+            myFontColumn.Dispose()
             Exit Sub
         End If
         ' This is the first row of the page. With 35 lines, page 0 covers rows 0 to 34 and page 1
@@ -369,15 +369,15 @@ Public Class handcredit
                 RowList = RowList + 2
                 gph.DrawString("======================================================================================================", myFont, System.Drawing.Brushes.Black, 10, 20 * RowList)
                 RowList = RowList + 1
-                gph.DrawString(GWord((Column1.HeaderText), 1, 10), myFont11, System.Drawing.Brushes.Black, 10, 20 * RowList)
-                gph.DrawString(GWord((Column2.HeaderText), 1, 20), myFont11, System.Drawing.Brushes.Black, 130, 20 * RowList)
-                gph.DrawString(GWord((Column3.HeaderText), 1, 10), myFont11, System.Drawing.Brushes.Black, 250, 20 * RowList)
-                gph.DrawString(GWord((Column4.HeaderText), 1, 10), myFont11, System.Drawing.Brushes.Black, 310, 20 * RowList)
-                gph.DrawString(GWord((Column5.HeaderText), 1, 10), myFont11, System.Drawing.Brushes.Black, 450, 20 * RowList)
-                gph.DrawString(GWord((Column11.HeaderText), 1, 10), myFont11, System.Drawing.Brushes.Black, 500, 20 * RowList)
-                gph.DrawString(GWord((Column7.HeaderText), 1, 20), myFont11, System.Drawing.Brushes.Black, 600, 20 * RowList)
-                gph.DrawString(GWord((Column8.HeaderText), 1, 10), myFont11, System.Drawing.Brushes.Black, 660, 20 * RowList)
-                gph.DrawString(GWord((Column9.HeaderText), 1, 10), myFont11, System.Drawing.Brushes.Black, 720, 20 * RowList)
+                gph.DrawString(GWord((Column1.HeaderText), 1, 10), myFontColumn, System.Drawing.Brushes.Black, 10, 20 * RowList)
+                gph.DrawString(GWord((Column2.HeaderText), 1, 20), myFontColumn, System.Drawing.Brushes.Black, 130, 20 * RowList)
+                gph.DrawString(GWord((Column3.HeaderText), 1, 10), myFontColumn, System.Drawing.Brushes.Black, 250, 20 * RowList)
+                gph.DrawString(GWord((Column4.HeaderText), 1, 10), myFontColumn, System.Drawing.Brushes.Black, 310, 20 * RowList)
+                gph.DrawString(GWord((Column5.HeaderText), 1, 10), myFontColumn, System.Drawing.Brushes.Black, 450, 20 * RowList)
+                gph.DrawString(GWord((Column11.HeaderText), 1, 10), myFontColumn, System.Drawing.Brushes.Black, 500, 20 * RowList)
+                gph.DrawString(GWord((Column7.HeaderText), 1, 20), myFontColumn, System.Drawing.Brushes.Black, 600, 20 * RowList)
+                gph.DrawString(GWord((Column8.HeaderText), 1, 10), myFontColumn, System.Drawing.Brushes.Black, 660, 20 * RowList)
+                gph.DrawString(GWord((Column9.HeaderText), 1, 10), myFontColumn, System.Drawing.Brushes.Black, 720, 20 * RowList)
                 RowList = RowList + 1
                 gph.DrawString("===============", myFont, System.Drawing.Brushes.Black, 10, 20 * RowList)
                 gph.DrawString("==============", myFont, System.Drawing.Brushes.Black, 130, 20 * RowList)
@@ -442,7 +442,7 @@ Public Class handcredit
         End If
         myFont.Dispose()
         myFontTitle.Dispose()
-        myFont11.Dispose()
+        myFontColumn.Dispose()
     End Sub
 
     Private Sub sPrintDoc_BeginPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles sPrintDoc.BeginPrint
