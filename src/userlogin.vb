@@ -288,7 +288,7 @@ Public Class userlogin
         LogDay = Trim(Str(Year(Today))) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Month(Today))), 2) + "-" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Day(Today))), 2)
         LogTime = Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Hour(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Minute(TimeOfDay))), 2) + ":" + Microsoft.VisualBasic.Right("00" + Trim(Str(Microsoft.VisualBasic.DateAndTime.Second(TimeOfDay))), 2)
 
-        Dim Day1, Time1 As String
+        Dim Day1, LevelField As String
         Day1 = LogDay + " " + LogTime
         Login_Day = LogDay
         Login_Time = LogTime
@@ -873,8 +873,8 @@ Public Class userlogin
             End If
             userid.Text = Winrs("id")
             For i = 0 To 19
-                Time1 = "lv" + Microsoft.VisualBasic.Right("00" + Trim(Str(i + 1)), 2)
-                User_level(i) = Winrs(Time1)
+                LevelField = "lv" + Microsoft.VisualBasic.Right("00" + Trim(Str(i + 1)), 2)
+                User_level(i) = Winrs(LevelField)
             Next
             If Winrs("code") <> usercode.Text Then
                 Winrs.Close()
