@@ -220,7 +220,7 @@ Public Class restlist
     Private Sub sPrintDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrintDoc.PrintPage
         Dim X1, X2, X3, X4, X5, X6, X7, i As Integer
         Dim Fnt As New Font("新細明體", 10)
-        Dim tilt As New Font("新細明體", 14)
+        Dim TitleFnt As New Font("新細明體", 14)
         Dim G As System.Drawing.Graphics = e.Graphics
         Dim l1 = 70
         On Error GoTo errp
@@ -231,7 +231,7 @@ Public Class restlist
         For i = 0 + Count To Lines + (Count - 1)
             X1 = i
             If RowList = 5 Then
-                G.DrawString("(" & Me.Text & ")", tilt, Brushes.Black, 310, 10 * RowList)
+                G.DrawString("(" & Me.Text & ")", TitleFnt, Brushes.Black, 310, 10 * RowList)
                 RowList = RowList + 5
                 G.DrawString(GLanguage.GLang(userlogin.Area_Loca, "msgprintdate") & ": " & LogDay & " " & LogTime, Fnt, Brushes.Black, 10, 10 * RowList)
                 G.DrawString("進貨期間: " & bYYMMDD & " ~ " & eYYMMDD, Fnt, Brushes.Black, 320, 10 * RowList)
@@ -329,11 +329,11 @@ Public Class restlist
             ' preview starts again at row 0.
             Page = 0
         End If
-        Fnt.Dispose() : tilt.Dispose()
+        Fnt.Dispose() : TitleFnt.Dispose()
         Exit Sub
 errp:
         MsgBox(Err.Number & Err.Description, 0, "error" & X1 & " " & TotalLines)
-        Fnt.Dispose() : tilt.Dispose()
+        Fnt.Dispose() : TitleFnt.Dispose()
     End Sub
 
     ''' <summary>
