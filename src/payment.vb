@@ -301,7 +301,7 @@ Public Class payment
     End If
     Exit Sub
 L0:
-    MsgBox(CStr(Err.Number) & Err.Description, , "error")
+    MsgBox(Err.Number & Err.Description, , "error")
   End Sub
 
 
