@@ -86,7 +86,7 @@ Partial Public Class stock
         Exit Sub
 ErrHand:
         exporting = False
-        MsgBox(Err.Description, , "錯誤 " & CStr(Err.Number))
+        MsgBox(Err.Description, , "錯誤 " & Err.Number)
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
