@@ -448,250 +448,250 @@ ErrHandler:
     ''' the box edges sit at x 10 and 770.
     ''' </summary>
     Private Sub sPrintDoc_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles sPrintDoc.PrintPage
-        Dim sPrintFont10 As New System.Drawing.Font("新細明體", 7)
+        Dim sPrintFont7 As New System.Drawing.Font("新細明體", 7)
         Dim strBranchNO As String
         Dim intScanLine As Integer
         Dim intRow As Integer
 
-        Dim sPrintFont12 As New System.Drawing.Font("新細明體", 10)
+        Dim sPrintFont10 As New System.Drawing.Font("新細明體", 10)
 
 
-        Dim sPrintFont16 As New System.Drawing.Font("新細明體", 14)
+        Dim sPrintFont14 As New System.Drawing.Font("新細明體", 14)
         Dim mGrap As Graphics
         mGrap = e.Graphics
 
         ' RowList restarts on every page, so each page is laid out from the top.
         RowList = 5
 
-        mGrap.DrawString("(表格三 " + Me.Text + ")", sPrintFont16, Brushes.Black, 310, 10 * RowList)
+        mGrap.DrawString("(表格三 " + Me.Text + ")", sPrintFont14, Brushes.Black, 310, 10 * RowList)
         RowList = RowList + 4
         strBranchNO = "製表單位:" + userlogin.Branch_NO
 
 
-        mGrap.DrawString(strBranchNO, sPrintFont12, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString(strBranchNO, sPrintFont10, Brushes.Black, 10, 10 * RowList)
         RowList = RowList + 2
 
-        mGrap.DrawString(GLanguage.GLang(userlogin.Area_Loca, "msgprintdate") + ": " & LogDay & " " & LogTime, sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("報表月份: " & yy.Text & "/" & mm.Text, sPrintFont12, Brushes.Black, 320, 10 * RowList)
-        mGrap.DrawString(GLanguage.GLang(userlogin.Area_Loca, "msgpage") + " " & Page + 1, sPrintFont12, Brushes.Black, 730, 10 * RowList)
+        mGrap.DrawString(GLanguage.GLang(userlogin.Area_Loca, "msgprintdate") + ": " & LogDay & " " & LogTime, sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("報表月份: " & yy.Text & "/" & mm.Text, sPrintFont10, Brushes.Black, 320, 10 * RowList)
+        mGrap.DrawString(GLanguage.GLang(userlogin.Area_Loca, "msgpage") + " " & Page + 1, sPrintFont10, Brushes.Black, 730, 10 * RowList)
 
         RowList = RowList + 2
 
         '>====画出上边线==========================================================================================
         For intScanLine = 20 To 760 Step 10
-            mGrap.DrawString("─", sPrintFont10, Brushes.Black, intScanLine, 10 * RowList)
+            mGrap.DrawString("─", sPrintFont7, Brushes.Black, intScanLine, 10 * RowList)
         Next
-        mGrap.DrawString("┌", sPrintFont10, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 60, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 120, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 180, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 240, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 300, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 350, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 400, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 460, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 520, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 570, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 640, 10 * RowList)
-        mGrap.DrawString("┬", sPrintFont10, Brushes.Black, 710, 10 * RowList)
-        mGrap.DrawString("┐", sPrintFont10, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("┌", sPrintFont7, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 60, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 120, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 180, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 240, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 300, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 350, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 400, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 460, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 520, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 570, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 640, 10 * RowList)
+        mGrap.DrawString("┬", sPrintFont7, Brushes.Black, 710, 10 * RowList)
+        mGrap.DrawString("┐", sPrintFont7, Brushes.Black, 770, 10 * RowList)
 
         RowList = RowList + 1
         ' Only grid columns 0 to 12 are printed. The x positions here must match the junction
         ' glyphs drawn above and below.
-        mGrap.DrawString("│" & Grid1.Columns.Item(0).HeaderText, sPrintFont10, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(1).HeaderText, sPrintFont10, Brushes.Black, 60, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(2).HeaderText, sPrintFont10, Brushes.Black, 120, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(3).HeaderText, sPrintFont10, Brushes.Black, 180, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(4).HeaderText, sPrintFont10, Brushes.Black, 240, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(5).HeaderText, sPrintFont10, Brushes.Black, 300, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(6).HeaderText, sPrintFont10, Brushes.Black, 350, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(7).HeaderText, sPrintFont10, Brushes.Black, 400, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(8).HeaderText, sPrintFont10, Brushes.Black, 460, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(9).HeaderText, sPrintFont10, Brushes.Black, 520, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(10).HeaderText, sPrintFont10, Brushes.Black, 570, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(11).HeaderText, sPrintFont10, Brushes.Black, 640, 10 * RowList)
-        mGrap.DrawString("│" & Grid1.Columns.Item(12).HeaderText, sPrintFont10, Brushes.Black, 710, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(0).HeaderText, sPrintFont7, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(1).HeaderText, sPrintFont7, Brushes.Black, 60, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(2).HeaderText, sPrintFont7, Brushes.Black, 120, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(3).HeaderText, sPrintFont7, Brushes.Black, 180, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(4).HeaderText, sPrintFont7, Brushes.Black, 240, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(5).HeaderText, sPrintFont7, Brushes.Black, 300, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(6).HeaderText, sPrintFont7, Brushes.Black, 350, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(7).HeaderText, sPrintFont7, Brushes.Black, 400, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(8).HeaderText, sPrintFont7, Brushes.Black, 460, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(9).HeaderText, sPrintFont7, Brushes.Black, 520, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(10).HeaderText, sPrintFont7, Brushes.Black, 570, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(11).HeaderText, sPrintFont7, Brushes.Black, 640, 10 * RowList)
+        mGrap.DrawString("│" & Grid1.Columns.Item(12).HeaderText, sPrintFont7, Brushes.Black, 710, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont7, Brushes.Black, 770, 10 * RowList)
 
         RowList = RowList + 1
 
         For intScanLine = 20 To 760 Step 10
-            mGrap.DrawString("─", sPrintFont10, Brushes.Black, intScanLine, 10 * RowList)
+            mGrap.DrawString("─", sPrintFont7, Brushes.Black, intScanLine, 10 * RowList)
         Next
-        mGrap.DrawString("├", sPrintFont10, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 60, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 120, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 180, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 240, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 300, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 350, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 400, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 460, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 520, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 570, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 640, 10 * RowList)
-        mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 710, 10 * RowList)
-        mGrap.DrawString("┤", sPrintFont10, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("├", sPrintFont7, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 60, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 120, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 180, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 240, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 300, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 350, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 400, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 460, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 520, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 570, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 640, 10 * RowList)
+        mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 710, 10 * RowList)
+        mGrap.DrawString("┤", sPrintFont7, Brushes.Black, 770, 10 * RowList)
 
         RowList = RowList + 1
 
 
         ' Every grid row is printed, totals row included. A long month is not split across pages.
         For intRow = 0 To Grid1.Rows.Count - 1
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(0).Value, sPrintFont10, Brushes.Black, 10, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(1).Value, sPrintFont10, Brushes.Black, 60, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(2).Value, sPrintFont10, Brushes.Black, 120, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(3).Value, sPrintFont10, Brushes.Black, 180, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(4).Value, sPrintFont10, Brushes.Black, 240, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(5).Value, sPrintFont10, Brushes.Black, 300, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(6).Value, sPrintFont10, Brushes.Black, 350, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(7).Value, sPrintFont10, Brushes.Black, 400, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(8).Value, sPrintFont10, Brushes.Black, 460, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(9).Value, sPrintFont10, Brushes.Black, 520, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(10).Value, sPrintFont10, Brushes.Black, 570, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(11).Value, sPrintFont10, Brushes.Black, 640, 10 * RowList)
-            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(12).Value, sPrintFont10, Brushes.Black, 710, 10 * RowList)
-            mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(0).Value, sPrintFont7, Brushes.Black, 10, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(1).Value, sPrintFont7, Brushes.Black, 60, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(2).Value, sPrintFont7, Brushes.Black, 120, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(3).Value, sPrintFont7, Brushes.Black, 180, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(4).Value, sPrintFont7, Brushes.Black, 240, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(5).Value, sPrintFont7, Brushes.Black, 300, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(6).Value, sPrintFont7, Brushes.Black, 350, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(7).Value, sPrintFont7, Brushes.Black, 400, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(8).Value, sPrintFont7, Brushes.Black, 460, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(9).Value, sPrintFont7, Brushes.Black, 520, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(10).Value, sPrintFont7, Brushes.Black, 570, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(11).Value, sPrintFont7, Brushes.Black, 640, 10 * RowList)
+            mGrap.DrawString("│" & Grid1.Rows(intRow).Cells(12).Value, sPrintFont7, Brushes.Black, 710, 10 * RowList)
+            mGrap.DrawString("│", sPrintFont7, Brushes.Black, 770, 10 * RowList)
             RowList = RowList + 1
             For intScanLine = 20 To 760 Step 10
-                mGrap.DrawString("─", sPrintFont10, Brushes.Black, intScanLine, 10 * RowList)
+                mGrap.DrawString("─", sPrintFont7, Brushes.Black, intScanLine, 10 * RowList)
             Next
-            mGrap.DrawString("├", sPrintFont10, Brushes.Black, 10, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 60, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 120, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 180, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 240, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 300, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 350, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 400, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 460, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 520, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 570, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 640, 10 * RowList)
-            mGrap.DrawString("┼", sPrintFont10, Brushes.Black, 710, 10 * RowList)
-            mGrap.DrawString("┤", sPrintFont10, Brushes.Black, 770, 10 * RowList)
+            mGrap.DrawString("├", sPrintFont7, Brushes.Black, 10, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 60, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 120, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 180, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 240, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 300, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 350, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 400, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 460, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 520, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 570, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 640, 10 * RowList)
+            mGrap.DrawString("┼", sPrintFont7, Brushes.Black, 710, 10 * RowList)
+            mGrap.DrawString("┤", sPrintFont7, Brushes.Black, 770, 10 * RowList)
             RowList = RowList + 1
 
             '====== for迴圈 END
         Next
         For intScanLine = 20 To 760 Step 10
-            mGrap.DrawString("─", sPrintFont10, Brushes.Black, intScanLine, 10 * RowList)
+            mGrap.DrawString("─", sPrintFont7, Brushes.Black, intScanLine, 10 * RowList)
         Next
-        mGrap.DrawString("└", sPrintFont10, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 60, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 120, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 180, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 240, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 300, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 350, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 400, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 460, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 520, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 570, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 640, 10 * RowList)
-        mGrap.DrawString("┴", sPrintFont10, Brushes.Black, 710, 10 * RowList)
-        mGrap.DrawString("┘", sPrintFont10, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("└", sPrintFont7, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 60, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 120, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 180, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 240, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 300, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 350, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 400, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 460, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 520, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 570, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 640, 10 * RowList)
+        mGrap.DrawString("┴", sPrintFont7, Brushes.Black, 710, 10 * RowList)
+        mGrap.DrawString("┘", sPrintFont7, Brushes.Black, 770, 10 * RowList)
 
         RowList = RowList + 2
 
         For intScanLine = 20 To 760 Step 10
-            mGrap.DrawString("─", sPrintFont12, Brushes.Black, intScanLine, 10 * RowList)
+            mGrap.DrawString("─", sPrintFont10, Brushes.Black, intScanLine, 10 * RowList)
         Next
-        mGrap.DrawString("┌", sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("┐", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("┌", sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("┐", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
         ' Unredeemed = issued - redeemed, where issued = ticketout + bonusout + Tdetick. Example:
         ' 500 + 100 + 10 issued and 300 + 50 redeemed gives 260 unredeemed and a rate of 350 * 100
         ' / 610 = 57.38%.
-        mGrap.DrawString("│(本月未兌換張數) " & Val(ticketout.Text) + Val(bonusout.Text) + Tdetick - Val(ticketin.Text) - Val(bonusin.Text) & " = (本月開出總張數) " & Val(ticketout.Text) + Val(bonusout.Text) + Tdetick & " - (本月兌換總張數) " & Val(ticketin.Text) + Val(bonusin.Text), sPrintFont12, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("│(本月未兌換張數) " & Val(ticketout.Text) + Val(bonusout.Text) + Tdetick - Val(ticketin.Text) - Val(bonusin.Text) & " = (本月開出總張數) " & Val(ticketout.Text) + Val(bonusout.Text) + Tdetick & " - (本月兌換總張數) " & Val(ticketin.Text) + Val(bonusin.Text), sPrintFont10, Brushes.Black, 10, 10 * RowList)
         ' A zero denominator prints "-" instead of an Infinity or NaN rate.
         If Val(ticketout.Text) + Val(bonusout.Text) + Tdetick = 0 Then
-            mGrap.DrawString("(兌換率) -", sPrintFont12, Brushes.Black, 600, 10 * RowList)
+            mGrap.DrawString("(兌換率) -", sPrintFont10, Brushes.Black, 600, 10 * RowList)
         Else
-            mGrap.DrawString("(兌換率) " & Math.Round((Val(ticketin.Text) + Val(bonusin.Text)) * 100 / (Val(ticketout.Text) + Val(bonusout.Text) + Tdetick), 2) & "%", sPrintFont12, Brushes.Black, 600, 10 * RowList)
+            mGrap.DrawString("(兌換率) " & Math.Round((Val(ticketin.Text) + Val(bonusin.Text)) * 100 / (Val(ticketout.Text) + Val(bonusout.Text) + Tdetick), 2) & "%", sPrintFont10, Brushes.Black, 600, 10 * RowList)
         End If
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│(本月出票總張數) " & TrueTickout, sPrintFont12, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("│(本月出票總張數) " & TrueTickout, sPrintFont10, Brushes.Black, 10, 10 * RowList)
         ' Ttickout excludes tpaperout, so adding Ttpaperout back gives the full cut-ticket count.
-        mGrap.DrawString("(本月裁票總張數) " & Ttickout + Ttpaperout, sPrintFont12, Brushes.Black, 360, 10 * RowList)
+        mGrap.DrawString("(本月裁票總張數) " & Ttickout + Ttpaperout, sPrintFont10, Brushes.Black, 360, 10 * RowList)
         If TrueTickout = 0 Then
-            mGrap.DrawString("(彩票回收率) -", sPrintFont12, Brushes.Black, 600, 10 * RowList)
+            mGrap.DrawString("(彩票回收率) -", sPrintFont10, Brushes.Black, 600, 10 * RowList)
         Else
             ' Example: 800 cut tickets against 1000 issued prints 80%.
-            mGrap.DrawString("(彩票回收率) " & Math.Round((Ttickout + Ttpaperout) * 100 / TrueTickout, 2) & "%", sPrintFont12, Brushes.Black, 600, 10 * RowList)
+            mGrap.DrawString("(彩票回收率) " & Math.Round((Ttickout + Ttpaperout) * 100 / TrueTickout, 2) & "%", sPrintFont10, Brushes.Black, 600, 10 * RowList)
         End If
 
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│(兌換券彩票開出) " & Ttpaperout, sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("(兌換券Bonus開出) " & Tbpaperout, sPrintFont12, Brushes.Black, 360, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│(兌換券彩票開出) " & Ttpaperout, sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("(兌換券Bonus開出) " & Tbpaperout, sPrintFont10, Brushes.Black, 360, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│(兌換券彩票兌換) " & Ttpaperin, sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("(兌換券Bonus兌換) " & Tbpaperin, sPrintFont12, Brushes.Black, 360, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│(兌換券彩票兌換) " & Ttpaperin, sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("(兌換券Bonus兌換) " & Tbpaperin, sPrintFont10, Brushes.Black, 360, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│(分店代收T卡張數) + " & bticket.Text, sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("(分店代收B卡張數) + " & bbonus.Text, sPrintFont12, Brushes.Black, 360, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│(分店代收T卡張數) + " & bticket.Text, sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("(分店代收B卡張數) + " & bbonus.Text, sPrintFont10, Brushes.Black, 360, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│(本店代收T卡張數) - " & lticket.Text, sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("(本店代收B卡張數) - " & lbonus.Text, sPrintFont12, Brushes.Black, 360, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│(本店代收T卡張數) - " & lticket.Text, sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("(本店代收B卡張數) - " & lbonus.Text, sPrintFont10, Brushes.Black, 360, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
         ' Adds cards other branches collected for this branch and subtracts cards this branch
         ' collected for others. Example: 300 + 50 + 20 + 5 - 10 - 2 = 363.
-        mGrap.DrawString("│(實際兌換張數) " & Val(ticketin.Text) + Val(bonusin.Text) + Val(bticket.Text) + Val(bbonus.Text) - Val(lticket.Text) - Val(lbonus.Text), sPrintFont12, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("│(實際兌換張數) " & Val(ticketin.Text) + Val(bonusin.Text) + Val(bticket.Text) + Val(bbonus.Text) - Val(lticket.Text) - Val(lbonus.Text), sPrintFont10, Brushes.Black, 10, 10 * RowList)
         ' This denominator leaves out Tdetick, unlike the redemption rate above.
         If Val(ticketout.Text) + Val(bonusout.Text) = 0 Then
-            mGrap.DrawString("(實際兌換率) -", sPrintFont10, Brushes.Black, 200, 10 * RowList)
+            mGrap.DrawString("(實際兌換率) -", sPrintFont7, Brushes.Black, 200, 10 * RowList)
         Else
-            mGrap.DrawString("(實際兌換率) " & Math.Round((Val(ticketin.Text) + Val(bonusin.Text) + Val(bticket.Text) + Val(bbonus.Text) - Val(lticket.Text) - Val(lbonus.Text)) * 100 / (Val(ticketout.Text) + Val(bonusout.Text)), 2) & "%", sPrintFont12, Brushes.Black, 200, 10 * RowList)
+            mGrap.DrawString("(實際兌換率) " & Math.Round((Val(ticketin.Text) + Val(bonusin.Text) + Val(bticket.Text) + Val(bbonus.Text) - Val(lticket.Text) - Val(lbonus.Text)) * 100 / (Val(ticketout.Text) + Val(bonusout.Text)), 2) & "%", sPrintFont10, Brushes.Black, 200, 10 * RowList)
         End If
         If Val(ticketout.Text) = 0 Then
-            mGrap.DrawString("(實際彩票T卡兌換率) -", sPrintFont12, Brushes.Black, 360, 10 * RowList)
+            mGrap.DrawString("(實際彩票T卡兌換率) -", sPrintFont10, Brushes.Black, 360, 10 * RowList)
         Else
-            mGrap.DrawString("(實際彩票T卡兌換率) " & Math.Round((Val(ticketin.Text) + Val(bticket.Text) - Val(lticket.Text)) * 100 / Val(ticketout.Text), 2) & "%", sPrintFont12, Brushes.Black, 400, 10 * RowList)
+            mGrap.DrawString("(實際彩票T卡兌換率) " & Math.Round((Val(ticketin.Text) + Val(bticket.Text) - Val(lticket.Text)) * 100 / Val(ticketout.Text), 2) & "%", sPrintFont10, Brushes.Black, 400, 10 * RowList)
         End If
         If Val(bonusout.Text) = 0 Then
-            mGrap.DrawString("(實際Bonus兌換率) -", sPrintFont12, Brushes.Black, 600, 10 * RowList)
+            mGrap.DrawString("(實際Bonus兌換率) -", sPrintFont10, Brushes.Black, 600, 10 * RowList)
         Else
-            mGrap.DrawString("(實際Bonus兌換率) " & Math.Round((Val(bonusin.Text) + Val(bbonus.Text) - Val(lbonus.Text)) * 100 / Val(bonusout.Text), 2) & "%", sPrintFont12, Brushes.Black, 600, 10 * RowList)
+            mGrap.DrawString("(實際Bonus兌換率) " & Math.Round((Val(bonusin.Text) + Val(bbonus.Text) - Val(lbonus.Text)) * 100 / Val(bonusout.Text), 2) & "%", sPrintFont10, Brushes.Black, 600, 10 * RowList)
         End If
 
-        mGrap.DrawString("│", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("│", sPrintFont10, Brushes.Black, 770, 10 * RowList)
         RowList = RowList + 1
 
         For intScanLine = 20 To 760 Step 10
-            mGrap.DrawString("─", sPrintFont12, Brushes.Black, intScanLine, 10 * RowList)
+            mGrap.DrawString("─", sPrintFont10, Brushes.Black, intScanLine, 10 * RowList)
         Next
 
-        mGrap.DrawString("└", sPrintFont12, Brushes.Black, 10, 10 * RowList)
-        mGrap.DrawString("┘", sPrintFont12, Brushes.Black, 770, 10 * RowList)
+        mGrap.DrawString("└", sPrintFont10, Brushes.Black, 10, 10 * RowList)
+        mGrap.DrawString("┘", sPrintFont10, Brushes.Black, 770, 10 * RowList)
 
         RowList = RowList + 2
 
-        mGrap.DrawString("區主管 :                                           主管 :                                               制表", sPrintFont12, Brushes.Black, 100, 10 * RowList)
+        mGrap.DrawString("區主管 :                                           主管 :                                               制表", sPrintFont10, Brushes.Black, 100, 10 * RowList)
         RowList = RowList + 4
 
         ' Count and TotalLines are never changed in this class, so this branch is never taken and
@@ -704,7 +704,7 @@ ErrHandler:
             ' Resetting Page makes the next print or preview start at page 1.
             Page = 0
         End If
-        sPrintFont10.Dispose() : sPrintFont12.Dispose() : sPrintFont16.Dispose()
+        sPrintFont7.Dispose() : sPrintFont10.Dispose() : sPrintFont14.Dispose()
     End Sub
 
     Private Sub sPrintPre_Load(sender As System.Object, e As System.EventArgs) Handles sPrintPre.Load
