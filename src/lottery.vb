@@ -269,7 +269,6 @@ Public Class lottery
         RowList = 5
         For LoopNum = Count To Count + (Lines - 1)
 
-            LoopNum = LoopNum
             ' RowList is 5 only on the first pass of the loop, so the title, column headings and
             ' top border are drawn once per page.
             If RowList = 5 Then
