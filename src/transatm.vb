@@ -131,50 +131,50 @@ Public Class transatm
 
 
         Dim FR As New Font("CODE 3of9", 25)
-        Dim FC10 As New Font("新細明體", 9, FontStyle.Bold)
+        Dim FC9 As New Font("新細明體", 9, FontStyle.Bold)
         Dim FC12 As New Font("新細明體", 12, FontStyle.Bold)
         Dim FC13 As New Font("新細明體", 13, FontStyle.Bold)
-        Dim FC14 As New Font("標楷體", 20, FontStyle.Bold)
-        Dim FC16 As New Font("新細明體", 20, FontStyle.Bold)
-        Dim FC18 As New Font("新細明體", 10, FontStyle.Bold)
+        Dim titleFont As New Font("標楷體", 20, FontStyle.Bold)
+        Dim FC20 As New Font("新細明體", 20, FontStyle.Bold)
+        Dim FC10 As New Font("新細明體", 10, FontStyle.Bold)
 
         Dim H As Integer = 0
         Dim i As Integer = 0
         'Printer
         With e.Graphics
             H = 0
-            .DrawString(userlogin.Branch_Name, FC14, Brushes.Black, 0, 0)
+            .DrawString(userlogin.Branch_Name, titleFont, Brushes.Black, 0, 0)
             H = H + 30
             .DrawString(LogDay, FC12, Brushes.Black, 0, H)
             .DrawString("ATM機號: " & BoothNo, FC12, Brushes.Black, 150, H)
             H = H + 20
-            .DrawString("列印時間:" & LogTime, FC18, Brushes.Black, 0, H)
-            .DrawString("(點數)", FC10, Brushes.Black, 150, H)
-            .DrawString("(代幣)", FC10, Brushes.Black, 200, H)
+            .DrawString("列印時間:" & LogTime, FC10, Brushes.Black, 0, H)
+            .DrawString("(點數)", FC9, Brushes.Black, 150, H)
+            .DrawString("(代幣)", FC9, Brushes.Black, 200, H)
             H = H + 15
 
-            .DrawString("類別", FC10, Brushes.Black, 0, H)
-            .DrawString("內容說明", FC10, Brushes.Black, 50, H)
-            .DrawString("總金額", FC10, Brushes.Black, 150, H)
-            .DrawString("購點數", FC10, Brushes.Black, 200, H)
-            .DrawString("贈點", FC10, Brushes.Black, 248, H)
+            .DrawString("類別", FC9, Brushes.Black, 0, H)
+            .DrawString("內容說明", FC9, Brushes.Black, 50, H)
+            .DrawString("總金額", FC9, Brushes.Black, 150, H)
+            .DrawString("購點數", FC9, Brushes.Black, 200, H)
+            .DrawString("贈點", FC9, Brushes.Black, 248, H)
             H = H + 15
-            .DrawString("---------------------------------------------------------------", FC10, Brushes.Black, 0, H)
+            .DrawString("---------------------------------------------------------------", FC9, Brushes.Black, 0, H)
             H = H + 15
             ' The header ends at y=95 (0+30+20+15+15+15). After row i, H is set to 95+15*(i+1), so
             ' rows land at 95, 110, 125 and so on.
             For i = 0 To Grid2.Rows.Count - 1
-                .DrawString(Grid2.Rows(i).Cells(0).Value, FC10, Brushes.Black, 0, H)
+                .DrawString(Grid2.Rows(i).Cells(0).Value, FC9, Brushes.Black, 0, H)
                 ' The description is cut to its first 10 characters to fit before the next column
                 ' at x=150.
-                .DrawString(Mid(Grid2.Rows(i).Cells(1).Value, 1, 10), FC10, Brushes.Black, 50, H)
-                .DrawString(Grid2.Rows(i).Cells(2).Value, FC10, Brushes.Black, 150, H)
-                .DrawString(Grid2.Rows(i).Cells(3).Value, FC10, Brushes.Black, 200, H)
-                .DrawString(Grid2.Rows(i).Cells(4).Value, FC10, Brushes.Black, 248, H)
+                .DrawString(Mid(Grid2.Rows(i).Cells(1).Value, 1, 10), FC9, Brushes.Black, 50, H)
+                .DrawString(Grid2.Rows(i).Cells(2).Value, FC9, Brushes.Black, 150, H)
+                .DrawString(Grid2.Rows(i).Cells(3).Value, FC9, Brushes.Black, 200, H)
+                .DrawString(Grid2.Rows(i).Cells(4).Value, FC9, Brushes.Black, 248, H)
                 H = 95 + 15 * (i + 1)
             Next
 
-            .DrawString("---------------------------------------------------------------", FC10, Brushes.Black, 0, H)
+            .DrawString("---------------------------------------------------------------", FC9, Brushes.Black, 0, H)
             H = H + 15
 
             .DrawString("儲值總金額$$:", FC12, Brushes.Black, 0, H)
@@ -204,7 +204,7 @@ Public Class transatm
             .DrawString("使用提幣點數:", FC12, Brushes.Black, 0, H)
             .DrawString(usecredit.Text, FC12, Brushes.Black, 200, H)
             H = H + 20
-            .DrawString("---------------------------------------------------------------", FC10, Brushes.Black, 0, H)
+            .DrawString("---------------------------------------------------------------", FC9, Brushes.Black, 0, H)
             H = H + 15
 
 
@@ -229,12 +229,12 @@ Public Class transatm
         End With
 
         FR.Dispose()
-        FC10.Dispose()
+        FC9.Dispose()
         FC12.Dispose()
         FC13.Dispose()
-        FC14.Dispose()
-        FC16.Dispose()
-        FC18.Dispose()
+        titleFont.Dispose()
+        FC20.Dispose()
+        FC10.Dispose()
 
 
     End Sub
