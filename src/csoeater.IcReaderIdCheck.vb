@@ -98,6 +98,7 @@ Partial Public Class csoeater
                 kCheckData = ICreader_DATA(Reader_Port, "4," & Asc("E") & "," & Asc("R") & "," & Asc("F"))
                 mSgbox ( "卡片讀寫錯誤請先清潔讀卡機.", MsgBoxStyle.OkOnly,"無法讀寫")
                 if kCheckData="ERROR" then icWRJLData = kCheckData:Exit Function
+                kCheckData = "ERROR"
             else
                 icWRJLData = "OK"
             end if

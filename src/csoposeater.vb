@@ -127,6 +127,7 @@ Partial Public Class csoposeater
                         icWRJLData = CheckData
                         Exit Function
                     End If
+                    Exit Function
                 Else
                     icWRJLData = "OK"
                 End If

@@ -213,8 +213,8 @@ Partial Public Class posexchange
                 End If
 
                 ' On a failed transfer three recovery commands are sent and the operator is told
-                ' to clean the reader. "ERROR" is returned only if the last of these also answers
-                ' "ERROR".
+                ' to clean the reader. "ERROR" is returned, at once if the last of these also
+                ' answers "ERROR", else at the end.
                 If buf = "ERROR" Then
                     icWRJLData = "ERROR"
                     buf = Pcoin_Data.ICreader_DATA(Reader_Port, "4," & CStr(Asc("E")) & "," & CStr(Asc("R")) & "," & CStr(Asc("O")))
