@@ -33,7 +33,7 @@ Public Structure SCARD_READERSTATE
     ''' <summary>
     ''' User data
     ''' </summary>
-    Public UserData As Integer
+    Public UserData As IntPtr
     ''' <summary>
     ''' Current State
     ''' </summary>

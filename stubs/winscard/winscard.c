@@ -24,7 +24,7 @@
 #define ST_PRESENT 0x0020
 #define MAXCARD 32
 
-typedef struct { const char *name; int32_t user; int32_t cur; int32_t ev; int32_t atrlen; uint8_t atr[37]; } READERSTATE;
+typedef struct { const char *name; void *user; int32_t cur; int32_t ev; int32_t atrlen; uint8_t atr[37]; } READERSTATE;
 typedef struct { int32_t proto; int32_t pcilen; } IOREQ;
 typedef struct { int used; int auth; dev_t dev; ino_t ino; } CARD;
 
