@@ -8,16 +8,20 @@ Module vgift_lib
     Declare Sub GetSystemInfo Lib "kernel32" (ByRef lpSystemInfo As SYSTEM_INFO)
 
     Public Structure SYSTEM_INFO
-        Public dwOemID As Integer '保留 
-        Public wProcessorArchitecture As Integer '系統可運行于的處理器架構 
-        Public wReserved As Integer '保留 
+        Public dwOemID As OEM_ID '保留 
+        ' dwOemID shares its four bytes with wProcessorArchitecture and wReserved, as in the Windows union.
+        <Runtime.InteropServices.StructLayout(Runtime.InteropServices.LayoutKind.Explicit)> Public Structure OEM_ID
+            <Runtime.InteropServices.FieldOffset(0)> Public dwOemID As Integer '保留 
+            <Runtime.InteropServices.FieldOffset(0)> Public wProcessorArchitecture As Short '系統可運行于的處理器架構 
+            <Runtime.InteropServices.FieldOffset(2)> Public wReserved As Short '保留 
+        End Structure
         Public dwPageSize As Integer '頁面大小和由Windows 管理的內存分配（一般是4Kb） 
-        Public lpMinimumApplicationAddress As Integer '指向最低內存地址的一個指針 
-        Public lpMaximumApplicationAddress As Integer '指向最高內存地址的一個指針 
-        Public dwActiveProcessorMask As Integer '一個表示系統中處理器的位掩碼 
+        Public lpMinimumApplicationAddress As IntPtr '指向最低內存地址的一個指針 
+        Public lpMaximumApplicationAddress As IntPtr '指向最高內存地址的一個指針 
+        Public dwActiveProcessorMask As IntPtr '一個表示系統中處理器的位掩碼 
         Public dwNumberOrfProcessors As Integer '當前系統中處理器的數量 
         Public dwProcessorType As Integer 'Obsolete CPU 類型 
-        Public dwAllocationGranularity As Short '為虛擬內存分配所用到的起始地址 
+        Public dwAllocationGranularity As Integer '為虛擬內存分配所用到的起始地址 
         Public wProcessLevel As Short '系統指標 
         Public wProcessorRevision As Short '處理器版本 
     End Structure
