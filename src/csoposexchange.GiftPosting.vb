@@ -2,91 +2,122 @@ Imports System.Data.Odbc
 Partial Public Class csoposexchange
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' ODBC binds the "?" marks by position, so the values go in the order of the marks in SQL.
+    ''' Each is sent as the text it gave when joined into SQL, and Nothing becomes "".
+    ''' </summary>
+    Private Sub AddArgs(ByVal ParamArray Args() As Object)
+        For Each Arg As Object In Args
+            WinConnCom.Parameters.AddWithValue("?", "" & Arg)
+        Next
+    End Sub
+
     Public Sub DeGift()
         Dim i, j As Integer
+        Dim Args As Object()
         On Error GoTo SqlERROR
         WinConn = New OdbcConnection(WinGiftStr)
         WinConn.Open()
         For i = 0 To Grid1.Rows.Count - 1
             If Grid1.Rows(i).Cells(0).Value <> "" Then
                 If EXCOME = False Then
-                    SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values ('" & LogDay & " " & LogTime & "','" & Grid1.Rows(i).Cells(0).Value & "','" & tTransfer(Grid1.Rows(i).Cells(1).Value) & "','" & Val(Grid1.Rows(i).Cells(2).Value) & "','" & Val(Grid1.Rows(i).Cells(3).Value) & "','" & Cardname & "','" & Grid1.Rows(i).Cells(8).Value & "','" & memberno.Text & "','" & member_no.Text & "','" & Grid1.Rows(i).Cells(4).Value & "')"
+                    SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values (?,?,?,?,?,?,?,?,?,?)"
+                    Args = New Object() {LogDay & " " & LogTime, Grid1.Rows(i).Cells(0).Value, Grid1.Rows(i).Cells(1).Value, Val(Grid1.Rows(i).Cells(2).Value), Val(Grid1.Rows(i).Cells(3).Value), Cardname, Grid1.Rows(i).Cells(8).Value, memberno.Text, member_no.Text, Grid1.Rows(i).Cells(4).Value}
                     If EXCOME = False And kindclass.Text = "M" Then
                         If Val(Grid1.Rows(i).Cells(6).Value) > 0 And Val(Grid1.Rows(i).Cells(6).Value) < Val(Grid1.Rows(i).Cells(2).Value) Then
-                            SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values ('" & LogDay & " " & LogTime & "','" & Grid1.Rows(i).Cells(0).Value & "','" & tTransfer(Grid1.Rows(i).Cells(1).Value) & "','" & Val(Grid1.Rows(i).Cells(6).Value) & "','" & Val(Grid1.Rows(i).Cells(3).Value) & "','" & Cardname & "','" & Grid1.Rows(i).Cells(8).Value & "','" & memberno.Text & "','" & member_no.Text & "','" & Grid1.Rows(i).Cells(4).Value & "')"
+                            SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values (?,?,?,?,?,?,?,?,?,?)"
+                            Args = New Object() {LogDay & " " & LogTime, Grid1.Rows(i).Cells(0).Value, Grid1.Rows(i).Cells(1).Value, Val(Grid1.Rows(i).Cells(6).Value), Val(Grid1.Rows(i).Cells(3).Value), Cardname, Grid1.Rows(i).Cells(8).Value, memberno.Text, member_no.Text, Grid1.Rows(i).Cells(4).Value}
                         Else
-                            SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values ('" & LogDay & " " & LogTime & "','" & Grid1.Rows(i).Cells(0).Value & "','" & tTransfer(Grid1.Rows(i).Cells(1).Value) & "','" & Val(Grid1.Rows(i).Cells(2).Value) & "','" & Val(Grid1.Rows(i).Cells(3).Value) & "','" & Cardname & "','" & Grid1.Rows(i).Cells(8).Value & "','" & memberno.Text & "','" & member_no.Text & "','" & Grid1.Rows(i).Cells(4).Value & "')"
+                            SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values (?,?,?,?,?,?,?,?,?,?)"
+                            Args = New Object() {LogDay & " " & LogTime, Grid1.Rows(i).Cells(0).Value, Grid1.Rows(i).Cells(1).Value, Val(Grid1.Rows(i).Cells(2).Value), Val(Grid1.Rows(i).Cells(3).Value), Cardname, Grid1.Rows(i).Cells(8).Value, memberno.Text, member_no.Text, Grid1.Rows(i).Cells(4).Value}
                         End If
                     End If
                     WinConnCom = New OdbcCommand(SQL, WinConn)
+                    AddArgs(Args)
                     WinConnCom.ExecuteNonQuery()
                 Else
                 End If
-                SQL = "select * from fgift where giftno='" & Grid1.Rows(i).Cells(0).Value & "' and logbrano='" & userlogin.Branch_NO & "' and  booth='" & userlogin.Booth_No & "'"
+                SQL = "select * from fgift where giftno=? and logbrano=? and  booth=?"
                 WinConnCom = New OdbcCommand(SQL, WinConn)
+                AddArgs(Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
                 rs = WinConnCom.ExecuteReader
                 If rs.Read Then
 
-                    SQL = "select * from daylist where booth ='" & userlogin.Booth_No & "' and giftno='" & Grid1.Rows(i).Cells(0).Value & "' and logbrano='" & userlogin.Branch_NO & "'"
+                    SQL = "select * from daylist where booth =? and giftno=? and logbrano=?"
                     WinConnCom = New OdbcCommand(SQL, WinConn)
+                    AddArgs(userlogin.Booth_No, Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO)
                     rs1 = WinConnCom.ExecuteReader
                     If rs1.Read = False Then
                         If EXCOME = False Then
-                            SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,beuse,stock,talking) values ('" & userlogin.Branch_NO & "','" & userlogin.Booth_No & "','" & Grid1.Rows(i).Cells(0).Value & "','" & tTransfer(Grid1.Rows(i).Cells(1).Value) & "','" & Val(Grid1.Rows(i).Cells(2).Value) & "'," & "'" & rs("unpri") & "','" & rs("fstock") & "','" & Val(Grid1.Rows(i).Cells(3).Value) & "','" & rs("talking") - Val(Grid1.Rows(i).Cells(3).Value) & "','" & rs("talking") - Val(Grid1.Rows(i).Cells(3).Value) & "');"
+                            SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,beuse,stock,talking) values (?,?,?,?,?,?,?,?,?,?);"
+                            Args = New Object() {userlogin.Branch_NO, userlogin.Booth_No, Grid1.Rows(i).Cells(0).Value, Grid1.Rows(i).Cells(1).Value, Val(Grid1.Rows(i).Cells(2).Value), rs("unpri"), rs("fstock"), Val(Grid1.Rows(i).Cells(3).Value), rs("talking") - Val(Grid1.Rows(i).Cells(3).Value), rs("talking") - Val(Grid1.Rows(i).Cells(3).Value)}
                         Else
-                            SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,comeback,stock,talking) values ('" & userlogin.Branch_NO & "','" & userlogin.Booth_No & "','" & Grid1.Rows(i).Cells(0).Value & "','" & tTransfer(Grid1.Rows(i).Cells(1).Value) & "','" & Val(Grid1.Rows(i).Cells(2).Value) & "'," & "'" & rs("unpri") & "','" & rs("fstock") & "','" & Val(Grid1.Rows(i).Cells(3).Value) & "','" & rs("talking") + Val(Grid1.Rows(i).Cells(3).Value) & "','" & rs("talking") + Val(Grid1.Rows(i).Cells(3).Value) & "');"
+                            SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,comeback,stock,talking) values (?,?,?,?,?,?,?,?,?,?);"
+                            Args = New Object() {userlogin.Branch_NO, userlogin.Booth_No, Grid1.Rows(i).Cells(0).Value, Grid1.Rows(i).Cells(1).Value, Val(Grid1.Rows(i).Cells(2).Value), rs("unpri"), rs("fstock"), Val(Grid1.Rows(i).Cells(3).Value), rs("talking") + Val(Grid1.Rows(i).Cells(3).Value), rs("talking") + Val(Grid1.Rows(i).Cells(3).Value)}
                         End If
                     Else
                         If EXCOME = False Then
-                            SQL = "update daylist set beuse=beuse+'" & Val(Grid1.Rows(i).Cells(3).Value) & "',stock=stock-'" & Val(Grid1.Rows(i).Cells(3).Value) & "',talking=talking-'" & Val(Grid1.Rows(i).Cells(3).Value) & "' where booth ='" & userlogin.Booth_No & "' and giftno='" & Grid1.Rows(i).Cells(0).Value & "' and logbrano='" & userlogin.Branch_NO & "'"
+                            SQL = "update daylist set beuse=beuse+?,stock=stock-?,talking=talking-? where booth =? and giftno=? and logbrano=?"
+                            Args = New Object() {Val(Grid1.Rows(i).Cells(3).Value), Val(Grid1.Rows(i).Cells(3).Value), Val(Grid1.Rows(i).Cells(3).Value), userlogin.Booth_No, Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO}
                         Else
-                            SQL = "update daylist set comeback=comeback+'" & Val(Grid1.Rows(i).Cells(3).Value) & "',stock=stock+'" & Val(Grid1.Rows(i).Cells(3).Value) & "',talking=talking+'" & Val(Grid1.Rows(i).Cells(3).Value) & "' where booth ='" & userlogin.Booth_No & "' and giftno='" & Grid1.Rows(i).Cells(0).Value & "' and logbrano='" & userlogin.Branch_NO & "'"
+                            SQL = "update daylist set comeback=comeback+?,stock=stock+?,talking=talking+? where booth =? and giftno=? and logbrano=?"
+                            Args = New Object() {Val(Grid1.Rows(i).Cells(3).Value), Val(Grid1.Rows(i).Cells(3).Value), Val(Grid1.Rows(i).Cells(3).Value), userlogin.Booth_No, Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO}
                         End If
                     End If
                     WinConnCom = New OdbcCommand(SQL, WinConn)
+                    AddArgs(Args)
                     WinConnCom.ExecuteNonQuery()
                     rs1.Close()
                 End If
                 rs.Close()
                 If EXCOME = False Then
-                    SQL = "update fgift set stock=stock-'" & Val(Grid1.Rows(i).Cells(3).Value) & "',talking=talking-'" & Val(Grid1.Rows(i).Cells(3).Value) & "',beuse=beuse+'" & Val(Grid1.Rows(i).Cells(3).Value) & "' where giftno='" & Grid1.Rows(i).Cells(0).Value & "' and logbrano='" & userlogin.Branch_NO & "' and  booth='" & userlogin.Booth_No & "'"
+                    SQL = "update fgift set stock=stock-?,talking=talking-?,beuse=beuse+? where giftno=? and logbrano=? and  booth=?"
                 Else
-                    SQL = "update fgift set stock=stock+'" & Val(Grid1.Rows(i).Cells(3).Value) & "',talking=talking+'" & Val(Grid1.Rows(i).Cells(3).Value) & "',comeback=comeback+'" & Val(Grid1.Rows(i).Cells(3).Value) & "' where giftno='" & Grid1.Rows(i).Cells(0).Value & "' and logbrano='" & userlogin.Branch_NO & "' and  booth='" & userlogin.Booth_No & "'"
+                    SQL = "update fgift set stock=stock+?,talking=talking+?,comeback=comeback+? where giftno=? and logbrano=? and  booth=?"
                 End If
                 WinConnCom = New OdbcCommand(SQL, WinConn)
+                AddArgs(Val(Grid1.Rows(i).Cells(3).Value), Val(Grid1.Rows(i).Cells(3).Value), Val(Grid1.Rows(i).Cells(3).Value), Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
                 WinConnCom.ExecuteNonQuery()
             End If
         Next i
 
-        SQL = "select * from totalrate where logbrano='" & userlogin.Branch_NO & "' and date='" & YY & "/" & MM & "' and kindno='A'"
+        SQL = "select * from totalrate where logbrano=? and date=? and kindno='A'"
         WinConnCom = New OdbcCommand(SQL, WinConn)
+        AddArgs(userlogin.Branch_NO, YY & "/" & MM)
         rs = WinConnCom.ExecuteReader
         If rs.Read = False Then
-            SQL = "insert into totalrate (logbrano,date,kindno,lottcost) values ('" & userlogin.Branch_NO & "','" & YY & "/" & MM & "','A','" & Tcost & "')"
+            SQL = "insert into totalrate (logbrano,date,kindno,lottcost) values (?,?,'A',?)"
+            Args = New Object() {userlogin.Branch_NO, YY & "/" & MM, Tcost}
         Else
-            SQL = "update totalrate set lottcost=lottcost+'" & Tcost & "' where logbrano='" & userlogin.Branch_NO & "' and date='" & YY & "/" & MM & "' and kindno='A'"
+            SQL = "update totalrate set lottcost=lottcost+? where logbrano=? and date=? and kindno='A'"
+            Args = New Object() {Tcost, userlogin.Branch_NO, YY & "/" & MM}
         End If
         WinConnCom = New OdbcCommand(SQL, WinConn)
+        AddArgs(Args)
         WinConnCom.ExecuteNonQuery()
         rs.Close()
 
-        SQL = "select * from teater where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "'"
+        SQL = "select * from teater where date=? and logbrano=?"
         WinConnCom = New OdbcCommand(SQL, WinConn)
+        AddArgs(LogDay, userlogin.Branch_NO)
         rs = WinConnCom.ExecuteReader
         If rs.Read = False Then
             If EXCOME = False Then
-                SQL = "insert into teater (date,logbrano,tickin) values ('" & LogDay & "','" & userlogin.Branch_NO & "','" & ToTalPoint & "');"
+                SQL = "insert into teater (date,logbrano,tickin) values (?,?,?);"
             Else
-                SQL = "insert into teater (date,logbrano,cometick) values ('" & LogDay & "','" & userlogin.Branch_NO & "','" & ToTalPoint & "');"
+                SQL = "insert into teater (date,logbrano,cometick) values (?,?,?);"
             End If
+            Args = New Object() {LogDay, userlogin.Branch_NO, ToTalPoint}
         Else
             If EXCOME = False Then
-                SQL = "update teater set tickin=tickin+'" & ToTalPoint & "'  where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "';"
+                SQL = "update teater set tickin=tickin+?  where date=? and logbrano=?;"
             Else
-                SQL = "update teater set cometick=cometick+'" & ToTalPoint & "'  where date='" & LogDay & "' and logbrano='" & userlogin.Branch_NO & "';"
+                SQL = "update teater set cometick=cometick+?  where date=? and logbrano=?;"
             End If
+            Args = New Object() {ToTalPoint, LogDay, userlogin.Branch_NO}
         End If
         WinConnCom = New OdbcCommand(SQL, WinConn)
+        AddArgs(Args)
         WinConnCom.ExecuteNonQuery()
         rs.Close()
 
