@@ -47,6 +47,7 @@ Partial Public Class csoexchange
             sG.DrawString("Phiếu phải có chữ ký mới có hiệu lực", vFONT, Brushes.Black, 0, 140)
             sG.DrawString("Mang phiếu đến quầy để đổi quà", vFONT, Brushes.Black, 0, 155)
             sG.DrawString("Phiếu bị rách không có giá trị quy đổi.", vFONT, Brushes.Black, 0, 170)
+            If UseDay > 0 Then sG.DrawString(cSdate, vFONT, Brushes.Black, 0, 185)
         Else
             sG.DrawString("張數:" & Val(Me.exticket.Text) & "張", vFONT4, Brushes.Black, 0, 110)
             sG.DrawString("本券限當店當日有效", vFONT3, Brushes.Black, 0, 140)
@@ -54,6 +55,7 @@ Partial Public Class csoexchange
             sG.DrawString("本券限單次使用，無法找零，使用後立即失效。", vFONT, Brushes.Black, 0, 180)
             sG.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", vFONT, Brushes.Black, 0, 195)
             sG.DrawString("本券不得轉售或偽造，如經發現，依法處理。", vFONT, Brushes.Black, 0, 210)
+            If UseDay > 0 Then sG.DrawString(cSdate, vFONT, Brushes.Black, 0, 225)
         End If
         sFont.Dispose() : vFONT.Dispose() : vFONT1.Dispose() : vFONT2.Dispose()
         vFONT3.Dispose() : vFONT4.Dispose() : vFONT5.Dispose()

@@ -44,6 +44,7 @@ Partial Public Class csoposexchange
             grGraphics.DrawString("Phiếu phải có chữ ký mới có hiệu lực", ft, Brushes.Black, 0, 140)
             grGraphics.DrawString("Mang phiếu đến quầy để đổi quà", ft, Brushes.Black, 0, 155)
             grGraphics.DrawString("Phiếu bị rách không có giá trị quy đổi.", ft, Brushes.Black, 0, 170)
+            If UseDay > 0 Then grGraphics.DrawString(cDay, ft, Brushes.Black, 0, 185)
         Else
             grGraphics.DrawString("張數:" & Val(exticket.Text) & "張", ft4, Brushes.Black, 0, 110)
             grGraphics.DrawString("本券限當店當日有效", ft3, Brushes.Black, 0, 140)
@@ -51,6 +52,7 @@ Partial Public Class csoposexchange
             grGraphics.DrawString("本券限單次使用，無法找零，使用後立即失效。", ft, Brushes.Black, 0, 180)
             grGraphics.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", ft, Brushes.Black, 0, 195)
             grGraphics.DrawString("本券不得轉售或偽造，如經發現，依法處理。", ft, Brushes.Black, 0, 210)
+            If UseDay > 0 Then grGraphics.DrawString(cDay, ft, Brushes.Black, 0, 225)
         End If
         ft_bar.Dispose()
         ft.Dispose()

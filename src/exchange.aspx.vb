@@ -132,6 +132,7 @@ fullerr:
 				.DrawString("Phiếu phải có chữ ký mới có hiệu lực", F22, Brushes.Black, 0, 140)
 				.DrawString("Mang phiếu đến quầy để đổi quà", F22, Brushes.Black, 0, 155)
 				.DrawString("Phiếu bị rách không có giá trị quy đổi.", F22, Brushes.Black, 0, 170)
+				.DrawString(vUseDay, F22, Brushes.Black, 0, 185)
 			Else
 				.DrawString("張數:" + CStr(Val(exticket.Text)) + "張", F8, Brushes.Black, 0, 110)
 				.DrawString("本券限當店當日有效", F5, Brushes.Black, 0, 140)
@@ -139,6 +140,7 @@ fullerr:
 				.DrawString("本券限單次使用，無法找零，使用後立即失效。", F22, Brushes.Black, 0, 180)
 				.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", F22, Brushes.Black, 0, 195)
 				.DrawString("本券不得轉售或偽造，如經發現，依法處理。", F22, Brushes.Black, 0, 210)
+				.DrawString(vUseDay, F22, Brushes.Black, 0, 225)
 			End If
 			F1.Dispose() : Ftitle.Dispose() : F22.Dispose() : F4.Dispose() : F5.Dispose() : F8.Dispose() : F14.Dispose()
 		End With

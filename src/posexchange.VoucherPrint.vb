@@ -143,6 +143,7 @@ ErrTrap:
                 .DrawString("Phiếu phải có chữ ký mới có hiệu lực", Fontcn9, Brushes.Black, 0, 140)
                 .DrawString("Mang phiếu đến quầy để đổi quà", Fontcn9, Brushes.Black, 0, 155)
                 .DrawString("Phiếu bị rách không có giá trị quy đổi.", Fontcn9, Brushes.Black, 0, 170)
+                If UseDay > 0 Then .DrawString(vUseDay, Fontcn9, Brushes.Black, 0, 185)
             Else
                 .DrawString("張數:" & Val(exticket.Text) & "張", Fontcn20, Brushes.Black, 0, 110)
                 .DrawString("本券限當店當日有效", Fontcn15, Brushes.Black, 0, 140)
@@ -150,6 +151,7 @@ ErrTrap:
                 .DrawString("本券限單次使用，無法找零，使用後立即失效。", Fontcn9, Brushes.Black, 0, 180)
                 .DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", Fontcn9, Brushes.Black, 0, 195)
                 .DrawString("本券不得轉售或偽造，如經發現，依法處理。", Fontcn9, Brushes.Black, 0, 210)
+                If UseDay > 0 Then .DrawString(vUseDay, Fontcn9, Brushes.Black, 0, 225)
             End If
 
         End With

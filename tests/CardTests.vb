@@ -966,6 +966,34 @@ Public Class CardTests
         f.Hide()
     End Sub
 
+    ' exchange / posexchange Button16 with the system's useday at 3: the voucher printed for the returned gift shows its
+    ' last day (exchange counts the day of issue as the first of the 3, posexchange adds the 3 days to it).
+    <TestCase(0, "exchange", 2)>
+    <TestCase(1, "posexchange", 3)>
+    Public Sub ReturnVoucherShowsItsLastDay(pos As Integer, form As String, days As Integer)
+        Dim n = Uniq(), gift = "GV" & n.ToString("000000"), useday = Scalar("WINGIFT", "select useday from system")
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Dated gift',29,'29',10,5)", gift)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Dated gift',?,5,5,29,10)", gift, Booth())
+        Exec("WINGIFT", "update system set useday=3")
+        Try
+            WaitUntil(Function() False, 1000) ' the voucher number is stamped to the second: none shared with the case before
+            AppForm(form).Close()
+            Dim f = OpenDesk("Front02ToolStripMenuItem", form, "T", pos), pdfs = PdfCount()
+            Dialogs.Start(DialogResult.Yes)
+            Click(f, "Button2")
+            Click(f, "Button3")
+            Enter(Ctl(f, "exbarcode"), gift)
+            Click(f, "Button4")
+            Click(f, "Button16")
+            Assert.That(WaitUntil(Function() PdfCount() > pdfs, 20000), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(LastPdfText(), Does.Contain(Today.AddDays(days).ToString("yyyy-MM-dd")))
+            Click(f, "Button2")
+            f.Hide()
+        Finally
+            Exec("WINGIFT", "update system set useday=?", useday)
+        End Try
+    End Sub
+
     ' exchange: selecting a line shows its name; Button6 (F2) changes a line's quantity (KeyData, Enter), as does a double-click on it: the line and the total follow; Button10 takes
     ' a scanned voucher out again (paperout mark cleared); the keys F8 / F5 open the voucher box and confirm.
     <Test> Public Sub ChangeQuantityAndRemoveAVoucherInExchange()
