@@ -122,6 +122,7 @@ Partial Public Class papercard
                                 ' The newest scan goes in row 0 and becomes the current cell,
                                 ' which is the row Button10 undoes first.
                                 Grid2.Rows.Insert(0, paperno.Text, Datein, Amount)
+                                If rs.Item("cardkind") = "B" Then Grid2.Rows(0).Tag = "B" Else Grid2.Rows(0).Tag = "T"
                                 Grid2.CurrentCell = Grid2.Rows(0).Cells(0)
                             Else
                                 MsgBox(GLang(userlogin.Area_Loca, "msgpaperdone"), MsgBoxStyle.OkOnly, GLang(userlogin.Area_Loca, "msgerror"))
@@ -206,6 +207,11 @@ Partial Public Class papercard
             WinConn.Close()
             ' The total drops by the amount in column 2 of the row being removed.
             Paper_total.Text = Val(Paper_total.Text) - Val(Grid2.CurrentRow.Cells(2).Value)
+            If Grid2.CurrentRow.Tag = "B" Then
+                Bpaperin = Bpaperin - Val(Grid2.CurrentRow.Cells(2).Value)
+            ElseIf Grid2.CurrentRow.Tag = "T" Then
+                Tpaperin = Tpaperin - Val(Grid2.CurrentRow.Cells(2).Value)
+            End If
             Grid2.Rows.RemoveAt(Grid2.CurrentCell.RowIndex)
         End If
         paperno.Focus()

@@ -342,6 +342,24 @@ Public Class FrontDeskTests
         f.Hide()
     End Sub
 
+    ' papercard: a B voucher scanned in and taken out again (Button10) comes off the B counter as it comes off the total.
+    <Test> Public Sub PapercardUndoTakesTheVoucherOffItsKindCounter()
+        Login()
+        Dim p = Format(Now, "yyMMdd") & "30000400035"
+        Exec("WINGIFT", "insert into paperout (paperno,outdate,cardkind,mark) values (?,?,'B','')", p, Today10)
+        Dim f = Open("Front03ToolStripMenuItem", "papercard")
+        Dialogs.Start()
+        Click(f, "Button11")
+        Dim b0 = CInt(CardTests.Priv(f, "Bpaperin"))
+        Enter(Ctl(f, "paperno"), p)
+        Assert.That(CardTests.Priv(f, "Bpaperin"), [Is].EqualTo(b0 + 35), String.Join(" | ", Dialogs.Seen))
+        Click(f, "Button10")
+        Dialogs.Stop()
+        Assert.That(Ctl(f, "Paper_total").Text, [Is].EqualTo("0"))
+        Assert.That(CardTests.Priv(f, "Bpaperin"), [Is].EqualTo(b0))
+        f.Hide()
+    End Sub
+
     ' rfeditmember: a member is found by phone, ID number or name (with its issue and reissue dates), and a
     ' double-click on the list opens the member; an unknown phone is reported.
     <Test> Public Sub RfeditmemberFindsMemberByPhoneIdAndName()
