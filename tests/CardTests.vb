@@ -1031,6 +1031,29 @@ Public Class CardTests
         f.Hide()
     End Sub
 
+    ' exchange: a B voucher scanned and taken out again (Button10), then a T voucher pays (Button12): the day's
+    ' bpaperin is unchanged and tpaperin takes the T voucher.
+    <Test> Public Sub RemovedVoucherLeavesTheDaysKindTotalsInExchange()
+        Dim n = Uniq(), gift = "GK" & n.ToString("000000"), stamp = Format(Now, "yyMMdd") & "5" & (n Mod 100000).ToString("00000")
+        Dim bPaper = stamp & "00030", tPaper = stamp & "00025"
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Kind gift',20,'20',10,5)", gift)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Kind gift',?,5,5,20,10)", gift, Booth())
+        Exec("WINGIFT", "insert into paperout (paperno,outdate,cardkind,mark) values (?,?,'B',''),(?,?,'T','')", bPaper, Today.ToString("yyyy-MM-dd"), tPaper, Today.ToString("yyyy-MM-dd"))
+        Dim b0 = Teater("bpaperin"), t0 = Teater("tpaperin")
+        Dim f = Open("Front02ToolStripMenuItem", "exchange")
+        Dialogs.Start()
+        Click(f, "Button2")
+        Enter(Ctl(f, "exbarcode"), gift)
+        Click(f, "Button7")
+        Enter(Ctl(f, "paperno"), bPaper)
+        Click(f, "Button10")
+        Enter(Ctl(f, "paperno"), tPaper)
+        Click(f, "Button12")
+        Assert.That(Teater("bpaperin") & "/" & Teater("tpaperin"), [Is].EqualTo(b0 & "/" & (t0 + 25)), String.Join(" | ", Dialogs.Seen))
+        Click(f, "Button2")
+        f.Hide()
+    End Sub
+
     ' eater F2 then F8 兌換券: the hand-issued tickets are printed as a T voucher: a T paperout row, a PAPER
     ' HANDCARD row, the day's tickout and tpaperout up.
     <Test> Public Sub PrintATicketVoucherInEater()
