@@ -490,6 +490,7 @@ Partial Public Class csoeater
             e.Graphics.DrawString("Phiếu phải có chữ ký mới có hiệu lực", gSmall, Brushes.Black, 0, 140)
             e.Graphics.DrawString("Mang phiếu đến quầy để đổi quà", gSmall, Brushes.Black, 0, 155)
             e.Graphics.DrawString("Phiếu bị rách không có giá trị quy đổi.", gSmall, Brushes.Black, 0, 170)
+            If Useday > 0 Then e.Graphics.DrawString(VsUse, gSmall, Brushes.Black, 0, 185)
 
         Else
             e.Graphics.DrawString("張數:" & Val(vticket.Text) & "張", g20, Brushes.Black, 0, 110)
@@ -498,6 +499,7 @@ Partial Public Class csoeater
             e.Graphics.DrawString("本券限單次使用，無法找零，使用後立即失效。", gSmall, Brushes.Black, 0, 180)
             e.Graphics.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", gSmall, Brushes.Black, 0, 195)
             e.Graphics.DrawString("本券不得轉售或偽造，如經發現，依法處理。", gSmall, Brushes.Black, 0, 210)
+            If Useday > 0 Then e.Graphics.DrawString(VsUse, gSmall, Brushes.Black, 0, 225)
         End If
         gBarcode.Dispose() : gSmall.Dispose() : gMid.Dispose() : g12.Dispose() : g15.Dispose() : g20.Dispose() : g22.Dispose()
 

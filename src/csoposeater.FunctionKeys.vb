@@ -506,6 +506,7 @@ Partial Public Class csoposeater
 
             mygraphic.DrawString("Mang phi" & ChrW(7871) & "u " & ChrW(273) & ChrW(7871) & "n qu" & ChrW(7847) & "y " & ChrW(273) & ChrW(7875) & " " & ChrW(273) & ChrW(7893) & "i qu" & ChrW(224), myfont1, Brushes.Black, 0, 155)
             mygraphic.DrawString("Phi" & ChrW(7871) & "u b" & ChrW(7883) & " r" & ChrW(225) & "ch kh" & ChrW(244) & "ng c" & ChrW(243) & " gi" & ChrW(225) & " tr" & ChrW(7883) & " quy " & ChrW(273) & ChrW(7893) & "i.", myfont1, Brushes.Black, 0, 170)
+            If Useday > 0 Then mygraphic.DrawString(ZDAY, myfont1, Brushes.Black, 0, 185)
 
         Else
             mygraphic.DrawString("張數:" & Val(vticket.Text) & ChrW(24352), myfont3, Brushes.Black, 0, 110)
@@ -514,6 +515,7 @@ Partial Public Class csoposeater
             mygraphic.DrawString("本券限單次使用，無法找零，使用後立即失效。", myfont1, Brushes.Black, 0, 180)
             mygraphic.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", myfont1, Brushes.Black, 0, 195)
             mygraphic.DrawString("本券不得轉售或偽造，如經發現，依法處理。", myfont1, Brushes.Black, 0, 210)
+            If Useday > 0 Then mygraphic.DrawString(ZDAY, myfont1, Brushes.Black, 0, 225)
         End If
         myfont.Dispose()
         myfont1.Dispose()

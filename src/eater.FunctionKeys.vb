@@ -460,6 +460,7 @@ Partial Public Class eater
             dc.DrawString("Phiếu phải có chữ ký mới có hiệu lực", vbfont9b, Brushes.Black, 0, 140)
             dc.DrawString("Mang phiếu đến quầy để đổi quà", vbfont9b, Brushes.Black, 0, 155)
             dc.DrawString("Phiếu bị rách không có giá trị quy đổi.", vbfont9b, Brushes.Black, 0, 170)
+            dc.DrawString(VsUse, vbfont9b, Brushes.Black, 0, 185)
         Else
             dc.DrawString("張數:" & Val(vticket.Text) & "張", vbfont20b, Brushes.Black, 0, 110)
             dc.DrawString("本券限當店當日有效", vbfont15b, Brushes.Black, 0, 140)
@@ -467,6 +468,7 @@ Partial Public Class eater
             dc.DrawString("本券限單次使用，無法找零，使用後立即失效。", vbfont9b, Brushes.Black, 0, 180)
             dc.DrawString("請妥善保管本券，本券遺失、毀損時，恕不補發。", vbfont9b, Brushes.Black, 0, 195)
             dc.DrawString("本券不得轉售或偽造，如經發現，依法處理。", vbfont9b, Brushes.Black, 0, 210)
+            dc.DrawString(VsUse, vbfont9b, Brushes.Black, 0, 225)
         End If
         cbarcode.Dispose()
         vbfont9b.Dispose()

@@ -726,6 +726,24 @@ Public Class CardTests
         Assert.That(Ctl(f, "fungroup").Enabled, [Is].True)
         f.Close()
     End Sub
+    ' eater F6 then F8 with the system's useday at 3: the printed voucher shows its last day (the day of issue is the first of the 3).
+    <Test> Public Sub EaterVoucherShowsItsLastDay()
+        Dim n = Uniq(), mach = "BD" & n, useday = Scalar("WINGIFT", "select useday from system")
+        Exec("WINGIFT", "insert into machine (machno,machine,logbrano) values (?,'Dated Claw','001')", mach)
+        Exec("WINGIFT", "update system set useday=3")
+        Try
+            AppForm("eater").Close()
+            Dim f = EaterStaff("f6button", "S" & n, 500), pdfs = PdfCount()
+            Enter(Ctl(f, "machno"), mach)
+            Enter(Ctl(f, "vticket"), "12")
+            Click(f, "f8button")
+            Assert.That(WaitUntil(Function() PdfCount() > pdfs, 30000), [Is].True, String.Join(" | ", Dialogs.Seen))
+            Assert.That(LastPdfText(), Does.Contain(Today.AddDays(2).ToString("yyyy-MM-dd")))
+            f.Close()
+        Finally
+            Exec("WINGIFT", "update system set useday=?", useday)
+        End Try
+    End Sub
     ' eater F3 with the IC reader on COM3 (no RF reader): the staff ID card, then the member card, inserted in the
     ' IC reader (ICcheckID, IC_Start): the purse on the card is rewritten and the re-issue logged.
     <Test> Public Sub ReissueWithTheIcReaderInEater()
