@@ -113,7 +113,7 @@ Public Class keyincredit
             ' DoEvents keeps the form responsive during long reads but allows re-entry, which the
             ' PConn.State checks guard against.
             Application.DoEvents()
-            Grid1.Rows.Add(Pcrs("vdate"), Pcrs("machno"), Pcrs("machser"), Pcrs("machine"), Pcrs("mach_no"), Pcrs("qty"))
+            Grid1.Rows.Add(Pcrs("vdate"), Pcrs("machno"), Pcrs("machser"), Pcrs("machine"), Pcrs("mach_no"), Pcrs("qty"), Pcrs("mark"))
 
 
         End While
@@ -238,8 +238,7 @@ Public Class keyincredit
         ' Only column 5 (the credit count) is edited, through TextBox1 laid over the cell. The
         ' grid is disabled so the current cell cannot move until Enter commits.
         If TextBox1.Visible = False And Grid1.CurrentCell.ColumnIndex = 5 Then
-            ' Column 6 holds mark; "*" marks an imported count that must not change. Rows filled
-            ' at load have no mark cell value, because the load adds only six cells.
+            ' Column 6 holds mark; "*" marks an imported count that must not change.
             If (Grid1.CurrentRow.Cells(6).Value = "*") Then MsgBox("已匯入開箱無法修改", , "Error") : Exit Sub
 
             Dim R As Rectangle

@@ -303,6 +303,21 @@ Public Class KeyinSystemTests
         f.Close()
     End Sub
 
+    ' A count imported from the box opening (mark '*') listed on opening can't be edited.
+    <Test> Public Sub KeyincreditRefusesToEditAnImportedCountListedOnOpening()
+        Menu()
+        Exec("PCOIN", "insert into elecoins (machno, machser, machine, mach_no, qty, vdate, ban, mark) values ('KIC02', '1', 'Kc', 'KMI1', 5, ?, '*', '*')", Format(Today, "yyyy-MM") & "-01")
+        Dim f = Open("Keyin06ToolStripMenuItem", "keyincredit")
+        Dim g = Grid(f)
+        g.CurrentCell = g.Rows(RowOf(g, 4, "KMI1")).Cells(5)
+        Dialogs.Start()
+        Handler(f, "Grid1_DoubleClick")
+        Dialogs.Stop()
+        Assert.That(Dialogs.Seen, Has.Some.Contains("已匯入開箱無法修改"))
+        Assert.That(Ctl(f, "TextBox1").Visible, [Is].False)
+        f.Close()
+    End Sub
+
 
     Private Shared Function ScalarDb(db As String, sql As String) As Object
         Using conn As New Odbc.OdbcConnection("Driver=MariaDB Unicode;Server=127.0.0.1;Port=3306;Database=" & db & ";User=alderix;Password=alderix")
