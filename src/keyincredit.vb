@@ -186,13 +186,12 @@ Public Class keyincredit
         If machine = "" Then Exit Sub
         PConn = New OdbcConnection(PCOINStr)
         PConn.Open()
-        ' The duplicate check uses the code as typed; the machcurr lookup below uses the
-        ' upper-cased code.
+        ' The duplicate check and the machcurr lookup below both use the upper-cased code.
+        machine = UCase(machine)
         SQL = "select * from elecoins where vdate=? and machno=?"
         pConnCom = New OdbcCommand(SQL, PConn)
         pConnCom.Parameters.AddWithValue("@vdate", vdate)
         pConnCom.Parameters.AddWithValue("@machno", machine)
-        machine = UCase(machine)
 
         Pcrs = pConnCom.ExecuteReader()
         If Pcrs.Read() Then
