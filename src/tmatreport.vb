@@ -73,6 +73,9 @@ Public Class tmatreport
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' DoEvents in the read loop lets this button be clicked again mid-search; an open Conn
+        ' means that search is still reading, so the second click returns.
+        If Conn.State = ConnectionState.Open Then Exit Sub
         Try
             Conn = New OdbcConnection(VNGiftStr)         '連上DSN
             Conn.Open()
@@ -83,6 +86,7 @@ Public Class tmatreport
         End Try
 
         ' Rows and totals are reset so a new search does not add onto the last one.
+        Try
         Grid1.Rows.Clear()
         tqty.Text = 0
         used.Text = 0
@@ -99,7 +103,9 @@ Public Class tmatreport
             Grid1.Rows.Add(rs("date"), rs("giftno"), rs("gift"), Math.Round(rs("avepri"), 5), rs("prestk"), Math.Round(rs("precost"), 2), rs("rqty"), rs("restcost"), rs("sale"), rs("salecost"), rs("returnqty"), rs("rtncost"), rs("beuse"), rs("stock"), rs("stock") - rs("talking"), rs("talking"), Math.Round(rs("avepri") * rs("talking"), 2))
         End While
         rs.Close()
+        Finally
         Conn.Close()
+        End Try
 
     End Sub
 

@@ -225,6 +225,23 @@ Public Class ReportInquireTests
         Assert.That(r(0), Does.EndWith("|8|2|6|9"))
         f.Close()
     End Sub
+
+    ' A second click on search while the rows are still being read leaves the first search to finish alone.
+    <Test> Public Sub TmatreportSearchClickedAgainWhileReadingListsTheYearOnce()
+        Exec("WINGIFT", "insert into matstock (logbrano,date,giftno,gift,rqty,beuse) values ('001','201601','MAT8','Glue',1,1),('001','201602','MAT8','Glue',2,1),('001','201603','MAT8','Glue',3,1)")
+        Dim f = Open("report07ToolStripMenuItem", "tmatreport")
+        SetText(f, "yy", "2016", "giftno", "MAT8")
+        Dim again As New Timer With {.Interval = 1}
+        AddHandler again.Tick, Sub()
+                                   again.Stop()
+                                   Click(f, "Button1")
+                               End Sub
+        again.Start()
+        Click(f, "Button1")
+        Assert.That(Rows(f, "Grid1").Count, [Is].EqualTo(3))
+        Assert.That(Ctl(f, "tqty").Text, [Is].EqualTo("6"))
+        f.Close()
+    End Sub
     ' --- Inquire ---
 
     Private Shared Sub Range(f As Form, b As String, e As String)
