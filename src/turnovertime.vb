@@ -246,6 +246,10 @@ Public Class turnovertime
     End Sub
 
     Private Sub machdata_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles machdata.SelectedIndexChanged
+        ' An open PConn means a query is still reading (DoEvents lets this pick through), so the
+        ' pick returns rather than replacing its connection, reader and filter; the same in the
+        ' serial and coin slot pickers.
+        If PConn.State = ConnectionState.Open Then Exit Sub
         coinno.Items.Clear()
         coinno.Text = ""
         machser.Items.Clear()
@@ -295,6 +299,7 @@ Public Class turnovertime
     End Sub
 
     Private Sub machser_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles machser.SelectedIndexChanged
+        If PConn.State = ConnectionState.Open Then Exit Sub
         coinno.Items.Clear()
         coinno.Text = ""
         coinno.Items.Add("")
@@ -342,6 +347,7 @@ Public Class turnovertime
     End Sub
 
     Private Sub mach_no_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles coinno.SelectedIndexChanged
+        If PConn.State = ConnectionState.Open Then Exit Sub
         ' A blank coin slot keeps whatever filter the serial selection built.
         If Trim(coinno.Text) = "" Then : Else
             Mach_X = coinno.Text

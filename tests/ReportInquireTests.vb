@@ -1008,6 +1008,26 @@ Public Class ReportInquireTests
         Dialogs.Stop()
     End Sub
 
+    ' A machine picked while a query is still reading waits for that query; the query counts every machine as it began.
+    <Test> Public Sub TurnovertimeMachinePickedWhileAQueryReadsLeavesTheQueryWhole()
+        Menu()
+        Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('TY1','Emu','1','TY01','1')")
+        Exec("PCOIN", "insert into subelecoins (mach_no,qty,vdate,vtime) values ('TY01',3,'2016-09-19','10:00:00'),('TY02',5,'2016-09-19','11:00:00')")
+        Dim f = Open("Inquire05ToolStripMenuItem", "turnovertime")
+        Range(f, "2016-09-19", "2016-09-19")
+        Dim later As New Timer With {.Interval = 1}
+        AddHandler later.Tick, Sub()
+                                   later.Stop()
+                                   Pick(f, "machdata", "TY1-")
+                               End Sub
+        Dialogs.Start()
+        later.Start()
+        Click(f, "button1")
+        Dialogs.Stop()
+        Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("8"))
+        f.Close()
+    End Sub
+
     ' The pickers take the dates of the last query; hand-keyed points (ban '*') count only with 手動點數.
     <Test> Public Sub TotalmachAndHubcoinrateNarrowToAPickedSerialAndCoinSlot()
         Menu()
