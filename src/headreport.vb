@@ -213,6 +213,7 @@ Public Class headreport
         WinConn.Close()
         Grid1.Rows.Clear()
         PConn = New Odbc.OdbcConnection(PCOINStr)
+        Try
         PConn.Open()
         SQL = "select * from system"
         pConnCom = New Odbc.OdbcCommand(SQL, PConn)
@@ -343,7 +344,9 @@ Public Class headreport
             Next
         End While
         Pcrs.Close()
+        Finally
         PConn.Close()
+        End Try
         For NC = 0 To NB - 1
             Application.DoEvents()
             ' Val turns the stored strings back into numbers so the N0 and N1 column formats

@@ -504,6 +504,26 @@ Public Class ReportInquireTests
         f.Close()
     End Sub
 
+    ' A query that fails once (its table briefly gone) doesn't stop the next search.
+    <Test> Public Sub HeadreportSearchesAgainAfterAQueryFails()
+        Exec("PCOIN", "insert into elecoins (machno,machser,machine,mach_no,qty,lastbonus,vdate) values ('HR2','1','Crane','HRD02',3,0,'2012-10-02')")
+        Exec("PCOIN", "insert into realticket (machno,machser,machine,mach_no,qty,vdate) values ('HR2','1','Crane','HRD02',6,'2012-10-03')")
+        Dim f = Open("Inquire11ToolStripMenuItem", "headreport")
+        Range(f, "2012-10-01", "2012-10-31")
+        Dialogs.Start()
+        Exec("PCOIN", "rename table realticket to realticket_gone")
+        Try
+            Assert.That(Sub() Click(f, "button1"), Throws.Exception)
+        Finally
+            Exec("PCOIN", "rename table realticket_gone to realticket")
+        End Try
+        Click(f, "button1")
+        Dialogs.Stop()
+        Assert.That(Ctl(f, "realticket").Text, [Is].EqualTo("6"))
+        Assert.That(Rows(f, "Grid1"), Has.Some.Contains("HRD02"))
+        f.Close()
+    End Sub
+
     <Test> Public Sub VipturnoverSplitsMachinePlayByMemberKind()
         Exec("PCOIN", "insert into cardno (card_no,memberno) values ('VT1','X0R777'),('VT2','XNR778')")
         Exec("PCOIN", "insert into elecoins (card_no,mach_no,machno,qty,lastbonus,vdate) values ('VT1','VTM','V1',10,2,'2013-07-07'),('VT2','VTM','V1',3,0,'2013-07-07')")
