@@ -153,6 +153,7 @@ Public Class turnovertime
                 Grid1.Rows.Add(hh & ":00 ~ " & hh & ":59", 0, 0, 0, 0)
             Next
             PConn = New Odbc.OdbcConnection(PCOINStr)
+            Try
             PConn.Open()
             SQL = "select * from system"
             pConnCom = New Odbc.OdbcCommand(SQL, PConn)
@@ -237,7 +238,9 @@ Public Class turnovertime
                 realticket.Text = CStr(Val(realticket.Text) + Pcrs("tqty"))
             End While
             Pcrs.Close()
+            Finally
             PConn.Close()
+            End Try
             For j = 0 To Grid1.Rows.Count - 1
                 Grid1.Rows(j).Cells(5).Value = Val(Grid1.Rows(j).Cells(1).Value) * Val(UNPoint.Text) + Val(Grid1.Rows(j).Cells(2).Value) * Val(UNPrice.Text)
             Next
