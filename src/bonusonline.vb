@@ -449,7 +449,8 @@ Err_Han:
     End Sub
 
     ''' <summary>
-    ''' Recomputes bonusout for the range from the stored records and the F6/B handcard rows.
+    ''' Recomputes bonusout for the range from the stored records and the F6/B handcard rows. A
+    ''' record imported by Button2 (mark '*') is counted only through its handcard copy.
     ''' </summary>
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         byy.Text = Trim(Str(Val(byy.Text)))
@@ -480,7 +481,7 @@ Err_Han:
         WinConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO & "")
         WinConnCom.ExecuteNonQuery()
 
-        SQL = "select * from bonusonline where left(vtime,10)>=? and left(vtime,10)<=? order by vtime"
+        SQL = "select * from bonusonline where left(vtime,10)>=? and left(vtime,10)<=? and mark<>'*' order by vtime"
         pConnCom = New Odbc.OdbcCommand(SQL, pConn)
         pConnCom.Parameters.AddWithValue("bdate", bYYMMDD)
         pConnCom.Parameters.AddWithValue("edate", eYYMMDD)

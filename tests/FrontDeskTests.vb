@@ -511,6 +511,22 @@ Public Class FrontDeskTests
         f.Close()
     End Sub
 
+    ' bonusonline recompute: a record already imported into handcard (mark '*', with its F6/B
+    ' handcard copy) counts once.
+    <Test> Public Sub BonusonlineRecomputeCountsAnImportedRecordOnce()
+        Login()
+        Exec("PCOIN", "insert into bonusonline (vtime,memberid,machno,machine,ticket,mark) values ('2020-08-21 09:00:00','BI1','BX1','Claw',6,'*')")
+        Exec("WINGIFT", "insert into handcard (date,vtime,handkind,handname,cardkind,cardname,cardno,addtick,user,machno,machine,ban,memberno) values ('2020-08-21','2020-08-21 09:00:00','F6','Online','B','Bonus','BI1',6,'Auto','BX1','Claw','*','BI1')")
+        Exec("WINGIFT", "insert into teater (date,logbrano,bonusout) values ('2020-08-21','001',6)")
+        Dim f = Open("Front072ToolStripMenuItem", "bonusonline")
+        SetRange(f, "2020", "8", "21", "21")
+        Dialogs.Start()
+        Click(f, "Button5")
+        Dialogs.Stop()
+        Assert.That(Scalar("WINGIFT", "select bonusout from teater where date='2020-08-21' and logbrano='001'"), [Is].EqualTo(6))
+        f.Close()
+    End Sub
+
     ' bonusonline delete is for supervisors and administrators only: another user's click does nothing.
     <Test> Public Sub BonusonlineDeleteNeedsSupervisor()
         Dim lg = Login()
