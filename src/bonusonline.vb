@@ -162,7 +162,7 @@ Public Class bonusonline
             Do While doLoop
                 Application.DoEvents()
                 pageNum = pageNum + 1
-                URL = SmallURL & "/api/legacy/ticket/group?dt=" & y & "&mode=26&pl1no=" & userlogin.Branch_NO
+                URL = SmallURL & "/api/legacy/ticket/group?dt=" & y & "&mode=26&index=" & pageNum & "&pl1no=" & userlogin.Branch_NO
                 HttpClient = CreateObject("Microsoft.XMLHTTP")
                 HttpClient.open("GET", URL, False)
                 HttpClient.setRequestHeader("If-Modified-Since", "0")
