@@ -242,7 +242,7 @@ Public Class refillreport
             Total2 = 0
             Rate2Total = 0
             MONEY.Text = Val(MONEY.Text) + Pcrs.Item("tmoney")
-            SQL = "select * from refillcoins where  " & Cho & "left(vtime,10)=? and ban<>'*'"
+            SQL = "select * from refillcoins where  " & Cho & "left(vtime,10)=? and ban<>'*' and card_no<>''"
             pConnCom = New OdbcCommand(SQL, pConn)
             pConnCom.Parameters.AddWithValue("@vday", Pcrs.Item("tvtime").ToString())
             rs = pConnCom.ExecuteReader
