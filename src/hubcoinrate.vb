@@ -532,9 +532,9 @@ MyError:
                         End If
 
                     Else
-                        ' Coin_NO is reset for each candidate row. The value from the last lookup
-                        ' is reused below if no row matched. In this branch, machcurr is queried
-                        ' once per existing row until a match is found.
+                        ' Coin_NO is reset for each candidate row. In this branch, machcurr is
+                        ' queried once per existing row until a match is found. A new row below
+                        ' looks its slot up again, as there may have been no row to try.
                         Coin_NO = ""
                         If machser.Text <> "" Or coinno.Text <> "" Then
                             SQL = "select * from machcurr where mach_no=? and machno=? and machser=?"
@@ -571,6 +571,7 @@ MyError:
                         ShowTable(row, 0) = Pcrs.Item("machno")
                     Else
                         If machser.Text <> "" Or coinno.Text <> "" Then
+                            Coin_NO = "" & NewCommand("select coinno from machcurr where mach_no=? and machno=? and machser=?", PConn, Pcrs.Item("mach_no"), Pcrs.Item("machno"), Pcrs.Item("machser")).ExecuteScalar()
                             ShowTable(row, 0) = Pcrs.Item("machno") & "-" & Pcrs.Item("machser") & "-" & Coin_NO
                         Else
                             ShowTable(row, 0) = Pcrs.Item("machno") & "-" & Pcrs.Item("machser")
@@ -636,6 +637,7 @@ MyError:
                         ShowTable(row, 0) = Pcrs.Item("machno")
                     Else
                         If machser.Text <> "" Or coinno.Text <> "" Then
+                            Coin_NO = "" & NewCommand("select coinno from machcurr where mach_no=? and machno=? and machser=?", PConn, Pcrs.Item("mach_no"), Pcrs.Item("machno"), Pcrs.Item("machser")).ExecuteScalar()
                             ShowTable(row, 0) = Pcrs.Item("machno") & "-" & Pcrs.Item("machser") & "-" & Coin_NO
                         Else
                             ShowTable(row, 0) = Pcrs.Item("machno") & "-" & Pcrs.Item("machser")
@@ -701,6 +703,7 @@ MyError:
                         ShowTable(row, 0) = Pcrs.Item("machno")
                     Else
                         If machser.Text <> "" Or coinno.Text <> "" Then
+                            Coin_NO = "" & NewCommand("select coinno from machcurr where mach_no=? and machno=? and machser=?", PConn, Pcrs.Item("mach_no"), Pcrs.Item("machno"), Pcrs.Item("machser")).ExecuteScalar()
                             ShowTable(row, 0) = Pcrs.Item("machno") & "-" & Pcrs.Item("machser") & "-" & Coin_NO
                         Else
                             ShowTable(row, 0) = Pcrs.Item("machno") & "-" & Pcrs.Item("machser")
