@@ -310,9 +310,13 @@ Partial Public Class totalmach
                     ShowTable(i, 0) = Pcrs("machno")
                 Else
                     If machser.Text <> "" Or coinno.Text <> "" Then
-                        ' Coin_NO keeps whatever the last machcurr lookup in the search loop
-                        ' found. It stays empty when there was no row to search or no machcurr
-                        ' match.
+                        ' The slot is looked up for this row, as there may have been no row
+                        ' to search. It stays empty when machcurr has no match.
+                        pConnCom = New OdbcCommand("select coinno from machcurr where mach_no=? and machno=? and machser=?", PConn)
+                        pConnCom.Parameters.AddWithValue("@mach_no", Pcrs("mach_no"))
+                        pConnCom.Parameters.AddWithValue("@machno", Pcrs("machno"))
+                        pConnCom.Parameters.AddWithValue("@machser", Pcrs("machser"))
+                        Coin_NO = "" & pConnCom.ExecuteScalar()
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & IIf(Coin_NO = "", "", "-" & Coin_NO)
                     Else
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser")
@@ -394,6 +398,11 @@ Partial Public Class totalmach
                     ShowTable(i, 0) = Pcrs("machno")
                 Else
                     If machser.Text <> "" Or coinno.Text <> "" Then
+                        pConnCom = New OdbcCommand("select coinno from machcurr where mach_no=? and machno=? and machser=?", PConn)
+                        pConnCom.Parameters.AddWithValue("@mach_no", Pcrs("mach_no"))
+                        pConnCom.Parameters.AddWithValue("@machno", Pcrs("machno"))
+                        pConnCom.Parameters.AddWithValue("@machser", Pcrs("machser"))
+                        Coin_NO = "" & pConnCom.ExecuteScalar()
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & IIf(Coin_NO = "", "", "-" & Coin_NO)
                     Else
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser")
@@ -477,6 +486,11 @@ Partial Public Class totalmach
                     ShowTable(i, 0) = Pcrs("machno")
                 Else
                     If machser.Text <> "" Or coinno.Text <> "" Then
+                        pConnCom = New OdbcCommand("select coinno from machcurr where mach_no=? and machno=? and machser=?", PConn)
+                        pConnCom.Parameters.AddWithValue("@mach_no", Pcrs("mach_no"))
+                        pConnCom.Parameters.AddWithValue("@machno", Pcrs("machno"))
+                        pConnCom.Parameters.AddWithValue("@machser", Pcrs("machser"))
+                        Coin_NO = "" & pConnCom.ExecuteScalar()
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & IIf(Coin_NO = "", "", "-" & Coin_NO)
                     Else
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser")

@@ -653,17 +653,23 @@ Public Class ReportInquireTests
         f.Close()
     End Sub
 
-    ' With a serial chosen and no electronic coins, the coins-out and tickets-out of one slot
+    ' hubcoinrate / totalmach with a serial chosen and no electronic coins: the coins-out and tickets-out of one slot
     ' share one row keyed by that slot.
-    <Test> Public Sub HubcoinrateKeysASerialsRowsBySlotWithoutElectronicCoins()
+    <TestCase("Inquire17ToolStripMenuItem", "hubcoinrate")>
+    <TestCase("Inquire10ToolStripMenuItem", "totalmach")>
+    Public Sub SerialsRowsAreKeyedBySlotWithoutElectronicCoins(item As String, form As String)
+        For Each table In {"machcurr", "realcoins", "eleticket"}
+            Exec("PCOIN", "delete from " & table & " where mach_no='HZC01'")
+        Next
         Exec("PCOIN", "insert into machcurr (machno,machine,machser,mach_no,coinno) values ('HZ1','Drop','1','HZC01','2')")
         Exec("PCOIN", "insert into realcoins (machno,machser,machine,mach_no,qty,vdate) values ('HZ1','1','Drop','HZC01',5,'2013-11-02')")
         Exec("PCOIN", "insert into eleticket (machno,machser,machine,mach_no,qty,vdate) values ('HZ1','1','Drop','HZC01',3,'2013-11-03')")
-        Dim f = Open("Inquire17ToolStripMenuItem", "hubcoinrate")
-        Pick(f, "machdata", "HZ1-")
-        Pick(f, "machser", "1-HZ1")
+        Dim f = Open(item, form)
         Range(f, "2013-11-01", "2013-11-30")
         Dialogs.Start()
+        Click(f, "button1")
+        Pick(f, "machdata", "HZ1-")
+        Pick(f, "machser", "1-HZ1")
         Click(f, "button1")
         Dialogs.Stop()
         Assert.That(Rows(f, "Grid1").Select(Function(r) String.Join("|", r.Split("|"c).Take(5))), [Is].EqualTo({"HZ1-1-2|Drop|0|5|3"}))
