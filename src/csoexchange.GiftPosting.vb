@@ -34,7 +34,7 @@ Partial Public Class csoexchange
 
                     SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values (?,?,?,?,?,?,?,?,?,?)"
                     Args = New Object() {LogDay & " " & LogTime, Grid1.Rows(Dx).Cells(0).Value, _
-                        tTransfer(Grid1.Rows(Dx).Cells(1).Value), Val(Grid1.Rows(Dx).Cells(2).Value), _
+                        Grid1.Rows(Dx).Cells(1).Value, Val(Grid1.Rows(Dx).Cells(2).Value), _
                         Val(Grid1.Rows(Dx).Cells(3).Value), Cardname, Grid1.Rows(Dx).Cells(8).Value, memberno.Text, member_no.Text, Grid1.Rows(Dx).Cells(4).Value}
 
                     If Not EXCOME And kindclass.Text = "M" Then
@@ -44,12 +44,12 @@ Partial Public Class csoexchange
                         If Val(Grid1.Rows(Dx).Cells(6).Value) > 0 And Val(Grid1.Rows(Dx).Cells(6).Value) < Val(Grid1.Rows(Dx).Cells(2).Value) Then
                             SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values (?,?,?,?,?,?,?,?,?,?)"
                             Args = New Object() {LogDay & " " & LogTime, Grid1.Rows(Dx).Cells(0).Value, _
-                              tTransfer(Grid1.Rows(Dx).Cells(1).Value), Val(Grid1.Rows(Dx).Cells(6).Value), _
+                              Grid1.Rows(Dx).Cells(1).Value, Val(Grid1.Rows(Dx).Cells(6).Value), _
                               Val(Grid1.Rows(Dx).Cells(3).Value), Cardname, Grid1.Rows(Dx).Cells(8).Value, memberno.Text, member_no.Text, Grid1.Rows(Dx).Cells(4).Value}
                         Else
                             SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no,exrate) values (?,?,?,?,?,?,?,?,?,?)"
                             Args = New Object() {LogDay & " " & LogTime, Grid1.Rows(Dx).Cells(0).Value, _
-                            tTransfer(Grid1.Rows(Dx).Cells(1).Value), Val(Grid1.Rows(Dx).Cells(2).Value), _
+                            Grid1.Rows(Dx).Cells(1).Value, Val(Grid1.Rows(Dx).Cells(2).Value), _
                             Val(Grid1.Rows(Dx).Cells(3).Value), Cardname, Grid1.Rows(Dx).Cells(8).Value, memberno.Text, member_no.Text, Grid1.Rows(Dx).Cells(4).Value}
                         End If
                     End If
@@ -81,14 +81,14 @@ Partial Public Class csoexchange
 
                             SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,beuse,stock,talking) values (?,?,?,?,?,?,?,?,?,?);"
                             Args = New Object() {userlogin.Branch_NO, userlogin.Booth_No, _
-                         Grid1.Rows(Dx).Cells(0).Value, tTransfer(Grid1.Rows(Dx).Cells(1).Value), Val(Grid1.Rows(Dx).Cells(2).Value), _
+                         Grid1.Rows(Dx).Cells(0).Value, Grid1.Rows(Dx).Cells(1).Value, Val(Grid1.Rows(Dx).Cells(2).Value), _
                          rs("unpri"), rs("fstock"), _
                          Val(Grid1.Rows(Dx).Cells(3).Value), rs("talking") - Val(Grid1.Rows(Dx).Cells(3).Value), rs("talking") - Val(Grid1.Rows(Dx).Cells(3).Value)}
 
                         Else
                             SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,comeback,stock,talking) values (?,?,?,?,?,?,?,?,?,?);"
                             Args = New Object() {userlogin.Branch_NO, userlogin.Booth_No, _
-                          Grid1.Rows(Dx).Cells(0).Value, tTransfer(Grid1.Rows(Dx).Cells(1).Value), Val(Grid1.Rows(Dx).Cells(2).Value), _
+                          Grid1.Rows(Dx).Cells(0).Value, Grid1.Rows(Dx).Cells(1).Value, Val(Grid1.Rows(Dx).Cells(2).Value), _
                           rs("unpri"), rs("fstock"), _
                           Val(Grid1.Rows(Dx).Cells(3).Value), rs("talking") + Val(Grid1.Rows(Dx).Cells(3).Value), rs("talking") + Val(Grid1.Rows(Dx).Cells(3).Value)}
 

@@ -190,7 +190,7 @@ Partial Public Class csoexchange
                 SQL = "select * from mgift where logbrano =? and natcode=?"
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
                 WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
-                WinConnCom.Parameters.AddWithValue("@natcode", vgift_lib.tTransfer(exbarcode.Text))
+                WinConnCom.Parameters.AddWithValue("@natcode", exbarcode.Text)
                 Winrs = ExecLookup(WinConnCom)
                 If Winrs.Read Then
                     exbarcode.Text = Winrs("giftno")
@@ -211,7 +211,7 @@ Partial Public Class csoexchange
             "AND fgift.booth =? and fgift.giftno=? and fgift.logbrano=?"
             WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@booth", userlogin.Booth_No)
-            WinConnCom.Parameters.AddWithValue("@giftno", vgift_lib.tTransfer(exbarcode.Text))
+            WinConnCom.Parameters.AddWithValue("@giftno", exbarcode.Text)
             WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
             Winrs = ExecLookup(WinConnCom)
             If Winrs.Read Then

@@ -189,7 +189,7 @@ Partial Public Class csoposexchange
                     SQL = "select * from mgift where logbrano =? and natcode=?"
                     WinConnCom = New OdbcCommand(SQL, WinConn)
                     WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
-                    WinConnCom.Parameters.AddWithValue("@natcode", vgift_lib.tTransfer(exbarcode.Text))
+                    WinConnCom.Parameters.AddWithValue("@natcode", exbarcode.Text)
                     Winrs = WinConnCom.ExecuteReader()
                     If Winrs.Read() Then
                         exbarcode.Text = Winrs("giftno")
@@ -202,7 +202,7 @@ Partial Public Class csoposexchange
                 SQL = " SELECT mgift.*,fgift." & "talking 'tqty' From mgift, fgift WHERE fgift.logbrano = mgift.logbrano AND fgift.giftno = mgift.giftno AND fgift.booth =? and fgift.giftno=? and fgift.logbrano=?"
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 WinConnCom.Parameters.AddWithValue("@booth", userlogin.Booth_No)
-                WinConnCom.Parameters.AddWithValue("@giftno", vgift_lib.tTransfer(exbarcode.Text))
+                WinConnCom.Parameters.AddWithValue("@giftno", exbarcode.Text)
                 WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
                 Winrs = WinConnCom.ExecuteReader()
                 Dim i As Integer

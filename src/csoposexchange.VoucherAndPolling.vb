@@ -50,7 +50,7 @@ Partial Public Class csoposexchange
                     WinConnCom.Parameters.AddWithValue("?", userlogin.Branch_NO)
                     WinConnCom.Parameters.AddWithValue("?", userlogin.Booth_No)
                     WinConnCom.Parameters.AddWithValue("?", Grid1.Rows(j).Cells(0).Value & "")
-                    WinConnCom.Parameters.AddWithValue("?", vgift_lib.tTransfer(Grid1.Rows(j).Cells(1).Value) & "")
+                    WinConnCom.Parameters.AddWithValue("?", Grid1.Rows(j).Cells(1).Value & "")
                     WinConnCom.Parameters.AddWithValue("?", Val(Grid1.Rows(j).Cells(2).Value))
                     WinConnCom.Parameters.AddWithValue("?", rs("unpri"))
                     WinConnCom.Parameters.AddWithValue("?", rs("fstock"))

@@ -51,7 +51,7 @@ Partial Public Class exchange
                 SQL = "select * from mgift where logbrano = ? and natcode = ?"
                 WinConnCom = New OdbcCommand(SQL, WinConn)
                 WinConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
-                WinConnCom.Parameters.AddWithValue("natcode", tTransfer(exbarcode.Text))
+                WinConnCom.Parameters.AddWithValue("natcode", exbarcode.Text)
                 Winrs = WinConnCom.ExecuteReader()
                 If Winrs.Read Then
                     exbarcode.Text = Winrs("giftno")
@@ -70,7 +70,7 @@ Partial Public Class exchange
 
             WinConnCom = New OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("booth", userlogin.Booth_No)
-            WinConnCom.Parameters.AddWithValue("giftno", tTransfer(exbarcode.Text))
+            WinConnCom.Parameters.AddWithValue("giftno", exbarcode.Text)
             WinConnCom.Parameters.AddWithValue("logbrano", userlogin.Branch_NO)
             Winrs = WinConnCom.ExecuteReader()
             If Winrs.Read Then

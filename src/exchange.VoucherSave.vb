@@ -87,7 +87,7 @@ Partial Public Class exchange
                     ' rs is still open here because this insert reads unpri, fstock and talking
                     ' from it.
                     SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,beuse,stock,talking) values (?,?,?,?,'" & Val(Grid1.Rows(I).Cells(2).Value) & "'," & "'" & rs("unpri") & "','" & rs("fstock") & "','" & Val(Grid1.Rows(I).Cells(3).Value) & "','" & (rs("talking") - Val(Grid1.Rows(I).Cells(3).Value)) & "','" & (rs("talking") - Val(Grid1.Rows(I).Cells(3).Value)) & "');"
-                    dayValues = New Object() {userlogin.Branch_NO, userlogin.Booth_No, Grid1.Rows(I).Cells(0).Value, vgift_lib.tTransfer(Grid1.Rows(I).Cells(1).Value)}
+                    dayValues = New Object() {userlogin.Branch_NO, userlogin.Booth_No, Grid1.Rows(I).Cells(0).Value, Grid1.Rows(I).Cells(1).Value}
                 Else
                     ' An existing daylist row is only shifted by the quantity.
                     SQL = "update daylist set beuse=beuse+'" & Val(Grid1.Rows(I).Cells(3).Value) & "',stock=stock-'" & Val(Grid1.Rows(I).Cells(3).Value) & "',talking=talking-'" & Val(Grid1.Rows(I).Cells(3).Value) & "' where booth =? and giftno=? and logbrano=?"

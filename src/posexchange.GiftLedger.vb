@@ -36,7 +36,7 @@ Partial Public Class posexchange
                     SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no) " & _
                             "values (?,?,?,?,?,?,?,?,?)"
                     sqlArgs = New Object() {LogDay & " " & LogTime, Grid1.Rows(iRows).Cells(0).Value, _
-                            tTransfer(Grid1.Rows(iRows).Cells(1).Value), Val(Grid1.Rows(iRows).Cells(2).Value), _
+                            Grid1.Rows(iRows).Cells(1).Value, Val(Grid1.Rows(iRows).Cells(2).Value), _
                             Val(Grid1.Rows(iRows).Cells(3).Value), Cardname, "", memberno.Text, member_no.Text}
                     ' For kind class "M" the row is flagged with "*" in ban. Its ticket value
                     ' comes from column 5 when that is positive, otherwise from column 2.
@@ -45,13 +45,13 @@ Partial Public Class posexchange
                             SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no) " & _
                             "values (?,?,?,?,?,?,?,?,?)"
                             sqlArgs = New Object() {LogDay & " " & LogTime, Grid1.Rows(iRows).Cells(0).Value, _
-                            tTransfer(Grid1.Rows(iRows).Cells(1).Value), Val(Grid1.Rows(iRows).Cells(5).Value), _
+                            Grid1.Rows(iRows).Cells(1).Value, Val(Grid1.Rows(iRows).Cells(5).Value), _
                             Val(Grid1.Rows(iRows).Cells(3).Value), Cardname, "*", memberno.Text, member_no.Text}
                         Else
                             SQL = "insert into EXGLIST (vtime,giftno,gift,untick,qty,cardno,ban,memberno,member_no) " & _
                                         "values (?,?,?,?,?,?,?,?,?)"
                             sqlArgs = New Object() {LogDay & " " & LogTime, Grid1.Rows(iRows).Cells(0).Value, _
-                                        tTransfer(Grid1.Rows(iRows).Cells(1).Value), Val(Grid1.Rows(iRows).Cells(2).Value), _
+                                        Grid1.Rows(iRows).Cells(1).Value, Val(Grid1.Rows(iRows).Cells(2).Value), _
                                         Val(Grid1.Rows(iRows).Cells(3).Value), Cardname, "*", memberno.Text, member_no.Text}
                         End If
 
@@ -84,13 +84,13 @@ Partial Public Class posexchange
                         If EXCOME = False Then
                             SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,beuse,stock,talking) values (?,?,?,?,?,?,?,?,?,?);"
                             sqlArgs = New Object() {userlogin.Branch_NO, userlogin.Booth_No, Grid1.Rows(iRows).Cells(0).Value, _
-                            tTransfer(Grid1.Rows(iRows).Cells(1).Value), Val(Grid1.Rows(iRows).Cells(2).Value), _
+                            Grid1.Rows(iRows).Cells(1).Value, Val(Grid1.Rows(iRows).Cells(2).Value), _
                             rs.Item("unpri"), rs.Item("fstock"), Val(Grid1.Rows(iRows).Cells(3).Value), _
                              rs.Item("talking") - Val(Grid1.Rows(iRows).Cells(3).Value), rs.Item("talking") - Val(Grid1.Rows(iRows).Cells(3).Value)}
                         Else
                             SQL = "insert into daylist (logbrano,booth,giftno,gift,untick,unpri,prestk,comeback,stock,talking) values (?,?,?,?,?,?,?,?,?,?);"
                             sqlArgs = New Object() {userlogin.Branch_NO, userlogin.Booth_No, Grid1.Rows(iRows).Cells(0).Value, _
-                            tTransfer(Grid1.Rows(iRows).Cells(1).Value), Val(Grid1.Rows(iRows).Cells(2).Value), _
+                            Grid1.Rows(iRows).Cells(1).Value, Val(Grid1.Rows(iRows).Cells(2).Value), _
                             rs.Item("unpri"), rs.Item("fstock"), Val(Grid1.Rows(iRows).Cells(3).Value), _
                              rs.Item("talking") + Val(Grid1.Rows(iRows).Cells(3).Value), rs.Item("talking") + Val(Grid1.Rows(iRows).Cells(3).Value)}
                         End If

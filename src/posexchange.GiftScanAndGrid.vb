@@ -34,7 +34,7 @@ Partial Public Class posexchange
              "AND fgift.booth =? and fgift.giftno=? and fgift.logbrano=?"
             WinConnCom = New OdbcCommand(SQL, WinConn)
             WinConnCom.Parameters.AddWithValue("@booth", userlogin.Booth_No)
-            WinConnCom.Parameters.AddWithValue("@giftno", CStr(vgift_lib.tTransfer(exbarcode.Text)))
+            WinConnCom.Parameters.AddWithValue("@giftno", exbarcode.Text)
             WinConnCom.Parameters.AddWithValue("@logbrano", userlogin.Branch_NO)
             Winrs = ExecLookup(WinConnCom)
             If Winrs.Read Then

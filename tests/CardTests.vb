@@ -846,6 +846,27 @@ Public Class CardTests
         End Try
     End Sub
 
+    ' exchange / posexchange: a gift whose name holds an apostrophe, exchanged with the card's tickets, keeps its name
+    ' as it is in EXGLIST and the day list.
+    <TestCase(0, "exchange")>
+    <TestCase(1, "posexchange")>
+    Public Sub ExchangeAGiftNamedWithAnApostrophe(pos As Integer, form As String)
+        Dim n = Uniq(), gift = "GA" & n.ToString("000000"), member = "TA" & n
+        Exec("WINGIFT", "insert into mgift (logbrano,giftno,gift,untick,sectick,unpri,stock) values ('001',?,'Kid''s gift',50,'50',10,5)", gift)
+        Exec("WINGIFT", "insert into fgift (logbrano,giftno,gift,booth,talking,stock,untick,unpri) values ('001',?,'Kid''s gift',?,5,5,50,10)", gift, Booth())
+        Exec("PCOIN", "insert into cardno (cardno,storeno,cardkind,memberno,lastticket) values (?,7,'C',?,500)", n, member)
+        Dim f = Desk("Front02ToolStripMenuItem", form, "T", pos)
+        Click(f, "Button2")
+        Enter(Ctl(f, "exbarcode"), gift)
+        Click(f, "Button4")
+        Place(CardFile, Card("M", member, 7, n, 500))
+        Assert.That(WaitUntil(Function() CInt(Scalar("WINGIFT", "select talking from fgift where giftno=?", gift)) = 4, 8000), [Is].True, String.Join(" | ", Dialogs.Seen))
+        Assert.That(Scalar("WINGIFT", "select gift from exglist where giftno=?", gift), [Is].EqualTo("Kid's gift"))
+        Assert.That(Scalar("WINGIFT", "select gift from daylist where giftno=?", gift), [Is].EqualTo("Kid's gift"))
+        Click(f, "Button2")
+        f.Hide()
+    End Sub
+
     ' csoeater / csoposeater F2: after the staff ID card, the tickets keyed in go onto the member card,
     ' logged in HANDCARD and added to the day's tickout.
     <TestCase("C", 0, "csoeater")>
