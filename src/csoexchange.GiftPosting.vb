@@ -4,16 +4,6 @@ Partial Public Class csoexchange
 #Region "衛哨贈品兌換"
 
     ''' <summary>
-    ''' ODBC placeholders are positional, so the values must be passed in the same order as the "?"
-    ''' marks in SQL. Each value is sent as a string, and Nothing becomes "".
-    ''' </summary>
-    Private Sub AddArgs(ByVal ParamArray Args() As Object)
-        For Each Arg As Object In Args
-            WinConnCom.Parameters.AddWithValue("?", "" & Arg)
-        Next
-    End Sub
-
-    ''' <summary>
     ''' Commits the gift rows in Grid1 for the current member. When EXCOME is False the rows are
     ''' redeemed, which subtracts from stock. When it is True the rows are returned, which adds back
     ''' to stock. The screen is then reset for the next sale.
@@ -55,14 +45,14 @@ Partial Public Class csoexchange
                     End If
 
                     WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-                    AddArgs(Args)
+                    AddArgs(WinConnCom, Args)
                     WinConnCom.ExecuteNonQuery()
                 Else
 
                 End If
                 SQL = "select * from fgift where giftno=? and logbrano=? and  booth=?"
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-                AddArgs(Grid1.Rows(Dx).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
+                AddArgs(WinConnCom, Grid1.Rows(Dx).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
                 rs = WinConnCom.ExecuteReader
                 If rs.Read Then
 
@@ -70,7 +60,7 @@ Partial Public Class csoexchange
                     SQL = "select * from daylist where booth =? and giftno=? and logbrano=?"
 
                     WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-                    AddArgs(userlogin.Booth_No, Grid1.Rows(Dx).Cells(0).Value, userlogin.Branch_NO)
+                    AddArgs(WinConnCom, userlogin.Booth_No, Grid1.Rows(Dx).Cells(0).Value, userlogin.Branch_NO)
                     rs1 = WinConnCom.ExecuteReader
                     ' The first movement of the day creates the daylist row. It takes prestk from
                     ' fgift.fstock, and sets stock and talking to fgift.talking minus the quantity
@@ -110,7 +100,7 @@ Partial Public Class csoexchange
                         End If
                     End If
                     WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-                    AddArgs(Args)
+                    AddArgs(WinConnCom, Args)
                     WinConnCom.ExecuteNonQuery()
                     rs1.Close()
                 End If
@@ -129,7 +119,7 @@ Partial Public Class csoexchange
                 WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
                 ' The quantity appears three times to fill the three SET placeholders, and the key
                 ' values follow.
-                AddArgs(Val(Grid1.Rows(Dx).Cells(3).Value), Val(Grid1.Rows(Dx).Cells(3).Value), Val(Grid1.Rows(Dx).Cells(3).Value), Grid1.Rows(Dx).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
+                AddArgs(WinConnCom, Val(Grid1.Rows(Dx).Cells(3).Value), Val(Grid1.Rows(Dx).Cells(3).Value), Val(Grid1.Rows(Dx).Cells(3).Value), Grid1.Rows(Dx).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
                 WinConnCom.ExecuteNonQuery()
             End If
         Next
@@ -137,7 +127,7 @@ Partial Public Class csoexchange
         ' when Tcost is 0.
         SQL = "select * from totalrate where logbrano=? and date=? and kindno='A'"
         WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-        AddArgs(userlogin.Branch_NO, YY & "/" & MM)
+        AddArgs(WinConnCom, userlogin.Branch_NO, YY & "/" & MM)
         rs = WinConnCom.ExecuteReader
         If Not rs.Read Then
             SQL = "insert into totalrate (logbrano,date,kindno,lottcost) values (?,?,'A',?)"
@@ -150,7 +140,7 @@ Partial Public Class csoexchange
 
 
         WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-        AddArgs(Args)
+        AddArgs(WinConnCom, Args)
         WinConnCom.ExecuteNonQuery()
         rs.Close()
 
@@ -159,7 +149,7 @@ Partial Public Class csoexchange
         SQL = "select * from teater where date=? and logbrano=?"
 
         WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-        AddArgs(LogDay, userlogin.Branch_NO)
+        AddArgs(WinConnCom, LogDay, userlogin.Branch_NO)
         rs = WinConnCom.ExecuteReader
 
 
@@ -179,7 +169,7 @@ Partial Public Class csoexchange
             Args = New Object() {ToTalPoint, LogDay, userlogin.Branch_NO}
         End If
         WinConnCom = New Odbc.OdbcCommand(SQL, WinConn)
-        AddArgs(Args)
+        AddArgs(WinConnCom, Args)
         WinConnCom.ExecuteNonQuery()
         rs.Close()
 

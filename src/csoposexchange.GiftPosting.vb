@@ -2,16 +2,6 @@ Imports System.Data.Odbc
 Partial Public Class csoposexchange
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' ODBC binds the "?" marks by position, so the values go in the order of the marks in SQL.
-    ''' Each is sent as the text it gave when joined into SQL, and Nothing becomes "".
-    ''' </summary>
-    Private Sub AddArgs(ByVal ParamArray Args() As Object)
-        For Each Arg As Object In Args
-            WinConnCom.Parameters.AddWithValue("?", "" & Arg)
-        Next
-    End Sub
-
     Public Sub DeGift()
         Dim i, j As Integer
         Dim Args As Object()
@@ -33,19 +23,19 @@ Partial Public Class csoposexchange
                         End If
                     End If
                     WinConnCom = New OdbcCommand(SQL, WinConn)
-                    AddArgs(Args)
+                    AddArgs(WinConnCom, Args)
                     WinConnCom.ExecuteNonQuery()
                 Else
                 End If
                 SQL = "select * from fgift where giftno=? and logbrano=? and  booth=?"
                 WinConnCom = New OdbcCommand(SQL, WinConn)
-                AddArgs(Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
+                AddArgs(WinConnCom, Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
                 rs = WinConnCom.ExecuteReader
                 If rs.Read Then
 
                     SQL = "select * from daylist where booth =? and giftno=? and logbrano=?"
                     WinConnCom = New OdbcCommand(SQL, WinConn)
-                    AddArgs(userlogin.Booth_No, Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO)
+                    AddArgs(WinConnCom, userlogin.Booth_No, Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO)
                     rs1 = WinConnCom.ExecuteReader
                     If rs1.Read = False Then
                         If EXCOME = False Then
@@ -65,7 +55,7 @@ Partial Public Class csoposexchange
                         End If
                     End If
                     WinConnCom = New OdbcCommand(SQL, WinConn)
-                    AddArgs(Args)
+                    AddArgs(WinConnCom, Args)
                     WinConnCom.ExecuteNonQuery()
                     rs1.Close()
                 End If
@@ -76,14 +66,14 @@ Partial Public Class csoposexchange
                     SQL = "update fgift set stock=stock+?,talking=talking+?,comeback=comeback+? where giftno=? and logbrano=? and  booth=?"
                 End If
                 WinConnCom = New OdbcCommand(SQL, WinConn)
-                AddArgs(Val(Grid1.Rows(i).Cells(3).Value), Val(Grid1.Rows(i).Cells(3).Value), Val(Grid1.Rows(i).Cells(3).Value), Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
+                AddArgs(WinConnCom, Val(Grid1.Rows(i).Cells(3).Value), Val(Grid1.Rows(i).Cells(3).Value), Val(Grid1.Rows(i).Cells(3).Value), Grid1.Rows(i).Cells(0).Value, userlogin.Branch_NO, userlogin.Booth_No)
                 WinConnCom.ExecuteNonQuery()
             End If
         Next i
 
         SQL = "select * from totalrate where logbrano=? and date=? and kindno='A'"
         WinConnCom = New OdbcCommand(SQL, WinConn)
-        AddArgs(userlogin.Branch_NO, YY & "/" & MM)
+        AddArgs(WinConnCom, userlogin.Branch_NO, YY & "/" & MM)
         rs = WinConnCom.ExecuteReader
         If rs.Read = False Then
             SQL = "insert into totalrate (logbrano,date,kindno,lottcost) values (?,?,'A',?)"
@@ -93,13 +83,13 @@ Partial Public Class csoposexchange
             Args = New Object() {Tcost, userlogin.Branch_NO, YY & "/" & MM}
         End If
         WinConnCom = New OdbcCommand(SQL, WinConn)
-        AddArgs(Args)
+        AddArgs(WinConnCom, Args)
         WinConnCom.ExecuteNonQuery()
         rs.Close()
 
         SQL = "select * from teater where date=? and logbrano=?"
         WinConnCom = New OdbcCommand(SQL, WinConn)
-        AddArgs(LogDay, userlogin.Branch_NO)
+        AddArgs(WinConnCom, LogDay, userlogin.Branch_NO)
         rs = WinConnCom.ExecuteReader
         If rs.Read = False Then
             If EXCOME = False Then
@@ -117,7 +107,7 @@ Partial Public Class csoposexchange
             Args = New Object() {ToTalPoint, LogDay, userlogin.Branch_NO}
         End If
         WinConnCom = New OdbcCommand(SQL, WinConn)
-        AddArgs(Args)
+        AddArgs(WinConnCom, Args)
         WinConnCom.ExecuteNonQuery()
         rs.Close()
 

@@ -312,11 +312,7 @@ Partial Public Class totalmach
                     If machser.Text <> "" Or coinno.Text <> "" Then
                         ' The slot is looked up for this row, as there may have been no row
                         ' to search. It stays empty when machcurr has no match.
-                        pConnCom = New OdbcCommand("select coinno from machcurr where mach_no=? and machno=? and machser=?", PConn)
-                        pConnCom.Parameters.AddWithValue("@mach_no", Pcrs("mach_no"))
-                        pConnCom.Parameters.AddWithValue("@machno", Pcrs("machno"))
-                        pConnCom.Parameters.AddWithValue("@machser", Pcrs("machser"))
-                        Coin_NO = "" & pConnCom.ExecuteScalar()
+                        Coin_NO = SlotOf(Pcrs)
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & IIf(Coin_NO = "", "", "-" & Coin_NO)
                     Else
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser")
@@ -398,11 +394,7 @@ Partial Public Class totalmach
                     ShowTable(i, 0) = Pcrs("machno")
                 Else
                     If machser.Text <> "" Or coinno.Text <> "" Then
-                        pConnCom = New OdbcCommand("select coinno from machcurr where mach_no=? and machno=? and machser=?", PConn)
-                        pConnCom.Parameters.AddWithValue("@mach_no", Pcrs("mach_no"))
-                        pConnCom.Parameters.AddWithValue("@machno", Pcrs("machno"))
-                        pConnCom.Parameters.AddWithValue("@machser", Pcrs("machser"))
-                        Coin_NO = "" & pConnCom.ExecuteScalar()
+                        Coin_NO = SlotOf(Pcrs)
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & IIf(Coin_NO = "", "", "-" & Coin_NO)
                     Else
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser")
@@ -486,11 +478,7 @@ Partial Public Class totalmach
                     ShowTable(i, 0) = Pcrs("machno")
                 Else
                     If machser.Text <> "" Or coinno.Text <> "" Then
-                        pConnCom = New OdbcCommand("select coinno from machcurr where mach_no=? and machno=? and machser=?", PConn)
-                        pConnCom.Parameters.AddWithValue("@mach_no", Pcrs("mach_no"))
-                        pConnCom.Parameters.AddWithValue("@machno", Pcrs("machno"))
-                        pConnCom.Parameters.AddWithValue("@machser", Pcrs("machser"))
-                        Coin_NO = "" & pConnCom.ExecuteScalar()
+                        Coin_NO = SlotOf(Pcrs)
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser") & IIf(Coin_NO = "", "", "-" & Coin_NO)
                     Else
                         ShowTable(i, 0) = Pcrs("machno") & "-" & Pcrs("machser")
@@ -658,4 +646,13 @@ Partial Public Class totalmach
         End Try
 
     End Sub
+
+    ' The coin slot that machcurr gives a result row's machine and serial; "" when it has none.
+    Private Function SlotOf(ByVal row As OdbcDataReader) As String
+        pConnCom = New OdbcCommand("select coinno from machcurr where mach_no=? and machno=? and machser=?", PConn)
+        pConnCom.Parameters.AddWithValue("@mach_no", row("mach_no"))
+        pConnCom.Parameters.AddWithValue("@machno", row("machno"))
+        pConnCom.Parameters.AddWithValue("@machser", row("machser"))
+        Return "" & pConnCom.ExecuteScalar()
+    End Function
 End Class

@@ -312,6 +312,14 @@ Module vgift_lib
         End If
     End Function
 
+    ' ODBC binds the "?" marks by position, so the values go in the order of the marks in the SQL.
+    ' Each is sent as the text it gave when joined into SQL, and Nothing becomes "".
+    Public Sub AddArgs(ByVal cmd As Odbc.OdbcCommand, ByVal ParamArray Args() As Object)
+        For Each Arg As Object In Args
+            cmd.Parameters.AddWithValue("?", "" & Arg)
+        Next
+    End Sub
+
     ' Runs a lookup and closes its connection when the query fails, so later scans are not dropped
     ' as busy by the open-connection check.
     Public Function ExecLookup(ByVal cmd As Odbc.OdbcCommand) As Odbc.OdbcDataReader
