@@ -92,8 +92,8 @@ Public Class bonusonline
         Dim kkk As Long
 
         ' An open pConn doubles as a busy flag. DoEvents inside the loops lets the user click
-        ' again, and this check stops a second download, import, query or delete from starting
-        ' while one runs. Button5 has no such check.
+        ' again, and this check stops a second download, import, query, delete or recompute from
+        ' starting while one runs.
         If pConn.State = ConnectionState.Open Then Exit Sub
 
 
@@ -453,6 +453,8 @@ Err_Han:
     ''' record imported by Button2 (mark '*') is counted only through its handcard copy.
     ''' </summary>
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
+        If pConn.State = ConnectionState.Open Then Exit Sub
+
         byy.Text = Trim(Str(Val(byy.Text)))
         bmm.Text = Microsoft.VisualBasic.Right("00" & Trim(bmm.Text), 2)
         bdd.Text = Microsoft.VisualBasic.Right("00" & Trim(bdd.Text), 2)

@@ -527,6 +527,28 @@ Public Class FrontDeskTests
         f.Close()
     End Sub
 
+    ' bonusonline recompute clicked again while it runs: the second click returns and the first finishes alone.
+    <Test> Public Sub BonusonlineRecomputeClickedAgainWhileRunningFinishesOnce()
+        Login()
+        Exec("PCOIN", "insert into bonusonline (vtime,memberid,machno,machine,ticket,mark) values ('2020-08-23 09:00:00','BA1','BX1','Claw',1,'B'),('2020-08-23 09:01:00','BA2','BX1','Claw',2,'B'),('2020-08-23 09:02:00','BA3','BX1','Claw',3,'B')")
+        Exec("WINGIFT", "insert into handcard (date,vtime,handkind,cardkind,addtick) values ('2020-08-23','2020-08-23 10:00:00','F6','B',4),('2020-08-23','2020-08-23 10:01:00','F6','B',5)")
+        Dim f = Open("Front072ToolStripMenuItem", "bonusonline")
+        SetRange(f, "2020", "8", "23", "23")
+        Dim again As New Timer With {.Interval = 1}
+        AddHandler again.Tick, Sub()
+                                   again.Stop()
+                                   Click(f, "Button5")
+                               End Sub
+        Dialogs.Start()
+        again.Start()
+        Click(f, "Button5")
+        again.Stop()
+        Dialogs.Stop()
+        Assert.That(Scalar("WINGIFT", "select bonusout from teater where date='2020-08-23' and logbrano='001'"), [Is].EqualTo(15))
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
+        f.Close()
+    End Sub
+
     ' bonusonline delete is for supervisors and administrators only: another user's click does nothing.
     <Test> Public Sub BonusonlineDeleteNeedsSupervisor()
         Dim lg = Login()
