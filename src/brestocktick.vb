@@ -353,7 +353,7 @@ Public Class brestocktick
 
         Me.Grid2.Enabled = False
 
-        If Grid2.CurrentRow.Cells(0).Value = "CARD" Or Grid2.CurrentRow.Cells(0).Value = "PAPER" Then
+        If Grid2.CurrentRow.Cells(0).Value <> "TICKET" Then
             If Year(rdate.Text) <> Year(Workmon) Or Month(rdate.Text) <> Month(Workmon) Then
                 MsgBox(GLanguage.GLang(userlogin.Area_Loca, "msgworkmon") & Year(Workmon) & "/" & Month(Workmon), , GLanguage.GLang(userlogin.Area_Loca, "msgworkerror"))
                 Me.Grid2.Enabled = True

@@ -1438,6 +1438,28 @@ Public Class DataDayTests
         Assert.That(Ctl(f, "floatno").Text, [Is].EqualTo("2302" & code & "1"))
         f.Close()
     End Sub
+    ' brestocktick Button7: an ordinary line is deleted in the work month, as it was added, though the ticket month has moved on.
+    <Test> Public Sub BrestocktickDeletesAnOrdinaryLineInTheWorkMonth()
+        Dim slip = Format(Today, "yyMM") & "8002"
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001',?,'7',?,'B79','Ninth',10)", Today10, slip)
+        Exec("WINGIFT", "insert into restock (logbrano,ban,floatno,giftno,gift,unpri,qty,vtime,date,compno) values ('001','7',?,'BTK4','Mop',2,5,'2026-01-01 10:00:00',?,'B79')", slip, Today10)
+        Exec("WINGIFT", "insert into tmat (giftno,gift,unit,unpri,logbrano,stock,talking) values ('BTK4','Mop','pc',2,'001',5,5)")
+        Exec("WINGIFT", "update logstore set tickmon=? where brano='001'", Format(DateAdd("m", 1, Today), "yyyy-MM-01"))
+        Try
+            Dim f = Open("Rest04ToolStripMenuItem", "brestocktick")
+            Click(f, "Button2")
+            SetText(f, "sfloatno", slip, "scompno", "B79")
+            Click(f, "Button13")
+            Click(f, "Button3")
+            Dialogs.Start(DialogResult.Yes)
+            Click(f, "Button7")
+            Assert.That(Scalar("WINGIFT", "select count(*) from restock where floatno=? and ban='7'", slip), [Is].EqualTo(0))
+            f.Close()
+        Finally
+            Exec("WINGIFT", "update logstore set tickmon=? where brano='001'", Format(Today, "yyyy-MM-01"))
+        End Try
+    End Sub
+
     ' brestocktick Button7: a line the store no longer holds (tmat) is not deleted.
     <Test> Public Sub BrestocktickKeepsALineTheStoreNoLongerHolds()
         Dim slip = Format(Today, "yyMM") & "8001"
