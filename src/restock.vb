@@ -514,12 +514,14 @@ L0:
                             MsgBox(GLang(userlogin.Area_Loca, "msgstocklow"), , GLang(userlogin.Area_Loca, "msgerror"))
                             rs.Close()
                             Conn.Close()
+                            Grid2.Enabled = True
                             Exit Sub
                         End If
                     Else
                         MsgBox(GLang(userlogin.Area_Loca, "msgseekerror"), , GLang(userlogin.Area_Loca, "msgerror"))
                         rs.Close()
                         Conn.Close()
+                        Grid2.Enabled = True
                         Exit Sub
                     End If
                     rs.Close()

@@ -1119,6 +1119,28 @@ Public Class DataDayTests
         f.Close()
     End Sub
 
+    ' restock Button7: a line refused for low stock or a gift not found leaves the lines selectable.
+    <Test> Public Sub RestockRefusedDeleteLeavesTheLinesSelectable()
+        Dim slip = Format(Today, "yyMM") & "9002"
+        Exec("WINGIFT", "insert into rfloat (logbrano,date,ban,floatno,compno,ecomp,amount) values ('001',?,'1',?,'RE','Reed Co',17)", Today10, slip)
+        Exec("WINGIFT", "insert into restock (logbrano,ban,floatno,giftno,gift,unpri,qty,vtime,date,compno) values ('001','1',?,'RE000001','Rye',3,5,'2026-01-01 10:00:00',?,'RE'),('001','1',?,'RE000002','Oat',1,2,'2026-01-01 11:00:00',?,'RE')", slip, Today10, slip, Today10)
+        Exec("WINGIFT", "insert into mgift (giftno,gift,logbrano,stock,talking,rqty,restcost) values ('RE000001','Rye','001',1,1,5,15)")
+        Dim f = Open("Rest01ToolStripMenuItem", "restock")
+        Click(f, "Button2")
+        SetText(f, "sfloatno", slip, "scompno", "RE")
+        Click(f, "Button13")
+        Dim g = Grid(f, "Grid2")
+        Click(f, "Button3")
+        Dialogs.Start(DialogResult.Yes)
+        For Each i In {0, 1}
+            g.CurrentCell = g.Rows(i).Cells(0)
+            Click(f, "Button7")
+            Assert.That(g.Enabled, [Is].True, CStr(g.Rows(i).Cells(0).Value))
+        Next
+        Assert.That(Dialogs.Seen.Count, [Is].EqualTo(4))
+        f.Close()
+    End Sub
+
     ' restock, by keyboard (Enter in compno confirms the slip, Insert opens a line, Enter in qty saves it): a slip dated outside
     ' the work month is refused; a new slip's number follows the month's counter (curr); a 13-digit barcode finds the gift in ERP pt1 and refreshes its mgift row; another
     ' supplier's barcode and an unknown code are refused.
