@@ -99,12 +99,14 @@ Partial Public Class eater
                 EaterRead = Val(Mid(aa, 7, 8))
                 If EaterRead <> 0# Then
                     ' A nonzero count is followed by "00800", resent until the reply status is
-                    ' "00600". Every other reply, including "Error", sends it again with no limit,
-                    ' so the form stays here until the machine answers that way.
+                    ' "00600", the port reports "Error" or PressSTOP is set (ESC, run by DoEvents).
+                    ' A count the machine did not acknowledge stays on it and is returned as 0.
                     aa = EatCheck(xx, "00800")
-                    Do While Mid(aa, 2, 5) <> "00600"
+                    Do While Mid(aa, 2, 5) <> "00600" And aa <> "Error" And Not PressSTOP
+                        Application.DoEvents()
                         aa = EatCheck(xx, "00800")
                     Loop
+                    If Mid(aa, 2, 5) <> "00600" Then EaterRead = 0
                 End If
             Case "00600"
                 EaterRead = 0

@@ -389,6 +389,41 @@ Public Class CardTests
         End Try
     End Sub
 
+    ' eater F1 with eater 1 stopped (silent) right after it reports 30 tickets: the acknowledge is resent only
+    ' until ESC, so F1 returns while the machine is still silent, with no count taken (it stays on the machine).
+    <Test> Public Sub EscEndsF1WhenTheEaterFallsSilent()
+        Dim pid = File.ReadAllText("/tmp/alderix/devices/eater1.pid").Trim(), silent = True
+        Dim reads = Function() File.ReadAllText("/proc/" & pid & "/io")
+        SetPorts(RfReader, 0, ", ticka=4")
+        File.WriteAllText("/tmp/alderix/eater1.count", "30" & vbLf)
+        Dim f = Open("Front01ToolStripMenuItem", "eater"), r0 = reads(), esc As New Timer With {.Interval = 1500}
+        Dim machine As New Threading.Thread(Sub()
+                                                Dim t = Stopwatch.StartNew()
+                                                While reads() = r0 AndAlso t.ElapsedMilliseconds < 5000 : Threading.Thread.Sleep(5) : End While
+                                                Threading.Thread.Sleep(100)
+                                                Process.Start("kill", "-STOP " & pid).WaitForExit()
+                                                Threading.Thread.Sleep(5000)
+                                                silent = False
+                                                Process.Start("kill", "-CONT " & pid).WaitForExit()
+                                            End Sub)
+        AddHandler esc.Tick, Sub()
+                                 esc.Stop()
+                                 Click(f, "escbutton")
+                             End Sub
+        Try
+            machine.Start()
+            esc.Start()
+            Click(f, "f1button")
+            Assert.That(silent & "/" & Ctl(f, "vticket").Text, [Is].EqualTo("True/0"))
+        Finally
+            esc.Stop()
+            machine.Join()
+            Click(f, "escbutton")
+            f.Close()
+            SetPorts(RfReader, 0, ", ticka=0")
+        End Try
+    End Sub
+
     ' combocard, from the exchange counter (Button2, Button14): a Funcard of 60 tickets zeroed (Button5), then Button8
     ' waits for the card to merge it into.
     Private Function ZeroAFuncardToMerge(src As String, n As Integer) As Form
