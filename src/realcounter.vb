@@ -339,8 +339,8 @@ Public Class realcounter
         pConn = New OdbcConnection(PCOINStr)
         pConn.Open()
         Try
-        ' Every refillcoins row with the same till, vtime and member number is marked. The grid
-        ' only carries these three keys for the row.
+        ' Every refillcoins row with the same till, vtime and member number is marked. The grid's
+        ' cells only carry these three keys for the row.
         SQL = "update refillcoins set ban='*' where mach_no=? and vtime=? and member_no=?"
         pConnCom = New OdbcCommand(SQL, pConn)
         pConnCom.Parameters.AddWithValue("@mach_no", "" & BoothNo)
@@ -348,13 +348,15 @@ Public Class realcounter
         pConnCom.Parameters.AddWithValue("@member_no", "" & Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(7).Value)
         pConnCom.ExecuteNonQuery()
 
-        ' This takes the voided row's points back off the card: Cells(4) credit comes from
+        ' This takes the voided row's points back off the card it charged (its card_no is the
+        ' row's Tag), not off the member's other cards: Cells(4) credit comes from
         ' newcredit, Cells(5) bonus from newbonus, Cells(3) money from amount, and Cells(11)
         ' ticket from newticket. lastpoint is reduced by 0, so it is unchanged. LogTime is the one
         ' set at load or at the last summary, not the moment of the void.
-        SQL = "update cardno  set newcredit=newcredit-'" & Val(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(4).Value) & "',newbonus=newbonus-'" & Val(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(5).Value) & "',amount=amount-'" & Val(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(3).Value) & "',newticket=newticket- '" & Val(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(11).Value) & "',lastpoint=lastpoint-'" & Val(0) & "',lastdate='" & LogDay & "',lasttime='" & Mid(LogTime, 1, 5) & "' where  member_no=?"
+        SQL = "update cardno  set newcredit=newcredit-'" & Val(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(4).Value) & "',newbonus=newbonus-'" & Val(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(5).Value) & "',amount=amount-'" & Val(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(3).Value) & "',newticket=newticket- '" & Val(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(11).Value) & "',lastpoint=lastpoint-'" & Val(0) & "',lastdate='" & LogDay & "',lasttime='" & Mid(LogTime, 1, 5) & "' where  member_no=? and card_no=?"
         pConnCom = New OdbcCommand(SQL, pConn)
         pConnCom.Parameters.AddWithValue("@member_no", "" & Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(7).Value)
+        pConnCom.Parameters.AddWithValue("@card_no", "" & Grid1.Rows(Grid1.CurrentCell.RowIndex).Tag)
         pConnCom.ExecuteNonQuery()
         Finally
         pConn.Close()
@@ -425,8 +427,9 @@ Public Class realcounter
             End If
             ' The column order here is what the void handler indexes: 0 vtime, 1 kind text, 2
             ' promo, 3 money, 4 credit, 5 bonus, 6 account, 7 member_no, 8 mach_no, 9 ban, 10
-            ' kindno, 11 ticket, 12 user.
+            ' kindno, 11 ticket, 12 user. The row's Tag keeps the card_no it charged.
             Grid1.Rows.Add(Pcrs.Item("vtime"), UseBan, Pcrs.Item("promoname"), Pcrs.Item("money"), Pcrs.Item("credit"), Pcrs.Item("bonus"), memberstr, Pcrs.Item("member_no"), Pcrs.Item("mach_no"), Pcrs.Item("ban"), Pcrs.Item("kindno"), Pcrs.Item("ticket"), Pcrs.Item("user"))
+            Grid1.Rows(Grid1.Rows.Count - 1).Tag = Pcrs.Item("card_no")
             If Pcrs.Item("ban") = "*" Then
                 Grid1.Item(0, Grid1.Rows.Count - 1).Style = DColor
                 Grid1.Item(1, Grid1.Rows.Count - 1).Style = DColor

@@ -583,8 +583,8 @@ Public Class ReportInquireTests
 
     <Test> Public Sub RealcounterVoidsATopUpOnlyWithLevel17()
         Exec("WINGIFT", "insert into atmip (machno,machine,kindno) values ('RC2','Desk2','A')")
-        Exec("PCOIN", "insert into refillcoins (mach_no,kindno,money,credit,bonus,member_no,vtime,overtime,ban) values ('RC2','R',50,5,1,'MEMRC00000002','2020-02-02 10:00:00','','')")
-        Exec("PCOIN", "insert into cardno (card_no,member_no,memberno,newcredit,newbonus,amount) values ('CRC2','MEMRC00000002','RCM2',40,4,400)")
+        Exec("PCOIN", "insert into refillcoins (mach_no,kindno,money,credit,bonus,member_no,card_no,vtime,overtime,ban) values ('RC2','R',50,5,1,'MEMRC00000002','CRC2','2020-02-02 10:00:00','','')")
+        Exec("PCOIN", "insert into cardno (card_no,member_no,memberno,newcredit,newbonus,amount) values ('CRC2','MEMRC00000002','RCM2',40,4,400),('CRC2S','MEMRC00000002','RCM2S',40,4,400)")
         Dim f = Open("Inquire15ToolStripMenuItem", "realcounter")
         CType(Ctl(f, "atm"), ComboBox).SelectedItem = "RC2-Desk2"
         Level()(17) = 0
@@ -596,7 +596,8 @@ Public Class ReportInquireTests
         Click(f, "Button6")
         Dialogs.Stop()
         Assert.That(Scalar("PCOIN", "select ban from refillcoins where mach_no='RC2'"), [Is].EqualTo("*"))
-        Assert.That(Scalar("PCOIN", "select concat(newcredit,'/',newbonus,'/',amount) from cardno where card_no='CRC2'"), [Is].EqualTo("35/3/350"))
+        ' Only the card the top-up charged gives it back, not the member's sub-card.
+        Assert.That(Scalar("PCOIN", "select group_concat(card_no,':',newcredit,'/',newbonus,'/',amount order by card_no) from cardno where member_no='MEMRC00000002'"), [Is].EqualTo("CRC2:35/3/350,CRC2S:40/4/400"))
         f.Close()
     End Sub
 
