@@ -132,8 +132,8 @@ Partial Public Class memberpromo
             MsgBox("活動未選,請先選擇活動", MsgBoxStyle.OkOnly, "活動未選")
             ClearData() : IcCloseReader() : Exit Sub
         Else
-            If (Val(ticket.Text) + Val(TicketQTY.Text)) < 0 Then
-                MsgBox("彩票數不足", MsgBoxStyle.OkOnly, "Error")
+            If (Val(ticket.Text) + Val(TicketQTY.Text)) < 0 Or (Val(point.Text) + Val(PointQTY.Text)) < 0 Then
+                MsgBox(IIf((Val(ticket.Text) + Val(TicketQTY.Text)) < 0, "彩票數不足", "點數不足"), MsgBoxStyle.OkOnly, "Error")
                 Pcoin_Data.ICreader_DATA(Reader, "2," & 74)
                 IcCloseReader()
                 If RF_ST = True Then _cardPolling.start(cbReader)

@@ -172,8 +172,8 @@ Partial Public Class pospromo
             IcCloseReader()                                                             '關閉讀卡座
             Exit Sub
         End If
-        If Val(ticket.Text) + Val(TicketQTY.Text) < 0 Then
-            MsgBox("彩票數不足", , "Error")
+        If Val(ticket.Text) + Val(TicketQTY.Text) < 0 Or Val(point.Text) + Val(PointQTY.Text) < 0 Then
+            MsgBox(IIf(Val(ticket.Text) + Val(TicketQTY.Text) < 0, "彩票數不足", "點數不足"), , "Error")
             Pcoin_Data.ICreader_DATA(Reader, 2 & "," & Asc("J"))
             IcCloseReader()
             If RF_ST = True Then

@@ -1451,6 +1451,36 @@ Public Class CardTests
         End Try
     End Sub
 
+    ' memberpromo with the IC reader: a promotion taking 50 points from a card holding 10 is refused (點數不足);
+    ' the card keeps its points and no MEMPROMO row is written.
+    <Test> Public Sub PromotionTakingMorePointsThanTheCardHoldsWithTheIcReader()
+        Dim n = Uniq(), member = "TQJ" & n, promo = "IcPts" & n
+        Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,pointqty,nvip) values ('B','A',?,?,1,-50,1)", "J" & n, promo)
+        Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Ic member','1990-01-02')", member)
+        AppForm("exchange").Close()
+        AppForm("memberpromo").Close()
+        SetPorts("NULL", 3)
+        Try
+            Dim ex = Open("Front02ToolStripMenuItem", "exchange")
+            Dialogs.Start()
+            Click(ex, "Button2")
+            Click(ex, "Button13")
+            Dim f = AppForm("memberpromo")
+            CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+            Click(f, "Button2")
+            Place(IcCardFile, WithPoints(Card("M", member, 4, n, 100), 10))
+            Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("點數不足")), 15000), [Is].True, String.Join(" | ", Dialogs.Seen))
+            WaitUntil(Function() False, 800)
+            Assert.That(Points(IcCardFile), [Is].EqualTo(10))
+            Assert.That(Scalar("PCOIN", "select count(*) from mempromo where memberno=?", member), [Is].EqualTo(0))
+            f.Close()
+            ex.Close()
+        Finally
+            SetPorts(RfReader, 0)
+        End Try
+    End Sub
+
     ' combocard with the IC reader on COM3 (no RF reader): Button5 zeroes a Funcard inserted in the IC reader (IC_Zero).
     <Test> Public Sub ZeroACardWithTheIcReader()
         Dim n = Uniq(), fun = "TNR" & n.ToString("000000000")
