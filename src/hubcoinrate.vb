@@ -422,6 +422,7 @@ MyError:
             End If
             WinConn.Close()
             PConn = New OdbcConnection(PCOINStr)
+            Try
             PConn.Open()
             SQL = "select * from system"
             pConnCom = New OdbcCommand(SQL, PConn)
@@ -722,7 +723,9 @@ MyError:
                 End If
             Loop
             Pcrs.Close()
+            Finally
             PConn.Close()
+            End Try
             Viprow = row
             ' Uses the label texts as totals; Val turns a blank or non-numeric label into 0.
             tickettotal.Text = Val(eleticket.Text) + Val(realticket.Text) + Val(bonus.Text)

@@ -524,6 +524,27 @@ Public Class ReportInquireTests
         f.Close()
     End Sub
 
+    ' hubcoinrate: a query that fails once (its table briefly gone) doesn't stop the next search.
+    <Test> Public Sub HubcoinrateAndVipturnoverSearchAgainAfterAQueryFails()
+        Exec("PCOIN", "insert into cardno (card_no,memberno) values ('VF1','X0R779')")
+        Exec("PCOIN", "insert into elecoins (card_no,machno,machser,machine,mach_no,qty,lastbonus,vdate) values ('VF1','VF1','1','Crane','VFM01',5,0,'2012-12-12')")
+        For Each s In {"Inquire17ToolStripMenuItem hubcoinrate button1 elecoin"}
+            Dim w = s.Split(" "c), f = Open(w(0), w(1))
+            Range(f, "2012-12-01", "2012-12-31")
+            Dialogs.Start()
+            Exec("PCOIN", "rename table transreport to transreport_gone")
+            Try
+                Assert.That(Sub() Click(f, w(2)), Throws.Exception, w(1))
+            Finally
+                Exec("PCOIN", "rename table transreport_gone to transreport")
+            End Try
+            Click(f, w(2))
+            Dialogs.Stop()
+            Assert.That(Ctl(f, w(3)).Text, [Is].EqualTo("5"), w(1))
+            f.Close()
+        Next
+    End Sub
+
     <Test> Public Sub VipturnoverSplitsMachinePlayByMemberKind()
         Exec("PCOIN", "insert into cardno (card_no,memberno) values ('VT1','X0R777'),('VT2','XNR778')")
         Exec("PCOIN", "insert into elecoins (card_no,mach_no,machno,qty,lastbonus,vdate) values ('VT1','VTM','V1',10,2,'2013-07-07'),('VT2','VTM','V1',3,0,'2013-07-07')")
