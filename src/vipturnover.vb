@@ -119,6 +119,7 @@ Public Class vipturnover
       Grid1.Rows.Clear()
 
       pConn = New OdbcConnection(PCOINStr)
+      Try
       pConn.Open()
       SQL = "select * from system"
       pConnCom = New OdbcCommand(SQL, pConn)
@@ -247,7 +248,9 @@ Public Class vipturnover
       End If
 
       Pcrs.Close()
+      Finally
       pConn.Close()
+      End Try
     End If
   End Sub
 End Class

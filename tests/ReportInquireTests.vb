@@ -524,11 +524,11 @@ Public Class ReportInquireTests
         f.Close()
     End Sub
 
-    ' hubcoinrate: a query that fails once (its table briefly gone) doesn't stop the next search.
+    ' hubcoinrate / vipturnover: a query that fails once (its table briefly gone) doesn't stop the next search.
     <Test> Public Sub HubcoinrateAndVipturnoverSearchAgainAfterAQueryFails()
         Exec("PCOIN", "insert into cardno (card_no,memberno) values ('VF1','X0R779')")
         Exec("PCOIN", "insert into elecoins (card_no,machno,machser,machine,mach_no,qty,lastbonus,vdate) values ('VF1','VF1','1','Crane','VFM01',5,0,'2012-12-12')")
-        For Each s In {"Inquire17ToolStripMenuItem hubcoinrate button1 elecoin"}
+        For Each s In {"Inquire17ToolStripMenuItem hubcoinrate button1 elecoin", "Inquire16ToolStripMenuItem vipturnover Button1 memberMON"}
             Dim w = s.Split(" "c), f = Open(w(0), w(1))
             Range(f, "2012-12-01", "2012-12-31")
             Dialogs.Start()
