@@ -328,8 +328,8 @@ Partial Public Class memberpromo
             Exit Sub
         End If
 
-        If Val(ticket.Text) + Val(TicketQTY.Text) < 0 Then
-            MsgBox("彩票數不足", MsgBoxStyle.OkOnly, "Error")
+        If Val(ticket.Text) + Val(TicketQTY.Text) < 0 Or Val(point.Text) + Val(PointQTY.Text) < 0 Then
+            MsgBox(IIf(Val(ticket.Text) + Val(TicketQTY.Text) < 0, "彩票數不足", "點數不足"), MsgBoxStyle.OkOnly, "Error")
             Exit Sub
         End If
 

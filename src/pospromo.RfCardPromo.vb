@@ -399,8 +399,8 @@ Partial Public Class pospromo
 
         ' TicketQTY may be negative to take tickets away, but the balance must not drop below
         ' zero: 10 plus -20 is rejected.
-        If Val(ticket.Text) + Val(TicketQTY.Text) < 0 Then
-            MsgBox("彩票數不足", MsgBoxStyle.OkOnly, "Error")
+        If Val(ticket.Text) + Val(TicketQTY.Text) < 0 Or Val(point.Text) + Val(PointQTY.Text) < 0 Then
+            MsgBox(IIf(Val(ticket.Text) + Val(TicketQTY.Text) < 0, "彩票數不足", "點數不足"), MsgBoxStyle.OkOnly, "Error")
             Exit Sub
         End If
         ' For example, 120 tickets with TicketQTY -20 leave newtick at 100.

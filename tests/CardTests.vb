@@ -525,6 +525,30 @@ Public Class CardTests
         ex.Hide()
     End Sub
 
+    ' memberpromo / pospromo: a promotion taking 50 points from an RF card holding 10 is refused (點數不足); the card keeps its points.
+    <TestCase("exchange", 0, "memberpromo")>
+    <TestCase("posexchange", 1, "pospromo")>
+    Public Sub PromotionTakingMorePointsThanTheCardHolds(counter As String, pos As Integer, form As String)
+        Dim n = Uniq(), member = "TQP" & n, promo = "Pts" & n
+        Exec("WINGIFT", "delete from promoset where ban='B' and itemno='A'")
+        Exec("WINGIFT", "insert into promoset (ban,itemno,promono,promoname,break,pointqty,nvip) values ('B','A',?,?,1,-50,1)", "Q" & n, promo)
+        Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Points member','1990-01-02')", member)
+        AppForm(form).Close()
+        Dim ex = Desk("Front02ToolStripMenuItem", counter, "T", pos)
+        Click(ex, "Button2")
+        Click(ex, "Button13")
+        Dim f = AppForm(form)
+        Dialogs.Start()
+        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Click(f, "Button2")
+        Place(CardFile, WithPoints(Card("M", member, 4, n, 100), 10))
+        Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("點數不足")), 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
+        WaitUntil(Function() False, 800)
+        Assert.That(Points(CardFile), [Is].EqualTo(10))
+        f.Close()
+        ex.Hide()
+    End Sub
+
     ' A private field of a form.
     Shared Function Priv(o As Object, name As String) As Object
         Return o.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
