@@ -475,9 +475,9 @@ Public Class transatm
         pConnCom.Parameters.AddWithValue("?", Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(7).Value)
         pConnCom.ExecuteNonQuery()
         ' This takes the row's credit (col 4), bonus (col 5), money (col 3) and ticket (col 11)
-        ' back off the card, and leaves lastpoint unchanged by subtracting 0.
+        ' back off the card it charged (col 13), and leaves lastpoint unchanged by subtracting 0.
         SQL = "update cardno  set newcredit=newcredit-?,newbonus=newbonus-?,amount=amount-?" & _
-              ",newticket=newticket- ?,lastpoint=lastpoint-?,lastdate=?,lasttime=? where  member_no=?"
+              ",newticket=newticket- ?,lastpoint=lastpoint-?,lastdate=?,lasttime=? where  member_no=? and card_no=?"
         pConnCom = New OdbcCommand(SQL, pConn)
         pConnCom.Parameters.AddWithValue("?", Val(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(4).Value))
         pConnCom.Parameters.AddWithValue("?", Val(Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(5).Value))
@@ -488,6 +488,7 @@ Public Class transatm
         ' Only HH:MM is stored. For example, "14:05:33" becomes "14:05".
         pConnCom.Parameters.AddWithValue("?", Mid(LogTime, 1, 5))
         pConnCom.Parameters.AddWithValue("?", Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(7).Value)
+        pConnCom.Parameters.AddWithValue("?", Grid1.Rows(Grid1.CurrentCell.RowIndex).Cells(13).Value)
         pConnCom.ExecuteNonQuery()
 
         pConn.Close()
