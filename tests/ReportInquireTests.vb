@@ -238,6 +238,7 @@ Public Class ReportInquireTests
                                End Sub
         again.Start()
         Click(f, "Button1")
+        again.Stop()
         Assert.That(Rows(f, "Grid1").Count, [Is].EqualTo(3))
         Assert.That(Ctl(f, "tqty").Text, [Is].EqualTo("6"))
         f.Close()
