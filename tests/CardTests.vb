@@ -468,6 +468,15 @@ Public Class CardTests
         f.Hide()
     End Sub
 
+    ' The counter's Button2 and Button13 open its promotion screen, where the promotion's button is picked.
+    Private Shared Function PickPromo(ex As Form, form As String, promo As String) As Form
+        Click(ex, "Button2")
+        Click(ex, "Button13")
+        Dim f = AppForm(form)
+        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Return f
+    End Function
+
     ' memberpromo / pospromo (the counter's Button13): a bonus promotion whose period includes today picked by its button, Button2, the member's
     ' card gets the promotion's tickets (RF_Start writes the purse), pcoin.cardno, HANDCARD and MEMPROMO record it;
     ' RF_Start copies the member's birthday into pcoin.cardno.bday as text MySQL reads as a date.
@@ -481,11 +490,8 @@ Public Class CardTests
         Exec("PCOIN", "insert into cardno (memberno,storeno,cardno,cardkind,class,lastticket) values (?,4,?,'C','N',100)", member, n)
         AppForm(form).Close()
         Dim ex = Desk("Front02ToolStripMenuItem", counter, "T", pos)
-        Click(ex, "Button2")
-        Click(ex, "Button13")
-        Dim f = AppForm(form)
         Dialogs.Start()
-        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Dim f = PickPromo(ex, form, promo)
         Assert.That(Ctl(f, "promono").Text, [Is].EqualTo("P" & n), String.Join(" | ", Dialogs.Seen))
         Click(f, "Button2")
         Place(CardFile, Card("M", member, 4, n, 100))
@@ -512,11 +518,8 @@ Public Class CardTests
         Exec("PCOIN", "insert into mempromo (date,memberno,promono) values ('2020-01-01',?,?)", member, "L" & n)
         AppForm(form).Close()
         Dim ex = Desk("Front02ToolStripMenuItem", counter, "T", pos)
-        Click(ex, "Button2")
-        Click(ex, "Button13")
-        Dim f = AppForm(form)
         Dialogs.Start()
-        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Dim f = PickPromo(ex, form, promo)
         Click(f, "Button2")
         Place(CardFile, Card("M", member, 4, n, 100))
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("完成作業")), 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
@@ -535,11 +538,8 @@ Public Class CardTests
         Exec("VIPCARD", "insert into member (memberno,class,fullname,birthday) values (?,'M','Points member','1990-01-02')", member)
         AppForm(form).Close()
         Dim ex = Desk("Front02ToolStripMenuItem", counter, "T", pos)
-        Click(ex, "Button2")
-        Click(ex, "Button13")
-        Dim f = AppForm(form)
         Dialogs.Start()
-        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Dim f = PickPromo(ex, form, promo)
         Click(f, "Button2")
         Place(CardFile, WithPoints(Card("M", member, 4, n, 100), 10))
         Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("點數不足")), 8000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
@@ -1251,10 +1251,7 @@ Public Class CardTests
         AppForm("memberpromo").Close()
         Dim ex = Open("Front02ToolStripMenuItem", "exchange")
         Dialogs.Start()
-        Click(ex, "Button2")
-        Click(ex, "Button13")
-        Dim f = AppForm("memberpromo")
-        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Dim f = PickPromo(ex, "memberpromo", promo)
         Click(f, "Button4")
         Assert.That(Ctl(f, "QRCODE").Visible, [Is].True)
         Enter(Ctl(f, "QRCODE"), LCase(member))
@@ -1276,10 +1273,7 @@ Public Class CardTests
         AppForm("memberpromo").Close()
         Dim ex = Open("Front02ToolStripMenuItem", "exchange")
         Dialogs.Start()
-        Click(ex, "Button2")
-        Click(ex, "Button13")
-        Dim f = AppForm("memberpromo")
-        CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+        Dim f = PickPromo(ex, "memberpromo", promo)
         Click(f, "Button4")
         Enter(Ctl(f, "QRCODE"), member)
         Assert.That(WaitUntil(Function() Dialogs.Seen.Contains("結束: 完成兌換"), 10000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
@@ -1459,10 +1453,7 @@ Public Class CardTests
         Try
             Dim ex = Open("Front02ToolStripMenuItem", "exchange")
             Dialogs.Start()
-            Click(ex, "Button2")
-            Click(ex, "Button13")
-            Dim f = AppForm("memberpromo")
-            CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+            Dim f = PickPromo(ex, "memberpromo", promo)
             Click(f, "Button2")
             Place(IcCardFile, Card("M", member, 4, n, 100))
             Assert.That(WaitUntil(Function() Tickets(IcCardFile) = 125, 15000), [Is].True, String.Join(" | ", Dialogs.Seen) & " / " & Ctl(f, "Msg").Text)
@@ -1488,10 +1479,7 @@ Public Class CardTests
         Try
             Dim ex = Open("Front02ToolStripMenuItem", "exchange")
             Dialogs.Start()
-            Click(ex, "Button2")
-            Click(ex, "Button13")
-            Dim f = AppForm("memberpromo")
-            CType(f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Button AndAlso c.Text = promo), Button).PerformClick()
+            Dim f = PickPromo(ex, "memberpromo", promo)
             Click(f, "Button2")
             Place(IcCardFile, WithPoints(Card("M", member, 4, n, 100), 10))
             Assert.That(WaitUntil(Function() Dialogs.Seen.Any(Function(d) d.Contains("點數不足")), 15000), [Is].True, String.Join(" | ", Dialogs.Seen))

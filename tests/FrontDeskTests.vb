@@ -534,15 +534,8 @@ Public Class FrontDeskTests
         Exec("WINGIFT", "insert into handcard (date,vtime,handkind,cardkind,addtick) values ('2020-08-23','2020-08-23 10:00:00','F6','B',4),('2020-08-23','2020-08-23 10:01:00','F6','B',5)")
         Dim f = Open("Front072ToolStripMenuItem", "bonusonline")
         SetRange(f, "2020", "8", "23", "23")
-        Dim again As New Timer With {.Interval = 1}
-        AddHandler again.Tick, Sub()
-                                   again.Stop()
-                                   Click(f, "Button5")
-                               End Sub
         Dialogs.Start()
-        again.Start()
-        Click(f, "Button5")
-        again.Stop()
+        ClickWhileRunning(f, "Button5", Sub() Click(f, "Button5"))
         Dialogs.Stop()
         Assert.That(Scalar("WINGIFT", "select bonusout from teater where date='2020-08-23' and logbrano='001'"), [Is].EqualTo(15))
         Assert.That(Dialogs.Seen.Count, [Is].EqualTo(1))
@@ -857,13 +850,7 @@ Public Class FrontDeskTests
             Assert.That(Labels(dir), [Is].EqualTo(5))
             AnswerInput("PBX")
             Click(f, "Button2")
-            Dim stopper As New Timer With {.Interval = 1}
-            AddHandler stopper.Tick, Sub()
-                                         stopper.Stop()
-                                         Click(f, "button4")
-                                     End Sub
-            stopper.Start()
-            Click(f, "Button5")
+            ClickWhileRunning(f, "Button5", Sub() Click(f, "button4"))
             Assert.That(Labels(dir), [Is].LessThan(5 + 80))
             Assert.That(Dialogs.Seen.Count, [Is].EqualTo(3))
         Finally

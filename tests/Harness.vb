@@ -24,6 +24,19 @@ Public Module Harness
         Application.DoEvents()
     End Sub
 
+    ' Clicks a button and, from a 1 ms timer, does what a user does next while its job still runs
+    ' (the timer fires once the handler lets events run); the timer stops when the click returns.
+    Public Sub ClickWhileRunning(f As Form, button As String, during As Action)
+        Dim t As New Timer With {.Interval = 1}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               during()
+                           End Sub
+        t.Start()
+        Click(f, button)
+        t.Stop()
+    End Sub
+
     Public Function IsOpen(name As String) As Boolean
         For Each f As Form In Application.OpenForms
             If String.Equals(f.Name, name, StringComparison.OrdinalIgnoreCase) AndAlso f.Visible Then Return True

@@ -231,14 +231,7 @@ Public Class ReportInquireTests
         Exec("WINGIFT", "insert into matstock (logbrano,date,giftno,gift,rqty,beuse) values ('001','201601','MAT8','Glue',1,1),('001','201602','MAT8','Glue',2,1),('001','201603','MAT8','Glue',3,1)")
         Dim f = Open("report07ToolStripMenuItem", "tmatreport")
         SetText(f, "yy", "2016", "giftno", "MAT8")
-        Dim again As New Timer With {.Interval = 1}
-        AddHandler again.Tick, Sub()
-                                   again.Stop()
-                                   Click(f, "Button1")
-                               End Sub
-        again.Start()
-        Click(f, "Button1")
-        again.Stop()
+        ClickWhileRunning(f, "Button1", Sub() Click(f, "Button1"))
         Assert.That(Rows(f, "Grid1").Count, [Is].EqualTo(3))
         Assert.That(Ctl(f, "tqty").Text, [Is].EqualTo("6"))
         f.Close()
@@ -1081,14 +1074,8 @@ Public Class ReportInquireTests
         Exec("PCOIN", "insert into subelecoins (mach_no,qty,vdate,vtime) values ('TY01',3,'2016-09-19','10:00:00'),('TY02',5,'2016-09-19','11:00:00')")
         Dim f = Open("Inquire05ToolStripMenuItem", "turnovertime")
         Range(f, "2016-09-19", "2016-09-19")
-        Dim later As New Timer With {.Interval = 1}
-        AddHandler later.Tick, Sub()
-                                   later.Stop()
-                                   Pick(f, "machdata", "TY1-")
-                               End Sub
         Dialogs.Start()
-        later.Start()
-        Click(f, "button1")
+        ClickWhileRunning(f, "button1", Sub() Pick(f, "machdata", "TY1-"))
         Dialogs.Stop()
         Assert.That(Ctl(f, "elecoin").Text, [Is].EqualTo("8"))
         f.Close()
